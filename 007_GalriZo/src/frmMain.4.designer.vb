@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbVerbindungsstatus As System.Windows.Forms.Label
+    Friend WithEvents TabControl1 As Janus.Windows.UI.Tab.UITab
+    Friend WithEvents TabPage_LST_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_HST_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_SY_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_GEOINT_INI_allgemein As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents cmdOK As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents cmdHoleDateien As Janus.Windows.EditControls.UIButton
+    Friend WithEvents DataGridView_SY As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_HST As System.Windows.Forms.DataGridView
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtPNRSuchradius As frmMain.NumericUpDownGIM
+    Friend WithEvents cmbArtDerRestklaffenverteilung As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents chkDatenbankenKomprimieren As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmbBundesland As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_ABM_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_DES_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_GST_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents TabPage_KST_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents DataGridView_ABM As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_DES As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_GST As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView_KST As System.Windows.Forms.DataGridView
+    Friend WithEvents cmdInstallieren As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents TabControl2 As Janus.Windows.UI.Tab.UITab
+    Friend WithEvents Tab_Installation As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents Tab_Einrichtung As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents picDevice As System.Windows.Forms.PictureBox
+    Friend WithEvents picLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents chkInstallStandardpfad As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lvInstallationen As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents cmbGEOINTInstallation_Einrichtung As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents lbInstallationsverzeichnis As System.Windows.Forms.Label
+    Friend WithEvents Tab_Lizenz As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmdSoftlock As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents cmdLizenzAktualisieren As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdLizenzDateiSuchen As Janus.Windows.EditControls.UIButton
+    Friend WithEvents txtLizenzdatei As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents cmdCompactFrameworkInstallieren As Janus.Windows.EditControls.UIButton
+    Friend WithEvents lbTrennerInstallation As System.Windows.Forms.Label
+    Friend WithEvents lbBetriebssystem As System.Windows.Forms.Label
+    Friend WithEvents cmdCompactFramework_Meldungen_Installieren As Janus.Windows.EditControls.UIButton
+    Friend WithEvents rbWinCE As Janus.Windows.EditControls.UIRadioButton
+    Friend WithEvents rbWinMobile As Janus.Windows.EditControls.UIRadioButton
+    Friend WithEvents cmdLöschen As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdHoch As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdRunter As Janus.Windows.EditControls.UIButton
+    Friend WithEvents lbWinCE_Beispiel As System.Windows.Forms.Label
+    Friend WithEvents lbWinMobile_Beispiel As System.Windows.Forms.Label
+    Friend WithEvents cmbBeziehung_SY_BEM As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents cmdExport As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdImport As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_GEOINT_INI_Erfassung As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents chkKanal_FehlerVerteilen As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txtKanal_KonstanterAbstand As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtKanal_Fehlertoleranz As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtKanal_Prismenabstand As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Höhenoffset As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Elevationsmaske As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents cmbGPS_Kontrolle_DOP As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Kontrolle_DOP As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Kontrolle_KQ As Global.GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents cmbGPS_Kontrolle_Qualität As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Messung_automatisch_beenden_Epochen As Global.GalriZo.frmMain.NumericUpDownGIM
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkGPS_Messung_automatisch_beenden As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txtErdradius As NumericUpDownGIM
+    Friend WithEvents txtAbsteckung_PNR_Zuschlag As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents cmbVorwahlBerechnung As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents txtPNR_Inkrement As NumericUpDownGIM
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents chkAuswertung_Mittelung_Punktcodes As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents txtGST_Farbe_5 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents cmdGST_Farbe_5 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents txtGST_Farbe_4 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents cmdGST_Farbe_4 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents txtGST_Farbe_3 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents cmdGST_Farbe_3 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents txtGST_Farbe_2 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents cmdGST_Farbe_2 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents txtGST_Farbe_1 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents cmdGST_Farbe_1 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents chkPunktliste_GST_anzeigen As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents chkAuswahllisten_Auswahl_merken As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmdHandbuch As Janus.Windows.EditControls.UIButton
+    Friend WithEvents TabPage_GEOINT_INI_Grafik As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtTextMaximalgröße As NumericUpDownGIM
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtLinieMaximalbreite As NumericUpDownGIM
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+End Class

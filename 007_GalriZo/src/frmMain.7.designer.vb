@@ -1,0 +1,50 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtTextMinimalgröße As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtPunktMaximalgröße As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents chkPNRFelder_GST_anzeigen As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmdLinienarten_G8L_importieren As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents cmdUpdate_Download As Janus.Windows.EditControls.UIButton
+    Public WithEvents DataGridView_LST As System.Windows.Forms.DataGridView
+    Friend WithEvents cmdÄnderungsliste As Janus.Windows.EditControls.UIButton
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents UiPanelManager1 As Janus.Windows.UI.Dock.UIPanelManager
+    Friend WithEvents uiPanel0 As Janus.Windows.UI.Dock.UIPanel
+    Friend WithEvents uiPanel0Container As Janus.Windows.UI.Dock.UIPanelInnerContainer
+    Friend WithEvents OfficeFormAdorner1 As Janus.Windows.Ribbon.OfficeFormAdorner
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents txtHilfspunkte_StartPNR As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cmbBildschirmTastatur As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_GEOID As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents cmdGeoidtabelle_Suchen As Janus.Windows.EditControls.UIButton
+    Friend WithEvents txtGeoidundulationsdatei As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents cmdGeoidtabelle_Übertragen As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdFernwartung As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdGerätebildschirm As Janus.Windows.EditControls.UIButton
+    Friend WithEvents chkAuswertung_erster_Standpunkt_örtlich As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents TabPage_RH_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents DataGridView_AH_RH As System.Windows.Forms.DataGridView
+    Friend WithEvents cmbPNRFelder_GST_anzeigen As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents cmbPunktliste_GST_anzeigen As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents txtDES_Farbe_5 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents cmdDES_Farbe_5 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents txtDES_Farbe_4 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents cmdDES_Farbe_4 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents txtDES_Farbe_3 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents cmdDES_Farbe_3 As Janus.Windows.EditControls.UIButton
+End Class

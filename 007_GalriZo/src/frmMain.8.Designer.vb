@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents txtDES_Farbe_2 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents cmdDES_Farbe_2 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label100 As System.Windows.Forms.Label
+    Friend WithEvents txtDES_Farbe_1 As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label101 As System.Windows.Forms.Label
+    Friend WithEvents cmdDES_Farbe_1 As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label102 As System.Windows.Forms.Label
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents Label104 As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+    Friend WithEvents chkHilfspunkte_Suchen As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label107 As System.Windows.Forms.Label
+    Friend WithEvents Label106 As System.Windows.Forms.Label
+    Friend WithEvents txtGrafik_Details As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents chkPNR_OA_Automatik_je_Objektart As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents TabPage_Prismen_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents DataGridView_Prismen As System.Windows.Forms.DataGridView
+    Friend WithEvents chkGPS_PunkteSortiertExportieren As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents chkKontrollpunkt_anbieten As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents chkInternesGPSnutzen As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents chkGrafik_Farbe_anhand_DES As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents Label109 As System.Windows.Forms.Label
+    Friend WithEvents txtGrafik_Umringsfaktor_Berechnungszoom As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents lbNeustartHinweis As System.Windows.Forms.Label
+    Friend WithEvents chkDatenaustausch_Kontrollpunkt_Prüfung As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmbLinienart_Standard As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label110 As System.Windows.Forms.Label
+    Friend WithEvents Label108 As System.Windows.Forms.Label
+    Friend WithEvents txtHilfspunkte_GST As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Nachmessung_Anzahl As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents chkTastenton As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmbLiniensortierung As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label112 As System.Windows.Forms.Label
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Einzelmessung_im_Durchmesser As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label115 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmbGrafik_Punktauswahl_AltNeu As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents pnlEingabe_Sonderfälle As System.Windows.Forms.Panel
+    Friend WithEvents cmbEMessung_Winkel As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label118 As System.Windows.Forms.Label
+    Friend WithEvents cmdWindowsMobile_TodayScreen_Verknüpfung As Janus.Windows.EditControls.UIButton
+    Friend WithEvents TabPage_AUTOgraf As Janus.Windows.UI.Tab.UITabPage
+End Class

@@ -1,0 +1,59 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label124 As System.Windows.Forms.Label
+    Friend WithEvents txtSY32 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label123 As System.Windows.Forms.Label
+    Friend WithEvents txtSY31 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label122 As System.Windows.Forms.Label
+    Friend WithEvents txtSY83 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label121 As System.Windows.Forms.Label
+    Friend WithEvents txtSY82 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label120 As System.Windows.Forms.Label
+    Friend WithEvents txtSY81 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label125 As System.Windows.Forms.Label
+    Friend WithEvents cmbLinienart_SY_31_32 As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label126 As System.Windows.Forms.Label
+    Friend WithEvents Label127 As System.Windows.Forms.Label
+    Friend WithEvents Label128 As System.Windows.Forms.Label
+    Friend WithEvents Label129 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_Bemerkungen_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents DataGridView_Bemerkungen As System.Windows.Forms.DataGridView
+    Friend WithEvents RibbonStatusBar1 As Janus.Windows.Ribbon.RibbonStatusBar
+    Friend WithEvents lblVersion As Janus.Windows.Ribbon.LabelCommand
+    Friend WithEvents LabelCommand2 As Janus.Windows.Ribbon.LabelCommand
+    Friend WithEvents cmbSicherungsintervall As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Label131 As System.Windows.Forms.Label
+    Friend WithEvents cmbSicherungslaufwerk As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents lbSicherungslaufwerk As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents chkProjekteSichern As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents cmdSicherungsverzeichnis As Janus.Windows.EditControls.UIButton
+    Friend WithEvents txtSicherungsverzeichnis As Janus.Windows.GridEX.EditControls.EditBox
+    Friend WithEvents lbSicherungsverzeichnis As System.Windows.Forms.Label
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Public WithEvents DataGridView_AUTOgraf As System.Windows.Forms.DataGridView
+    Friend WithEvents cStartcode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLinienart As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents cVorschau As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents txtGPS_Messung_Messungsverzögerung As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents TabPage_Meßstapel_XML As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents DataGridView_Meßstapel As System.Windows.Forms.DataGridView
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents txtSY6 As GalriZo.frmMain.NumericUpDownGIM
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents cmbLinienart_SY_6 As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents Tab_Datenaustausch As Janus.Windows.UI.Tab.UITabPage
+    Friend WithEvents cmdDatenaustauschImport As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdDatenaustauschExport As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents lbFotos_Projekt As System.Windows.Forms.Label
+    Friend WithEvents lbFotos_Messung As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class Beide_Listen_global
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderLockstatus2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdLockStatus As ItemLink_MideVo
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderPowersearch As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPowersearch_L As ItemLink_MideVo
+    Friend WithEvents cmdPowersearch_R As ItemLink_MideVo
+    Friend WithEvents cmdPowersearch_H As ItemLink_MideVo
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdJoystick_Stop As ItemLink_MideVo
+    Friend WithEvents cmdJoystick_Prisma As ItemLink_MideVo
+    Friend WithEvents lbStatus As System.Windows.Forms.Label
+    Friend WithEvents cmdJoystick_Oben As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdJoystick_Links As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdJoystick_Rechts As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdJoystick_Unten As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderJoystick_Status_H As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderJoystick_Status_V As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderLockstatus1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTracklight1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTracklight2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdTracklight As ItemLink_MideVo
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderATR1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderATR2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdATR As ItemLink_MideVo
+    Friend WithEvents HeaderLaserpointer1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderLaserpointer2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdLaserpointer As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo3 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo2 As ItemPageBreak_MideVo
+    Friend WithEvents CtrlLibelle1 As ctrlLibelle_mit_Werten
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAutoLock1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAutoLock2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdAutoLock As ItemLink_MideVo
+    Friend WithEvents tmrWinkel As System.Windows.Forms.Timer
+    Friend WithEvents pgb_H As Renvaren.Controls.ProgressBar.ProgressBar
+    Friend WithEvents pgb_H2 As Renvaren.Controls.ProgressBar.ProgressBar
+    Friend WithEvents pgb_V2 As Renvaren.Controls.ProgressBar.ProgressBar
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmBogenberechnung
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_1 As ItemLink_MideVo
+    Friend WithEvents Header1Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header1Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_2 As ItemLink_MideVo
+    Friend WithEvents Header2Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header2Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_3 As ItemLink_MideVo
+    Friend WithEvents Header3Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header3Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbBogenlänge As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbR1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbR2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdSeiteWechseln As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak1 As ItemPageBreak_MideVo
+    Friend WithEvents HeaderNeupunkte As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderNeupunktposition As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtAnzahlBogenpunkte As ItemNumeric_MideVo
+    Friend WithEvents txtBogenlänge As ItemNumeric_MideVo
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbYXZ As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtPNR_N As ItemNumeric_MideVo
+    Friend WithEvents Item42 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbOA As ItemCombobox_MideVo
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents txtABM As ItemNumeric_MideVo
+    Friend WithEvents txtGST As ItemNumeric_MideVo
+    Friend WithEvents txtDES As ItemNumeric_MideVo
+    Friend WithEvents txtKST As ItemNumeric_MideVo
+    Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
+    Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmbNeupunktArt As ItemCombobox_MideVo
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPicture_Speichern1 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern2 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern11 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern12 As ItemPicture_MideVo
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmGPS_Messung
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents HeaderNeupunkte As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbPunktcode As ItemCombobox_MideVo
+    Friend WithEvents txtAntennenhöhe As ItemNumeric_MideVo
+    Friend WithEvents Item50 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_N As ItemLink_MideVo
+    Friend WithEvents Item43 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtBemerkungZielpunkt As ItemTextBox_MideVo
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents txtABM As ItemNumeric_MideVo
+    Friend WithEvents Item46 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtGST As ItemNumeric_MideVo
+    Friend WithEvents txtDES As ItemNumeric_MideVo
+    Friend WithEvents Item47 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtKST As ItemNumeric_MideVo
+    Friend WithEvents cmbOA As ItemCombobox_MideVo
+    Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
+    Friend WithEvents HeaderAbsteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAbsteckungPosition As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item19 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item18 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item29 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item31 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAbsteckungDQPic As ItemPicture_MideVo
+    Friend WithEvents HeaderAbsteckungDQ As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAbsteckungDLPic As ItemPicture_MideVo
+    Friend WithEvents HeaderAbsteckungDL As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAbsteckungDZPic As ItemPicture_MideVo
+    Friend WithEvents HeaderAbsteckungDZ As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak4 As ItemPageBreak_MideVo
+    Friend WithEvents cmdLöschen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdHinzu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdRechtsNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdLinksNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents ItemPic_Fix As ItemPicture_MideVo
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtKQ_2D_3D As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtDOP As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdMessung_StartStop As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents tmr_GPS_Daten As Timer
+    Friend WithEvents ImageList_FixStatus As ImageList
+    Friend WithEvents ItemPic_Satelliten_Summe As ItemPicture_MideVo
+    Friend WithEvents ImageList_Sat_S As ImageList
+    Friend WithEvents ItemPic_Antennenstatus As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus As ItemPicture_MideVo
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmGPS_Messung
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents ImageList_Verbindung As System.Windows.Forms.ImageList
+    Friend WithEvents cmdMessung_StartStop_Absteckung As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdAbsteckung_Übernehmen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdAbsteckung_Abbrechen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents ImageList_Pfeile As System.Windows.Forms.ImageList
+    Friend WithEvents ItemPic_Satelliten_Summe_Absteckung As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus_Absteckung As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus_Absteckung As ItemPicture_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
+    Friend WithEvents HeaderVerbindung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderVerbindung2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPic_Satelliten_Summe_Verbindung As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus_Verbindung As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus_Verbindung As ItemPicture_MideVo
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdGPS_Antenne_verbinden As ItemLink_MideVo
+    Friend WithEvents cmdGPS_Korrekturdaten_verbinden As ItemLink_MideVo
+    Friend WithEvents itmAntennenverbindung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderGPS_Antenne_Status As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderGPS_Korrekturdaten_Status As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdSeiteWechseln As ItemLink_MideVo
+    Friend WithEvents txtPNR_N As ItemTextBox_MideVo
+    Friend WithEvents ItemPic_Fix_Absteckung As ItemPicture_MideVo
+    Friend WithEvents txtKQ_2D_3D_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtDOP_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdXYZ As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents ImageList_XYZ As System.Windows.Forms.ImageList
+    Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbTrenner1 As System.Windows.Forms.Label
+    Friend WithEvents lbTrenner2 As System.Windows.Forms.Label
+    Friend WithEvents ItemPageBreak_MideVo2 As ItemPageBreak_MideVo
+    Friend WithEvents CtrlGpsSkyPlot1 As ctrlGpsSkyPlot
+    Friend WithEvents HeaderSkyPlot As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderSkyPlot2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPic_Satelliten_Summe_SkyPlot As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus_SkyPlot As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus_SkyPlot As ItemPicture_MideVo
+    Friend WithEvents txtSH As ItemNumeric_MideVo
+    Friend WithEvents txtPNR_Absteckung As ItemTextBox_MideVo
+    Friend WithEvents cmdPNR_Absteckung As ItemLink_MideVo
+    Friend WithEvents HeaderAbsteckung2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmUndulationstabelle As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Antenne_Batteriestatus As MideVo_Controls.BatteryLife_Dual_MideVo
+    Friend WithEvents cmdNeupunktposition As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak_Achsabsteckung As ItemPageBreak_MideVo
+    Friend WithEvents HeaderAchsabsteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAchsabsteckungPosition As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+End Class

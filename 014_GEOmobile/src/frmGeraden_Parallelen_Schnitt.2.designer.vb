@@ -1,0 +1,49 @@
+Partial Class frmGeraden_Parallelen_Schnitt
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_1 As ItemLink_MideVo
+    Friend WithEvents Header1Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header1Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_2 As ItemLink_MideVo
+    Friend WithEvents Header2Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header2Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_3 As ItemLink_MideVo
+    Friend WithEvents Header3Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header3Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_4 As ItemLink_MideVo
+    Friend WithEvents Header4Pkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Header4Pkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbS_1_2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbS_3_4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtRaute1 As ItemNumeric_MideVo
+    Friend WithEvents txtRaute2 As ItemNumeric_MideVo
+    Friend WithEvents txtGST As ItemNumeric_MideVo
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents lbYXZ As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbN_1_2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents lbN_3_4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak1 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
+    Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdSeiteWechseln As ItemLink_MideVo
+    Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderNeupunkte As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdLöschen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdHinzu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdRechtsNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdLinksNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbOA As ItemCombobox_MideVo
+    Friend WithEvents txtABM As ItemNumeric_MideVo
+    Friend WithEvents txtDES As ItemNumeric_MideVo
+    Friend WithEvents txtKST As ItemNumeric_MideVo
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmKreis_Geraden_Schnitt
+    Inherits MideVo_Controls.Form
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmMivimextion
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderEingabePaßpunkte As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak1 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak2 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents HeaderTitel3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak3 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbLST_alt As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmLST_neu As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Grid_Paßpunkte As Renvaren.Controls.SmartGrid.SmartGrid
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdSeiteWechseln As ItemLink_MideVo
+    Friend WithEvents colNr As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents colPNR_alt As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents colPNR_neu As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents colAktiv As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents StylePNR As Renvaren.Controls.SmartGrid.Style
+    Friend WithEvents StyleTitel As Renvaren.Controls.SmartGrid.Style
+    Friend WithEvents StyleNr As Renvaren.Controls.SmartGrid.Style
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmAnzahlPP As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbMaßstab As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents itmMaxDH As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmVerdrehung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbRestklaffenVerteilen As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmFüller_Seite2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdTrafoSpeichern As ItemLink_MideVo
+    Friend WithEvents cmdMivimextion As ItemLink_MideVo
+    Friend WithEvents cmdStreckendifferenz As ItemLink_MideVo
+    Friend WithEvents Grid_Ergebnisse As Renvaren.Controls.SmartGrid.SmartGrid
+    Friend WithEvents colPNR As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents ColDS As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents ColDS1 As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents ColR As Renvaren.Controls.SmartGrid.Column
+    Friend WithEvents StyleTitelE As Renvaren.Controls.SmartGrid.Style
+    Friend WithEvents StyleNormalE As Renvaren.Controls.SmartGrid.Style
+    Friend WithEvents itm_DS_Trenner As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmDS As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmDS_erlaubt As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itmStrecke As Renvaren.Controls.DetailView.Item
+    Friend WithEvents itm_DS_Trenner_2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTitelB As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTitel2B As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbEinzel_oder_Gruppe As GEO_mobile.ItemCombobox_MideVo
+End Class

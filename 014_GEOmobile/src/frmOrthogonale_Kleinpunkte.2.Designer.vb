@@ -1,0 +1,54 @@
+Partial Class frmOrthogonale_Kleinpunkte
+    Inherits MideVo_Controls.Form
+
+    Private WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtMittelung_PNR As ItemTextBox_MideVo
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtMittelung_DY As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DX As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DZ As ItemTextBox_MideVo
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbMittel_Auswahl As ItemCombobox_MideVo
+    Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item40 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_A As ItemLink_MideVo
+    Friend WithEvents HeaderAPkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAPkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_E As ItemLink_MideVo
+    Friend WithEvents HeaderEPkt_Y As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderEPkt_X As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtMass_A As ItemNumeric_MideVo
+    Friend WithEvents txtMass_A_seitl As ItemNumeric_MideVo
+    Friend WithEvents Item38 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtMass_E As ItemNumeric_MideVo
+    Friend WithEvents txtMass_E_seitl As ItemNumeric_MideVo
+    Friend WithEvents Item37 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderGerEM As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderdSErl As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item39 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderdSIst As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item18 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Page1 As ItemPageBreak_MideVo
+    Friend WithEvents HeaderNeupunkte As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item41 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtLinie As ItemNumeric_MideVo
+    Friend WithEvents txtLinie_seitl As ItemNumeric_MideVo
+    Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item47 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtY As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtX As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item42 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbOA As ItemCombobox_MideVo
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents Item46 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtABM As ItemNumeric_MideVo
+    Friend WithEvents txtGST As ItemNumeric_MideVo
+    Friend WithEvents txtDES As ItemNumeric_MideVo
+    Friend WithEvents txtKST As ItemNumeric_MideVo
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmOrthogonale_Kleinpunkte
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents Page2 As ItemPageBreak_MideVo
+    Friend WithEvents cmdNeupunktseite As ItemLink_MideVo
+    Friend WithEvents cmbNeupunktArt As ItemCombobox_MideVo
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_N As ItemLink_MideVo
+    Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdLinksNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdRechtsNeu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdHinzu As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdLöschen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents txtZ As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPicture_Speichern1 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern2 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern11 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern12 As ItemPicture_MideVo
+    Friend WithEvents txtPNR_A As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_E As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_N As ItemTextBox_MideVo
+    Friend WithEvents cmdNeupunktposition As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
+    Friend WithEvents HeaderAbsteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents HeaderAbsteckung2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPicture_Speichern21 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern22 As ItemPicture_MideVo
+    Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPNR_Absteckung As ItemLink_MideVo
+    Friend WithEvents txtPNR_Absteckung As ItemTextBox_MideVo
+    Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtLinie_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtLinie_seitl_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtY_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtX_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtSY_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtABM_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtGST_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtDES_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item19 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtKST_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtOA_Absteckung As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdAbsteckung_Abbrechen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdAbsteckung_Übernehmen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents ItmAbsteckung_nicht_vorhanden As Renvaren.Controls.DetailView.Item
+End Class

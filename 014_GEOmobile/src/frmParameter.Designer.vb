@@ -1,0 +1,53 @@
+Partial Class frmParameter
+    Inherits MideVo_Controls.Form
+
+    Friend WithEvents DetailView1 As DetailView_MideVo
+    Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtPNInkrement As ItemNumeric_MideVo
+    Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtKMQ As ItemTextBox_MideVo
+    Friend WithEvents ItemPageBreak1 As ItemPageBreak_MideVo
+    Friend WithEvents cmbLST As ItemCombobox_MideVo
+    Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbVorschrift As ItemCombobox_MideVo
+    Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtmittlRechtswert As ItemNumeric_MideVo
+    Friend WithEvents txtErdradius As ItemNumeric_MideVo
+    Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtmittlGelHöhe As ItemNumeric_MideVo
+    Friend WithEvents headerFakt As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbFehlergrenze As ItemCombobox_MideVo
+    Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents txtoptionale_LST As ItemTextBox_MideVo
+    Friend WithEvents cmdAuswahl As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
+    Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbTachymetertyp As ItemCombobox_MideVo
+    Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbTachymeterSchnittstelle As ItemCombobox_MideVo
+    Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbLinExzArt As ItemCombobox_MideVo
+    Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmbSollwertabsteckung As ItemCombobox_MideVo
+    Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemPageBreak3 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak4 As ItemPageBreak_MideVo
+    Friend WithEvents cmbHST As ItemCombobox_MideVo
+    Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item18 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents chkVerbindungHalten As Renvaren.Controls.DetailView.ItemCheckBox
+    Friend WithEvents Item19 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents ItemcmdBluetooth_Platzhalter As Renvaren.Controls.DetailView.Item
+    Friend WithEvents Item21 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdBluetooth As ItemLink_MideVo
+    Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdmittlRechtswert As ItemLink_MideVo
+    Friend WithEvents cmdmittlGelHöhe As ItemLink_MideVo
+    Friend WithEvents Item23 As Renvaren.Controls.DetailView.Item
+    Friend WithEvents cmdPolar_als_Standard As ItemLink_MideVo
+End Class

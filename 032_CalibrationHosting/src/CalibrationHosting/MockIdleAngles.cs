@@ -1,0 +1,29 @@
+using Brimeto.Brasatec;
+using Brimeto.Brasatec.Driver.MockBase;
+using Brimeto.Brasatec.Driver.MockTotalStation;
+using DriverCommon = Brimeto.Brasatec.DriverCommon;
+
+namespace CalibrationHosting
+{
+    internal class MockIdleAngles : DriverCommon.Interfaces.TotalStation.SynchronizedBrasatecIdleAnglesBase
+    {
+        private readonly MockSensor _mockSensor;
+
+        public MockIdleAngles(MockSensor sensor)
+        {
+            _mockSensor = sensor;
+        }
+
+        /// <summary>
+        /// Called through the synchronized base class; raises configured sensor errors first, then
+        /// waits 500 before returning the simulator's current idle angles.
+        /// </summary>
+        protected override SphericalAngles GetIdleAnglesSynchronized()
+        {
+            _mockSensor.ThrowSensorErrors();
+            MockSimulatorBase.WaitTimeOut(500);
+
+            return _mockSensor.Simulator.IdleAngles;
+        }
+    }
+}

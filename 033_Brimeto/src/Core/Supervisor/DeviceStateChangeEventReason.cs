@@ -1,0 +1,11 @@
+namespace Brimeto.Core.Supervisor
+{
+    /// <summary>
+    /// Sent as a 32-bit value; 1 here means entered, while StateChangeEventReason uses 2 for
+    /// entered.
+    /// </summary>
+    internal enum DeviceStateChangeEventReason : uint
+    {
+        EnteredToState = 1
+    }
+}

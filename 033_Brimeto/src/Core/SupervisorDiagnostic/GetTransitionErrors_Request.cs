@@ -1,0 +1,98 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Core.CommonTypes;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace Brimeto.Core.SupervisorDiagnostic
+{
+	/// <summary>
+	/// Request for function 0x08 on interface 0xFE, identifying one device by its type and serial.
+	/// </summary>
+	[Request]
+	internal class GetTransitionErrors_Request : DeviceRequest<GetTransitionErrors_Request>
+	{
+		#region Private Fields
+
+		private TU8 _DeviceType;
+		private TU32 _DeviceSerial;
+
+		#endregion Private Fields
+
+		#region Public Constructors
+
+		public GetTransitionErrors_Request()
+		{
+			_DeviceType = new TU8();
+			_DeviceSerial = new TU32();
+		}
+
+		/// <summary>
+		/// Stores the supplied instances directly, without copying them.
+		/// </summary>
+		public GetTransitionErrors_Request(TU8 deviceType, TU32 deviceSerial)
+		{
+			_DeviceType = deviceType;
+			_DeviceSerial = deviceSerial;
+		}
+
+		#endregion Public Constructors
+
+		#region Public Properties
+
+		public TU8 DeviceType
+		{
+			get => _DeviceType;
+			set => _DeviceType = value;
+		}
+
+		public TU32 DeviceSerial
+		{
+			get => _DeviceSerial;
+			set => _DeviceSerial = value;
+		}
+
+		#endregion Public Properties
+
+		#region Public Methods
+
+		/// <summary>
+		/// Writes the 8-bit device type followed by the 32-bit serial, in that order.
+		/// </summary>
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+			try
+			{
+				_DeviceType.ToBinaryStream(writer);
+				_DeviceSerial.ToBinaryStream(writer);
+			}
+			catch (Exception)
+			{
+				throw;
+			}
+		}
+
+		#endregion Public Methods
+
+		#region Public Members
+
+		public const byte Id = 8;
+
+		#endregion Public Members
+
+		#region Public Properties
+
+		[DefaultValue(false)]
+		public override bool IsInternal => false;
+
+		public override byte Func_Id => 0x08;
+
+		public override string Func_Name => "GetTransitionErrors";
+
+		public override byte Func_InterfaceId => 0xFE;
+		public override TU16 DefaultTimeOut => (TU16) 2;
+
+		#endregion Public Properties
+	}
+}

@@ -1,0 +1,79 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using Brimeto.Brasatec.DriverCommon;
+using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Image;
+using Brimeto.Brasatec.Interfaces.Vision.CaptureParameter;
+using Brimeto.Brasatec.Interfaces.Vision.Image;
+
+namespace DeviceMessages;
+
+internal class CameraImageFeature : CameraFeatureImageBase
+{
+    private readonly InstrumentSensor _sensor;
+    private readonly SensorCamera _camera;
+
+    public CameraImageFeature(InstrumentSensor sensor, SensorCamera camera)
+    {
+        _sensor = sensor;
+        _camera = camera;
+    }
+
+    public override IEnumerable<CaptureParameterType> ListSupportedCaptureParameterTypes()
+    {
+        yield return CaptureParameterType.ImageFormat;
+        yield return CaptureParameterType.Quality;
+        yield return CaptureParameterType.ImageSize;
+        yield return CaptureParameterType.WhiteBalance;
+        yield return CaptureParameterType.Zoom;
+    }
+
+    protected override ICapture CaptureImageInternal()
+    {
+        return CaptureImageInternal(_camera.Parameter.OfType<IImageCaptureParameter>());
+    }
+
+    protected override ICapture CaptureImageInternal(IEnumerable<IImageCaptureParameter> captureParameters)
+    {
+        // Paired with CommandEnd in the finally block, so every CommandBegin is closed even when
+        // the capture throws.
+        _sensor.CommandBegin("CaptureImage");
+        try
+        {
+            // Materialized once so the lazy sequence is not enumerated twice by the two OfType
+            // calls below.
+            IImageCaptureParameter[] array = captureParameters.ToArray();
+            // Zero is used when no white balance parameter is given.
+            WhiteBalanceType whiteBalance = 0;
+            ICaptureParameterWhiteBalance captureParameterWhiteBalance =
+                array.OfType<ICaptureParameterWhiteBalance>().SingleOrDefault();
+            if (captureParameterWhiteBalance != null)
+            {
+                whiteBalance = captureParameterWhiteBalance.WhiteBalanceType;
+            }
+
+            Stream image =
+                _sensor.Instrument.eh(array.OfType<ICaptureParameter>().ToArray(), _camera.CameraInfo, out CameraImageSettings format);
+            // The zoom step from the instrument is passed as the image width.
+            int imageWidth = _sensor.Instrument.GetZoomStep(_camera.CameraInfo);
+            return new StillImageCapture(0, image, whiteBalance, format, _camera.Properties, imageWidth, 0);
+        }
+        catch (Exception ex)
+        {
+            _sensor.LogAndThrowException(Logger.GetMethodName(), ex);
+        }
+        finally
+        {
+            _sensor.CommandEnd();
+        }
+
+        // Reached only if LogAndThrowException returns without throwing.
+        return null;
+    }
+
+    public override bool IsSupported(CaptureParameterType captureParameterType)
+    {
+        return ListSupportedCaptureParameterTypes().Contains(captureParameterType);
+    }
+}

@@ -1,0 +1,83 @@
+using System;
+using System.IO;
+using System.Runtime.CompilerServices;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+	/// <summary>
+	/// Reply to command 4. It has no payload, so ToBinaryStream writes nothing.
+	/// </summary>
+	[Response]
+	internal class EnableAcentricZoomResponse : DeviceResponse<EnableAcentricZoomResponse>
+	{
+		public const byte FunctionCode = 4;
+
+		public EnableAcentricZoomResponse()
+		{
+		}
+
+		[System.ComponentModel.DefaultValue(false)]
+		public override bool IsInternal
+		{
+			get
+			{
+				return false;
+			}
+		}
+
+		public override byte Func_Id
+		{
+			get
+			{
+				return 4;
+			}
+		}
+
+		public override string Func_Name
+		{
+			get
+			{
+				return "EnableAcentricZoom";
+			}
+		}
+
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 39;
+			}
+		}
+
+		public override TU16 DefaultTimeOut
+		{
+			get
+			{
+				return 2;
+			}
+		}
+
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+		}
+
+		/// <summary>
+		/// Marks the reply as parsed without reading anything. The count argument and any bytes
+		/// present are ignored.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				base.Parsed = ParsedStatus.Success;
+			}
+			catch (Exception ex)
+			{
+				base.Parsed = ParsedStatus.Failed;
+				throw ;
+			}
+		}
+	}
+}

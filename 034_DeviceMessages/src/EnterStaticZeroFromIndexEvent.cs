@@ -1,0 +1,78 @@
+namespace DeviceMessages
+{
+    using System;
+    using System.ComponentModel;
+    using System.IO;
+    using Brimeto.Types;
+    using Brimeto.Types.Devices;
+
+    /// <summary>
+    /// Event with function code 5 on interface 0x11 that has no body; its arrival alone is the
+    /// report.
+    /// </summary>
+    [DeviceEvent]
+    internal class EnterStaticZeroFromIndexEvent : DeviceEventFromServer<EnterStaticZeroFromIndexEvent>
+    {
+        public const byte FunctionCode = 5;
+
+        public EnterStaticZeroFromIndexEvent()
+        {
+        }
+
+        public override byte Func_Id
+        {
+            get
+            {
+                return 5;
+            }
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "EnterStaticZeroFromIndex";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 0x11;
+            }
+        }
+
+        /// <summary>
+        /// Writes nothing, because the event has no fields to send.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// Reads no bytes and ignores count, so parsing always ends with Parsed set to OK.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                base.Parsed = ParsedStatus.OK;
+            }
+            catch (Exception )
+            {
+                base.Parsed = ParsedStatus.EXCEPTION;
+                throw;
+            }
+        }
+    }
+}

@@ -1,0 +1,89 @@
+namespace DeviceMessages
+{
+    using System;
+    using System.ComponentModel;
+    using System.IO;
+    using Brimeto.Types;
+    using Brimeto.Types.Devices;
+
+    /// <summary>
+    /// Response to function 14. No offset fields are parsed, so the message only signals
+    /// completion.
+    /// </summary>
+    [Response]
+    internal class GetTiltOffsetResponse : DeviceResponse<GetTiltOffsetResponse>
+    {
+        /// <summary>
+        /// Must match GetTiltOffsetRequest.CommandCode and Func_Id.
+        /// </summary>
+        public const byte CommandCode = 14;
+
+        public GetTiltOffsetResponse() :
+            base()
+        {
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        public override byte Func_Id
+        {
+            get
+            {
+                return 14;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "GetTiltOffset";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 48;
+            }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                return (TU16) (ushort) 0;
+            }
+        }
+
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// No fields are read, so only the status changes. The count argument is ignored.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                this.Parsed = ParsedStatus.Done;
+            }
+            catch (Exception)
+            {
+                // Marks the parse as failed before rethrowing, so callers can see the error state
+                // as well as the exception.
+                this.Parsed = ParsedStatus.Error;
+                throw;
+            }
+        }
+    }
+}

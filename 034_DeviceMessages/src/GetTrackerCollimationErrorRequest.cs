@@ -1,0 +1,70 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+namespace DeviceMessages {
+	/// <summary>
+	/// Request for function 43 on interface 14. It has no payload, and the error comes back in the
+	/// response.
+	/// </summary>
+	[RequestAttribute]
+	class GetTrackerCollimationErrorRequest : DeviceRequest<GetTrackerCollimationErrorRequest>
+	{
+		public const byte GetTrackerCollimationErrorCode = 43;
+		#region ctor / dtor
+		public GetTrackerCollimationErrorRequest()
+		{
+						
+		}		
+		#endregion
+        [DefaultValue(false)]
+        public override bool IsInternal { get {return false;} }
+		public override byte Func_Id
+		{
+			get
+			{
+				return GetTrackerCollimationErrorCode;
+			}
+		}
+		public override string Func_Name
+		{
+			get
+			{
+				return "GetTrackerCollimationError";
+			}
+		}
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 14;
+			}
+		}
+		
+		public override TU16 DefaultTimeOut
+		{
+			get
+			{
+				return new TU16(0);
+			}
+		}
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+			
+		}
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				// Parsing cannot fail here, since nothing is read from the stream.
+				Parsed = ParsedStatus.Parsed;
+			}
+			catch(Exception)
+			{
+				Parsed = ParsedStatus.ParseError;
+				throw;
+			}
+		}
+	}
+}

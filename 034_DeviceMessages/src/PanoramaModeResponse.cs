@@ -1,0 +1,68 @@
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+using System;
+using System.IO;
+using System.ComponentModel;
+
+namespace DeviceMessages
+{
+    /// <summary>
+    /// Empty reply to function 16; its timeout of 3 matches the request.
+    /// </summary>
+    [Response]
+    class PanoramaModeResponse : DeviceResponse<PanoramaModeResponse>
+    {
+        public const byte FunctionCode = 16;
+
+        public PanoramaModeResponse()
+        {
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get { return false; }
+        }
+
+        public override byte Func_Id
+        {
+            get { return FunctionCode; }
+        }
+
+        public override string Func_Name
+        {
+            get { return "SetPanoramaMode"; }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get { return 27; }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get { return (ushort)3; }
+        }
+
+        /// <summary>
+        /// No payload to write.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                // Nothing is read, so this always reports Success.
+                this.Parsed = ParsedStatus.Success;
+            }
+            catch (Exception)
+            {
+                this.Parsed = ParsedStatus.Failed;
+                throw;
+            }
+        }
+    }
+}

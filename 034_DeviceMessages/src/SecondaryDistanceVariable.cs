@@ -1,0 +1,127 @@
+#pragma warning disable 1591
+using System;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+namespace DeviceMessages
+{
+	[Variable]
+	internal class SecondaryDistanceVariable : VariableType
+	{
+		private PositionPair _principalPointOffset;
+
+		public const ushort SecondaryDistanceId = 6963;
+
+		public SecondaryDistanceVariable()
+		{
+			_principalPointOffset = new PositionPair();
+		}
+
+		public SecondaryDistanceVariable(PositionPair principalDistance)
+		{
+			_principalPointOffset = principalDistance;
+		}
+
+		public PositionPair SecondaryDistance
+		{
+			get { return _principalPointOffset; }
+			set { _principalPointOffset = value; }
+		}
+
+		public override UInt16 Variable_Id
+		{
+			get { return SecondaryDistanceId; }
+		}
+
+		public override UInt16 Category
+		{
+			get { return 1; }
+		}
+
+		public override byte Func_InterfaceId
+		{
+			get { return 27; }
+		}
+
+		/// <summary>
+		/// Every instance returns the same hash, so instances that Equals calls equal also hash
+		/// alike.
+		/// </summary>
+		public override int GetHashCode()
+		{
+			return 0;
+		}
+
+		/// <summary>
+		/// Only another SecondaryDistanceVariable is compared by value, through the single pair.
+		/// Objects of any other type go to the base comparison.
+		/// </summary>
+		public override bool Equals(object obj)
+		{
+			if (obj == null)
+			{
+				return false;
+			}
+			if (obj.GetType() != typeof(SecondaryDistanceVariable))
+			{
+				return base.Equals(obj);
+			}
+
+			SecondaryDistanceVariable aCObj = (SecondaryDistanceVariable)obj;
+			if (!(this._principalPointOffset.Equals(aCObj._principalPointOffset)))
+				return false;
+			return true;
+		}
+
+		/// <summary>
+		/// Two nulls are equal. A null left side against a non-null right side is not. Otherwise
+		/// the result comes from Equals, which returns false for a null right side.
+		/// </summary>
+		public static bool operator ==(SecondaryDistanceVariable a, SecondaryDistanceVariable b)
+		{
+			if ((object)a == null && (object)b == null)
+				return true;
+			if ((object)a == null)
+				return false;
+			return a.Equals(b);
+		}
+
+		public static bool operator !=(SecondaryDistanceVariable a, SecondaryDistanceVariable b)
+		{
+			return !(a == b);
+		}
+
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+			try
+			{
+				_principalPointOffset.ToBinaryStream(writer);
+
+			}
+			catch (Exception)
+			{
+				throw;
+			}
+		}
+
+		/// <summary>
+		/// The count argument is not used; the pair's own unpacking decides how many bytes are
+		/// read. On failure Parsed is set to VariableParseError before the exception is rethrown.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				reader.UnPack(out _principalPointOffset);
+				Parsed = ParsedStatus.VariableParsed;
+
+			}
+			catch (Exception)
+			{
+				Parsed = ParsedStatus.VariableParseError;
+				throw;
+			}
+		}
+	}
+}
+#pragma warning restore 1591

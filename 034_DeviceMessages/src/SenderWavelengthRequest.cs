@@ -1,0 +1,78 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+	/// <summary>
+	/// Asks for the laser wavelength. The request has no body.
+	/// </summary>
+	[Request]
+	internal class SenderWavelengthRequest : DeviceRequest<SenderWavelengthRequest>
+	{
+		public const byte FunctionCode = 8;
+
+		[DefaultValue(false)]
+		public override bool IsInternal
+		{
+			get
+			{
+				return false;
+			}
+		}
+
+		public override byte Func_Id
+		{
+			get
+			{
+				return 8;
+			}
+		}
+
+		public override string Func_Name
+		{
+			get
+			{
+				return "SenderWavelength";
+			}
+		}
+
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 11;
+			}
+		}
+
+		public override TU16 DefaultTimeOut
+		{
+			get
+			{
+				return 0;
+			}
+		}
+
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+		}
+
+		/// <summary>
+		/// No bytes are consumed, and Parsed is always Complete.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				base.Parsed = ParsedStatus.Complete;
+			}
+			catch (Exception)
+			{
+				base.Parsed = ParsedStatus.Failed;
+				throw;
+			}
+		}
+	}
+}

@@ -1,0 +1,90 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages {
+	//command response
+	[Response]
+	internal class SetCollimationResponse: DeviceResponse<SetCollimationResponse> {
+		///<summary>
+		/// response' id command
+		///</summary>
+		///<value>19</value>
+		public const Byte FunctionCode = 19;
+	
+		///<summary>
+		/// empty constructor
+		///</summary>
+		public SetCollimationResponse() {
+		}
+	
+		/// <summary>
+		/// gets if the command is for internal use
+		/// </summary>
+		[DefaultValue(false)]
+		public override Boolean IsInternal {
+			get {
+				return false;
+			}
+		}
+
+		/// <summary>
+		/// Gets the define of the command response
+		/// </summary>
+		public override Byte Func_Id {
+			// Same function and interface ids as the request, which pairs the reply with the
+			// command.
+			get {
+				return 19;
+			}
+		}
+		
+		/// <summary>
+		/// Gets the name of the command response
+		/// </summary>
+		public override String Func_Name {
+			get {
+				return "SetCameraCollimationCalibration";
+			}
+		}
+
+		/// <summary>
+		/// Gets the interface' define of the command response
+		/// </summary>
+		public override Byte Func_InterfaceId {
+			get {
+				return 27;
+			}
+		}
+
+		/// <summary>
+		/// Gets the command's default timeout
+		/// </summary>
+		public override TU16 DefaultTimeOut {
+			get {
+				return 0;
+			}
+		}
+
+		/// <summary>
+		/// The reply carries no payload, so nothing is written.
+		/// </summary>
+		public override void ToBinaryStream(BinaryWriter writer) {
+		}
+		
+		/// <summary>
+		/// With no fields to read, parsing always marks the message Ok and never consumes bytes.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, Int32 count) {
+			try {
+				base.Parsed = ParsedStatus.Ok;
+			}
+			catch (Exception) {
+				base.Parsed = ParsedStatus.Error;
+				throw;
+			}
+		}
+	}
+}

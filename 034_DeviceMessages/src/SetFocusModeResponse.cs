@@ -1,0 +1,89 @@
+using System;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+  /// <summary>
+  /// Empty-bodied acknowledgement of SetFocusModeRequest.
+  /// </summary>
+  [Response]
+  internal class SetFocusModeResponse : DeviceResponse<SetFocusModeResponse>
+  {
+    public const byte SetFocusModeResponseId = 5;
+
+    public SetFocusModeResponse() 
+    :base()
+    {
+    }
+    
+    #region Properties 
+    #endregion
+
+    #region RequestedFields
+    [System.ComponentModel.DefaultValue(false)]
+    public override Boolean IsInternal
+    {
+      get
+      {
+        return false;
+      }
+    }
+    /// <summary>
+    /// Function id 5 pairs this reply with SetFocusModeRequest.
+    /// </summary>
+    public override Byte Func_Id
+    {
+      get
+      {
+        return 5;
+      }
+    }
+    public override String Func_Name
+    {
+      get
+      {
+        return "SetFocusMode";
+      }
+    }
+    public override Byte Func_InterfaceId
+    {
+      get
+      {
+        return 22;
+      }
+    }
+    public override TU16 DefaultTimeOut
+    {
+      get
+      {
+        return (TU16)(ushort)2;
+      }
+    }
+    #endregion
+  
+    #region methods
+    public override void ToBinaryStream(BinaryWriter writer)
+    {
+    }
+
+    /// <summary>
+    /// No fields to read; parsing only records success.
+    /// </summary>
+    public override void ParseBinaryStream(BinaryReader reader, int count)
+    {
+      try 
+      {
+        this.Parsed = ParsedStatus.Parsed;
+      } 
+      catch(Exception) 
+      {
+        this.Parsed = ParsedStatus.Error;
+        throw;
+      }
+    }
+
+    #endregion
+  }
+}

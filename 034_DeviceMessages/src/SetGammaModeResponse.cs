@@ -1,0 +1,85 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+    /// <summary>
+    /// Reply to SetGammaModeRequest, with function code 17 on interface 51 matching the request.
+    /// </summary>
+    [Response]
+    internal class SetGammaModeResponse : DeviceResponse<SetGammaModeResponse>
+    {
+        public const byte FunctionCode = 17;
+
+        public SetGammaModeResponse()
+        {
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        public override byte Func_Id
+        {
+            get
+            {
+                return FunctionCode;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "SetGammaMode";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 51;
+            }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                return 0;
+            }
+        }
+
+        /// <summary>
+        /// The reply has no payload.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// No bytes are read, so Parsed is always set to Ok.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                base.Parsed = ParsedStatus.Ok;
+            }
+            catch (Exception exception1)
+            {
+                base.Parsed = ParsedStatus.ParsingError;
+                throw;
+            }
+        }
+    }
+}

@@ -1,0 +1,309 @@
+namespace DeviceMessages
+{
+    using System;
+    using System.IO;
+    using System.ComponentModel;
+
+    using Brimeto.Types;
+    using Brimeto.Types.Devices;
+
+    /// <summary>
+    /// TaurusRequest for SET_LINE_STRETCH
+    /// </summary>
+    [Request()]
+    internal class SetLineStretchRequest : DeviceRequest<SetLineStretchRequest>
+    {
+        #region member variables
+        /// <summary>
+        /// The single-letter fields are written in declaration order: camera, enable, min high
+        /// level, max low level, threshold 1, threshold 2, step. Adding or reordering fields
+        /// changes the wire layout.
+        /// </summary>
+        private Sensor a;
+        private TBool b;
+        private TU32 c;
+        private TU32 d;
+        private TU32 e;
+        private TU32 f;
+        private TU32 g;
+        /// <summary>
+        /// Function ID of the device function to be used to create the request or processed by the response
+        /// </summary>
+        public const byte RequestCode = 9;
+        #endregion
+
+        #region constructor
+        /// <summary>
+        /// Constructor of the function SetLineStretch in TaurusRequest
+        /// </summary>
+        public SetLineStretchRequest()
+        {
+            // With no arguments the request targets Sensor.None, with auto correction on, min high
+            // level 15360, max low level 512, both thresholds 15000 and step 32. A caller must set
+            // CameraId before sending.
+            this.a = Sensor.None;
+            this.b = new TBool(true);
+            this.c = new TU32(15360);
+            this.d = new TU32(512);
+            this.e = new TU32(15000);
+            this.f = new TU32(15000);
+            this.g = new TU32(32);
+        }
+
+        /// <summary>
+        /// Constructor of the function SetLineStretch in TaurusRequest with parameters
+        /// </summary>
+        /// <param name="cameraId">Parameter of type Sensor.</param>
+        /// <param name="enable">Enable/disable automatic correction</param>
+        /// <param name="minHighLevel">Level below which the signal will be clipped to the low level (counts)</param>
+        /// <param name="maxLowLevel">Level above which the signal will be clipped to the high level (counts)</param>
+        /// <param name="threshold1">In auto mode, used as number of 8-bit pixels to clip at low and high level</param>
+        /// <param name="threshold2">In auto mode, if this value is bigger than 0 then this is used instead of the min and max levels</param>
+        /// <param name="step">Step size defines how coarse that number specified for min and max levels are</param>
+        public SetLineStretchRequest(Sensor cameraId, TBool enable, TU32 minHighLevel, TU32 maxLowLevel, TU32 threshold1, TU32 threshold2, TU32 step)
+        {
+            // The arguments are stored as passed, without range checks. A max low level above the
+            // min high level, or a zero step, reaches the device unchanged.
+            this.a = cameraId;
+            this.b = enable;
+            this.c = minHighLevel;
+            this.d = maxLowLevel;
+            this.e = threshold1;
+            this.f = threshold2;
+            this.g = step;
+        }
+        #endregion
+
+        #region member properties
+        /// <summary>
+        /// Member variable cameraId of type Sensor
+        /// </summary>
+        /// <returns cref="Sensor">Sensor</returns>
+        public Sensor CameraId
+        {
+            get
+            {
+                return this.a;
+            }
+            set
+            {
+                this.a = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable enable of type TBool
+        /// </summary>
+        /// <returns cref="TBool">Enable/disable automatic correction</returns>
+        public TBool Enable
+        {
+            get
+            {
+                return this.b;
+            }
+            set
+            {
+                this.b = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable minHighLevel of type TU32
+        /// </summary>
+        /// <returns cref="TU32">Level below which the signal will be clipped to the low level (counts)</returns>
+        public TU32 MinHighLevel
+        {
+            get
+            {
+                return this.c;
+            }
+            set
+            {
+                this.c = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable maxLowLevel of type TU32
+        /// </summary>
+        /// <returns cref="TU32">Level above which the signal will be clipped to the high level (counts)</returns>
+        public TU32 MaxLowLevel
+        {
+            get
+            {
+                return this.d;
+            }
+            set
+            {
+                this.d = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable threshold1 of type TU32
+        /// </summary>
+        /// <returns cref="TU32">In auto mode, used as number of 8-bit pixels to clip at low and high level</returns>
+        public TU32 Threshold1
+        {
+            get
+            {
+                return this.e;
+            }
+            set
+            {
+                this.e = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable threshold2 of type TU32
+        /// </summary>
+        /// <returns cref="TU32">In auto mode, if this value is bigger than 0 then this is used instead of the min and max levels</returns>
+        public TU32 Threshold2
+        {
+            get
+            {
+                return this.f;
+            }
+            set
+            {
+                this.f = value;
+            }
+        }
+
+        /// <summary>
+        /// Member variable step of type TU32
+        /// </summary>
+        /// <returns cref="TU32">Step size defines how coarse that number specified for min and max levels are</returns>
+        public TU32 Step
+        {
+            get
+            {
+                return this.g;
+            }
+            set
+            {
+                this.g = value;
+            }
+        }
+
+        /// <summary>
+        /// Returns false as IsInternal is not applicable for TaurusRequest
+        /// </summary>
+        /// <returns cref="System.Boolean">false as IsInternal is not applicable for TaurusRequest</returns>
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// Returns the function Id of the TaurusRequest
+        /// </summary>
+        /// <returns cref="System.Byte">Function Id of the TaurusRequest</returns>
+        public override byte Func_Id
+        {
+            get
+            {
+                // This must equal RequestCode (9) and the matching response's Func_Id, so that the
+                // two messages pair up.
+                return 9;
+            }
+        }
+
+        /// <summary>
+        /// Returns the function name of the TaurusRequest
+        /// </summary>
+        /// <returns cref="System.String">Function name of the TaurusRequest</returns>
+        public override String Func_Name
+        {
+            get
+            {
+                return "SetLineStretch";
+            }
+        }
+
+        /// <summary>
+        /// Returns the interface Id of the TaurusRequest
+        /// </summary>
+        /// <returns cref="System.Byte">Interface Id of the TaurusRequest</returns>
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                // All four message pairs in this set share interface 51 and differ only by
+                // function id, 9 to 12.
+                return 51;
+            }
+        }
+
+        /// <summary>
+        /// Returns the default time out for the TaurusRequest
+        /// </summary>
+        /// <returns cref="TU16">Default time out for the TaurusRequest</returns>
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                // A timeout of zero is passed on as is. How the caller treats zero is decided
+                // outside this class.
+                return 0;
+            }
+        }
+        #endregion
+
+        #region serialization
+        /// <summary>
+        /// Writes the parameters of the request to the stream
+        /// </summary>
+        /// <param name="writer">Target writer</param>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+            // The field order here is the wire format. ParseBinaryStream reads fields in the same
+            // order, so a change on one side needs the same change on the other.
+            CalrivoSerializeRoot.WriteEnum<Sensor>(this.a, writer);
+            this.b.ToBinaryStream(writer);
+            this.c.ToBinaryStream(writer);
+            this.d.ToBinaryStream(writer);
+            this.e.ToBinaryStream(writer);
+            this.f.ToBinaryStream(writer);
+            this.g.ToBinaryStream(writer);
+        }
+
+        /// <summary>
+        /// Reads the parameters of the request from the stream
+        /// </summary>
+        /// <param name="reader">Source reader</param>
+        /// <param name="count">Number of bytes available</param>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                // The count argument is not checked. The field sizes alone decide how many bytes
+                // are consumed, and a short stream throws out of the reader.
+                this.a = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
+                Globals.UnPack<TBool>(reader, out this.b);
+                Globals.UnPack<TU32>(reader, out this.c);
+                Globals.UnPack<TU32>(reader, out this.d);
+                Globals.UnPack<TU32>(reader, out this.e);
+                Globals.UnPack<TU32>(reader, out this.f);
+                Globals.UnPack<TU32>(reader, out this.g);
+                // Parsed is set only after all seven fields have been read. A partial read leaves
+                // ParseError, even though the fields read before the failure have already been
+                // overwritten.
+                base.Parsed = ParsedStatus.Parsed;
+            }
+            catch (Exception)
+            {
+                base.Parsed = ParsedStatus.ParseError;
+                // The status is recorded first, then the exception is rethrown so the caller still
+                // sees the failure.
+                throw;
+            }
+        }
+        #endregion
+    }
+}

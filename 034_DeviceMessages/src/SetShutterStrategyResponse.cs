@@ -1,0 +1,93 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using DeviceMessages;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+    /// <summary>
+    /// This is the acknowledgement for SetShutterStrategyRequest. It carries no fields.
+    /// </summary>
+    [Response]
+    class SetShutterStrategyResponse : DeviceResponse<SetShutterStrategyResponse>
+    {
+        public SetShutterStrategyResponse() { }
+
+        #region CalrivoSerializable Overrides
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        public override byte Func_Id
+        {
+            get
+            {
+                // This id must equal the request's id (0x08) so the reply is matched to it.
+                return 0x08;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "SetShutterStrategy";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 0x05;
+            }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                return 0;
+            }
+        }
+
+        /// <summary>
+        /// There is no payload, so nothing is written.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// Nothing is read and count is ignored, so parsing always succeeds.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                base.Parsed = ParsedStatus.SUCCSESS;
+            }
+            catch (Exception)
+            {
+                base.Parsed = ParsedStatus.FAILED;
+                throw;
+            }
+        }
+
+        #endregion
+
+        #region Fields
+
+        public const byte FuncIdValue = 0x08;
+
+        #endregion 
+    }
+}

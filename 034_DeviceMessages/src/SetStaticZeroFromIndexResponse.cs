@@ -1,0 +1,85 @@
+namespace DeviceMessages
+{
+    using System;
+    using System.ComponentModel;
+    using System.IO;
+    using Brimeto.Types;
+    using Brimeto.Types.Devices;
+
+    /// <summary>
+    /// Reply to SetStaticZeroFromIndexRequest (function code 1, interface 0x11) that has no body.
+    /// </summary>
+    [Response]
+    internal class SetStaticZeroFromIndexResponse : DeviceResponse<SetStaticZeroFromIndexResponse>
+    {
+        public const byte FunctionCode = 1;
+
+        public SetStaticZeroFromIndexResponse()
+        {
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        public override byte Func_Id
+        {
+            get
+            {
+                return 1;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "SetStaticZeroFromIndex";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 0x11;
+            }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                return (TU16)(ushort)0;
+            }
+        }
+
+        /// <summary>
+        /// Writes nothing, because the reply has no fields to send.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// Reads no bytes and ignores count, so parsing always ends with Parsed set to OK.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                base.Parsed = ParsedStatus.OK;
+            }
+            catch (Exception )
+            {
+                base.Parsed = ParsedStatus.EXCEPTION;
+                throw;
+            }
+        }
+    }
+}

@@ -1,0 +1,82 @@
+using System;
+using System.IO;
+using System.Runtime.CompilerServices;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+	/// <summary>
+	/// Reply to command 8. It has no payload, and its timeout of 4 matches the request.
+	/// </summary>
+	[Response]
+	internal class StartCapturingResponse : DeviceResponse<StartCapturingResponse>
+	{
+		public const byte FunctionCode = 8;
+
+		public StartCapturingResponse()
+		{
+		}
+
+		[System.ComponentModel.DefaultValue(false)]
+		public override bool IsInternal
+		{
+			get
+			{
+				return false;
+			}
+		}
+
+		public override byte Func_Id
+		{
+			get
+			{
+				return 8;
+			}
+		}
+
+		public override string Func_Name
+		{
+			get
+			{
+				return "StartCapturing";
+			}
+		}
+
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 39;
+			}
+		}
+
+		public override TU16 DefaultTimeOut
+		{
+			get
+			{
+				return 4;
+			}
+		}
+
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+		}
+
+		/// <summary>
+		/// Marks the reply as parsed without reading anything. The count argument is ignored.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				base.Parsed = ParsedStatus.Success;
+			}
+			catch (Exception ex)
+			{
+				base.Parsed = ParsedStatus.Failed;
+				throw;
+			}
+		}
+	}
+}

@@ -1,0 +1,85 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+  /// <summary>
+  /// Stops bubble tilt, with command id 31, which is one above StartBubbleTilt. It has no payload.
+  /// </summary>
+  [RequestAttribute]
+  internal class StopBubbleTiltRequest2 : DeviceRequest<StopBubbleTiltRequest2>
+  {
+    public const byte CommandId = 31;
+
+    [DefaultValue(false)]
+    public override bool IsInternal
+    {
+      get
+      {
+        return false;
+      }
+    }
+
+    public override byte Func_Id
+    {
+      get
+      {
+        return 31;
+      }
+    }
+
+    public override string Func_Name
+    {
+      get
+      {
+        return "StopBubbleTilt";
+      }
+    }
+
+    public override byte Func_InterfaceId
+    {
+      get
+      {
+        return 14;
+      }
+    }
+
+    public override TU16 DefaultTimeOut
+    {
+      get
+      {
+        return (TU16) (ushort) 0;
+      }
+    }
+
+    public StopBubbleTiltRequest2()
+    {
+    }
+
+    /// <summary>
+    /// The request has no parameters, so nothing is written.
+    /// </summary>
+    public override void ToBinaryStream(BinaryWriter writer)
+    {
+    }
+
+    /// <summary>
+    /// No bytes are consumed, and the request is always marked parsed.
+    /// </summary>
+    public override void ParseBinaryStream(BinaryReader reader, int count)
+    {
+      try
+      {
+        this.Parsed = ParsedStatus.SuccessfullyParsed;
+      }
+      catch (Exception ex)
+      {
+        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        throw;
+      }
+    }
+  }
+}

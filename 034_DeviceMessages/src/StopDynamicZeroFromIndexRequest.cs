@@ -1,0 +1,121 @@
+namespace DeviceMessages
+{
+    using System;
+    using System.ComponentModel;
+    using System.IO;
+    using Brimeto.Types;
+    using Brimeto.Types.Devices;
+
+    /// <summary>
+    /// Request with function code 5 on interface 0x11 whose body is one TD64 deflection angle, laid
+    /// out as in SetStaticZeroFromIndexRequest.
+    /// </summary>
+    [Request]
+    internal class StopDynamicZeroFromIndexRequest : DeviceRequest<StopDynamicZeroFromIndexRequest>
+    {
+        private TD64 deflectionAngle;
+        public const byte FunctionCode = 5;
+
+        public StopDynamicZeroFromIndexRequest()
+        {
+            // Starts from a fresh TD64 so a default-built request can be serialized at once.
+            this.deflectionAngle = new TD64();
+        }
+
+        public StopDynamicZeroFromIndexRequest(TD64 deflectionAngle)
+        {
+            this.deflectionAngle = deflectionAngle;
+        }
+
+        public TD64 DeflectionAngle
+        {
+            get
+            {
+                return this.deflectionAngle;
+            }
+            set
+            {
+                this.deflectionAngle = value;
+            }
+        }
+
+        [DefaultValue(false)]
+        public override bool IsInternal
+        {
+            get
+            {
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// Must equal FunctionCode; EnterStaticZeroFromIndexEvent also uses code 5, so the message
+        /// kind tells them apart.
+        /// </summary>
+        public override byte Func_Id
+        {
+            get
+            {
+                return 5;
+            }
+        }
+
+        public override string Func_Name
+        {
+            get
+            {
+                return "StopDynamicZeroFromIndex";
+            }
+        }
+
+        public override byte Func_InterfaceId
+        {
+            get
+            {
+                return 0x11;
+            }
+        }
+
+        public override TU16 DefaultTimeOut
+        {
+            get
+            {
+                return (TU16)(ushort)0;
+            }
+        }
+
+        /// <summary>
+        /// Writes one TD64 with no framing, so the receiver reads exactly one TD64.
+        /// </summary>
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+            try
+            {
+                ((DeviceValueType)this.deflectionAngle).ToBinaryStream(writer);
+            }
+            catch (Exception )
+            {
+                throw;
+            }
+        }
+
+        /// <summary>
+        /// The count argument is not used; the body size comes from TD64 itself.
+        /// </summary>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                Globals.UnPack<TD64>(reader, out this.deflectionAngle);
+                base.Parsed = ParsedStatus.OK;
+            }
+            catch (Exception )
+            {
+                // The failure is recorded on the message and the exception is rethrown so it still
+                // reaches the caller.
+                base.Parsed = ParsedStatus.EXCEPTION;
+                throw;
+            }
+        }
+    }
+}

@@ -1,0 +1,73 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages {
+  /// <summary>
+  /// Marked Obsolete, so using it triggers a compiler warning; it has no body.
+  /// </summary>
+  [Request]
+  [Obsolete]
+  internal class StopRequest2 : DeviceRequest<StopRequest2> {
+
+    /// <summary>
+    /// Shares identifier 2 with StopResponse2.
+    /// </summary>
+    public const byte MessageId = 2;
+
+    public StopRequest2()
+      : base() {
+    }
+
+    [DefaultValue(false)]
+    public override bool IsInternal {
+      get {
+        return false;
+      }
+    }
+
+    public override byte Func_Id {
+      get {
+        return MessageId;
+      }
+    }
+
+    public override string Func_Name {
+      get {
+        return "Stop";
+      }
+    }
+
+    public override byte Func_InterfaceId {
+      get {
+        return 14;
+      }
+    }
+
+    public override TU16 DefaultTimeOut {
+      get {
+        return (TU16)(ushort)(0);
+      }
+    }
+
+    /// <summary>
+    /// Writes nothing, because the request has no body.
+    /// </summary>
+    public override void ToBinaryStream(BinaryWriter writer) {
+    }
+
+    /// <summary>
+    /// Consumes no bytes and always marks success.
+    /// </summary>
+    public override void ParseBinaryStream(BinaryReader reader, int count) {
+      try {
+        base.Parsed = ParsedStatus.Success;
+      } catch (Exception) {
+        base.Parsed = ParsedStatus.Failure;
+        throw;
+      }
+    }
+  }
+}

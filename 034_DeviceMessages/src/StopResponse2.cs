@@ -1,0 +1,73 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages {
+  /// <summary>
+  /// Obsolete reply to StopRequest2 with an empty body.
+  /// </summary>
+  [Response]
+  [Obsolete]
+  internal class StopResponse2 : DeviceResponse<StopResponse2> {
+
+    /// <summary>
+    /// Must match the request's identifier 2.
+    /// </summary>
+    public const byte MessageId = 2;
+
+    public StopResponse2()
+      : base() {
+    }
+
+    [DefaultValue(false)]
+    public override bool IsInternal {
+      get {
+        return false;
+      }
+    }
+
+    public override byte Func_Id {
+      get {
+        return MessageId;
+      }
+    }
+
+    public override string Func_Name {
+      get {
+        return "Stop";
+      }
+    }
+
+    public override byte Func_InterfaceId {
+      get {
+        return 14;
+      }
+    }
+
+    public override TU16 DefaultTimeOut {
+      get {
+        return (TU16)(ushort)(0);
+      }
+    }
+
+    /// <summary>
+    /// Writes nothing, because the response has no body.
+    /// </summary>
+    public override void ToBinaryStream(BinaryWriter writer) {
+    }
+
+    /// <summary>
+    /// Consumes no bytes and always marks success.
+    /// </summary>
+    public override void ParseBinaryStream(BinaryReader reader, int count) {
+      try {
+        base.Parsed = ParsedStatus.Success;
+      } catch (Exception) {
+        base.Parsed = ParsedStatus.Failure;
+        throw;
+      }
+    }
+  }
+}

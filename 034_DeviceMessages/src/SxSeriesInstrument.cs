@@ -1,0 +1,383 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using Brimeto.Core.CommonTypes;
+using Brimeto.Brasatec;
+using Brimeto.Brasatec.Driver.XNPCommon;
+using Brimeto.Brasatec.Interfaces.Scanner.Points;
+using Brimeto.Brasatec.Interfaces.Vision.Camera;
+using Brimeto.Xnp.Wrapper;
+
+namespace DeviceMessages
+{
+  internal partial class SxSeriesInstrument : WelvotroInstrument
+  {
+    private const int DefaultMode = 0;
+    private const double ReferenceTemperature = 293.15;
+    private const double KelvinOffset = 273.15;
+    private const double StandardPressure = 1013.25;
+    private readonly InstrumentSensor instrumentHost;
+    private readonly List<int> scanIndices = new List<int>();
+    private readonly List<int> activeModes = new List<int>();
+    private string scanFileName;
+    private string panoramaFileName;
+    private IXnpDeviceHandler imageDeviceHandler;
+    private IXnpDeviceHandler deviceHandler;
+    private IXnpDeviceHandler deviceHandler2;
+    private PointFormatType pointFormat;
+    private MeasurementData distanceMeter;
+    private FocusSettings angleState;
+    private Boolean isConnected;
+    private Boolean isCaptureMode;
+    private Boolean isBusy;
+    private Boolean isDisposed;
+    private Sensor cameraState;
+    private CameraImageSettings currentSession;
+
+    private Dictionary<CameraInformation, Dictionary<Int32, CameraController.ZoomLevel>> cameraModeMap =
+      new Dictionary<CameraInformation, Dictionary<Int32, CameraController.ZoomLevel>>();
+
+    private Dictionary<CameraInformation, CameraParameters> cameraBuffers = new Dictionary<CameraInformation, CameraParameters>();
+
+    private readonly ProcessingQueue<ScanUpdateEvent> scanQueue;
+    private readonly ProcessingQueue<FrameReceivedEventArgs> captureQueue;
+    private readonly ProcessingQueue<PanoramaUpdateEvent> eventQueue;
+    private CameraController primarySession;
+    private CameraController secondarySession;
+
+    /// <summary>
+    /// Each queue gets its work and error handlers here, before any event can be queued.
+    /// </summary>
+    public SxSeriesInstrument(InstrumentSensor sensor)
+      : base(sensor.XnpConnection)
+    {
+      instrumentHost = sensor;
+
+      scanQueue = new ProcessingQueue<ScanUpdateEvent>();
+      scanQueue.DoWork += OnWorkItemProcessed;
+      scanQueue.WorkException += OnProcessingError;
+
+      captureQueue = new ProcessingQueue<FrameReceivedEventArgs>();
+      captureQueue.DoWork += OnCaptureWorkCompleted;
+      captureQueue.WorkException += OnCaptureQueueException;
+      // Only two frames can be queued, so the camera feed cannot build up a backlog.
+      captureQueue.MaxQueueSize = 2;
+
+      eventQueue = new ProcessingQueue<PanoramaUpdateEvent>();
+      eventQueue.DoWork += ProcessPanoramaFiles;
+      eventQueue.WorkException += OnPanoramaQueueException;
+
+      scanFileName = "ScanHeaderFile.xnp";
+
+      // Gives every CameraInformation value a buffer, so later lookups by camera id never miss a
+      // key.
+      foreach (CameraInformation cameraId in Enum.GetValues(typeof (CameraInformation)).Cast<CameraInformation>())
+        cameraBuffers[cameraId] = new CameraParameters();
+    }
+
+    /// <summary>
+    /// Only the managed path does work here. The queues stop before the camera sessions are
+    /// disposed, so no queued work reaches a disposed session.
+    /// </summary>
+    protected override void Dispose (Boolean disposing)
+    {
+      if (!disposing) return;
+
+      scanQueue.Stop();
+      captureQueue.Stop();
+      eventQueue.Stop();
+      cameraModeMap.Clear();
+
+      if (PrimarySession != null)
+        PrimarySession.Dispose();
+      if (SecondarySession != null)
+        SecondarySession.Dispose();
+    }
+
+    internal Double MaxRange => distanceMeter.Value06;
+
+    internal Double MinRange => distanceMeter.Value07;
+
+    /// <summary>
+    /// This and BaseOffset are fixed at zero rather than read from the device.
+    /// </summary>
+    public Double MeasuredValue1 => 0.0;
+
+    public Double CalibrationA => distanceMeter.Value01;
+
+    public Double CalibrationB => distanceMeter.Value02;
+
+    public Double BaseOffset => 0.0;
+
+    /// <summary>
+    /// The angle period in radians.
+    /// </summary>
+    public Double FullCircle => 2.0*Math.PI;
+
+    public Double CalibrationC => distanceMeter.Value03;
+
+    public Double CalibrationD => distanceMeter.Value04;
+
+    public Double CalibrationE => distanceMeter.Value05;
+
+    public String DeviceName => distanceMeter.Text1;
+
+    public String DeviceSerial => distanceMeter.Text2;
+
+    public String DeviceVersion => distanceMeter.Text5;
+
+    public String DeviceModel => distanceMeter.Text4;
+
+    public String DeviceLabel => distanceMeter.Text3;
+
+    public Int32 ChannelCount => distanceMeter.IndexA;
+
+    public Int32 ActiveScanId => distanceMeter.IndexB;
+
+    private CameraController PrimarySession
+    {
+      get { return primarySession; }
+      set { primarySession = value; }
+    }
+
+    private CameraController SecondarySession
+    {
+      get { return secondarySession; }
+      set { secondarySession = value; }
+    }
+
+    /// <summary>
+    /// Resets all values before capabilities are read. The ranges start at -1.0 as a marker that
+    /// nothing has been read, the distance limits at 2.0 to 5000.0, the texts at empty and IsValid
+    /// at false.
+    /// </summary>
+    internal void GetDefaults ()
+    {
+      distanceMeter.Value06 = -1.0;
+      distanceMeter.Value07 = -1.0;
+      distanceMeter.Value08 = 2.0;
+      distanceMeter.Value09 = 5000.0;
+      distanceMeter.Value10 = 0.0;
+      distanceMeter.Value11 = 0.0;
+      distanceMeter.Value12 = 0.0;
+      distanceMeter.Value13 = 0.0;
+      distanceMeter.Value14 = 0.0;
+      distanceMeter.Value15 = 0.0;
+      distanceMeter.Value16 = 0.0;
+      distanceMeter.Value17 = 0.0;
+      distanceMeter.Value18 = 0.0;
+      distanceMeter.Value19 = 0.0;
+      distanceMeter.Value20 = 0.0;
+      distanceMeter.Value21 = 0.0;
+      distanceMeter.Value22 = 0.0;
+      distanceMeter.Value23 = 0.0;
+      distanceMeter.Value24 = 0.0;
+      distanceMeter.Value25 = 0.0;
+      distanceMeter.Text1 = String.Empty;
+      distanceMeter.Text2 = String.Empty;
+      distanceMeter.Text3 = String.Empty;
+      distanceMeter.Text4 = String.Empty;
+      distanceMeter.Text5 = String.Empty;
+      distanceMeter.IsValid = false;
+      angleState.IsEnabled = false;
+      angleState.IsLocked = false;
+      angleState.IsInverted = false;
+      angleState.IsAveraged = false;
+      angleState.Mode = FocusMode2.FocusOff;
+      // The pressure and temperature defaults match StandardPressure and 20 °C, which is
+      // ReferenceTemperature minus KelvinOffset.
+      angleState.Offset1 = 1013.25;
+      angleState.Offset2 = 20.0;
+      angleState.Offset5 = 0.001;
+      angleState.Offset6 = 0.001;
+    }
+
+    /// <summary>
+    /// Overwrites the defaults with device values. It should run after GetDefaults, so that
+    /// anything the device does not report keeps its default.
+    /// </summary>
+    internal void GetCapabilities()
+    {
+      SendRequestForResponse(new InstrumentLimitsRequest(), out InstrumentLimitsResponse limits);
+
+      distanceMeter.Value01 = (double) limits.F1ScanLimit;
+      distanceMeter.Value02 = (double) limits.F1PositionLimit;
+      distanceMeter.Value03 = (double) limits.F2PositionLimit;
+      distanceMeter.Value04 = (double) limits.JoystickHaSpeedLimit;
+      distanceMeter.Value05 = (double) limits.JoystickVaSpeedLimit;
+
+      SendRequestForResponse(new GetSurveyInstrumentDataRequest2(), out GetSurveyInstrumentDataResponse2 surveyData);
+
+      // MaxRange and MinRange are read back from these two slots, so both scale with
+      // GroupRefractionIndex; an index of 2.0 gives about 0.539 and 1.864.
+      distanceMeter.Value06 = (double) surveyData.GroupRefractionIndex*0.2695780903034789;
+      distanceMeter.Value07 = (double) surveyData.GroupRefractionIndex*0.9317755415316391;
+
+      distanceMeter.Value08 = (double) surveyData.DrMinRangeInMeter;
+      distanceMeter.Value09 = (double) surveyData.DrMaxRangeInMeter;
+
+      distanceMeter.Value10 = (double) surveyData.DrPrecision.h;
+      distanceMeter.Value11 = (double) surveyData.DrPrecision.i;
+      distanceMeter.Value12 = (double) surveyData.DrPrecision.f;
+      distanceMeter.Value13 = (double) surveyData.DrPrecision.g;
+
+      distanceMeter.Value14 = (double) surveyData.DrTrackingPrecision.h;
+      distanceMeter.Value15 = (double) surveyData.DrTrackingPrecision.i;
+      distanceMeter.Value16 = (double) surveyData.DrTrackingPrecision.f;
+      distanceMeter.Value17 = (double) surveyData.DrTrackingPrecision.g;
+
+      distanceMeter.Value18 = (double) surveyData.PrismPrecision.h;
+      distanceMeter.Value19 = (double) surveyData.PrismPrecision.i;
+      distanceMeter.Value20 = (double) surveyData.PrismPrecision.f;
+      distanceMeter.Value21 = (double) surveyData.PrismPrecision.g;
+
+      distanceMeter.Value22 = (double) surveyData.PrismTrackingPrecision.h;
+      distanceMeter.Value23 = (double) surveyData.PrismTrackingPrecision.i;
+      distanceMeter.Value24 = (double) surveyData.PrismTrackingPrecision.f;
+      distanceMeter.Value25 = (double) surveyData.PrismTrackingPrecision.g;
+
+      CapabilityV2[] capabilities = Connection.FunctionalCapabilities;
+
+      for (Int32 i = 0; i < capabilities.Length; i++)
+      {
+        CapabilityV2 capability = capabilities[i];
+
+        // Capability ids go through ushort before becoming DriverFeature. Ids with no case here
+        // are ignored, and a repeated id overwrites the earlier text.
+        switch ((DriverFeature) (ushort) capability.Id)
+        {
+          case DriverFeature.r:
+            distanceMeter.Text5 = (string) capability.Serial;
+            break;
+          case DriverFeature.al:
+            distanceMeter.Text2 = (string) capability.Serial;
+            break;
+          case DriverFeature.ak:
+            distanceMeter.Text1 = (string) capability.Serial;
+            break;
+          case DriverFeature.aj:
+            distanceMeter.Text3 = (string) capability.Serial;
+            break;
+          case DriverFeature.ai:
+            distanceMeter.Text4 = (string) capability.Serial;
+            break;
+          case DriverFeature.bx:
+            // Calibration counts as valid if either the factory or the user status is Valid.
+            distanceMeter.IsValid = capability.Valid == CapabilityStatus.Valid ||
+              capability.UserCalibrated == CapabilityStatus.Valid;
+            break;
+        }
+      }
+
+      // Fills ChannelCount and ActiveScanId.
+      GetStepperRange(out distanceMeter.IndexA, out distanceMeter.IndexB);
+    }
+
+    internal void GetScannerStatus()
+    {
+      // Registers under client id 16 with sub id 0; RemoveScannerStatus removes the same pair as
+      // 0x10 and 0u, so the two must change together.
+      instrumentHost.XnpConnection.RegisterClient((byte) 16, 0u, out deviceHandler2);
+
+      deviceHandler2.FiEvent += DispatchEventAsync;
+    }
+
+    internal void RemoveScannerStatus()
+    {
+      // This must follow GetScannerStatus; calling it twice throws, because the first call nulls
+      // the handler.
+      if (deviceHandler2 == null)
+        throw new InvalidOperationException("Device handler object must not be null.");
+
+      // The remote device is removed only while the connection is up, but the local handler is
+      // always detached and cleared, so calling GetScannerStatus again starts from a fresh
+      // handler.
+      if (instrumentHost.XnpConnection.IsConnected)
+        instrumentHost.XnpConnection.RemoveDevice(0x10, 0u);
+
+      deviceHandler2.FiEvent -= DispatchEventAsync;
+
+      deviceHandler2 = null;
+    }
+
+    private Boolean Supports(DriverFeature capability)
+    {
+      return base.Supports(capability);
+    }
+
+    internal Boolean IfUsingCam2Generic()
+    {
+      if (!Supports(DriverFeature.fj))
+        if (!Supports(DriverFeature.ew))
+          Supports(DriverFeature.fh);
+
+      return true;
+    }
+
+    internal Boolean IfCamera1Available()
+    {
+      return Supports(DriverFeature.ex);
+    }
+
+    internal Boolean IfCamera2Available()
+    {
+      return Supports(DriverFeature.fm);
+    }
+
+    /// <summary>
+    /// True when any task in the response matches the given handle's mode.
+    /// </summary>
+    private Boolean QueryCameraSupport(GetRunningTasksResponse2 response, TaskHandle task)
+    {
+      MatchFilter filter = new MatchFilter();
+      filter.ExpectedMode = task;
+      return response.Tasks.Any(filter.MatchesMode);
+    }
+
+    /// <summary>
+    /// Builds the overlay flags from one running-tasks snapshot, with each flag set when a task of
+    /// the matching handle is in the list. This takes up to three device round trips.
+    /// </summary>
+    private FlagSet DetermineSupportedOverlays()
+    {
+      SendRequestForResponse(new GetRunningTasksRequest2(), out GetRunningTasksResponse2 response);
+
+      FlagSet overlay = new FlagSet();
+
+      overlay.FirstFlag = false;
+      overlay.SecondFlag = false;
+      overlay.FourthFlag = QueryCameraSupport(response, TaskHandle.e);
+      overlay.NinthFlag = QueryCameraSupport(response, TaskHandle.d);
+      overlay.EighthFlag = QueryCameraSupport(response, TaskHandle.g);
+      overlay.SeventhFlag = QueryCameraSupport(response, TaskHandle.f);
+      overlay.FifthFlag = QueryCameraSupport(response, TaskHandle.c);
+      overlay.ThirdFlag = QueryCameraSupport(response, TaskHandle.b);
+      overlay.TenthFlag = QueryCameraSupport(response, TaskHandle.h);
+      overlay.EleventhFlag = QueryCameraSupport(response, TaskHandle.i);
+      overlay.ThirteenthFlag = QueryCameraSupport(response, TaskHandle.k);
+      overlay.TwelfthFlag = QueryCameraSupport(response, TaskHandle.j);
+      overlay.FourteenthFlag = QueryCameraSupport(response, TaskHandle.m);
+
+      // The scan state is queried only when neither task c nor task j is running; otherwise
+      // SixthFlag keeps its default.
+      if (!overlay.FifthFlag && !overlay.TwelfthFlag)
+      {
+        SendRequestForResponse(new GetScanStateRequest(), out GetScanStateResponse scanState);
+
+        overlay.SixthFlag = scanState.State == ScanState2.b;
+      }
+
+      // Tracking is read only while task a runs, so FirstFlag and SecondFlag stay false otherwise.
+      // Both also need IsActive, and they are exclusive because each needs a different mode.
+      if (QueryCameraSupport(response, TaskHandle.a))
+      {
+        SendRequestForResponse(new GetActiveTrackingRequest2(), out GetActiveTrackingResponse2 tracking);
+
+        overlay.FirstFlag = (bool) tracking.IsActive && tracking.Mode == TrackingMode2.a;
+        overlay.SecondFlag = (bool) tracking.IsActive && tracking.Mode == TrackingMode2.c;
+      }
+
+      return overlay;
+    }
+  }
+}

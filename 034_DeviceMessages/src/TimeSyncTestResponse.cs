@@ -1,0 +1,74 @@
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+using System;
+using System.ComponentModel;
+using System.IO;
+
+namespace DeviceMessages
+{
+    /// <summary>
+    /// Acknowledges that the request was accepted. The test result comes later in
+    /// TimeSyncTestCompleteEvent.
+    /// </summary>
+    [ResponseAttribute()]
+	class TimeSyncTestResponse  : DeviceResponse<TimeSyncTestResponse>
+	{
+
+		#region CTor
+		public TimeSyncTestResponse()
+		{
+		}
+		#endregion
+		#region DeviceResponseHeaderBase-overrides
+
+		[DefaultValue(false)]
+		public override bool IsInternal					{ get { return false; } }
+
+		public override byte Func_Id					{ get { return TimeSyncTestCode; } }
+
+		public override string Func_Name			    { get { return "TimeSyncTest"; } }
+
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 26; // Interface_Id
+			}
+		}
+
+        public override TU16 DefaultTimeOut {
+            get
+            {
+                return 0x0000;
+            }
+        }
+        #endregion
+		#region methods
+
+		/// <summary>
+		/// Empty, because the reply has no body.
+		/// </summary>
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+		}
+
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				this.Parsed = ParsedStatus.OK;
+			}
+			catch (Exception)
+			{
+				Parsed = ParsedStatus.ERROR;
+				throw;
+			}
+		}
+		#endregion
+
+		/// <summary>
+		/// Must equal TimeSyncTestRequest.TimeSyncTestCode.
+		/// </summary>
+		public const byte TimeSyncTestCode = 5;
+	}
+}

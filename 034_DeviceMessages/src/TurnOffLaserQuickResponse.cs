@@ -1,0 +1,78 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages
+{
+	/// <summary>
+	/// Empty acknowledgement for TurnOffLaserQuick (function 9).
+	/// </summary>
+	[Response]
+	internal class TurnOffLaserQuickResponse : DeviceResponse<TurnOffLaserQuickResponse>
+	{
+		public const byte FunctionCode = 9;
+
+		[DefaultValue(false)]
+		public override bool IsInternal
+		{
+			get
+			{
+				return false;
+			}
+		}
+
+		public override byte Func_Id
+		{
+			get
+			{
+				return 9;
+			}
+		}
+
+		public override string Func_Name
+		{
+			get
+			{
+				return "TurnOffLaserQuick";
+			}
+		}
+
+		public override byte Func_InterfaceId
+		{
+			get
+			{
+				return 11;
+			}
+		}
+
+		public override TU16 DefaultTimeOut
+		{
+			get
+			{
+				return 0;
+			}
+		}
+
+		public override void ToBinaryStream(BinaryWriter writer)
+		{
+		}
+
+		/// <summary>
+		/// Nothing is read, so parsing always succeeds.
+		/// </summary>
+		public override void ParseBinaryStream(BinaryReader reader, int count)
+		{
+			try
+			{
+				base.Parsed = ParsedStatus.Complete;
+			}
+			catch (Exception)
+			{
+				base.Parsed = ParsedStatus.Failed;
+				throw;
+			}
+		}
+	}
+}

@@ -1,0 +1,72 @@
+using System;
+using System.ComponentModel;
+using System.IO;
+using Brimeto.Types;
+using Brimeto.Types.Devices;
+
+namespace DeviceMessages {
+  /// <summary>
+  /// Empty reply to TurnToRequest2.
+  /// </summary>
+  [Response]
+  internal class TurnToResponse2 : DeviceResponse<TurnToResponse2> {
+
+    /// <summary>
+    /// Must match the request's identifier 8.
+    /// </summary>
+    public const byte MessageId = 8;
+
+    public TurnToResponse2()
+      : base() {
+    }
+
+    [DefaultValue(false)]
+    public override bool IsInternal {
+      get {
+        return false;
+      }
+    }
+
+    public override byte Func_Id {
+      get {
+        return MessageId;
+      }
+    }
+
+    public override string Func_Name {
+      get {
+        return "TurnTo";
+      }
+    }
+
+    public override byte Func_InterfaceId {
+      get {
+        return 14;
+      }
+    }
+
+    public override TU16 DefaultTimeOut {
+      get {
+        return (TU16)(ushort)(0);
+      }
+    }
+
+    /// <summary>
+    /// Writes nothing, because the response has no body.
+    /// </summary>
+    public override void ToBinaryStream(BinaryWriter writer) {
+    }
+
+    /// <summary>
+    /// Consumes no bytes and always marks success.
+    /// </summary>
+    public override void ParseBinaryStream(BinaryReader reader, int count) {
+      try {
+        base.Parsed = ParsedStatus.Success;
+      } catch (Exception) {
+        base.Parsed = ParsedStatus.Failure;
+        throw;
+      }
+    }
+  }
+}

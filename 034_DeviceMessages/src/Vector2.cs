@@ -1,0 +1,9 @@
+namespace DeviceMessages {
+	/// <summary>
+	/// Holds a difference, not a position; default is no offset.
+	/// </summary>
+	internal struct Vector2 {
+		public double DeltaX;
+		public double DeltaY;
+	}
+}

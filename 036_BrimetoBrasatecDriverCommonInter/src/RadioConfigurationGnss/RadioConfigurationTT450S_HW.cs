@@ -1,0 +1,41 @@
+using System.Collections.Generic;
+using Brimeto.Brasatec.Interfaces.Gnss.RadioConfigurationGnss;
+
+namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.RadioConfigurationGnss
+{
+    /// <summary>
+    /// This class defines the TT450S_HW radio configuration.
+    /// Since the sensor expects access to its properties via casting and requires the radio protocol type, this class is derived from RadioConfigurationBrimeto.
+    /// </summary>
+    public class RadioConfigurationTT450S_HW : RadioConfigurationBrimeto, IRadioConfigurationTT450S_HW
+    {
+        /// <summary>
+        /// Initializes a new instance of the <see cref="RadioConfigurationTT450S_HW"/> class
+        /// </summary>
+        /// <param name="supportedSpeedRates">
+        /// The supported speed rates.
+        /// </param>
+        /// <param name="speed">
+        /// The speed.
+        /// </param>
+        /// <param name="supportedOutputPower">
+        /// The supported output power.
+        /// </param>
+        /// <param name="outputPower">
+        /// The output power.
+        /// </param>
+        public RadioConfigurationTT450S_HW(
+            IEnumerable<int> supportedSpeedRates, 
+            int speed, 
+            IEnumerable<double> supportedOutputPower, 
+            double outputPower)
+            : base(
+                supportedSpeedRates,
+                speed,
+                supportedOutputPower,
+                outputPower,
+                RadioProtocolType.TT450S_HW)
+        {
+        }
+    }
+}

@@ -1,0 +1,3 @@
+namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.TargetAiming
+{
+}

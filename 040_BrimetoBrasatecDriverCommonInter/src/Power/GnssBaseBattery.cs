@@ -1,0 +1,46 @@
+using Brimeto.Brasatec.Interfaces.Power;
+
+namespace Brimeto.Brasatec.DriverCommon.Interfaces.Power
+{
+    /// <summary>
+    /// Represents the battery of the base part in a GNSS instrument.
+    /// </summary>
+    public class GnssBaseBattery : BatteryPowerSource, IGnssBaseBattery
+    {
+        #region IPowerSource Members
+
+        /// <summary>
+        /// Gets the <see cref="PowerSourceType"/> of the power source.
+        /// </summary>
+        /// <value>The <see cref="PowerSourceType"/> of the power source.</value>
+        /// <remarks>
+        /// The <see cref="PowerSourceType"/> of this power source is fixed.
+        /// </remarks>
+        public new PowerSourceType PowerSourceType
+        {
+            // This property hides the base property with "new" rather than overriding it. The
+            // GnssBase value is returned when the property is read through this class or through
+            // the interfaces this class declares.
+            get { return PowerSourceType.GnssBase; }
+        }
+
+        #endregion
+
+        #region Constructor
+
+        /// <summary>
+        /// Initializes a power source instance.
+        /// </summary>
+        /// <param name="name">The name of the power source.</param>
+        /// <param name="level">The level of the power source.</param>
+        /// <param name="chargingState">The <see cref="BatteryChargingState"/> of the battery.</param>
+        /// <param name="state">The <see cref="BatteryState"/> of the battery.</param>
+        public GnssBaseBattery(string name, int level, BatteryChargingState chargingState, BatteryState state)
+            : base(name, level, chargingState, state)
+        {
+
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,44 @@
+namespace Brimeto.Brasatec.DriverCommon.Interfaces.SensorProperties
+{
+  using Brimeto.Brasatec;
+  using Brimeto.Brasatec.Interfaces.SensorProperties;
+
+  /// <summary>
+  /// Represents the sensor property type SensorName.
+  /// </summary>
+  public class SensorNameProperty : ISensorNameProperty
+  {
+    /// <summary>
+    /// Null until set; the setter accepts null and empty strings alike.
+    /// </summary>
+    private string value;
+
+    /// <summary>
+    /// Gets or sets the sensor property value.
+    /// </summary>
+    public string Value 
+    { 
+      get 
+      { 
+          return this.value; 
+      }
+
+      set 
+      {
+          this.value = value; 
+      }
+    }
+
+    /// <summary>
+    /// Gets the sensor property type.
+    /// </summary>
+    public SensorPropertyType SensorPropertyType 
+    { 
+      get 
+      {
+        // Constant tag that the property lookups compare against.
+        return SensorPropertyType.Name;
+      } 
+    }
+  }
+}

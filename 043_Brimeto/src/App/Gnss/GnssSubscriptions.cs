@@ -1,0 +1,56 @@
+using App.Gnss;
+using Brimeto.Brasatec;
+using Brimeto.Brasatec.Connection;
+using Brimeto.Brasatec.Core;
+using Brimeto.Brasatec.DriverCommon;
+using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
+using Brimeto.Brasatec.DriverProxy.Gnss.Bridge;
+using Brimeto.Brasatec.DriverProxy.Gnss.Wrapper;
+using Brimeto.Brasatec.Interfaces.Gnss.Subscriptions;
+using Brimeto.Brasatec.Interfaces.Subscriptions;
+
+namespace App.Gnss
+{
+	/// <summary>
+	/// Subscriptions feature for the receiver, extending the common subscription types with the
+	/// receiver-specific ones.
+	/// </summary>
+	internal class GnssSubscriptions : Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Subscriptions.BrasatecSubscriptions
+	{
+		private readonly ProxyGnssSensor _gnssSensor;
+
+		public GnssSubscriptions(ProxyGnssSensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
+		  : base((Brimeto.Brasatec.DriverProxy.Common.Bridge.ProxySensor)proxySensor, interfaceProxy, GnssSubscriptionTypeMap.DefaultSubscriptionTypes)
+		{
+			this._gnssSensor = proxySensor;
+			// Construction fails unless the sensor is connected, so an instance is never built
+			// against a disconnected receiver.
+			if (this._gnssSensor.ConnectionState != ConnectionState.Connected)
+				throw new NotConnectedException();
+		}
+
+		private class GnssSubscriptionTypeMap : SubscriptionTypeMap
+		{
+			/// <summary>
+			/// Base entries are filled first, then the receiver-specific types are added; each pair
+			/// is cast through int, so the proxy enum must keep the same numeric values.
+			/// </summary>
+			protected override void Fill()
+			{
+				base.Fill();
+				this.Add((SubscriptionType)SubscriptionTypeGnss.xFill, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.Fill);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RTXFast, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RTXFast);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RangePointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RangePointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.ViewPointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.ViewPointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.FieldPointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.FieldPointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.PPP, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.PPP);
+			}
+
+			/// <summary>
+			/// Built once per process and shared by every GnssSubscriptions instance.
+			/// </summary>
+			public static readonly SubscriptionTypeMap DefaultSubscriptionTypes = (SubscriptionTypeMap)new GnssSubscriptionTypeMap();
+		}
+	}
+}

@@ -1,0 +1,71 @@
+namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
+  /// <summary>
+  /// Wraps native internal radio settings: the selected channel and a channel scan.
+  /// </summary>
+  public class ILinkParameterInternalRadioSettingsProxy : ILinkParameterRadioSettingsProxy {
+    private System.Runtime.InteropServices.HandleRef bis;
+    internal ILinkParameterInternalRadioSettingsProxy(System.IntPtr cPtr, bool cMemoryOwn) : base(App.Gnss.NativeBindings.ILinkParameterInternalRadioSettingsProxy_SWIGUpcast(cPtr), cMemoryOwn) {
+      bis = new System.Runtime.InteropServices.HandleRef(this, cPtr);
+    }
+    
+    internal static System.Runtime.InteropServices.HandleRef GetHandle(ILinkParameterInternalRadioSettingsProxy obj) {
+      return ((((object)obj) == null) ? new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero) : obj.bis);
+    }
+    
+    ~ILinkParameterInternalRadioSettingsProxy() {
+      Dispose();
+    }
+    
+    public override void Dispose() {
+      // Locked so concurrent finalization and Dispose do not double-delete.
+      lock(this) {
+        if (bis.Handle != System.IntPtr.Zero) {
+          if (swigCMemOwn) {
+            swigCMemOwn = false;
+            App.Gnss.NativeBindings.delete_ILinkParameterInternalRadioSettingsProxy(bis);
+          }
+          // Zeroed even when not owned, so the handle is never reused after disposal.
+          bis = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
+        }
+        System.GC.SuppressFinalize(this);
+        base.Dispose();
+      }
+    }
+    
+    public override bool Equals(object obj) {
+      bool equal = false;
+      if (obj is ILinkParameterInternalRadioSettingsProxy)
+        equal = (((ILinkParameterInternalRadioSettingsProxy)obj).bis.Handle == bis.Handle);
+      return equal;
+    }
+    
+    public override int GetHashCode() {
+      // Hash from the native pointer, to agree with pointer-based Equals.
+      return (int)bis.Handle.ToInt64();
+    }
+    
+    
+    public virtual int getChannelID() {
+      int ret = App.Gnss.NativeBindings.ILinkParameterInternalRadioSettingsProxy_getChannelID(bis);
+      if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
+      return ret;
+    }
+    
+    public virtual void setChannelID(int channelID) {
+      App.Gnss.NativeBindings.ILinkParameterInternalRadioSettingsProxy_setChannelID(bis, channelID);
+      if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
+    }
+    
+    public virtual IRadioChannelVector scanForChannels() {
+      // The returned vector is created as owner of the native result, so the caller must dispose
+      // it or leave it to the finalizer.
+      IRadioChannelVector ret = new IRadioChannelVector(App.Gnss.NativeBindings.ILinkParameterInternalRadioSettingsProxy_scanForChannels(bis), true);
+      // If the scan fails the pending exception is thrown after the vector was already wrapped,
+      // leaving it for the finalizer to free.
+      if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
+      return ret;
+    }
+
+  }
+
+}

@@ -1,0 +1,155 @@
+namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
+    using System;
+    using System.Collections.Generic;
+    using System.Runtime.InteropServices;
+    using System.Threading;
+
+    /**
+     * Listener interface, to receive idle data changed event messages sent by the driver.
+     */
+    public partial class IIdleDataChangedListenerProxy : IDisposable {
+        /// <summary>
+        /// Native pointer of this listener; a zero handle marks it as already disposed.
+        /// </summary>
+        private global::System.Runtime.InteropServices.HandleRef swigCPtr;
+        /// <summary>
+        /// Set only for objects this wrapper created; cleared before deletion so the native object
+        /// is freed once.
+        /// </summary>
+        protected bool swigCMemOwn;
+        private GCHandle swigGCHandle;
+        internal IIdleDataChangedListenerProxy(global::System.IntPtr cPtr, bool cMemoryOwn) {
+            swigCMemOwn = cMemoryOwn;
+            swigCPtr = new global::System.Runtime.InteropServices.HandleRef(this, cPtr);
+        }
+        internal static global::System.Runtime.InteropServices.HandleRef GetCPtr(IIdleDataChangedListenerProxy obj) {
+            if (obj != null)
+                return obj.swigCPtr;
+            else
+                return new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
+        }
+
+        /// <summary>
+        /// Falls back to Dispose when the listener is collected without having been disposed.
+        /// </summary>
+        ~IIdleDataChangedListenerProxy() {
+            Dispose();
+        }
+
+        public virtual void Dispose() {
+            // Serialises explicit disposal against the finalizer on this instance.
+            lock (this) {
+                if (swigCPtr.Handle != global::System.IntPtr.Zero) {
+                    if (swigCMemOwn) {
+                        swigCMemOwn = false;
+                        global::TotalStationCalibration.NativeBindings.CSharp_delete_IIdleDataChangedListenerProxy(swigCPtr);
+                        // Needs the handle still set, since it is the key of the registration in
+                        // the static map.
+                        Swig_MethodOrigin_RemoveMethod();
+                    }
+                    swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
+                }
+                global::System.GC.SuppressFinalize(this);
+            }
+        }
+
+        public override bool Equals(object obj) {
+            bool equality = false;
+            if (obj is IIdleDataChangedListenerProxy)
+                equality = (((IIdleDataChangedListenerProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
+            return equality;
+        }
+
+        public override int GetHashCode() {
+            // Only the low 32 bits of the pointer are used, so hash collisions are possible.
+            return (int)swigCPtr.Handle.ToInt64();
+        }
+
+        public virtual void onIdleDataChanged(IdleDataChangedEventProxy idleDataChangedEvent) {
+            global::TotalStationCalibration.NativeBindings.CSharp_IIdleDataChangedListenerProxy_onIdleDataChanged(swigCPtr, IdleDataChangedEventProxy.GetHandleRef(idleDataChangedEvent as IdleDataChangedEventProxy));
+            if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
+        }
+
+        public IIdleDataChangedListenerProxy() : this(global::TotalStationCalibration.NativeBindings.CSharp_new_IIdleDataChangedListenerProxy(), true) {
+            // Reports a native construction failure before the callback is wired up.
+            if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
+            memberRefTo_onIdleDataChanged();
+        }
+
+        /// <summary>
+        /// Stores a weak handle, registers it under the native pointer if onIdleDataChanged is
+        /// declared with the expected signature, then connects the shared callback delegate.
+        /// </summary>
+        private void memberRefTo_onIdleDataChanged() {
+            IIdleDataChangedListenerProxy swigCPtrRef;
+            GCHandle swigMethodOriginHandle = GCHandle.Alloc(this, GCHandleType.Weak);
+            swigCPtrRef = this;
+            swigCPtrRef.swigGCHandle = swigMethodOriginHandle;
+            if (Swig_MethodOrigin_SearchHierarchy("onIdleDataChanged", memberRefToSignature_onIdleDataChanged)) {
+                IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+                {
+                    bool lockTaken_gDictRef = false;
+                    try {
+                        Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                        {
+                            // Throws if this native handle already has an entry.
+                            swigGivenMethodOrigin.Add(swigCPtr.Handle, swigGCHandle);
+                        }
+                    } finally {
+                        if (lockTaken_gDictRef) {
+                            Monitor.Exit(gDictRef);
+                        }
+                    }
+                }
+            }
+            global::TotalStationCalibration.NativeBindings.CSharp_IIdleDataChangedListenerProxy_director_connect(swigCPtr, callbackRef_memberFunction);
+        }
+
+        private void Swig_MethodOrigin_RemoveMethod() {
+            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            {
+                bool lockTaken_gDictRef = false;
+                try {
+                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    {
+                        swigGivenMethodOrigin.Remove(swigCPtr.Handle);
+                    }
+                } finally {
+                    if (lockTaken_gDictRef) {
+                        Monitor.Exit(gDictRef);
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Looks up the listener for the native pointer and calls its handler while the map lock is
+        /// held; a handle with no entry throws KeyNotFoundException.
+        /// </summary>
+        private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleDataChangedEvent) {
+            GCHandle swigMethodOrigin;
+            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            {
+                bool lockTaken_gDictRef = false;
+                try {
+                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    swigMethodOrigin = swigGivenMethodOrigin[intPtr];
+                    ((IIdleDataChangedListenerProxy)swigMethodOrigin.Target).onIdleDataChanged(new IdleDataChangedEventProxy(idleDataChangedEvent, false));
+                } finally {
+                    if (lockTaken_gDictRef) {
+                        Monitor.Exit(gDictRef);
+                    }
+                }
+            }
+        }
+
+        public delegate void SwigDelegateIIdleDataChangedListenerProxy_0(IntPtr intPtr, IntPtr idleDataChangedEvent);
+        /// <summary>
+        /// The static field keeps the callback delegate alive for as long as native code may call
+        /// it.
+        /// </summary>
+        private static SwigDelegateIIdleDataChangedListenerProxy_0 callbackRef_memberFunction = new SwigDelegateIIdleDataChangedListenerProxy_0(SwigDirectorCallBackMethod);
+        private static Type[] memberRefToSignature_onIdleDataChanged = new Type[] { typeof(IdleDataChangedEventProxy) };
+        private static IDictionary<IntPtr, GCHandle> swigGivenMethodOrigin = new Dictionary<IntPtr, GCHandle>();
+    }
+}

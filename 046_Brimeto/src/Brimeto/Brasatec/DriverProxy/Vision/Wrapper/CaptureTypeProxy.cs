@@ -1,0 +1,15 @@
+using Brimeto.ContractsProxy.Bridge.Core;
+
+namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
+{
+    /// <summary>
+    /// Specfies the type of the capture.
+    /// </summary>
+    public enum CaptureTypeProxy
+    {
+        /// <summary>
+        /// Specifies that the capture has image.        
+        /// </summary>
+        CT_Image
+    }
+}

@@ -1,0 +1,14 @@
+using Brimeto.ContractsProxy.Bridge.Core;
+
+namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
+{
+    /// <summary>
+    /// Coarse, medium and fine panorama resolution steps.
+    /// </summary>
+    public enum PanoramaResolutionProxy
+    {
+        PanoramaResolution_Coarse,
+        PanoramaResolution_Medium,
+        PanoramaResolution_Fine
+    };
+}

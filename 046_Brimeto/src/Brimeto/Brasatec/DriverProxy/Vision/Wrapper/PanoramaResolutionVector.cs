@@ -1,0 +1,151 @@
+using System;
+using System.Runtime.InteropServices;
+
+namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper {
+
+public class PanoramaResolutionVector : global::System.Collections.Generic.IEnumerable<PanoramaResolutionProxy>, global::System.Collections.IEnumerable {
+  private HandleRef swigCPtr;
+  protected bool swigCMemOwn;
+
+  /// <summary>
+  /// When cMemoryOwn is true, Dispose deletes the native vector; pass false for a vector owned by
+  /// native code.
+  /// </summary>
+  internal PanoramaResolutionVector(IntPtr cPtr, bool cMemoryOwn) {
+    swigCMemOwn = cMemoryOwn;
+    swigCPtr = new HandleRef(this, cPtr);
+  }
+
+  internal static HandleRef getCPtr(PanoramaResolutionVector obj) {
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
+  }
+
+  ~PanoramaResolutionVector() {
+    Dispose();
+  }
+
+  public virtual void Dispose() {
+    lock(this) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
+        
+        // Flag cleared first so that repeated Dispose calls free the native vector at most once.
+        if (swigCMemOwn) {
+          swigCMemOwn = false;
+          global::CameraFeatures.NativeMethods.ao(swigCPtr);
+        }
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
+      }
+      GC.SuppressFinalize(this);
+    }
+  }
+
+  public PanoramaResolutionProxy this[int index]  {
+    get => getitem(index);
+  }
+
+  public int Count {
+    // The native uint size is cast to int, so a size above int.MaxValue becomes negative.
+    get => (int)size();
+  }
+
+  global::System.Collections.Generic.IEnumerator<PanoramaResolutionProxy> global::System.Collections.Generic.IEnumerable<PanoramaResolutionProxy>.GetEnumerator() {
+    return new PanoramaResolutionVectorEnumerator(this);
+  }
+
+  global::System.Collections.IEnumerator global::System.Collections.IEnumerable.GetEnumerator() {
+    return new PanoramaResolutionVectorEnumerator(this);
+  }
+
+  public PanoramaResolutionVectorEnumerator GetEnumerator() {
+    return new PanoramaResolutionVectorEnumerator(this);
+  }
+
+  public uint size() {
+    uint ret = global::CameraFeatures.NativeMethods.al(swigCPtr);
+    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    {
+      // Let's re-throw our pending exception
+      
+      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+    }
+    return ret;
+  }
+
+  public PanoramaResolutionProxy getitem(int index) {
+    // Index range is checked by native code; an error sets the pending state that is rethrown
+    // below.
+    int ret = global::CameraFeatures.NativeMethods.am(swigCPtr, index);
+    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    {
+      // Let's re-throw our pending exception
+      
+      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+    }
+    // The native int is cast to the enum without a range check.
+    return (PanoramaResolutionProxy)ret;
+  }
+
+  public PanoramaResolutionVector() : this(global::CameraFeatures.NativeMethods.an(), true) {
+    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    {
+      // Let's re-throw our pending exception
+      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+    }
+  }
+
+  public sealed class PanoramaResolutionVectorEnumerator : global::System.Collections.Generic.IEnumerator<PanoramaResolutionProxy>, global::System.IDisposable, global::System.Collections.IEnumerator {
+    private PanoramaResolutionVector collectionRef;
+    private int currentIndex;
+    private object currentObject;
+    public PanoramaResolutionVectorEnumerator(PanoramaResolutionVector collection) {
+      collectionRef = collection;
+      currentIndex = -1;
+      currentObject = null;
+    }
+
+    public PanoramaResolutionProxy Current {
+      get {
+        if (currentIndex == -1)
+          throw new global::System.InvalidOperationException("Enumeration not started.");
+        // Count is read live, so the check follows changes to the vector during enumeration.
+        if (currentIndex > collectionRef.Count - 1)
+          throw new global::System.InvalidOperationException("Enumeration finished.");
+        return (PanoramaResolutionProxy)currentObject;
+      }
+    }
+
+    object global::System.Collections.IEnumerator.Current {
+      get {
+        return Current;
+      }
+    }
+
+    /// <summary>
+    /// Each step reads size and the item from native code again, so nothing is cached between
+    /// steps.
+    /// </summary>
+    public bool MoveNext() {
+      int size = collectionRef.Count;
+      bool moveOkay = currentIndex+1 < size;
+      if (moveOkay) {
+        currentIndex++;
+        // The value is read here, so Current returns the value from the time of this step.
+        currentObject = collectionRef[currentIndex];
+      }
+      return moveOkay;
+    }
+
+    public void Reset() {
+      currentIndex = -1;
+      currentObject = null;
+    }
+
+    public void Dispose() {
+        currentIndex = -1;
+        currentObject = null;
+    }
+  }
+
+}
+
+}

@@ -1,0 +1,43 @@
+namespace Brimeto.Brasatec.Interfaces.Scanner
+{
+    /// <summary>
+    /// Defines the way to scan.
+    /// </summary>
+    public enum ResolutionType
+    {
+        /// <summary>
+        /// Angular resolution (spherical interval).
+        /// </summary>
+        Angular,
+
+        /// <summary>
+        /// Spatial resolution (point spacing).
+        /// </summary>
+        Spatial,
+
+        /// <summary>
+        /// Preset angles resolution.
+        /// </summary>
+        PresetAngles,
+
+        /// <summary>
+        /// Preset spatials resolution.
+        /// </summary>
+        PresetSpatials,
+
+        /// <summary>
+        /// Time-based resolution.
+        /// </summary>
+        TimeBased,
+
+        /// <summary>
+        /// Speed resolution.
+        /// </summary>
+        Speed,
+
+        /// <summary>
+        /// Preset speed resolution.
+        /// </summary>
+        PresetSpeed
+    }
+}
