@@ -9,7 +9,6 @@ using Alrinor.Sdk.Common.Internal.Device.Abstractions;
 using Alrinor.Sdk.Common.Internal.Discovery;
 using Alrinor.Sdk.Common.Internal.Discovery.Abstractions;
 using Alrinor.Sdk.Common.Internal.Extensions;
-using Alrinor.Sdk.Common.Internal.SystemInfo.Abstractions;
 using Alrinor.Sdk.Common.Public;
 using Alrinor.Sdk.Common.Public.Device;
 using Alrinor.Sdk.Common.Public.Device.EventArgs;

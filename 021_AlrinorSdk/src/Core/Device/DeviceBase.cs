@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Threading;
 using System.Threading.Tasks;
-using Alrinor.Sdk.Common.Exceptions;
 using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Communication.Response;
 using Alrinor.Sdk.Common.Internal.Communication.Response.RawResponse;

@@ -42,7 +42,7 @@ namespace Alrinor.Sdk.Core.Device
         {
             // The update service is created with this device, so it works through the same channel
             // and commands.
-            _updateService = updateServiceFactory.Create(this as IYetiDevice);
+            _updateService = updateServiceFactory.Create(this);
         }
 
         /// <summary>

@@ -14,16 +14,16 @@ namespace Alrinor.Sdk.Common.Public.Attributes
     /// <param name="baseUnit">Base unit code.</param>
     /// <param name="baseUnitCode">Formatted base unit code.</param>
     /// <param name="precision">Precision.</param>
-    /// <param name="fractioned">Fractioned.</param>
+    /// <param name="apostrophe">Fractioned: feet and inches with an apostrophe, or inch fractions.</param>
     /// <param name="denominator">Denominator.</param>
-    public LengthUnitInfoAttribute(LengthUnit baseUnit, string baseUnitCode, byte precision = 2, bool fractioned = false, double denominator = 1)
+    public LengthUnitInfoAttribute(LengthUnit baseUnit, string baseUnitCode, byte precision = 2, bool apostrophe = false, double denominator = 1)
     {
       // UnitsNet target unit used for the conversion from metres. Inch selects the inch-only
       // rounding and fraction paths.
       BaseUnit = baseUnit;
       BaseUnitCode = baseUnitCode;
       // Exposed as Factor; true makes values round and print as fractions.
-      Factor = fractioned;
+      Factor = apostrophe;
       // Fraction step handed to the fraction helpers; the default of 1 applies when the value is
       // not fractioned.
       Denominator = denominator;

@@ -4,7 +4,6 @@ using System.Linq;
 using System.Runtime.InteropServices.WindowsRuntime;
 using System.Threading.Tasks;
 using Alrinor.Sdk.Common.Internal.Device.Abstractions;
-using Alrinor.Sdk.Common.Internal.Device.NativeWrappers;
 using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Abstractions;
 using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.EventArgs;
 using Alrinor.Sdk.Common.Internal.Discovery.Abstractions;
@@ -53,6 +52,12 @@ namespace Alrinor.Sdk.Communication.Discovery.Bluetooth
         {
             _advertisementWatcher.Received += WatcherOnReceived;
             _advertisementWatcher.Start();
+        }
+
+        public void Stop()
+        {
+            _advertisementWatcher.Stop();
+            _advertisementWatcher.Received -= WatcherOnReceived;
         }
 
         /// <summary>

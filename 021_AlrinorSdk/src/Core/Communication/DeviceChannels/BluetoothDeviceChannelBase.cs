@@ -39,7 +39,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
         protected abstract string CommandCharacteristicId { get; }
 
-        protected BluetoothDeviceChannelBase(Public.Device.IDeviceInfo deviceInfo, IBluetoothCommandExecutorFactory commandExecutorFactory, IBluetoothMessagesListenerFactory messagesListenerFactory,
+        protected BluetoothDeviceChannelBase(Common.Public.Device.IDeviceInfo deviceInfo, IBluetoothCommandExecutorFactory commandExecutorFactory, IBluetoothMessagesListenerFactory messagesListenerFactory,
             IBluetoothLEDeviceFactory deviceFactory, IRadioAvailabilityService bluetoothAvailabilityService, IMessageHandlerFactory messageHandlerFactory, IBluetoothReconnectionStrategyFactory bluetoothReconnectionStrategyFactory)
                     : base(bluetoothAvailabilityService, deviceInfo)
         {

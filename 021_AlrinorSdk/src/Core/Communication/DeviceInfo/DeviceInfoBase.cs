@@ -31,11 +31,11 @@ namespace Alrinor.Sdk.Core.Communication.DeviceInfo
 
         private DeviceType DetermineDeviceType()
         {
-            // A Yeti name overrides the connection kind. Otherwise Bluetooth gives Nova and any
-            // Wi-Fi kind gives Ultra.
+            // A Yeti name overrides the connection kind. Otherwise Bluetooth gives Bluetooth and any
+            // Wi-Fi kind gives Wifi.
             return IsYeti
                 ? DeviceType.Yeti
-                : (ConnectionType == ConnectionType.Bluetooth ? DeviceType.Nova : DeviceType.Ultra);
+                : (ConnectionType == ConnectionType.Bluetooth ? DeviceType.Bluetooth : DeviceType.Wifi);
         }
 
         /// <summary>

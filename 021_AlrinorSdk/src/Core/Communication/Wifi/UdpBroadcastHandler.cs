@@ -68,7 +68,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
                 {
                     try
                     {
-                        var data = udpClient.Receive().Data;
+                        var data = udpClient.Receive();
                         // The loop waits for each callback to finish before reading the next
                         // reply, so callbacks never overlap.
                         await Task.Run(() => callback(data));

@@ -75,6 +75,12 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
         /// Sends the first messageLength bytes of message to endpoint as one datagram and returns
         /// the byte count reported by UdpClient.Send.
         /// </summary>
+        public byte[] Receive()
+        {
+            var remoteEndpoint = new IPEndPoint(IPAddress.Any, 0);
+            return _udpClient.Receive(ref remoteEndpoint);
+        }
+
         public int Send(byte[] message, int messageLength, IPEndPoint endpoint)
         {
             var sendBytes = _udpClient.Send(message, messageLength, endpoint);

@@ -5,9 +5,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
     using Alrinor.Sdk.Common.Internal.Communication;
     using Alrinor.Sdk.Common.Internal.Communication.Response;
     using Alrinor.Sdk.Common.Internal.Communication.Response.RawResponse;
-    using Alrinor.Sdk.Common.Internal.Exceptions;
     using Alrinor.Sdk.Common.Internal.Extensions;
-    using Alrinor.Sdk.Common.Internal.Logging;
     using NLog;
 
     internal class WifiMessageHandler : IMessageHandler<WifiMessage>, IDisposable, ITransmissionHandler

@@ -92,7 +92,7 @@ namespace Alrinor.Sdk.Core.Device.Observers
             var rawResponse = new WifiRawResponse(response);
             // Parsing uses a fixed "S910" context; any result that is not a device-info response
             // is logged and ignored.
-            if (_responseService.Parse(rawResponse, new ResponseContext("S910")) is Response.DeviceInfoResponse parsedResponse)
+            if (_responseService.Parse(rawResponse, new ResponseContext("S910")) is Common.Public.Communication.Response.Response.DeviceInfoResponse parsedResponse)
             {
                 OnDeviceAdded((AccessPointDeviceInfo)_deviceFactory.CreateAccessPoint(parsedResponse));
             }

@@ -14,7 +14,6 @@ using Alrinor.Sdk.Common.Internal.Extensions;
 using Alrinor.Sdk.Common.Internal.Factories;
 using Alrinor.Sdk.Common.Public;
 using Alrinor.Sdk.Common.Public.Device;
-using Alrinor.Sdk.Common.Public.Device.DiscoveryLogic;
 using Alrinor.Sdk.Core.Communication.DeviceInfo;
 using Alrinor.Sdk.Core.Device.State;
 using Alrinor.Sdk.Core.Services;

@@ -9,7 +9,6 @@ using GattCharacteristicProperties = Alrinor.Sdk.Common.Internal.Device.NativeWr
 using GattClientCharacteristicConfigurationDescriptorValue = Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums.GattClientCharacteristicConfigurationDescriptorValue;
 using NLog;
 using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.EventArgs;
-using Alrinor.Sdk.Common.Internal.Device.NativeWrappers;
 using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Abstractions;
 using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums;
 using Alrinor.Sdk.Common.Public.Exceptions;

@@ -1,0 +1,7 @@
+namespace Alrinor.Sdk.Common.Internal
+{
+    internal interface IConfigurationProvider
+    {
+        IConfigurationInternal Configuration { get; }
+    }
+}
