@@ -250,6 +250,7 @@ namespace Renvaren.Controls.Keyboard
 	public enum SkinType
 	{
 		None,
+		Default = None,
 		VistaStyle,
 		Skin,
 		Gradient

@@ -504,14 +504,14 @@ namespace Renvaren.Controls.Keyboard
             // Key data is read before the KeyboardKeyUp handlers run.
             KeyDescriptor.KeyDataSource type = e.Key.KeyValueSource;
             string text = e.Key.KeyText;
-            string val = e.Key.Value;
+            uint[] val = e.Key.Value;
             Keys keys = e.Key.Keys;
             this.OnKeyboardKeyUp(e);
             if (e.Handled == true)
                 return;
             // Text keys are sent as a string. All other keys are sent as a key-down followed by a
             // key-up of their Keys value.
-            if (type == KeyDescriptor.KeyDataSource.DataText)
+            if (type == KeyDescriptor.KeyDataSource.KeyText)
             {
                 // SendKeys.Send treats + ^ % ~ ( ) { } as modifiers or groups, so KeyText
                 // containing them is not typed literally.

@@ -47,6 +47,9 @@ namespace Renvaren.Controls.Keyboard {
 		{
 			KeyText,	
 			Keys,
+			// The names GEO mobile's designer code uses for the same two sources.
+			Text = KeyText,
+			KeysValue = Keys,
 		};
 
 		

@@ -288,7 +288,7 @@ namespace Renvaren.Controls.SmartGrid
 				Color transparent = style.TransparentColor;
 				if (style.AutoTransparent)
 					transparent = ((Bitmap)img).GetPixel(0, 0);
-				Utility.DrawImage(gr, img, r1, transparent, align, style.AutoResize);
+				Utility.DrawImage(gr, img, r1, transparent, (Renvaren.Drawing.Alignment)align, style.AutoResize);
 			}
 			// if there is text - draw it
 			if (str != null)
@@ -318,7 +318,7 @@ namespace Renvaren.Controls.SmartGrid
 				Rectangle toolTipWindow = Rectangle.Empty;
 				// A false result means the text did not fit; only then is a tooltip drawn, using
 				// the clipped area reported back.
-				if (!GraphicsEx.DrawAlignedString(gr, str, style.Font, SmartGrid.GetBrush(foreColor), r2, align, opt, out toolTipWindow) &&
+				if (!GraphicsEx.DrawAlignedString(gr, str, style.Font, SmartGrid.GetBrush(foreColor), r2, (Renvaren.Drawing.Alignment)align, opt, out toolTipWindow) &&
 					Parent != null && Parent.ShowToolTips)
 				{
 					Utility.DrawToolTip(Parent, gr, SmartGrid.GetBrush(foreColor), r2, toolTipWindow, str,

@@ -75,7 +75,7 @@ namespace Renvaren.Controls.SmartGrid
 			Alignment align = Style.ImageAlignment;
 			if (align == Alignment.Default)
 				align = Column.Alignment;
-			Utility.DrawCheckBox(gr, img, rect, align);
+			Utility.DrawCheckBox(gr, img, rect, (Renvaren.Drawing.Alignment)align);
 		}
 		
 		/// <summary>

@@ -75,7 +75,7 @@ namespace Renvaren.Controls.SmartGrid
 				if (align == Alignment.Default)
 					align = RightToLeft ? Alignment.BottomRight : Alignment.BottomLeft;
 				DrawStringOptions opt = DrawStringOptions.Clip;
-				GraphicsEx.DrawAlignedString(gr, text, s.Font, SmartGrid.GetBrush(foreColor), textRect, align, opt);
+				GraphicsEx.DrawAlignedString(gr, text, s.Font, SmartGrid.GetBrush(foreColor), textRect, (Renvaren.Drawing.Alignment)align, opt);
 			}
 
 			if (Selected)

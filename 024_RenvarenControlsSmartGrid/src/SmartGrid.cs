@@ -7471,19 +7471,6 @@ namespace Renvaren.Controls.SmartGrid
     #endregion
 
     #region Columns stuff
-    public class ColumnDragEventArgs : EventArgs
-    {
-        public Column Column;
-
-        public int From, To;
-
-        public ColumnDragEventArgs(Column column, int from, int to)
-        {
-            Column = column;
-            From = from;
-            To = to;
-        }
-    }
     public delegate void ColumnDragHandler(object sender, ColumnDragEventArgs e);
     #endregion
 
@@ -7516,20 +7503,6 @@ namespace Renvaren.Controls.SmartGrid
     #endregion
 
     #region SelectionChanged and Changing
-    public class SelectionChangingEventArgs : CancelEventArgs
-    {
-        public SelectionChangingEventArgs(int oldRowIndex, int oldColIndex, int newRowIndex, int newColIndex)
-        {
-            OldRowIndex = oldRowIndex;
-            OldColumnIndex = oldColIndex;
-            NewRowIndex = newRowIndex;
-            NewColumnIndex = newColIndex;
-        }
-        public int OldRowIndex;
-        public int OldColumnIndex;
-        public int NewRowIndex;
-        public int NewColumnIndex;
-    }
     public delegate void SelectionChangingHandler(object sender, SelectionChangingEventArgs e);
     #endregion
 }
