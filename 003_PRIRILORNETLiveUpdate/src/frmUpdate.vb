@@ -214,10 +214,10 @@ Public Class frmUpdate
 
             Application.DoEvents()
 
-            IO.File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", True)
+            IO.File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             IO.File.Delete("setup.exe")
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -327,7 +327,7 @@ Public Class frmUpdate
         End If
 
         downloader = New WebClient
-        Dim proxy As String = IO.Path.Combine((CurDir() & "\Daten"), "ini\proxy.ini")
+        Dim proxy As String = IO.Path.Combine(CurDir(), "Daten", "ini", "proxy.ini")
         If File.Exists(proxy) Then
             Dim Inird As New PRIRILOR.NET_LiveUpdate.Klassen.IniReader(proxy)
             Dim padresse As String = Inird.ReadString("Proxy", "adresse", "")
@@ -506,10 +506,10 @@ Public Class frmUpdate
 
             Application.DoEvents()
 
-            IO.File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", True)
+            IO.File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             IO.File.Delete("setup.exe")
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -617,15 +617,15 @@ Public Class frmUpdate
         If IO.File.Exists("setup.exe") Then
             Application.DoEvents()
 
-            IO.File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", True)
+            IO.File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             IO.File.Delete("setup.exe")
 
-            If IO.Directory.Exists(IO.Path.Combine(Application.StartupPath() & "\Programm\Parameter\")) Then
-                My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(Application.StartupPath() & "\Programm\Parameter"), IO.Path.Combine(Application.StartupPath() & "\Programm\Parameter_BAK"), True)
+            If IO.Directory.Exists(IO.Path.Combine(Application.StartupPath(), "Programm", "Parameter")) Then
+                My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(Application.StartupPath(), "Programm", "Parameter"), IO.Path.Combine(Application.StartupPath(), "Programm", "Parameter_BAK"), True)
             End If
 
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -739,10 +739,10 @@ Public Class frmUpdate
         If IO.File.Exists("setup.exe") Then
             Application.DoEvents()
 
-            IO.File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & "\update.exe", True)
+            IO.File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             IO.File.Delete("setup.exe")
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -880,10 +880,10 @@ Public Class frmUpdate
 
             Application.DoEvents()
 
-            File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", True)
+            File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             File.Delete("setup.exe")
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -1017,10 +1017,10 @@ Public Class frmUpdate
 
             Application.DoEvents()
 
-            File.Copy("setup.exe", My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", True)
+            File.Copy("setup.exe", IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), True)
             File.Delete("setup.exe")
 
-            Dim PsI As New ProcessStartInfo(My.Computer.FileSystem.SpecialDirectories.Temp & Chr(92) & "update.exe", "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
+            Dim PsI As New ProcessStartInfo(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "update.exe"), "/SILENT /NOCANCEL   /DIR=" & Chr(34) & Application.StartupPath & Chr(34) & " /TYPE=" & Chr(34) & "Nur_Client" & Chr(34))
             Dim P As Process = Process.Start(PsI)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
             Me.Hide()
@@ -1356,7 +1356,7 @@ Public Class frmUpdate
                 svont = True
             Else
                 'Prüfen, ob die Version vorhanden ist und nicht gerade Neu aufgespielt wird.
-                If Not File.Exists("Programm\" & VersionOnline) Then
+                If Not File.Exists(IO.Path.Combine("Programm", VersionOnline)) Then
                     svont = True
                 End If
             End If

@@ -40,11 +40,29 @@ Imports System.Math
     Public Modul_NorbeTia_XL As eModulstatus = eModulstatus.keine_Lizenz
     Public Modul_NorbeTia_XL_Demo_bis As Date = Date.MaxValue
 
+    ''' <summary>
+    ''' The base module (NorbeTia Basis) under its other name.
+    ''' </summary>
+    Public ReadOnly Property Modul_MIDEVO As eModulstatus
+        Get
+            Return Modul_GEOINT
+        End Get
+    End Property
+    Public ReadOnly Property Modul_MIDEVO_Demo_bis As Date
+        Get
+            Return Modul_GEOINT_Demo_bis
+        End Get
+    End Property
+
 
     Public Enum eModulstatus
         keine_Lizenz
         Demoversion
         Vollversion
+        <XmlIgnore> ohneLizenz = keine_Lizenz
+        <XmlIgnore> Demodaten = Demoversion
+        <XmlIgnore> Demo = Demoversion
+        <XmlIgnore> Lizenz = Vollversion
     End Enum
 
     Public Enum eModul

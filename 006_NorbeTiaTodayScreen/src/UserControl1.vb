@@ -82,7 +82,16 @@ Public Class UserControl1
         'NorbeTia-Startseite suchen
         Dim SubFolders As String()
 
-        Dim Exes As String() = System.IO.Directory.GetFiles(Verzeichnis, "geo mobile.exe")
+        Dim Exes As String()
+        Try
+            ' Symbolic links are not followed: they can lead back into the tree (e.g. /usr/bin/X11 -> .).
+            If (System.IO.File.GetAttributes(Verzeichnis) And System.IO.FileAttributes.ReparsePoint) <> 0 Then Return String.Empty
+            Exes = System.IO.Directory.GetFiles(Verzeichnis, "geo mobile.exe")
+            SubFolders = System.IO.Directory.GetDirectories(Verzeichnis)
+        Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is System.IO.IOException
+            ' A folder that cannot be read, or that vanished meanwhile (e.g. under /proc), is skipped.
+            Return String.Empty
+        End Try
 
         ' A folder counts only if it holds "geo mobile.exe", but the file started is start.exe
         ' beside it. Without start.exe the search goes on into subfolders.
@@ -92,8 +101,6 @@ Public Class UserControl1
                 Return exepfad
             End If
         End If
-
-        SubFolders = System.IO.Directory.GetDirectories(Verzeichnis)
 
         ' Sorting makes the depth-first search order, and so the first match returned, repeatable.
         Array.Sort(Of String)(SubFolders)
