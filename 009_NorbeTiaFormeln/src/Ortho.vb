@@ -116,7 +116,7 @@ Public Class Ortho
     ''' <summary>
     ''' X, Y, Z-Komponenten eines 3D-Punktes
     ''' </summary>
-    Public Sub New(ByVal Y As Double, ByVal X As Double, ByVal Z As Double)
+    Public Sub New(ByVal Y As Double, ByVal X As Double, Optional ByVal Z As Double = 0)
         Me.Y = Y
         Me.X = X
         Me.Z = Z

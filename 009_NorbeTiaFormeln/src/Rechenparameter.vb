@@ -38,6 +38,9 @@ Public NotInheritable Class Rechenparameter
         GaußKrüger
         UTM
         lokal
+        GK = GaußKrüger
+        Kreis = lokal
+        coordinates = lokal
     End Enum
 
     Public Shared MGH As Double

@@ -35,6 +35,11 @@ Public NotInheritable Class Geradenschnitt
         G1 = 1  'Gerade 1 mit Höhe interpolieren
         G2 = 2  'Gerade 2 mit Höhe interpolieren
         G1_G2 = 3 'Mittelwert beider Geraden
+        keine_Geraden = Keine
+        Streckenberechnung = Keine
+        nur_Gerade_1 = G1
+        nur_Gerade_2 = G2
+        Beide_Geraden = G1_G2
     End Enum
     Public Enum InitCodes As Byte
         Normal = 0 '            nicht schleifender Schnitt
@@ -45,12 +50,17 @@ Public NotInheritable Class Geradenschnitt
         PE1Nichtvorhanden = 5
         PA2NichtVorhanden = 6
         PE2NichtVorhanden = 7
+        ok = Normal
+        schleifender_Schnitt = SchleifenderSchnitt
+        kein_Schnitt_möglich = KeinSchnittmöglich
     End Enum
 
     Public Enum StatusCodes As Byte
         Normal = 0              'OK
         Code4 = 1
         SchnittpunktAußerhalb = 2
+        S = SchnittpunktAußerhalb
+        außerhalb_Gerade_1 = SchnittpunktAußerhalb
     End Enum
 
     ''' <summary>

@@ -15,6 +15,14 @@ Public NotInheritable Class KreisBogenschnitt
         NureinSchnittpunkt = 3
         SchleifenderSchnitt = 4
         BerechnungTrotzFehler = 5
+        Unbekannter_Code = 6
+        Bogenpunkte_Identisch = BogenpunkteGleich
+        Kein_Schnittpunkt = KeinSchnittMöglich
+        kein_Schnitt_möglich = KeinSchnittMöglich
+        BeideKreiseLiegenAnEinanderOMKreiseHaben = KeinSchnittMöglich
+        Nur_ein_Schnittpunkt = NureinSchnittpunkt
+        Schleifend = SchleifenderSchnitt
+        schleifender_Schnitt = SchleifenderSchnitt
     End Enum
 
     Public Enum StatusCodes As Byte

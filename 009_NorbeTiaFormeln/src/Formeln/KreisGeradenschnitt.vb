@@ -18,7 +18,12 @@ Public NotInheritable Class KreisGeradenschnitt
         KeinSchnittpunkt
         RadiusKleinerNull
         AnfEndpktGleich
-
+        Gleicher_Anfangs_und_Endpunkt_der_Geraden = AnfEndpktGleich
+        Kein_Schnittpunkt_gefunden = KeinSchnittpunkt
+        keine_Schnittpunkte_vorhanden = KeinSchnittpunkt
+        nur_ein_Schnittpunkt_gefunden = NurEinSchnittpkt
+        Radius_kleiner_Null = RadiusKleinerNull
+        schleifender_Schnitt_unbestimmt = SchleifenderSchnitt
     End Enum
 
     Public PA As Ortho

@@ -8,5 +8,9 @@ Public Enum StatusCodes As Byte
         Linksläufig
         RadiusNichtOk
         ReduktionNichtMöglich
+        gespeichert = Ok
+        Fehler_falsche_Drehrichtung = Linksläufig
+        Fehler_Radius_nicht_ok = RadiusNichtOk
+        Fehler_Berechnung_nicht_möglich_Reduktion = ReduktionNichtMöglich
     End Enum
 End Namespace

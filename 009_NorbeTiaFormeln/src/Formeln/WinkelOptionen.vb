@@ -9,5 +9,7 @@ Namespace Formeln
     Rechts
     ''' <summary> Linksläufiger Horizontalkreis </summary>
     Links
+    Rechtsbogen = Rechts
+    Linksbogen = Links
 End Enum
 End Namespace
