@@ -352,7 +352,13 @@ Partial Public Class frmMain
                     If Rowliste.Count > 0 Then
                         For Each row As DataGridViewRow In Rowliste
                             If Not row.IsNewRow Then
-                                DataGrid.Rows.Remove(row)
+                                If TypeOf DataGrid.DataSource Is BindingSource Then
+                                    ' Removed from the bound list, as the grid's Rows.Remove does on
+                                    ' .NET (Mono's grid removes only its row).
+                                    CType(DataGrid.DataSource, BindingSource).Remove(row.DataBoundItem)
+                                Else
+                                    DataGrid.Rows.Remove(row)
+                                End If
                                 Dirty = True
                                 KeyHandled = True
                             End If

@@ -25,9 +25,10 @@ Partial Public Class frmMain
     '---------------------------------------------------------------------------------------
     Private Sub Importiere_Datei_SY(ByVal Importdatei As String)
         Try
-            ' Only the grid rows are cleared. _Symbolcodes keeps its entries, so imported codes
-            ' are appended to those already loaded, with no duplicate check.
-            DataGridView_SY.Rows.Clear()
+            ' The import replaces the symbol code list: the list behind the grid is cleared, as the
+            ' bound grid's Rows.Clear does on .NET (Mono's grid clears only its rows); the grid
+            ' shows the new list at ResetBindings below.
+            _Symbolcodes.Clear()
 
             Dim Datei As New FileInfo(Importdatei)
             Select Case Datei.Extension.ToLower.Trim

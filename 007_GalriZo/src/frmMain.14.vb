@@ -92,6 +92,10 @@ Partial Public Class frmMain
     Partial Public Class StandardWert
         Implements IXmlSerializable
 
+        Public Function GetSchema() As System.Xml.Schema.XmlSchema Implements IXmlSerializable.GetSchema
+            Return Nothing
+        End Function
+
         Public Sub ReadXml(ByVal reader As XmlReader) Implements IXmlSerializable.ReadXml
             Try
                 ' GetAttribute returns Nothing for a missing attribute, so an absent attribute

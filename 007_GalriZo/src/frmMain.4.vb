@@ -92,7 +92,7 @@ Partial Public Class frmMain
     Private _letzter_Pfad As String = String.Empty
 
     Public WithEvents DataGridView_EditBox As DataGridViewTextBoxEditingControl = Nothing
-    Public WithEvents DataGridView_Keypress As KeyPressEventArgs = Nothing
+    Public WithEvents DataGridView_Keypress As DataGridView = Nothing
 
     Private _AUTOgraf_Linienarten_wurden_bearbeitet As Boolean = False
 

@@ -278,7 +278,8 @@ Partial Public Class frmMain
             ' The checkbox reads and writes the property Bezeichner.
             .DataPropertyName = "Bezeichner"
             .HeaderText = "als Standard (= Vorschlag bei neuen Projekten)"
-            .FlatStyle = Windows.Forms.FlatStyle.Popup
+            ' Flat: Mono's check box cells refuse the style Popup.
+            .FlatStyle = Windows.Forms.FlatStyle.Flat
         End With
         'hinzufügen zu DGV
         DataGridView_AH_RH.Columns.RemoveAt(2)

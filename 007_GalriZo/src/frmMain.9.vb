@@ -164,40 +164,40 @@ Partial Public Class frmMain
                                         DataGridView_AUTOgraf.Update()
                                         ' The AUTOgraf grid stands for LST.xml. DataGridView_LST
                                         ' is not updated here.
-                                        LST_gespeichert = True
+                                        LST_gespeichert = SerialisiereObjekt_XML(_Lagestati, _lokal_LST_xml)
                                     Case 2
                                         DataGridView_Bemerkungen.Update()
-                                        Bemerkungen_gespeichert = True
+                                        Bemerkungen_gespeichert = SerialisiereObjekt_XML(_Bemerkungen, _lokal_Bemerkungen_xml)
                                     Case 3
                                         DataGridView_Prismen.Update()
-                                        Prismen_gespeichert = True
+                                        Prismen_gespeichert = SerialisiereObjekt_XML(_Prismen, _lokal_Prismen_xml)
                                     Case 4
                                         DataGridView_Exzentren.Update()
-                                        Exzentren_gespeichert = True
+                                        Exzentren_gespeichert = SerialisiereObjekt_XML(_Exzentren, _lokal_Exzentren_xml)
                                     Case 5
                                         DataGridView_GST.Update()
-                                        GST_gespeichert = True
+                                        GST_gespeichert = SerialisiereObjekt_XML(_Genauigkeitsstufen, _lokal_GST_xml)
                                     Case 6
                                         DataGridView_KST.Update()
-                                        KST_gespeichert = True
+                                        KST_gespeichert = SerialisiereObjekt_XML(_Koordinatenstatus, _lokal_KST_xml)
                                     Case 7
                                         DataGridView_DES.Update()
-                                        DES_gespeichert = True
+                                        DES_gespeichert = SerialisiereObjekt_XML(_Herkuenfte, _lokal_DES_xml)
                                     Case 8
                                         DataGridView_ABM.Update()
-                                        ABM_gespeichert = True
+                                        ABM_gespeichert = SerialisiereObjekt_XML(_Abmarkungsarten, _lokal_ABM_xml)
                                     Case 9
                                         DataGridView_HST.Update()
-                                        HST_gespeichert = True
+                                        HST_gespeichert = SerialisiereObjekt_XML(_Höhenstati, _lokal_HST_xml)
                                     Case 10
                                         DataGridView_SY.Update()
-                                        SY_gespeichert = True
+                                        SY_gespeichert = SerialisiereObjekt_XML(_Symbolcodes, _lokal_SY_xml)
                                     Case 11
                                         DataGridView_AH_RH.Update()
-                                        RH_gespeichert = True
+                                        RH_gespeichert = SerialisiereObjekt_XML(_Reflektorhöhen, _lokal_RH_xml)
                                     Case 12
                                         DataGridView_Meßstapel.Update()
-                                        Meßstapel_gespeichert = True
+                                        Meßstapel_gespeichert = SerialisiereObjekt_XML(_Meßstapel, _lokal_Meßstapel_xml)
                                 End Select
 
                             End Sub)
@@ -523,7 +523,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Function Messagebox_BringToFront(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon, ByVal defaultbutton As MessageBoxDefaultButton) As DialogResult
+    Private Function Messagebox_BringToFront(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon, Optional ByVal defaultbutton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1) As DialogResult
 
         Activate()
         Me.BringToFront()
@@ -663,7 +663,6 @@ Partial Public Class frmMain
         Update_bzw_Neuinstallation_durchführen(False)
 
     End Sub
-    Private WithEvents _lvInstallationen_Buttons As List(Of Update_Button)
     Private Sub lvInstallationen_DrawColumnHeader(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles lvInstallationen.DrawColumnHeader
         e.DrawDefault = True
     End Sub
