@@ -1,0 +1,13 @@
+using System.Runtime;
+
+namespace Brimeto.Brasatec.Interfaces.Display
+{
+    public interface IButtonListener
+    {
+        void OnButtonDown(Brimeto.Brasatec.Interfaces.Display.ButtonType type);
+
+        void OnButtonLongPressed(Brimeto.Brasatec.Interfaces.Display.ButtonType type);
+
+        void OnButtonUp(Brimeto.Brasatec.Interfaces.Display.ButtonType type);
+    }
+}

@@ -1,0 +1,8 @@
+using System.Runtime;
+
+namespace Brimeto.Brasatec.Interfaces.Display
+{
+    public interface IDisplayElement
+    {
+    }
+}

@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.InstrumentAccuracies
+{
+    public interface IBrasatecInstrumentAccuracies : IBrasatecInterface
+    {
+        IInstrumentAccuracy GetAccuracy();
+    }
+}

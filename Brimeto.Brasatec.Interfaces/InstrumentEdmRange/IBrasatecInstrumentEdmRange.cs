@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.InstrumentEdmRange
+{
+    public interface IBrasatecInstrumentEdmRange : IBrasatecInterface
+    {
+        IInstrumentEdmRange GetInstrumentEdmRange();
+    }
+}

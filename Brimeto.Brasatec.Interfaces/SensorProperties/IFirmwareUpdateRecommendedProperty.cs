@@ -1,0 +1,9 @@
+using Brimeto.Brasatec;
+
+namespace Brimeto.Brasatec.Interfaces.SensorProperties
+{
+    public interface IFirmwareUpdateRecommendedProperty : ISensorProperty
+    {
+        bool Value { get; set; }
+    }
+}

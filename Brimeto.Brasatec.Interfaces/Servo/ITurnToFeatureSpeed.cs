@@ -1,0 +1,9 @@
+namespace Brimeto.Brasatec.Interfaces.Servo
+{
+    public interface ITurnToFeatureSpeed : ITurnToFeature
+    {
+        double MaximumSpeed { get; }
+
+        double Speed { get; set; }
+    }
+}

@@ -1,0 +1,10 @@
+using Brimeto.Brasatec;
+using Brimeto.Brasatec.Interfaces.Utilities.Types;
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.Utilities.Frame
+{
+    public interface IFrameFull : IFrameVerticalLimits, IFrame, IFrameBounds
+    {
+    }
+}

@@ -1,0 +1,9 @@
+namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
+{
+    /// <summary>
+    /// A restriction that applies to a Wi-Fi channel.
+    /// </summary>
+    public enum ChannelRestriction
+    {
+    }
+}

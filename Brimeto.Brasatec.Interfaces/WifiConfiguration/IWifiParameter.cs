@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
+{
+    public interface IWifiParameter
+    {
+        WifiParameterType Type { get; }
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
+{
+    public interface IWifiParameterSSID : IWifiParameter
+    {
+        string SSID { get; set; }
+    }
+}
