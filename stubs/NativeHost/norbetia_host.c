@@ -1,9 +1,10 @@
 /*
  * Stand-in for the Windows system libraries that the programs P/Invoke and Mono does not provide:
  * coredll.dll (Windows CE: GetDeviceUniqueID, CreateMutex, ReleaseMutex), wininet.dll
- * (InternetGetConnectedState) and kernel32.dll's GetPrivateProfileStringA. Built by the machine's gcc
- * into libnorbetia_host.so (stubs/NativeHost/NativeHost.targets) and mapped by a Mono <dllmap> in each
- * program's .config. Each function does the work on this machine's own data.
+ * (InternetGetConnectedState), kernel32.dll's GetPrivateProfileStringA, user32's focus and key
+ * injection calls and shell32's SHGetSpecialFolderPath. Built by the machine's gcc into
+ * libnorbetia_host.so (stubs/NativeHost/NativeHost.targets) and mapped by a Mono <dllmap> in each
+ * program's or library's .config. Each function does the work on this machine's own data.
  */
 #include <errno.h>
 #include <fcntl.h>
@@ -215,4 +216,45 @@ int32_t GetPrivateProfileStringA(const char *section, const char *key, const cha
     memcpy(ret, value, n);
     ret[n] = 0;
     return (int32_t)n;
+}
+
+/* ---- user32.dll / coredll.dll: focus and key injection (022's CustomKeyboard and SendMyKeys) ----
+ * Mono's Windows Forms keeps its own windows and focus; no native window has the focus here, so
+ * GetFocus answers 0, messages to it go nowhere and injected key events are dropped. */
+
+intptr_t GetFocus(void) { return 0; }
+
+intptr_t SetFocus(intptr_t hwnd) { (void)hwnd; return 0; }
+
+intptr_t SendMessage(intptr_t hwnd, uint32_t msg, intptr_t wparam, intptr_t lparam)
+{
+    (void)hwnd; (void)msg; (void)wparam; (void)lparam;
+    return 0;
+}
+
+void keybd_event(uint8_t vk, uint8_t scan, int32_t flags, int32_t extra)
+{
+    (void)vk; (void)scan; (void)flags; (void)extra;
+}
+
+/* Virtual-key code of a character on a US layout: low byte the key, high byte 1 when Shift is needed;
+ * -1 for a character that no key types. */
+int16_t VkKeyScanW(uint16_t ch)
+{
+    if (ch >= 'a' && ch <= 'z') return (int16_t)(ch - 'a' + 'A');
+    if (ch >= 'A' && ch <= 'Z') return (int16_t)(0x100 | ch);
+    if ((ch >= '0' && ch <= '9') || ch == ' ' || ch == '\r' || ch == '\t' || ch == 8) return (int16_t)ch;
+    return -1;
+}
+
+/* ---- shell32.dll / coredll.dll: special folders (041's licence file location) ----
+ * Every folder is the user's data folder ($XDG_DATA_HOME, else $HOME/.local/share). */
+int32_t SHGetSpecialFolderPath(intptr_t owner, char *path, int32_t csidl, int32_t create)
+{
+    const char *xdg = getenv("XDG_DATA_HOME"), *home = getenv("HOME");
+    (void)owner; (void)csidl; (void)create;
+    if (path == NULL) return 0;
+    if (xdg != NULL && *xdg != 0) snprintf(path, 255, "%s", xdg);
+    else snprintf(path, 255, "%s/.local/share", home != NULL ? home : "/tmp");
+    return 1;
 }
