@@ -23,6 +23,16 @@ namespace Brimeto.Brasatec.Interfaces.Scanner
         /// <summary>
         /// Super fine resolution.
         /// </summary>
-        SuperFine
+        SuperFine,
+
+        /// <summary>Other names callers use for the four levels above.</summary>
+        SmallPreset = Coarse,
+        Low = Coarse,
+        MediumPreset = Standard,
+        Default = Standard,
+        HighPreset = Fine,
+        High = Fine,
+        SuperHighPreset = SuperFine,
+        Highest = SuperFine
     }
 }

@@ -38,6 +38,20 @@ namespace Brimeto.Brasatec.Interfaces.Scanner
         /// <summary>
         /// Preset speed resolution.
         /// </summary>
-        PresetSpeed
+        PresetSpeed,
+
+        Preset,
+
+        ResolutionCustomPresetType,
+
+        ResolutionSmartPreset,
+
+        /// <summary>Other names callers use for the types above.</summary>
+        resolutionAngular = Angular,
+        resolutionSpatial = Spatial,
+        resolutionPresetAngular = PresetAngles,
+        resolutionSpeed = Speed,
+        resolutionPresetSpeed = PresetSpeed,
+        PRESET = Preset
     }
 }

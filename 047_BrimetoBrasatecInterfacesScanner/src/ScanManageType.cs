@@ -7,6 +7,10 @@ namespace Brimeto.Brasatec.Interfaces.Scanner
         InternalStorage,
 
         /// <summary>A scan file to be written to the data collector files stored in the data collectors file system.</summary>
-        ExternalStorage
+        ExternalStorage,
+
+        /// <summary>Other names callers use for the types above.</summary>
+        HandledBySdk = InternalStorage,
+        ToExternalStorage = ExternalStorage
     }
 }

@@ -45,6 +45,20 @@ namespace Brimeto.Brasatec.Interfaces.Scanner
         /// <summary>
         /// The instrument is in the process of stopping the scan.
         /// </summary>
-        Stopping
+        Stopping,
+
+        /// <summary>Other names callers use for the states above.</summary>
+        NoneActive = Idle,
+        NotScanning = Idle,
+        PreScan = Starting,
+        Scanning = Running,
+        Completing = PostProcessing,
+        Paused = Suspended,
+
+        ScanComplete = Stopping + 1,
+
+        Cancelling = Stopping + 2,
+
+        Error = Stopping + 3
     }
 }

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 
 namespace Brimeto.Brasatec.Interfaces.Calibration
 {
@@ -19,6 +20,14 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
         public virtual event EventHandler<CalibrationStepChangedEventArgs> CalibrationStepChanged;
 
         public abstract IEnumerable<CalibrationParameterType> ListSupportedParameterTypes();
+
+        /// <summary>
+        /// Whether the procedure takes a parameter of the given type (one of ListSupportedParameterTypes).
+        /// </summary>
+        public virtual bool IsSupported(CalibrationParameterType type)
+        {
+            return ListSupportedParameterTypes().Contains(type);
+        }
 
         public abstract ICalibrationParameter CreateParameter(CalibrationParameterType type);
 

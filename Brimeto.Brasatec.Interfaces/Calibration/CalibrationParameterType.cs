@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
 {
     /// <summary>
     /// Names one parameter of a calibration. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class CalibrationParameterType : IEquatable<CalibrationParameterType>
     {

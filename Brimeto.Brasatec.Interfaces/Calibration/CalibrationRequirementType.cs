@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
 {
     /// <summary>
     /// Names one requirement a calibration step sets on its input. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class CalibrationRequirementType : IEquatable<CalibrationRequirementType>
     {

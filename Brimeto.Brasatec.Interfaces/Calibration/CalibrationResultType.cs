@@ -5,7 +5,7 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
 {
     /// <summary>
     /// Names one result of a calibration. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class CalibrationResultType : IEquatable<CalibrationResultType>
     {

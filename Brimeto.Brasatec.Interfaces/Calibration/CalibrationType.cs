@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
 {
     /// <summary>
     /// Names one calibration procedure; the TotalStation, Vision and Gnss assemblies add the static fields. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class CalibrationType : IEquatable<CalibrationType>
     {
@@ -14,6 +14,9 @@ namespace Brimeto.Brasatec.Interfaces.Calibration
         /// No calibration.
         /// </summary>
         public static readonly CalibrationType None = new CalibrationType("None");
+        public static readonly CalibrationType<TiltSensorCalibration> TiltSensorCalibration = new CalibrationType<TiltSensorCalibration>("TiltSensorCalibration");
+        public static readonly CalibrationType<MagnetometerCalibration> MagnetometerCalibration = new CalibrationType<MagnetometerCalibration>("MagnetometerCalibration");
+        public static readonly CalibrationType<MagnetometerAlignment> MagnetometerAlignment = new CalibrationType<MagnetometerAlignment>("MagnetometerAlignment");
 
         protected CalibrationType(string name)
         {

@@ -30,5 +30,10 @@ namespace Brimeto.Brasatec.Connection
         Diagnostic = 10,
         DiagnosticSettings = Diagnostic,
         AndroidService = 11,
+        HardwareID = 12,
+        ModelName = 13,
+        MacAddress = 14,
+        ComPorts = 15,
+        BaudRate = 16,
     }
 }

@@ -1,18 +1,23 @@
 namespace Brimeto.Brasatec.Connection
 {
     /// <summary>
-    /// State of the link to a sensor. Open is the name some callers use for Connected.
+    /// State of the link to a sensor. Connected is the default value: callers test
+    /// "ConnectionState != default(ConnectionState)" for "not connected", and a new sensor sets
+    /// Disconnected explicitly. Open and Online are names some callers use for Connected, Paused for
+    /// LinkDown.
     /// </summary>
     public enum ConnectionState
     {
-        Disconnected = 0,
-        Connecting = 1,
-        Connected = 2,
+        Connected = 0,
         Open = Connected,
+        Disconnected = 1,
+        Connecting = 2,
         Disconnecting = 3,
         Reconnecting = 4,
         LinkDown = 5,
         WaitingForSensorToTurnOn = 6,
         Rebooting = 7,
+        Online = Connected,
+        Paused = LinkDown,
     }
 }

@@ -22,5 +22,11 @@ namespace Brimeto.Brasatec.Connection
         LocalRadioSocket = 8,
         Ble = 9,
         Mock = 10,
+        Cirronet2400MHz = LocalRadio,
+        TcpIpConnection = TCPIP,
+        TCP = TCPIP,
+        IP = TCPIP,
+        SerialConnection = Serial,
+        BluetoothConnection = Bluetooth,
     }
 }

@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.Display
 {
     /// <summary>
     /// Names one kind of display element. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class DisplayElementType : IEquatable<DisplayElementType>
     {

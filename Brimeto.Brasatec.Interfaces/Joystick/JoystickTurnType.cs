@@ -1,11 +1,15 @@
 namespace Brimeto.Brasatec.Interfaces.Joystick
 {
+    /// <summary>
+    /// Kind of a joystick turn: a preset direction and speed, or variable speeds. Callers spell
+    /// each kind in more than one way; each spelling has the value of the kind it stands for.
+    /// </summary>
     public enum JoystickTurnType
     {
-        HardcodedDirection = 0,
-        Preset = 1,
-        PresetDirection = 2,
-        Variable = 3,
-        VariableDirection = 4,
+        PresetDirection = 0,
+        Preset = PresetDirection,
+        HardcodedDirection = PresetDirection,
+        VariableDirection = 1,
+        Variable = VariableDirection,
     }
 }

@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.SensorProperties
 {
     /// <summary>
     /// Names one property of a sensor; the static fields are the common ones. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class SensorPropertyType : IEquatable<SensorPropertyType>
     {

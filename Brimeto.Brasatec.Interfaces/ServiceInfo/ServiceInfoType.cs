@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.ServiceInfo
 {
     /// <summary>
     /// Names one service information of a sensor; the static fields are the common ones. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class ServiceInfoType : IEquatable<ServiceInfoType>
     {

@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.Subscriptions
 {
     /// <summary>
     /// Names one subscription; the TotalStation and Gnss assemblies add the static fields. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class SubscriptionType : IEquatable<SubscriptionType>
     {

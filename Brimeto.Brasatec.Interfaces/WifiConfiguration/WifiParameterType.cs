@@ -4,7 +4,7 @@ namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
 {
     /// <summary>
     /// Names one Wi-Fi parameter. Two instances are equal when they have the same name and the same
-    /// interface.
+    /// type.
     /// </summary>
     public class WifiParameterType : IEquatable<WifiParameterType>
     {

@@ -11,6 +11,11 @@ namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
     {
         private readonly List<IWifiParameter> parameters;
 
+        public WifiSettings()
+        {
+            this.parameters = new List<IWifiParameter>();
+        }
+
         public WifiSettings(IEnumerable<IWifiParameter> parameters)
         {
             if (parameters == null)
@@ -18,9 +23,12 @@ namespace Brimeto.Brasatec.Interfaces.WifiConfiguration
             this.parameters = parameters.ToList();
         }
 
-        public IEnumerable<IWifiParameter> Parameters
+        /// <summary>
+        /// The parameters of the set; a driver that reads the settings adds them one by one.
+        /// </summary>
+        public IList<IWifiParameter> Parameters
         {
-            get { return parameters.AsReadOnly(); }
+            get { return parameters; }
         }
     }
 }

@@ -44,5 +44,7 @@ enum BuildStage
 
   Candidate = 2,
 
-  Release = 3
+  Release = 3,
+
+  VERBOSE = 4
 }

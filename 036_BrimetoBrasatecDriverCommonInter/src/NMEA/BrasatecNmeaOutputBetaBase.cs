@@ -4,7 +4,6 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.NMEA
     using System.Collections.Generic;
     using System.Linq;
     using System.Threading;
-    using Brimeto.Brasatec.Compatibility;
     using Brimeto.Brasatec.Interfaces.Gnss;
     using Brimeto.Brasatec.Interfaces.Gnss.NMEAOutput;
 

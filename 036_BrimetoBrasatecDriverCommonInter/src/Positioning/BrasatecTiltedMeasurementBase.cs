@@ -3,8 +3,6 @@ using Brimeto.Brasatec;
 using Brimeto.Brasatec.Interfaces.Gnss;
 using Brimeto.Brasatec.Interfaces.Gnss.Positioning;
 using Brimeto.Brasatec.Interfaces.Gnss.Rtk;
-using Brimeto.Brasatec.Logging;
-using Brimeto.Brasatec.Core.Communication;
 using Brimeto.Brasatec.Interfaces;
 
 namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Positioning

@@ -60,6 +60,15 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
             }
         }
 
+        /// <summary>
+        /// Raises DialInStatusChanged; the RTK survey calls it when the dial-in link changes.
+        /// </summary>
+        internal void OnDialInConnectionStatusChanged(DialInStatusChangedEventArgs e)
+        {
+            var handler = _dialInStatusChanged;
+            if (handler != null) handler(this, e);
+        }
+
         public virtual string DialInitCommand
         {
             get

@@ -14,7 +14,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
     {
         #region Private Member Variables
         private readonly SensorBase sensorBase;
-        private Connection.ITCPCommunicator tcpCommunicator;
+        private Brimeto.Brasatec.Connection.ITCPCommunicator tcpCommunicator;
         private string host = "easyvrs.brimeto.com";
         private int port = 2101;
         private const string crLf = "\r\n";
@@ -35,7 +35,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
         /// </summary>
         /// <param name="sensorBase">Sensor to use for logging.</param>
         /// <param name="tcpCommunicatorFactoryMethod"></param>
-        public SurveyMonitor(SensorBase sensorBase, Func<string, int, Connection.ITCPCommunicator> tcpCommunicatorFactoryMethod)
+        public SurveyMonitor(SensorBase sensorBase, Func<string, int, Brimeto.Brasatec.Connection.ITCPCommunicator> tcpCommunicatorFactoryMethod)
         {
             this.sensorBase = sensorBase;
             // The communicator is created once for the fixed caster host and port, so changing
@@ -312,9 +312,9 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
             }
         }
 
-        private void OnConnectionChanged(object sender, Connection.ConnectionStateChangedEventArgs connectionStateChanged)
+        private void OnConnectionChanged(object sender, Brimeto.Brasatec.Connection.ConnectionStateChangedEventArgs connectionStateChanged)
         {
-            if (connectionStateChanged.ConnectionState == Connection.ConnectionState.Disconnected)
+            if (connectionStateChanged.ConnectionState == Brimeto.Brasatec.Connection.ConnectionState.Disconnected)
             {
                 // A dropped connection discards any partial header so the next request starts
                 // parsing from an empty buffer.

@@ -1,5 +1,4 @@
 using System;
-using Brimeto.Brasatec.Exceptions;
 using Brimeto.Brasatec.Interfaces.Corrections;
 
 namespace Brimeto.Brasatec.DriverCommon.Interfaces.Corrections

@@ -1,4 +1,3 @@
-using Brimeto.Brasatec.Exceptions;
 using System;
 using Brimeto.Brasatec.Interfaces.Diagnostics;
 

@@ -1,4 +1,3 @@
-using Brimeto.Brasatec.Exceptions;
 using Brimeto.Brasatec.Interfaces.Display;
 using System;
 using System.Collections.Generic;

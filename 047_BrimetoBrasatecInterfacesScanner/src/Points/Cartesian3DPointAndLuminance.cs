@@ -1,4 +1,3 @@
-using Brimeto.Brasatec.Interfaces.Utilities.Color;
 using Brimeto.Brasatec.Interfaces.Utilities.Point;
 
 namespace Brimeto.Brasatec.Interfaces.Scanner.Points

@@ -1,5 +1,4 @@
 using Brimeto.Brasatec.Interfaces.Utilities.Point;
-using Brimeto.Brasatec.Interfaces.Utilities.Color;
 
 namespace Brimeto.Brasatec.Interfaces.Scanner.Points
 {

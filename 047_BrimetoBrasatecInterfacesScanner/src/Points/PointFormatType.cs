@@ -20,6 +20,13 @@ namespace Brimeto.Brasatec.Interfaces.Scanner.Points
         /// intensity AND associated with color values indicating what the color of the point is based on an external 
         /// camera (if enabled).
         /// </summary>
-        CartesianCoordinatesLuminanceRGB
+        CartesianCoordinatesLuminanceRGB,
+
+        /// <summary>Other names callers use for the formats above.</summary>
+        Default = CartesianCoordinates,
+        ThreeD = CartesianCoordinates,
+        PointCartesian = CartesianCoordinates,
+        ThreeDAndIntensity = CartesianCoordinatesAndLuminance,
+        XYZAndLuminance = CartesianCoordinatesAndLuminance
     }
 }

@@ -679,6 +679,16 @@ namespace Brimeto.Brasatec.DriverCommon
         }
 
         /// <summary>
+        /// Logs the exception without a message of its own and throws it.
+        /// </summary>
+        /// <param name="tag">The tag.</param>
+        /// <param name="ex">The ex.</param>
+        public void LogAndThrowException(string tag, Exception ex)
+        {
+            LogAndThrowException(tag, ex, string.Empty);
+        }
+
+        /// <summary>
         /// Logs error messages
         /// </summary>
         /// <param name="tag">The tag.</param>

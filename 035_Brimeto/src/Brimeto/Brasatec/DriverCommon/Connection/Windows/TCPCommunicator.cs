@@ -87,6 +87,31 @@ namespace Brimeto.Brasatec.DriverCommon.Connection.Windows
     }
 
     //Cancels an ongoing attempt to connect
+    public bool Connect()
+    {
+      _sensorBase.DebugLog("TCPCommunication", "Connect {0}:{1}", _ipAddress, _port);
+      _cancelConnect = false;
+      ConnectionState = ConnectionState.Connecting;
+
+      try
+      {
+        _tcpClient = new TcpClient();
+        _tcpClient.Connect(_ipAddress, _port);
+        _stream = new BufferedStream(_tcpClient.GetStream());
+      }
+      catch (Exception e)
+      {
+        _sensorBase.DebugLog("TCPCommunication", "Connect exception:{0}", e.Message);
+        ConnectionState = ConnectionState.Disconnected;
+        return false;
+      }
+
+      _listenerThread = new Thread(ReadStreamData) { IsBackground = true };
+      _listenerThread.Start();
+      ConnectionState = ConnectionState.Connected;
+      return true;
+    }
+
     public bool CancelConnect()
     {
       _sensorBase.DebugLog("TCPCommunication", "CancelConnect");

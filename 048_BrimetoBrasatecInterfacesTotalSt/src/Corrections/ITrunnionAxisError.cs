@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Corrections
+{
+    public interface ITrunnionAxisError
+    {
+        double Angle { get; set; }
+    }
+}

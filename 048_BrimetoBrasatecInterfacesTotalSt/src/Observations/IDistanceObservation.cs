@@ -1,0 +1,9 @@
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Observations
+{
+    public interface IDistanceObservation : IObservation
+    {
+        Double SlopeDistance { get; }
+    }
+}

@@ -1,0 +1,6 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Observations
+{
+    public interface IObservation
+    {
+    }
+}

@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.RadioConfigurationTS
+{
+    public enum RadioMode
+    {
+        ElectronicDistanceMeter = 0,
+    }
+}

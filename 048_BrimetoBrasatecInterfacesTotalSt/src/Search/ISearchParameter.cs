@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Search
+{
+    public interface ISearchParameter
+    {
+        SearchParameterType Type { get; }
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Search
+{
+    public interface ISearchParameterTargetMode : ISearchParameter
+    {
+        TargetMode TargetMode { get; set; }
+    }
+}

@@ -1,0 +1,7 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.ServoFocusAdvanced
+{
+    public interface IServoFocusAdvancedParameter
+    {
+        ServoFocusParameterType Type { get; }
+    }
+}

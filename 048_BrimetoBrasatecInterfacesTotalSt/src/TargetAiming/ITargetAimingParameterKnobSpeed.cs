@@ -1,0 +1,9 @@
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.TotalStation.TargetAiming
+{
+    public interface ITargetAimingParameterKnobSpeed : ITargetAimingParameter
+    {
+        KnobSpeedMode KnobSpeed { get; set; }
+    }
+}

@@ -1,0 +1,6 @@
+namespace Brimeto.Brasatec.Interfaces.TotalStation.Targets
+{
+    public enum GreenHighPowerLaserMode
+    {
+    }
+}

@@ -1,0 +1,46 @@
+namespace Brimeto.Brasatec.Interfaces.Vision.CaptureParameter
+{
+    public enum CaptureParameterType
+    {
+        Brightness = 0,
+        BrightnessReferenceWindow = 1,
+        CaptureParameterImageFormat = 2,
+        CaptureParameterImageResolution = 3,
+        CaptureParameterOpticalZoom = 4,
+        CaptureParameterPanoramaExposureMode = 5,
+        CaptureParameterPanoramaOverlap = 6,
+        CaptureParameterPanoramaResolution = 7,
+        CaptureParameterSharpness = 8,
+        CaptureParameterVideoDigitalZoom = 9,
+        CaptureParameterVideoQuality = 10,
+        CaptureParameterVideoResolution = 11,
+        CaptureParameterWhiteBalance = 12,
+        DynamicRange = 13,
+        Frame = 14,
+        FrameRateMaximum = 15,
+        ImageCapture = 16,
+        ImageFormat = 17,
+        ImageResolution = 18,
+        ImageSize = 19,
+        MaximumFramerate = 20,
+        OpticalZoom = 21,
+        PanoramaExposureMode = 22,
+        PanoramaOverlap = 23,
+        PanoramaResolution = 24,
+        PanoramaScanned = 25,
+        PanoramicExposureMode = 26,
+        PanoramicFrame = 27,
+        Quality = 28,
+        Sharpness = 29,
+        VideoDigitalZoom = 30,
+        VideoQuality = 31,
+        VideoResolution = 32,
+        WhiteBalance = 33,
+        Zoom = 34,
+
+        // Other spellings callers use; each has the value of the member it stands for.
+        CPT_Brightness = Brightness,
+        CPT_BrightnessReferenceWindow = BrightnessReferenceWindow,
+        CPT_DynamicRange = DynamicRange,
+    }
+}

@@ -1,0 +1,11 @@
+using Brimeto.Brasatec.Interfaces.Vision.Image;
+using Brimeto.Brasatec.Interfaces.Vision.Property;
+using System;
+using System.Linq;
+
+namespace Brimeto.Brasatec.Interfaces.Vision.CaptureParameter
+{
+    public interface IVideoCaptureParameter : ICaptureParameter
+    {
+    }
+}

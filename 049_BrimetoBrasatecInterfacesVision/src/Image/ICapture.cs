@@ -1,0 +1,6 @@
+namespace Brimeto.Brasatec.Interfaces.Vision.Image
+{
+    public interface ICapture
+    {
+    }
+}

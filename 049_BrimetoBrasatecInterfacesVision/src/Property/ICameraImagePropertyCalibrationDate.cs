@@ -1,0 +1,9 @@
+using System;
+
+namespace Brimeto.Brasatec.Interfaces.Vision.Property
+{
+    public interface ICameraImagePropertyCalibrationDate : Brimeto.Brasatec.Interfaces.Vision.Property.IImagingProperty
+    {
+        DateTime CalibrationDate { get; }
+    }
+}

@@ -1,0 +1,6 @@
+namespace Brimeto.Brasatec.Interfaces.Vision.Property
+{
+    public interface IExposure
+    {
+    }
+}

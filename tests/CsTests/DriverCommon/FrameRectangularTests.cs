@@ -1,0 +1,35 @@
+using System;
+using Brimeto.Brasatec;
+using Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame;
+using Xunit;
+
+namespace CsTests.DriverCommon
+{
+    public class FrameRectangularTests
+    {
+        private static double Deg(double degrees)
+        {
+            return degrees * Math.PI / 180;
+        }
+
+        [Fact]
+        public void HorizontalSpanOfAFrameAcrossTheZeroDirectionIsTheShortWayRound()
+        {
+            var frame = new FrameRectangular(0, Math.PI);
+
+            // From 350 degrees to 10 degrees: 20 degrees wide, 60 to 100 degrees high.
+            frame.SetOppositeCorners(new HaVaAngles(Deg(350), Deg(60)), new HaVaAngles(Deg(10), Deg(100)));
+
+            Assert.Equal(Deg(20), frame.HorizontalSpan, 9);
+            Assert.Equal(Deg(40), frame.VerticalSpan, 9);
+        }
+
+        [Fact]
+        public void ANewFrameCoversTheFullCircle()
+        {
+            var frame = new FrameRectangular(Deg(10), Deg(120));
+
+            Assert.Equal(2 * Math.PI, frame.HorizontalSpan, 9);
+        }
+    }
+}
