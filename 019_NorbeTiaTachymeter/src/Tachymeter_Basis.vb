@@ -77,6 +77,8 @@ Public MustInherit Class Tachymeter_Basis
         Standard
         Schnell
         Tracking
+
+        ATR_Automatik = Schnell
     End Enum
 
     Public Enum eMöglicheLagen
@@ -94,6 +96,14 @@ Public MustInherit Class Tachymeter_Basis
         ALRINOR_Powersearch_L
         ALRINOR_Powersearch_R
         ALRINOR_Powersearch_H
+
+        ABBRUCH = Abbrechen
+        prism_suche_an_aus = Abbrechen
+        prism_suche_ein = Standard
+        SuchModus3_Spiralsuche = Standard
+        LS = ALRINOR_Powersearch_L
+        RS = ALRINOR_Powersearch_R
+        RH = ALRINOR_Powersearch_H
     End Enum
 
     ''' <summary>
@@ -487,6 +497,13 @@ Public MustInherit Class Tachymeter_Basis
             If value Then Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.automatisch_Einloggen) = "1" Else Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.automatisch_Einloggen) = "0"
         End Set
     End Property
+
+    ''' <summary>
+    ''' Setzt eine Texteinstellung, die für alle Treiber gilt (Parameter.Spezielle_Einstellung).
+    ''' </summary>
+    Public Sub set_Spezielle_Einstellung(Einstellung As Parameter.eSpezielle_Einstellung, Wert As String)
+        Parameter.Spezielle_Einstellung(Einstellung) = Wert
+    End Sub
 
     Public Overridable Function automatisch_Einloggen_fehlgeschlagen() As Boolean
         Return False
@@ -898,7 +915,7 @@ Public MustInherit Class Tachymeter_Basis
                             ' An empty link number fails without opening. A non-numeric one
                             ' makes CInt throw, which is logged by the Catch below and returns
                             ' False.
-                            If String.IsNullOrEmpty(Parameter.Verbindung.Funk_Linknummer) = False AndAlso Schnittstelle_Funk.Öffnen(CInt(Parameter.Verbindung.Funk_Linknummer), "COM2", Schnittstelle_Alrinor_Funk_CS10_CS15.NativeMethods.RadioTransceiverModeT.CS10Native) Then
+                            If String.IsNullOrEmpty(Parameter.Verbindung.Funk_Linknummer) = False AndAlso Schnittstelle_Funk.Öffnen(CInt(Parameter.Verbindung.Funk_Linknummer), "COM2", Schnittstelle_Alrinor_Funk_CS10_CS15.NativeMethods.RadioTransceiverModeT.RADIO2450_REMOTE) Then
                                 Schnittstelle_wurde_geöffnet = True
                                 _SchnittstellenManager_empfange_Daten_letzter_Status = True
                                 Return True

@@ -377,8 +377,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
             else
                 throw new ArgumentException("Unknown joystick turn found.");
 
-            // The vertical rate is passed first and the horizontal rate second.
-            StartJoystick(maximumSpeed*verticalScale, maximumSpeed*horizontalScale);
+            StartJoystick(maximumSpeed*horizontalScale, maximumSpeed*verticalScale);
 
             // The busy flag is cleared as soon as the overload returns.
             IsBusy = false;

@@ -78,7 +78,7 @@ namespace BuildInfo
         case AntennaType.External:
           // The cast assumes an External antenna is always an AntennaExternal; another
           // implementation throws InvalidCastException.
-          sensor.Simulator.SetExternalAntenna(((AntennaExternal)antenna).ID, ((AntennaExternal)antenna).SerialNumber);
+          sensor.Simulator.SetAntennaInfo(((AntennaExternal)antenna).ID, ((AntennaExternal)antenna).SerialNumber);
           sensor.Simulator.SetAntennaHeight(antenna.HeightConfiguration);
           break;
         default:

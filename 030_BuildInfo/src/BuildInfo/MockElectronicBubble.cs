@@ -47,6 +47,23 @@ namespace BuildInfo
       return tiltValues;
     }
 
+    public override void StartStreamingTiltValues()
+    {
+      sensor.ThrowSensorErrors();
+
+      StreamingState = StreamingState.Starting;
+      sensor.Simulator.StartTiltCalibration();
+      StreamingState = StreamingState.Started;
+    }
+
+    /// <summary>
+    /// The simulator streams at its timer rate, so the requested rate is not used.
+    /// </summary>
+    public override void StartStreamingTiltValues(PositionRate tiltRate)
+    {
+      StartStreamingTiltValues();
+    }
+
     public override void StopStreamingTiltValues()
     {
       sensor.ThrowSensorErrors();
@@ -54,21 +71,21 @@ namespace BuildInfo
       // Passes through Stopping so observers see the transition; if the simulator call throws, the
       // state stays Stopping.
       StreamingState = StreamingState.Stopping;
-      sensor.Simulator.StopStreamingTiltValues();
+      sensor.Simulator.StopTiltCalibration();
       StreamingState = StreamingState.Stopped;
     }
 
     public override void SetCalibrationAgeLimit(int calibrationAgeLimit)
     {
       // Unlike the other calls, this one raises no simulated errors first.
-      sensor.Simulator.SetMaxAllowedCalibrationAge(calibrationAgeLimit);
+      sensor.Simulator.SetHours(calibrationAgeLimit);
     }
 
     public override CalibrationAgeInformation GetCalibrationAgeInformation()
     {
       sensor.ThrowSensorErrors();
       // Pairs the current calibration age with the allowed maximum so callers can judge staleness.
-      return new CalibrationAgeInformation(sensor.Simulator.GetElectronicBubbleCalibrationAge(), sensor.Simulator.GetMaximumAllowedCalibrationAge());
+      return new CalibrationAgeInformation(sensor.Simulator.GetCurrentTime(), sensor.Simulator.GetHours());
     }
 
     #endregion

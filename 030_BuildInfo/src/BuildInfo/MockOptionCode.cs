@@ -30,7 +30,7 @@ namespace BuildInfo
       }
       sensor.ThrowSensorErrors();
 
-      sensor.Simulator.InstallOptionCode(code);
+      sensor.Simulator.ApplyOption(code);
     }
 
     #endregion

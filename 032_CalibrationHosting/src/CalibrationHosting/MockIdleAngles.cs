@@ -1,6 +1,7 @@
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Driver.MockBase;
 using Brimeto.Brasatec.Driver.MockTotalStation;
+using Brimeto.Brasatec.Interfaces.TotalStation;
 using DriverCommon = Brimeto.Brasatec.DriverCommon;
 
 namespace CalibrationHosting
@@ -24,6 +25,26 @@ namespace CalibrationHosting
             MockSimulatorBase.WaitTimeOut(500);
 
             return _mockSensor.Simulator.IdleAngles;
+        }
+
+        /// <summary>
+        /// Passes on the simulator's idle angles on every timer tick until streaming is stopped.
+        /// </summary>
+        protected override void StartStreamingIdleAnglesSynchronized()
+        {
+            _mockSensor.ThrowSensorErrors();
+            _mockSensor.Simulator.IdleAnglesChanged -= SimulatorIdleAnglesChanged;
+            _mockSensor.Simulator.IdleAnglesChanged += SimulatorIdleAnglesChanged;
+        }
+
+        protected override void StopStreamingIdleAnglesSynchronized()
+        {
+            _mockSensor.Simulator.IdleAnglesChanged -= SimulatorIdleAnglesChanged;
+        }
+
+        private void SimulatorIdleAnglesChanged(object sender, IdleAnglesEventArgs e)
+        {
+            OnIdleAnglesChanged(this, e);
         }
     }
 }

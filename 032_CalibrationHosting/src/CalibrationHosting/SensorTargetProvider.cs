@@ -81,7 +81,7 @@ namespace CalibrationHosting
                 return new DefaultPrismTarget();
 
             if (targetType.Equals(TargetType.PrismAdvanced))
-                return new DefaultPrismAdvancedTarget(workModes: new WorkingMode[] { WorkingMode.Tracking, WorkingMode.SingleShot, WorkingMode.Standard });
+                return new DefaultPrismAdvancedTarget(supportedWorkingModes: new WorkingMode[] { WorkingMode.Tracking, WorkingMode.SingleShot, WorkingMode.Standard }, initialWorkingMode: WorkingMode.Standard);
 
             // Reached only if IsSupported accepts a type not handled above.
             throw new ArgumentException("Unhandled target type found.", "Target type");

@@ -70,6 +70,19 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
 
             CreateFakeSatellites();
         }
+
+        /// <summary>
+        /// Stops positioning, station updates, tilt values and satellite updates, so that each
+        /// connection starts from a fresh simulated state; the base position stays.
+        /// </summary>
+        internal void Reset() {
+            _positioningStarted = false;
+            _tiltSensorRunning = false;
+            _rtkFixed = false;
+            _tiltStateMachine = false;
+            _satellitesRunning = false;
+            _calibrationCanceled = false;
+        }
         #endregion
 
         #region Handle Single Mock File
@@ -279,7 +292,7 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
             _calibrationCanceled = true;
         }
 
-        private TiltValues GetTiltValues() {
+        internal TiltValues GetTiltValues() {
             var tiltValues = new TiltValues() {
                 X = Rnd.NextDouble(),
                 Y = Rnd.NextDouble(),
@@ -316,7 +329,7 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
 
                 // Only the first initpos match is used. The new base replaces the random one from
                 // the constructor, and the next observations vary around it.
-                _basePosition = new Coordinates(longitude, latitude, height);
+                _basePosition = new Coordinates(latitude, longitude, height);
 
                 return;
             }
@@ -415,6 +428,16 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
             _rtkFixed = false;
         }
 
+        /// <summary>
+        /// Ends the survey started by SetReferenceStation: no more station updates, and the
+        /// solution falls back to autonomous.
+        /// </summary>
+        internal void EndSurvey() {
+            _tiltSensorRunning = false;
+            _rtkFixed = false;
+            WaitTimeOut(200);
+        }
+
         internal void GetTrackingSettings(out double minElevation, out double maxPdop, out bool trackGPS, out bool trackGlonass, out bool trackGalileo, out bool trackBeiDou, out bool trackQZSS) {
             minElevation = _minElevation;
             // The PDOP limit is fixed at 5 and cannot be set.
@@ -424,6 +447,14 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
             trackGalileo = _trackGalileo;
             trackBeiDou = _trackBds;
             trackQZSS = _trackQzss;
+        }
+
+        internal void WriteSatelliteMask(double minElevation, bool trackGPS, bool trackGlonass, bool trackGalileo, bool trackQZSS) {
+            _minElevation = minElevation;
+            _trackGps = trackGPS;
+            _trackGlonass = trackGlonass;
+            _trackGalileo = trackGalileo;
+            _trackQzss = trackQZSS;
         }
         #endregion
 

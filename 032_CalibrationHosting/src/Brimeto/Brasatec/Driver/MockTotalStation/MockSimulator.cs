@@ -7,7 +7,6 @@ using Brimeto.Brasatec.Driver.MockBase;
 using Brimeto.Brasatec.Interfaces.Joystick;
 using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.Interfaces.TotalStation.Observations;
-using Brimeto.Brasatec.Utilities.Helper;
 
 namespace Brimeto.Brasatec.Driver.MockTotalStation
 {

@@ -27,6 +27,27 @@ namespace Brimeto.Brasatec.Driver.MockTotalStation.Features
     private readonly Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationRunner calibrationRunner;
 
     /// <summary>
+    /// Initializes a new instance of the <see cref="AutolockCalibration" /> class: aim and measure
+    /// on face 1, change face, aim and measure on face 2, then the results.
+    /// </summary>
+    /// <param name="sensor">MockSensor</param>
+    /// <param name="container">The calibration container that exposes this calibration</param>
+    public AutolockCalibration(MockSensor sensor, Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.BrasatecCalibrationBase container)
+    {
+      this.sensor = sensor;
+      this.container = container;
+      this.Step1AimToTarget = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepManual(ManualAction.AimToTarget);
+      this.Step2MeasureOnFace1 = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepAutomatic(AutomaticAction.AimAndMeasure, this.Measure);
+      this.Step3ChangeFace = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepAutomatic(AutomaticAction.ChangeFace, this.ChangeFace);
+      this.Step4AimToTarget = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepManual(ManualAction.AimToTarget);
+      this.Step5MeasureOnFace2 = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepAutomatic(AutomaticAction.AimAndMeasure, this.Measure);
+      this.Step6Results = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationStepResult(this.PerformCalibration);
+      this.calibrationRunner = new Brimeto.Brasatec.DriverCommon.Interfaces.Calibration.CalibrationRunner(
+        this.OnCalibrationStepChanged, this.Step1AimToTarget, this.Step2MeasureOnFace1, this.Step3ChangeFace,
+        this.Step4AimToTarget, this.Step5MeasureOnFace2, this.Step6Results);
+    }
+
+    /// <summary>
     /// Retrieves a list of supported CalibrationParameterType
     /// </summary>
     /// <returns>List of parameter types.</returns>
@@ -124,6 +145,16 @@ namespace Brimeto.Brasatec.Driver.MockTotalStation.Features
     {
       // Yields a single collimation result built from two zeros, whatever parameters are passed.
       yield return new Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Calibration.CalibrationResultCollimationError(0, 0);
+    }
+
+    /// <summary>
+    /// Measures angle and distance on the current face.
+    /// </summary>
+    /// <param name="p">The p.</param>
+    private void Measure(IEnumerable<ICalibrationParameter> p)
+    {
+      this.sensor.ThrowSensorErrors();
+      this.sensor.Simulator.Measure(new Brimeto.Brasatec.Interfaces.TotalStation.Observations.MeasurementSettings(Brimeto.Brasatec.Interfaces.TotalStation.Observations.MeasurementType.DistanceAndAngle));
     }
 
     /// <summary>

@@ -1,0 +1,187 @@
+Imports System.Globalization
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports System.Threading
+Imports System.Windows.Forms
+Imports NorbeTia.Tachymeter
+
+Namespace TachymeterTests
+
+    ''' <summary>
+    ''' A GeoCOM-like total station on 127.0.0.1:50000, the port of the drivers' TCP path. It answers each
+    ''' "%R1Q,..." request line with the reply given for it and stays silent on any other request.
+    ''' </summary>
+    Friend NotInheritable Class GeoCOM_Gegenstelle
+        Implements IDisposable
+
+        Private ReadOnly _Listener As TcpListener
+        Private ReadOnly _Antworten As Dictionary(Of String, String)
+        Public ReadOnly Anfragen As New List(Of String)
+
+        Public Sub New(Antworten As Dictionary(Of String, String))
+            _Antworten = Antworten
+            _Listener = New TcpListener(IPAddress.Loopback, 50000)
+            _Listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+            _Listener.Start()
+            Dim t As New Thread(AddressOf Bedienen) With {.IsBackground = True}
+            t.Start()
+        End Sub
+
+        Private Sub Bedienen()
+            Try
+                Do
+                    Dim Client As TcpClient = _Listener.AcceptTcpClient()
+                    Dim t As New Thread(Sub() Sitzung(Client)) With {.IsBackground = True}
+                    t.Start()
+                Loop
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Private Sub Sitzung(Client As TcpClient)
+            Try
+                Using Client
+                    Dim Strom As NetworkStream = Client.GetStream()
+                    Dim Puffer(1023) As Byte
+                    Dim Eingang As String = String.Empty
+                    Do
+                        Dim n As Integer = Strom.Read(Puffer, 0, Puffer.Length)
+                        If n = 0 Then Exit Do
+                        Eingang &= Encoding.ASCII.GetString(Puffer, 0, n)
+                        Dim Ende As Integer = Eingang.IndexOf(vbCrLf)
+                        While Ende >= 0
+                            Dim Anfrage As String = Eingang.Substring(0, Ende).Trim(ControlChars.Lf)
+                            Eingang = Eingang.Substring(Ende + 2)
+                            SyncLock Anfragen
+                                Anfragen.Add(Anfrage)
+                            End SyncLock
+                            Dim Antwort As String = Nothing
+                            If _Antworten.TryGetValue(Anfrage, Antwort) Then
+                                Dim Bytes As Byte() = Encoding.ASCII.GetBytes(Antwort & vbCrLf)
+                                Strom.Write(Bytes, 0, Bytes.Length)
+                            End If
+                            Ende = Eingang.IndexOf(vbCrLf)
+                        End While
+                    Loop
+                End Using
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Listener.Stop()
+        End Sub
+    End Class
+
+    Public Class TachymeterTests
+        Implements IDisposable
+
+        Private ReadOnly _Kultur As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Private ReadOnly _Meldungen As New List(Of String)
+        Private ReadOnly _Handler As NorbeTia.Basis.Funktionen.EventMessageboxEventHandler =
+            Sub(text As String, b As MessageBoxButtons, d As MessageBoxDefaultButton, i As MessageBoxIcon, c As MessageBoxDefaultButton, ByRef ret As MsgBoxResult)
+                _Meldungen.Add(text)
+            End Sub
+
+        Public Sub New()
+            ' GEO mobile runs with "," as decimal separator (LANG=de_DE.UTF-8).
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
+            AddHandler NorbeTia.Basis.Funktionen.EventMessagebox, _Handler
+            Parameter.Verbindung.Verbindungsart = Parameter.Verbindung.eVerbindungsart.TCP_IP
+            ' ATR on for prism measurements, without asking the instrument.
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.ALRINOR_ATR_Modus) = "1"
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler NorbeTia.Basis.Funktionen.EventMessagebox, _Handler
+            Tachymeter_Basis.Schnittstelle_TCP_IP.Schließen()
+            Thread.CurrentThread.CurrentCulture = _Kultur
+        End Sub
+
+        <Fact>
+        Public Sub GeoCOM_Messung_über_TCP()
+            ' Prism measurement (the polar form's "I" button) with the TPS1200 driver: angles come in
+            ' radians and are turned into gon by x * 636619 / 10000, the distance is rounded to mm.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"%R1Q,18005:1", "%R1P,0,0:0"},
+                {"%R1Q,17019:0", "%R1P,0,0:0"},
+                {"%R1Q,17009:", "%R1P,0,0:0,1"},
+                {"%R1Q,17023:1", "%R1P,0,0:0,""+017.5 mm"",Mini,3"},
+                {"%R1Q,2151:", "%R1P,0,0:0,+2.000000e-006"},
+                {"%R1Q,17017:2", "%R1P,0,0:0,1.2345678,1.5,123.4567,0,0"}}
+            Using Gegenstelle As New GeoCOM_Gegenstelle(Antworten)
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
+                Dim R, S, Z As Double
+                Assert.True(Treiber.Messen(Parameter.Messmodus.Richtung_Strecke_Zenit, R, S, Z))
+                Assert.Equal(78.5949, R, 10)
+                Assert.Equal(95.4929, Z, 10)
+                Assert.Equal(123.457, S, 10)
+                Assert.Equal(0.0175, Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante, 10)
+                Assert.Equal("Mini", Globale_Objekte.Tachymeter_letzte_Messung_Prismenname)
+                Assert.Equal(0.000002, Globale_Objekte.Tachymeter_letzte_Messung_PPM, 12)
+                Assert.Empty(_Meldungen)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub GeoCOM_ohne_Antwort()
+            ' The instrument takes the connection but never answers: PPM gives up after its 5 s and
+            ' reports 0, and the driver's receive status turns False.
+            Using Gegenstelle As New GeoCOM_Gegenstelle(New Dictionary(Of String, String))
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
+                Assert.Equal(0.0, Treiber.PPM())
+                Assert.False(Treiber.SchnittstellenManager_empfange_Daten_letzter_Status)
+                Assert.Contains("%R1Q,2151:", Gegenstelle.Anfragen)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub GeoCOM_Verbindung_abgelehnt()
+            ' Nobody listens on 127.0.0.1:50000: the measurement fails before anything is sent.
+            Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
+            Dim R, S, Z As Double
+            Assert.False(Treiber.Messen(Parameter.Messmodus.Winkel_W, R, S, Z))
+            Assert.False(Treiber.SchnittstellenManager_empfange_Daten_letzter_Status)
+            Assert.Single(_Meldungen, Function(m) m.StartsWith("Fehler beim Öffnen der Schnittstelle (TCP/IP)!"))
+        End Sub
+
+
+        <Fact>
+        Public Sub Brimeto_Mock_anfahren_und_messen()
+            ' The SDK's mock total station through Brimeto_MOCK, its driver DLL taken from the program's
+            ' lib\brasatec\Drivers. With "Sollwertabsteckung" Hz+V it turns to direction 100 gon and
+            ' zenith 90 gon, then measures to the prism chosen from the program's prism list (the polar
+            ' form's "I" button): the simulator lets each angle wander by at most 0.00005 degrees per
+            ' half second and keeps one distance between 7.5 and 12.5 m, to which the prism constant
+            ' -0.0344 m is added. 30 degrees C and 1000 hPa give 274.41 - 79.39 * 1000 / 303.16 = 12.54,
+            ' so 13 ppm.
+            Dim Treiber As Brimeto_TPSDK_Tachymeter = CType(Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.BRIMETO_Mock), Brimeto_TPSDK_Tachymeter)
+            Treiber.TPSDK_Treiber_DLL = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "bin", "lib", "brasatec", "Drivers", Treiber.TPSDK_Treiber_DLL))
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.Sollwertabsteckung_Interpretiert) = "1"
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.PPM_Temperatur) = "30"
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.PPM_Luftdruck) = "1000"
+            Parameter.Prismenliste_aus_XML = New List(Of Parameter.Prisma_aus_XML) From {
+                New Parameter.Prisma_aus_XML With {.Bezeichnung = "Miniprisma", .Additionskonstante = "0.0175"},
+                New Parameter.Prisma_aus_XML With {.Bezeichnung = "Rundprisma", .Additionskonstante = "-0.0344"}}
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.gewähltes_Prisma) = "rundprisma"
+            Try
+                Treiber.Anfahren(90.0, 100.0, 0)
+                Assert.Null(Treiber.letzter_Fehler)
+                Dim R, S, Z As Double
+                Assert.True(Treiber.Messen(Parameter.Messmodus.Richtung_Strecke_Zenit, R, S, Z))
+                Assert.InRange(R, 99.998, 100.002)
+                Assert.InRange(Z, 89.998, 90.002)
+                Assert.InRange(S, (7.4995 - 0.0344) * 1.000013, (12.5005 - 0.0344) * 1.000013)
+                Assert.Equal(-0.0344, Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante, 10)
+                Assert.Equal("Rundprisma", Globale_Objekte.Tachymeter_letzte_Messung_Prismenname)
+                Assert.Equal(13.0, Globale_Objekte.Tachymeter_letzte_Messung_PPM)
+                Assert.Empty(_Meldungen)
+            Finally
+                Treiber.TachymeterVerbindung_schließen()
+            End Try
+        End Sub
+
+    End Class
+
+End Namespace
