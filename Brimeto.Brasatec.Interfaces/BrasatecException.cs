@@ -3,11 +3,12 @@ using System;
 namespace Brimeto.Brasatec
 {
     /// <summary>
-    /// Base of every error the SDK raises; carries the sensor's error code (0 when there is none).
+    /// Base of every error the SDK raises; carries the sensor's or driver's error code (0 when there
+    /// is none; drivers also use -1 and codes above 255).
     /// </summary>
     public class BrasatecException : Exception
     {
-        private readonly byte errorCode;
+        private readonly int errorCode;
 
         public BrasatecException()
         {
@@ -21,12 +22,12 @@ namespace Brimeto.Brasatec
         {
         }
 
-        public BrasatecException(string message, byte errorCode) : base(message)
+        public BrasatecException(string message, int errorCode) : base(message)
         {
             this.errorCode = errorCode;
         }
 
-        public BrasatecException(string message, byte errorCode, Exception innerException) : base(message, innerException)
+        public BrasatecException(string message, int errorCode, Exception innerException) : base(message, innerException)
         {
             this.errorCode = errorCode;
         }
@@ -34,7 +35,7 @@ namespace Brimeto.Brasatec
         /// <summary>
         /// The error code the sensor reported.
         /// </summary>
-        public byte ErrorCode
+        public int ErrorCode
         {
             get { return errorCode; }
         }

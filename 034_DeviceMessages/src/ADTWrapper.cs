@@ -125,7 +125,7 @@ namespace DeviceMessages
 				Globals.UnPack( reader, out x1 );
 				Globals.UnPack( reader, out y2 );
 				Globals.UnPack( reader, out coefficients3 );
-				Parsed = ParsedStatus.OK;
+				Parsed = ParsedStatus.Complete;
 				
 			}
 			catch ( Exception  )
@@ -306,7 +306,7 @@ namespace DeviceMessages
 				Globals.UnPack( reader, out horizontalFov9 );
 				Globals.UnPack( reader, out verticalFov10 );
 				bundleMode11 = (Quadrant)CalrivoSerializeRoot.ReadEnum<Quadrant>( reader);
-				Parsed = ParsedStatus.OK;
+				Parsed = ParsedStatus.Complete;
 				
 			}
 			catch ( Exception  )
@@ -510,7 +510,7 @@ namespace DeviceMessages
 				Globals.UnPack( reader, out quality14 );
 				compressionType15 = (Toggle)CalrivoSerializeRoot.ReadEnum<Toggle>( reader);
 				cameraId16 = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>( reader);
-				Parsed = ParsedStatus.OK;
+				Parsed = ParsedStatus.Complete;
 				
 			}
 			catch ( Exception  )

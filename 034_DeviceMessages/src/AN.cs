@@ -114,12 +114,12 @@ namespace DeviceMessages
 				Globals.UnPack(reader, out pWhiteBalance);
 				// Set only after every field has been read, so a short or malformed stream never
 				// leaves the status marked successful.
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
 				// Records the failure and then rethrows, so the caller sees both the status and
 				// the exception.
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -250,10 +250,10 @@ namespace DeviceMessages
 			try {
 				pCameraId = (Sensor) (CalrivoSerializeRoot.ReadEnum<Sensor>(reader));
 				Globals.UnPack(reader, out pZoom);
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -317,10 +317,10 @@ namespace DeviceMessages
 			try {
 				Globals.UnPack<TBlob>(reader, out pHeader);
 				Globals.UnPack<CameraImageSettings>(reader, out pImgProperties);
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -385,10 +385,10 @@ namespace DeviceMessages
 			try {
 				Globals.UnPack<PixelPosition>(reader, out pMeasurementF1);
 				Globals.UnPack<PixelPosition>(reader, out pMeasurementF2);
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -431,10 +431,10 @@ namespace DeviceMessages
 		/// </summary>
 		public override void ParseBinaryStream(BinaryReader reader, int count) {
 			try {
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -474,10 +474,10 @@ namespace DeviceMessages
 		}
 		public override void ParseBinaryStream(BinaryReader reader, int count) {
 			try {
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -543,10 +543,10 @@ namespace DeviceMessages
 			try {
 				Globals.UnPack<TS16>(reader, out pColumn);
 				Globals.UnPack<TS16>(reader, out pRow);
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -611,10 +611,10 @@ namespace DeviceMessages
 			try {
 				Globals.UnPack<PixelPosition>(reader, out pMeasurementF1);
 				Globals.UnPack<PixelPosition>(reader, out pMeasurementF2);
-				Parsed = ParsedStatus.SUCCESSFUL;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				Parsed = ParsedStatus.EXCEPTION;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

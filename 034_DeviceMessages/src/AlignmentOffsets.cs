@@ -189,11 +189,11 @@ namespace DeviceMessages
 
                 // Parsed becomes Ok only after both offsets are read; on failure it is set to
                 // Error and the exception is rethrown.
-                this.Parsed = Brimeto.Types.ParsedStatus.Ok;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }

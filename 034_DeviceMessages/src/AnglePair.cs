@@ -133,11 +133,11 @@ namespace DeviceMessages
 				// before rethrowing.
 				Globals.UnPack(reader, out horizontalAngle);
 				Globals.UnPack(reader, out verticalAngle);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch
 			{
-				base.Parsed = ParsedStatus.ERROR;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

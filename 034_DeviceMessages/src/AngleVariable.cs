@@ -95,13 +95,13 @@ namespace DeviceMessages
                 // convert your bits to TD64 class
                 Globals.UnPack<TD64>(reader, out angle);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is set to ERROR before the exception propagates, so a failed read is
                 // visible afterwards.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

@@ -129,13 +129,13 @@ namespace DeviceMessages
 			try
 			{
 				Globals.UnPack<TD64>(reader, out this.angle);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// Parsed is marked as failed before the exception is rethrown, so callers can
 				// still see the status.
-				base.Parsed = ParsedStatus.ParsedWithError;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

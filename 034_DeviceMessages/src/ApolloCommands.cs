@@ -170,7 +170,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -266,7 +266,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -340,7 +340,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -402,7 +402,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -474,7 +474,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -537,7 +537,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -758,7 +758,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -952,7 +952,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -1019,7 +1019,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -1167,7 +1167,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -1234,7 +1234,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -1331,7 +1331,7 @@ namespace DeviceMessages
 			}
 			catch ( Exception )
 			{
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

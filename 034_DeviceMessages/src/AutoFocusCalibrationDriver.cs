@@ -60,7 +60,7 @@ namespace DeviceMessages
 
         private void Measure(out double offset)
         {
-            _sensor.Instrument.AutoFocusMeasureOnto3dPlace(out offset);
+            _sensor.Instrument.GetOffset(out offset);
         }
 
         /// <summary>
@@ -84,14 +84,14 @@ namespace DeviceMessages
 
         private void ChangeFace(IEnumerable<ICalibrationParameter> calibrationParameters)
         {
-            _sensor.Instrument.ChangeAutoFocusMeasureSurface();
+            _sensor.Instrument.WaitForCompletion();
         }
         /// <summary>
         /// Sends both offsets to the instrument in a single call, in face 1, face 2 order.
         /// </summary>
         private void WriteResult(IEnumerable<ICalibrationParameter> calibrationParameters)
         {
-            _sensor.Instrument.SetAutoFocus3dMeasureAdjustOffsets(_face1Offset, _face2Offset);
+            _sensor.Instrument.SetFaceOffsetsFromAngles(_face1Offset, _face2Offset);
         }
 
         /// <summary>

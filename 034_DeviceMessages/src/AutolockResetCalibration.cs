@@ -31,7 +31,7 @@ namespace DeviceMessages
         /// </summary>
         private void SetCalibrationParametersInstrument(IEnumerable<ICalibrationParameter> calibrationParameters)
         {
-            _sensor.Instrument.ResetAutolock();
+            _sensor.Instrument.ClearTargetOffset();
         }
 
         public override IEnumerable<CalibrationParameterType> ListSupportedParameterTypes()

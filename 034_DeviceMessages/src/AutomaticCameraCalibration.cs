@@ -4,7 +4,6 @@ namespace DeviceMessages
 	using System.Collections.Generic;
 	using System.Linq;
 
-	using Brimeto.Brasatec.Core.Internal.MethodExecuter;
 	using Brimeto.Brasatec.DriverCommon;
 	using Brimeto.Brasatec.DriverCommon.Interfaces.Calibration;
 	using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Calibration;
@@ -14,7 +13,6 @@ namespace DeviceMessages
 	using Brimeto.Brasatec.Interfaces.TotalStation.Targets;
 	using Brimeto.Brasatec.Interfaces.Vision.Calibration;
 	using Brimeto.Brasatec.Interfaces.Vision.Camera;
-	using Brimeto.Brasatec.Internal.Driver;
 
 	internal class AutomaticCameraCalibration : CameraCalibrationAutomatic
 	{
@@ -442,5 +440,14 @@ namespace DeviceMessages
 		}
 
 		#endregion
+
+		/// <summary>
+		/// The requirement of the given type for the parameters, as the requirement interface asked for.
+		/// </summary>
+		private T GetCalibrationRequirement<T>(CalibrationRequirementType type, IEnumerable<ICalibrationParameter> parameters)
+			where T : class, ICalibrationRequirement
+		{
+			return (T)GetCalibrationRequirement(type, parameters);
+		}
 	}
 }

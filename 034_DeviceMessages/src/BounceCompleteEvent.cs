@@ -150,13 +150,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.packetSizeAverage);
                 Globals.UnPack(reader, out this.bounceTimeTotal);
                 Globals.UnPack(reader, out this.timeOutsTotal);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Status becomes a field failure and the exception is rethrown, so fields read
                 // before the failure keep their new values.
-                base.Parsed = ParsedStatus.Field;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

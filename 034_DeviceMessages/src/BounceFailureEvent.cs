@@ -117,13 +117,13 @@ namespace DeviceMessages
                 this.cause = (BounceCause)CalrivoSerializeRoot.ReadEnum<BounceCause>(reader);
                 Globals.UnPack(reader, out this.packetSize);
                 this.direction = (BounceDirection)CalrivoSerializeRoot.ReadEnum<BounceDirection>(reader);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is set to a field failure before rethrowing, leaving any fields already
                 // read in place.
-                base.Parsed = ParsedStatus.Field;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -105,13 +105,13 @@ namespace DeviceMessages
                 // side shifts every later field.
                 Globals.UnPack(reader, out this.bounceTime);
                 Globals.UnPack(reader, out this.packetSize);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is marked as a field failure before rethrowing, so callers see the status
                 // even when they catch the exception.
-                base.Parsed = ParsedStatus.Field;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

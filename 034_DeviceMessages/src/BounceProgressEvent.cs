@@ -156,10 +156,10 @@ namespace DeviceMessages
 
                 // Parsed becomes OK only after all seven fields have been read. If any read fails,
                 // the earlier fields stay overwritten and Parsed is set to ERROR.
-                this.Parsed = ParsedStatus.OK;
+                this.Parsed = ParsedStatus.Complete;
             } catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // Reads nothing, so Parsed is always Success here.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -251,9 +251,9 @@ namespace DeviceMessages
 								Globals.UnPack(reader, out m31);
 								Globals.UnPack(reader, out m32);
 								Globals.UnPack(reader, out m33);
-								base.Parsed = ParsedStatus.Some;
+								base.Parsed = ParsedStatus.Complete;
 						} catch (System.Exception) {
-								base.Parsed = ParsedStatus.Failure;
+								base.Parsed = ParsedStatus.Failed;
 								throw;
 						}
 				}

@@ -113,13 +113,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out bubbleTilt);
 
                 // Ok is set only after the whole tilt measurement was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marked Error first and then rethrown, so callers see both the failed status and
                 // the original exception.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

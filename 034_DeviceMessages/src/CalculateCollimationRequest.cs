@@ -145,12 +145,12 @@ namespace DeviceMessages {
 				this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 				Globals.UnPack<DualAxisValue>(reader, out this.measurementF1);
 				Globals.UnPack<DualAxisValue>(reader, out this.measurementF2);
-				base.Parsed = ParsedStatus.Ok;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
 				// Parsed is set to Error before rethrowing so the failure stays visible on the
 				// message.
-				base.Parsed = ParsedStatus.Error;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -135,12 +135,12 @@ namespace DeviceMessages
             Globals.UnPack<DualAxisValue>(reader, out _measurementF2);
             // Static is set only after both values have been read; a failure on F2 still ends in
             // the catch.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Failed;
           }
           catch (Exception er)
           {
             // A failure reading either value marks the whole request unparsed.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

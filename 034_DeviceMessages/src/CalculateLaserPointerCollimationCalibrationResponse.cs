@@ -132,12 +132,12 @@ namespace DeviceMessages
             // Reads in the written order; count is ignored.
             Globals.UnPack<TD64>(reader, out _ha);
             Globals.UnPack<TD64>(reader, out _va);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // A failed read of either value marks the reply unparsed.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

@@ -188,12 +188,12 @@ namespace DeviceMessages
             try
             {
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // The Bad state is kept for consistency even though this block cannot fail.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

@@ -222,12 +222,12 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out offset);
 
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // Marked Bad and rethrown; offset may remain at its previous value.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

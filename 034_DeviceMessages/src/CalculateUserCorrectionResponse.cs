@@ -145,12 +145,12 @@ namespace DeviceMessages {
       Brimeto.Types.Globals.UnPack(reader, out this.columnCorrection_Backing);
       Brimeto.Types.Globals.UnPack(reader, out this.rowCorrection_Backing);
       // PartialGood is set only after both reads succeed.
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The status is marked as failed before the exception is rethrown, so callers can see the
         // failure even if they catch it further up.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

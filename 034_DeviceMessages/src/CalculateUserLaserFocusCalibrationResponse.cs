@@ -220,12 +220,12 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out offset);
 
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // On failure the old offset may remain while Parsed is Bad.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

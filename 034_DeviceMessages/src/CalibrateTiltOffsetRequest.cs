@@ -109,13 +109,13 @@ namespace DeviceMessages
                 // ReadEnum's result is cast back to CalibrationPointCount, so a value outside the
                 // defined members is kept as is.
                 this.m_NumOfPoints = (CalibrationPointCount)CalrivoSerializeRoot.ReadEnum<CalibrationPointCount>(reader);
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

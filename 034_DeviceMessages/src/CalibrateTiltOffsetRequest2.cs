@@ -84,11 +84,11 @@ namespace DeviceMessages {
 			{
 				// It reads exactly one enum, in the same encoding that WriteEnum uses above.
 				mNumberOfPoints = (CalibrationPointCount)CalrivoSerializeRoot.ReadEnum<CalibrationPointCount>(reader);
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch(Exception)
 			{
-				Parsed = ParsedStatus.ParseError;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -57,11 +57,11 @@ namespace DeviceMessages {
 			try
 			{
 				// Parsing cannot fail here, since nothing is read from the stream.
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch(Exception)
 			{
-				Parsed = ParsedStatus.ParseError;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

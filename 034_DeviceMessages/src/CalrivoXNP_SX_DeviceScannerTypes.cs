@@ -27,7 +27,7 @@ namespace DeviceMessages
         /// </summary>
         public DeviceSettings()
         {
-            _deviceStatus = DevicePowerState.Shutdown;
+            _deviceStatus = DevicePowerState.Off;
             _mode = MeasureMode2.TransitMode;
             _laserStatus = LaserStatus.Off;
             _measureMode = MeasureType.Single;
@@ -147,13 +147,13 @@ namespace DeviceMessages
 
                 // Parsed is set only after all four enums have been read. A failed read leaves
                 // ParsedError, even if some fields were already overwritten.
-                this.Parsed = ParsedStatus.ParsedOk;                
+                this.Parsed = ParsedStatus.Complete;                
             }
             catch (Exception)
             {
                 // The status is recorded before rethrowing, so callers that catch the exception
                 // can still tell the message was not parsed.
-                this.Parsed = ParsedStatus.ParsedError;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -276,11 +276,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _receivedAmplitude);
                 Globals.UnPack(reader, out _valid);
 
-                Parsed = ParsedStatus.ParsedOk;                
+                Parsed = ParsedStatus.Complete;                
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -362,11 +362,11 @@ namespace DeviceMessages
             {
                 Globals.UnPack(reader, out _fileTransferSuccessful);
 
-                Parsed = ParsedStatus.ParsedOk;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -469,11 +469,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _fragment);
                 Globals.UnPack(reader, out _last);
 
-                Parsed = ParsedStatus.ParsedOk;                
+                Parsed = ParsedStatus.Complete;                
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -584,11 +584,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _measureDuration);
                 Globals.UnPack(reader, out _periodTime);
 
-                Parsed = ParsedStatus.ParsedOk;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -646,11 +646,11 @@ namespace DeviceMessages
             try
             {
                 // No bytes are read, so parsing always succeeds.
-                Parsed = ParsedStatus.ParsedOk;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -737,11 +737,11 @@ namespace DeviceMessages
                 // The value is read with the generic ReadEnum and then cast. This keeps the
                 // encoding symmetric with WriteEnum in ToBinaryStream.
                 this._mode = (MeasureMode2)CalrivoSerializeRoot.ReadEnum<MeasureMode2>(reader);
-                Parsed = ParsedStatus.ParsedOk;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -798,11 +798,11 @@ namespace DeviceMessages
             try
             {
                 // With no fields to read, the response is always marked parsed.
-                Parsed = ParsedStatus.ParsedOk;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ParsedError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

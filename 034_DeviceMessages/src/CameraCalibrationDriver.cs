@@ -40,8 +40,8 @@ namespace DeviceMessages
             CalibrationStepManual aimToTarget2 = new CalibrationStepManual(ManualAction.AimToTarget);
             CalibrationStepAutomatic measureOnFace2 = new CalibrationStepAutomatic(AutomaticAction.Measure, StepMeasureOnFace2);
             // Lets a cancel request stop an ongoing measurement on the instrument.
-            measureOnFace1.SetCancelAction(_sensor.Instrument.Cancel);
-            measureOnFace2.SetCancelAction(_sensor.Instrument.Cancel);
+            measureOnFace1.SetCancelAction(_sensor.Instrument.StopMeasurement);
+            measureOnFace2.SetCancelAction(_sensor.Instrument.StopMeasurement);
 
             Step1AimToTarget = aimToTarget1;
             Step2MeasureOnFace1 = measureOnFace1;
@@ -66,7 +66,7 @@ namespace DeviceMessages
             distance = 0d;
 
             // Only the slope distance and the angles of this measurement are kept.
-            IObservationContainer measurement = _sensor.Instrument.MeasureStake(true, 0d, 0d);
+            IObservationContainer measurement = _sensor.Instrument.MeasureObservations(true, 0d, 0d);
             if (measurement.HasObservation<IAngleObservation>())
             {
                 IAngleObservation angles = measurement.GetObservation<IAngleObservation>();
@@ -97,7 +97,7 @@ namespace DeviceMessages
             ValidateCalibration(calibrationParameters);
 
             Point2D collimationError;
-            _sensor.Instrument.CalculateCollimationError(_cameraInformation, _ss1.HorizontalAngle, _ss1.VerticalAngle, _ss2.HorizontalAngle, _ss2.VerticalAngle, out collimationError);
+            _sensor.Instrument.ReadCameraOffsets(_cameraInformation, _ss1.HorizontalAngle, _ss1.VerticalAngle, _ss2.HorizontalAngle, _ss2.VerticalAngle, out collimationError);
 
             yield return new CalibrationResultCollimationError(collimationError.X, collimationError.Y);
         }
@@ -248,7 +248,7 @@ namespace DeviceMessages
 
         private void StepChangeFace(IEnumerable<ICalibrationParameter> p)
         {
-            _sensor.Instrument.ChangeFace();
+            _sensor.Instrument.WaitForCompletion();
         }
 
         private void StepMeasureOnFace2(IEnumerable<ICalibrationParameter> p)

@@ -192,7 +192,7 @@ namespace DeviceMessages
             var zoomIndex = 0;
             var retVal = new Dictionary<int, ZoomLevel>();
             var maxDistance = 0.0;
-            foreach (var zp in response.CameraZoomProperties.ZoomLevels)
+            foreach (var zp in response.CameraZoomProperties.ZoomProperties)
             {
                 if (id == Sensor.Tilt)
                 {
@@ -391,7 +391,7 @@ namespace DeviceMessages
             }
             catch (Exception e)
             {
-                return new RequestInfo(RequestStatus.Exception, new GenericError((TU8)0, (TStringA)e.Message));
+                return new RequestInfo(RequestStatus.ClientSoftwareError, new GenericError((TU8)0, (TStringA)e.Message));
             }
             return new RequestInfo(RequestStatus.Ok);
         }
@@ -908,6 +908,32 @@ namespace DeviceMessages
                 this.FieldOfView = (double)properties.HorizontalFov;
                 this.ZoomFactor = 0d;
             }
+        }
+
+        /// <summary>
+        /// Sets brightness, sharpness and white balance of the camera (CaptureImage sets the capture's
+        /// values first and the previous ones afterwards).
+        /// </summary>
+        private void ResetExposureParameteres(Sensor id, TS16 brightness, TU16 sharpness, Phase whiteBalance)
+        {
+            ChangeVideoBrightness(id, brightness);
+            ChangeVideoSharpness(id, sharpness);
+            ChangeVideoWhiteBalance(id, whiteBalance);
+        }
+
+        /// <summary>
+        /// The zoom table of a camera that reports none: one level without magnification, with the
+        /// horizontal field of view from the camera's intrinsics (0 when they cannot be read).
+        /// </summary>
+        internal Dictionary<int, ZoomLevel> GetDefaultZoomLevels(Sensor id)
+        {
+            double fov = 0d;
+            CameraIntrinsics2 intrinsics;
+            if (ReadCameraIntrinsic(id, out intrinsics).IsOk && intrinsics != null && (double)intrinsics.PrincipalDistance > 0d)
+            {
+                fov = 2d * Math.Atan((uint)intrinsics.WidthPixels * (double)intrinsics.PixelSize / (2d * (double)intrinsics.PrincipalDistance));
+            }
+            return new Dictionary<int, ZoomLevel> { { 1, new ZoomLevel(1, fov, fov) } };
         }
     }
 }

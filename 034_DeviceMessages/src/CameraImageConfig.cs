@@ -170,11 +170,11 @@ namespace DeviceMessages
 				Globals.UnPack(reader, out yPixels);
 				Globals.UnPack(reader, out digitalZoomFactor);
 				cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-				base.Parsed = ParsedStatus.Successful;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.UnSuccessful;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

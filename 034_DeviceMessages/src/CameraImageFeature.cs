@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using Brimeto.Brasatec.DriverCommon;
+using Brimeto.Brasatec.DriverCommon.Interfaces.Vision;
 using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Image;
 using Brimeto.Brasatec.Interfaces.Vision.CaptureParameter;
 using Brimeto.Brasatec.Interfaces.Vision.Image;
@@ -75,5 +76,28 @@ internal class CameraImageFeature : CameraFeatureImageBase
     public override bool IsSupported(CaptureParameterType captureParameterType)
     {
         return ListSupportedCaptureParameterTypes().Contains(captureParameterType);
+    }
+
+    /// <summary>
+    /// Still images come as JPEG; the image sizes are the camera's, the zoom is the current step.
+    /// </summary>
+    public override ICaptureParameter CreateCaptureParameter(CaptureParameterType type)
+    {
+        if (!IsSupported(type))
+        {
+            throw new ArgumentException("Unsupported capture parameter type.", "type");
+        }
+
+        switch (type)
+        {
+            case CaptureParameterType.ImageSize:
+                return new CaptureParameterImageResolution(_camera.SupportedResolutions, _camera.SupportedResolutions.First());
+            case CaptureParameterType.WhiteBalance:
+                return new CaptureParameterWhiteBalance((WhiteBalanceType[])Enum.GetValues(typeof(WhiteBalanceType)), WhiteBalanceType.Automatic);
+            case CaptureParameterType.Zoom:
+                return new CaptureParameterOpticalZoom(new[] { 1.0 }, _sensor.Instrument.GetZoomStep(_camera.CameraInfo));
+            default:
+                return new CaptureParameterImageFormat(new[] { ImageFormatType.Jpeg }, 100);
+        }
     }
 }

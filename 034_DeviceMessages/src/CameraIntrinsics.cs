@@ -189,13 +189,13 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.focalLength);
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 // Success marks the message as parsed without a checksum check.
-                base.Parsed = ParsedStatus.ParsedNotCheckSum;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Any read failure is marked as a parse error before rethrowing, so callers can
                 // inspect the status. Fields read before the failure keep their new values.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

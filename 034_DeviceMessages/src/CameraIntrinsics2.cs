@@ -273,7 +273,7 @@ namespace DeviceMessages
                 this.lensType = (Result)CalrivoSerializeRoot.ReadEnum<Result>(reader);
                 Globals.UnPack<TD64>(reader, out this.angularMagnification);
                 // Parsed is only marked Success after every field has been read.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {

@@ -54,32 +54,32 @@ namespace DeviceMessages
         /// <inheritdoc />
         public IEnumerable<CameraInformation> ListAvailableCameras()
         {
-            if (this.sensor.Instrument.Has(CameraInformation.Telescope))
+            if (this.sensor.Instrument.HasCameraFeature(CameraInformation.Telescope))
             {
                 yield return CameraInformation.Telescope;
             }
 
-            if (this.sensor.Instrument.Has(CameraInformation.ExcentricalDefault))
+            if (this.sensor.Instrument.HasCameraFeature(CameraInformation.ExcentricalDefault))
             {
                 yield return CameraInformation.ExcentricalDefault;
             }
 
-            if (this.sensor.Instrument.Has(CameraInformation.ExcentricalPanorama))
+            if (this.sensor.Instrument.HasCameraFeature(CameraInformation.ExcentricalPanorama))
             {
                 yield return CameraInformation.ExcentricalPanorama;
             }
 
-            if (this.sensor.Instrument.Has(CameraInformation.Primary))
+            if (this.sensor.Instrument.HasCameraFeature(CameraInformation.Primary))
             {
                 yield return CameraInformation.Primary;
             }
 
-            if (this.sensor.Instrument.Has(CameraInformation.DownwardPanorama))
+            if (this.sensor.Instrument.HasCameraFeature(CameraInformation.DownwardPanorama))
             {
                 yield return CameraInformation.DownwardPanorama;
             }
 
-            if (this.sensor.Instrument.HasProgramCameraCapability())
+            if (this.sensor.Instrument.IsCameraAvailable())
             {
                 yield return CameraInformation.VirtualPanorama;
             }

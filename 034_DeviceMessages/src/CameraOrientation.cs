@@ -138,13 +138,13 @@ namespace DeviceMessages
                 // The flag is read first and the camera second, matching the write order in
                 // ToBinaryStream.
                 cameraId = (Sensor)(object)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                Parsed = ParsedStatus.PACKAGE_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is recorded before rethrowing; if only the camera read fails, the
                 // flag has already been updated.
-                Parsed = ParsedStatus.PARSE_ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -50,22 +50,22 @@ namespace DeviceMessages
             // offered by CreateParameter.
             supportedCameras = new List<CameraInformation>();
 
-            if (this.sensor.Instrument.HasCamera(CameraInformation.CamLowRes))
+            if (this.sensor.Instrument.IsCameraSupported(CameraInformation.CamLowRes))
             {
                 supportedCameras.Add(CameraInformation.CamLowRes);
             }
 
-            if (this.sensor.Instrument.HasCamera(CameraInformation.CamLowResWideAngle))
+            if (this.sensor.Instrument.IsCameraSupported(CameraInformation.CamLowResWideAngle))
             {
                 supportedCameras.Add(CameraInformation.CamLowResWideAngle);
             }
             
-            if (this.sensor.Instrument.HasCamera(CameraInformation.CamOverview))
+            if (this.sensor.Instrument.IsCameraSupported(CameraInformation.CamOverview))
             {
                 supportedCameras.Add(CameraInformation.CamOverview);
             }
             
-            if (this.sensor.Instrument.HasCamera(CameraInformation.CamHiRes))
+            if (this.sensor.Instrument.IsCameraSupported(CameraInformation.CamHiRes))
             {
                 supportedCameras.Add(CameraInformation.CamHiRes);
             }
@@ -93,7 +93,7 @@ namespace DeviceMessages
             ValidateCalibrationParameters(calibrationParameters);
             // Not reached if validation throws, so no reset is sent for a missing or unlisted
             // camera.
-            sensor.Instrument.ResetCameraCalibration(cameraInformation);
+            sensor.Instrument.ApplyCameraOffset(cameraInformation);
         }
 
         /// <summary>

@@ -174,11 +174,11 @@ namespace DeviceMessages
 				reader.UnPack(out _panoCameraSettings);
 				reader.UnPack(out _plumCameraSettings);
 
-				Parsed = ParsedStatus.VariableParsed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				Parsed = ParsedStatus.VariableParseError;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -109,12 +109,12 @@ namespace DeviceMessages {
 		public override void ParseBinaryStream(BinaryReader reader, Int32 count) {
 			try {
 				this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-				base.Parsed = ParsedStatus.Ok;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
 				// Parsed is set to Error before rethrowing so the failure stays visible on the
 				// message.
-				base.Parsed = ParsedStatus.Error;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -166,12 +166,12 @@ namespace DeviceMessages {
 				this.fileArea = (FileArea)CalrivoSerializeRoot.ReadEnum<FileArea>(reader);
 				Globals.UnPack<CameraImageSettings>(reader, out this.imageProperties);
 				Globals.UnPack<ExposureSettings2>(reader, out this.exposureSettings);
-				base.Parsed = ParsedStatus.Ok;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
 				// Parsed is set to Error before rethrowing, which leaves any fields already
 				// unpacked in place.
-				base.Parsed = ParsedStatus.Error;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

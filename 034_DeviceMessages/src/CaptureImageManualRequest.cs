@@ -190,14 +190,14 @@ namespace DeviceMessages
 				/// WhiteBalance
 				Globals.UnPack<RgbColor>(reader, out whiteBalance);
 
-				Parsed = ParsedStatus.Valid;
+				Parsed = ParsedStatus.Complete;
 
 				return;
 			}
 			catch (Exception ex)
 			{
 				// Records the failure and rethrows, so a partial read is never marked valid.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

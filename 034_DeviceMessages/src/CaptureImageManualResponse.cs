@@ -31,7 +31,7 @@ namespace DeviceMessages
 		public CaptureImageManualResponse()
 		{
 			imageFileName = new TStringA();
-			fileArea = FileArea.IMAGES;
+			fileArea = FileArea.Images;
 			imageProperties = new ImageAcquisitionSettings();
 		}
 
@@ -148,7 +148,7 @@ namespace DeviceMessages
 				/// ImgProperties
 				Globals.UnPack<ImageAcquisitionSettings>(reader, out imageProperties);
 
-				Parsed = ParsedStatus.Valid;
+				Parsed = ParsedStatus.Complete;
 
 				return;
 			}
@@ -156,7 +156,7 @@ namespace DeviceMessages
 			{
 				// Records the failure before rethrowing so a half-filled response is not treated
 				// as valid.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

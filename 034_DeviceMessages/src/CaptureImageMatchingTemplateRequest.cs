@@ -108,9 +108,9 @@ namespace DeviceMessages {
                 Globals.UnPack<DualAxisValue>(reader, out this.lowerRightCorner);
                 // The camera enum comes last, after both DualAxisValue corners have been read.
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

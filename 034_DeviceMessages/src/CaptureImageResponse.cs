@@ -102,12 +102,12 @@ namespace DeviceMessages
         	    Globals.UnPack<ImageAcquisitionSettings>(reader, out _imgProperties);
 
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Ende der Methode ausgefuehrt werden.
-			    Parsed = ParsedStatus.Ok;
+			    Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Anfang des catch-Block ausgefuehrt werden.
-			    Parsed = ParsedStatus.Error;
+			    Parsed = ParsedStatus.Failed;
 			    throw;
 		    }
 	    }

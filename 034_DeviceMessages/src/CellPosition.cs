@@ -119,9 +119,9 @@ namespace DeviceMessages {
 			try {
 				Globals.UnPack(reader, out _device_scan_grid_col_number);
 				Globals.UnPack(reader, out _device_scan_grid_row_number);
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			} catch(Exception) {
-				Parsed = ParsedStatus.ParseFailed;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -119,9 +119,9 @@ namespace DeviceMessages {
 			try {
 				Globals.UnPack(reader, out _first);
 				Globals.UnPack(reader, out _second);
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			} catch(Exception) {
-				Parsed = ParsedStatus.ParseFailed;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -143,7 +143,7 @@ namespace DeviceMessages
                 this.cloudWriter = null;
 
                 // Get created file info and store in list
-                this.FireScanFileEvent(new FileInfo
+                this.FireScanFileEvent(new Brimeto.Brasatec.DriverCommon.Interfaces.Files.FileInfo
                 {
                     Created = DateTime.Now,
                     Name = this.cloudFileName,

@@ -88,7 +88,7 @@ namespace DeviceMessages
             {
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 // Success is set only after the enum is read; failure marks Failed and rethrows.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -142,14 +142,14 @@ namespace DeviceMessages
                 
 				// Parsed is set to Yes only after both fields are read, so a partial read never
 				// reports success.
-				do { base.Parsed = ParsedStatus.Yes; } while(false);
+				do { base.Parsed = ParsedStatus.Complete; } while(false);
 			}
 			catch (Exception ex)
 			{
                 
                 // Parsed is marked Error before the exception is rethrown, so the caller sees
                 // both.
-                do { base.Parsed = ParsedStatus.Error; } while(false);
+                do { base.Parsed = ParsedStatus.Failed; } while(false);
                 throw;
 			}
 		}

@@ -162,13 +162,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out pOffsetGreen);
                 Globals.UnPack(reader, out pOffsetBlue);
                 // Success is set only after all three values are read.
-                Parsed = ParsedStatus.Success;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On any failure the status is marked Error and the exception is rethrown, so a
                 // caller sees both. Fields read before the failure keep their new values.
-                Parsed = ParsedStatus.Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

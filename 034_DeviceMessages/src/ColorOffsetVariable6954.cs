@@ -184,13 +184,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out pOffsetGreen);
                 Globals.UnPack(reader, out pOffsetBlue);
                 // Success is set only after all three values are read.
-                Parsed = ParsedStatus.Success;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On failure the status is marked Error and the exception is rethrown. Fields read
                 // before the failure keep their new values.
-                Parsed = ParsedStatus.Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

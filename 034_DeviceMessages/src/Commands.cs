@@ -181,13 +181,13 @@ namespace DeviceMessages
                 // is overwritten.
                 Globals.UnPack<TBool>(reader, out _enable);
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is set to ERROR before the exception is rethrown, so callers that catch
                 // it can still see that parsing failed.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -241,11 +241,11 @@ namespace DeviceMessages
 
 
                 // No bytes are read, so parsing always succeeds, even when count is not zero.
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -343,11 +343,11 @@ namespace DeviceMessages
                 // reference taken from WhiteBalanceGain before parsing keeps the old gain.
                 Globals.UnPack<RgbGain>(reader, out _whiteBalanceGain);
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -395,11 +395,11 @@ namespace DeviceMessages
             {
 
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -490,11 +490,11 @@ namespace DeviceMessages
                 // The camera is read last, to match its position in ToBinaryStream.
                 this._cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -542,11 +542,11 @@ namespace DeviceMessages
             {
 
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -628,11 +628,11 @@ namespace DeviceMessages
 
                 this._rotation = (Switch)CalrivoSerializeRoot.ReadEnum<Switch>(reader);
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -680,11 +680,11 @@ namespace DeviceMessages
             {
 
 
-                Parsed = ParsedStatus.SUCCESS;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

@@ -134,13 +134,13 @@ namespace DeviceMessages
 
                 // Marked as parsed only after every field has been read, so a partial read never
                 // reports success.
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Any failure while reading leaves the status as Error and the exception is
                 // rethrown to the caller, so fields read before the failure keep their new values.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -256,11 +256,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _prismTargetVal);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -340,11 +340,11 @@ namespace DeviceMessages
             {
                 // With no payload nothing is read, so parsing always succeeds and count is
                 // ignored.
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -425,11 +425,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -542,11 +542,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _prismTargetVal);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -656,11 +656,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _trunnionAxisErrorVal);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -735,11 +735,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -817,11 +817,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -929,11 +929,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _trunnionAxisErrorVal);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -1086,12 +1086,12 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _prismAngleVal);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status becomes Error and the exception propagates to the caller.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 
@@ -1390,13 +1390,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _facet8Val);
 
 
-                Parsed = ParsedStatus.Value;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // If any facet fails to read, the status becomes Error and earlier facets keep
                 // their newly read values.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
 

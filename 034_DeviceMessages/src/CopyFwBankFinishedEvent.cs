@@ -90,13 +90,13 @@ namespace DeviceMessages
                 // Reads in write order: the success flag first, then the debug text.
                 Globals.UnPack(reader, out successful);
                 Globals.UnPack(reader, out debugMessage);
-                base.Parsed = ParsedStatus.Fully;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // A read that runs short or fails leaves Parsed as Fail, then the exception still
                 // reaches the caller.
-                base.Parsed = ParsedStatus.Fail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

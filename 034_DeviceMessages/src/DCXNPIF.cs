@@ -354,14 +354,14 @@ namespace DeviceMessages
                 // Parsed is set to Good only after all fourteen fields have been read. A stream
                 // that ends early throws before this line, so a partly filled event never reports
                 // Good.
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
                 // Parsed is marked Error before rethrowing, so callers that check the status see
                 // the failure. The exception still reaches the caller, and any fields read before
                 // the failure keep their new values.
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -465,11 +465,11 @@ namespace DeviceMessages
             {
                 // Period is the request's only field, so the body is just one TU16.
                 Globals.UnPack<TU16>(reader, out this.period);
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -543,11 +543,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -615,11 +615,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -687,11 +687,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -759,11 +759,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -831,11 +831,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1066,11 +1066,11 @@ namespace DeviceMessages
                 // in ToBinaryStream.
                 Globals.UnPack<TU32>(reader, out this.maxPacketSizeRw);
                 Globals.UnPack<TU32>(reader, out this.maxSizeRw);
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1141,11 +1141,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1214,11 +1214,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1397,11 +1397,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Good;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.Error;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }

@@ -161,13 +161,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out _measureTime);
                 Globals.UnPack(reader, out _count);
                 //in the end of parse, the tsp_status must set to ParsedStatus.PARSED or ParsedStatus.BAD_PARSED
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception e)
             {
                 Debug.WriteLine(string.Concat("Exception Error: "), e.ToString());
-                base.Parsed = ParsedStatus.BadParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -127,12 +127,12 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<TArray<RegisterDataValue>>(reader, out pairs);
-                Parsed = R.Success;
+                Parsed = R.Complete;
             }
             catch (Exception)
             {
                 // On failure the status becomes Error and the exception is rethrown.
-                Parsed = R.Error;
+                Parsed = R.Failed;
                 throw;
             }
         }

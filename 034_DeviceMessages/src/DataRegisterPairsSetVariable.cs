@@ -134,11 +134,11 @@ namespace DeviceMessages {
 
       // The count argument is not used. The array decoder reads its own length.
       Brimeto.Types.Globals.UnPack(reader, out this.drp_Backing);
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -33,13 +33,13 @@ namespace DeviceMessages
                 // The count argument is not consulted; the array reads its own length from the
                 // stream.
                 Brimeto.Types.Globals.UnPack<TArray<RegisterDataValue>>(reader, out dataRegisterPairs);
-                Parsed = ParsedStatus.ValidHeaderAndAtLeastOneDataSet;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
                 // The status is set before rethrowing, so a caller that catches the exception can
                 // still see that the data part failed.
-                Parsed = ParsedStatus.ValidHeaderAtLeastOneDataFailure;
+                Parsed = ParsedStatus.Failed;
 
                 throw;
             }

@@ -30,13 +30,13 @@ namespace DeviceMessages
                 // The count argument is not consulted; the array reads its own length from the
                 // stream.
                 Brimeto.Types.Globals.UnPack<TArray<RegisterDataValue>>(reader, out dataRegisterPairs);
-                Parsed = ParsedStatus.ValidHeaderAndAtLeastOneDataSet;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
                 // The status is set before rethrowing, so callers that catch can still see that
                 // the data failed.
-                Parsed = ParsedStatus.ValidHeaderAtLeastOneDataFailure;
+                Parsed = ParsedStatus.Failed;
 
                 throw;
             }

@@ -130,11 +130,11 @@ namespace DeviceMessages
                 // set only after the read completes. On failure it becomes NotParsed before the
                 // exception propagates.
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TArray<RegisterDataValue>>(reader, out this.dataRegisterPairs);
-                base.Parsed = Brimeto.Types.ParsedStatus.Parsed;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
-                base.Parsed = Brimeto.Types.ParsedStatus.NotParsed;
+                base.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }

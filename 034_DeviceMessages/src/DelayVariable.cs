@@ -96,12 +96,12 @@ namespace DeviceMessages
                 // convert your bits to TS32 class
                 Globals.UnPack<TS32>(reader, out delay);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is marked ERROR before the exception propagates.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

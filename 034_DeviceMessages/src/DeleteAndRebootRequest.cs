@@ -43,11 +43,11 @@ namespace DeviceMessages
 			try
 			{
 				//No Parameters to be Read for this Request
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (System.Exception)
 			{
-				this.Parsed =  ParsedStatus.corrupt;
+				this.Parsed =  ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -41,13 +41,13 @@ namespace DeviceMessages
 			try
 			{
 				//No Parameters to be Read for this Response
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (System.Exception)
 			{
 				// Marks the message corrupt before rethrowing so callers still see the parse
 				// status.
-				this.Parsed =  ParsedStatus.corrupt;
+				this.Parsed =  ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -102,11 +102,11 @@ namespace DeviceMessages
             try
             {
                 this.flashArea = (FlashArea2) Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<FlashArea2>(reader);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -433,11 +433,11 @@ namespace DeviceMessages
         {
             try
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -569,11 +569,11 @@ namespace DeviceMessages
 				// is set to Failure and the exception still propagates to the caller.
 				Brimeto.Types.Globals.UnPack<Brimeto.Types.TStringA>(reader, out this.tag);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -706,11 +706,11 @@ namespace DeviceMessages
 				// packing. The count argument is not used to limit how much is read.
 				Brimeto.Types.Globals.UnPack<Brimeto.Types.TArray<DeviceIdentityValue>>(reader, out this.jtagInfos);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -836,11 +836,11 @@ namespace DeviceMessages
             {
 				Brimeto.Types.Globals.UnPack<Brimeto.Types.TArray<Brimeto.Types.TStringA>>(reader, out this.fileNameList);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -929,11 +929,11 @@ namespace DeviceMessages
         {
             try
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1198,11 +1198,11 @@ namespace DeviceMessages
 				// Replaces the files array built in the constructor with the decoded one.
 				Brimeto.Types.Globals.UnPack<Brimeto.Types.TArray<Brimeto.Types.TStringA>>(reader, out this.files);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1328,11 +1328,11 @@ namespace DeviceMessages
             {
 				Brimeto.Types.Globals.UnPack<Brimeto.Types.TArray<Brimeto.Types.TStringA>>(reader, out this.tags);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1490,11 +1490,11 @@ namespace DeviceMessages
                 
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TStringA>(reader, out this.firmwareVersion);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1647,11 +1647,11 @@ namespace DeviceMessages
                 
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TU8>(reader, out this.bank);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1736,11 +1736,11 @@ namespace DeviceMessages
         {
             try
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }
@@ -1893,11 +1893,11 @@ namespace DeviceMessages
                 
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TU8>(reader, out this.destinationBank);
 
-                this.Parsed = Brimeto.Types.ParsedStatus.Success;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception exc)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Failure;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }           
         }

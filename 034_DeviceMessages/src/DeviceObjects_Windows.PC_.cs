@@ -142,13 +142,13 @@ namespace DeviceMessages
 				reader.UnPack(out m_Process_Name);
 				// Parsed is marked Passed only after all three fields unpack, so a partial read
 				// never reports success.
-				Parsed = ParsedStatus.Passed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// A failure is recorded in Parsed before rethrowing, so callers that catch the
 				// exception can still see that parsing failed.
-				Parsed = ParsedStatus.Fail;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -337,12 +337,12 @@ namespace DeviceMessages
 				// The single flag is the whole payload. Parsed becomes Passed only once it has
 				// been read.
 				reader.UnPack(out m_UpgradeSuccessful);
-				Parsed = ParsedStatus.Passed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// The failure is recorded before the exception is passed on to the caller.
-				Parsed = ParsedStatus.Fail;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -432,12 +432,12 @@ namespace DeviceMessages
 				reader.UnPack(out m_FwImageVerison);
 				reader.UnPack(out m_FwImageInfo);
 				// Passed is set only after the last field is read.
-				Parsed = ParsedStatus.Passed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// The failure is recorded before rethrowing.
-				Parsed = ParsedStatus.Fail;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

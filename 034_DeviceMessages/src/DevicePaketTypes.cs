@@ -417,13 +417,13 @@ namespace DeviceMessages
         Globals.UnPack(reader, out this.intrinsic);
         Globals.UnPack(reader, out this.extrinsic);
         // The set is marked Parsed only after both parts were unpacked without an exception.
-        Parsed = ParsedStatus.Parsed;
+        Parsed = ParsedStatus.Complete;
       }
       catch (Exception)
       {
         // On any failure the status becomes Error before the exception is rethrown. Fields
         // unpacked before the failure may already hold new values.
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
 
@@ -589,11 +589,11 @@ namespace DeviceMessages
         // Parsed is set only if unpacking the pose succeeded. Otherwise the catch sets Error and
         // rethrows.
         Globals.UnPack(reader, out this.edmToTelescope);
-        Parsed = ParsedStatus.Parsed;
+        Parsed = ParsedStatus.Failed;
       }
       catch (Exception)
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
 

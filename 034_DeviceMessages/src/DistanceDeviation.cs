@@ -145,14 +145,14 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.distance);
                 Globals.UnPack<TD64>(reader, out this.across);
                 // Parsed is marked only after both values have been read.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The error status is recorded before rethrowing, so callers that catch the
                 // exception can still see that the record is incomplete. Fields read before the
                 // failure keep their new values.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -20,7 +20,7 @@ namespace DeviceMessages
             : base(sensor, cameraId, new PanoramaResolution[] { })
         {
             // The serial number comes from the instrument's ao value.
-            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.ao));
+            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.InstrumentSerialNumber));
             imagingProperties.Add(new CameraImagePropertyOrientation("Downward"));
         }
 

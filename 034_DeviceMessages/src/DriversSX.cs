@@ -2,10 +2,6 @@ using System;
 using System.IO;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
-using Brimeto.Types.Scanner;
-using Brimeto.Types.Scanner.Surveying;
-using Brimeto.Types.TotalStation;
-using Brimeto.Types.Vision;
 
  
 
@@ -227,7 +223,7 @@ namespace DeviceMessages
             }
             catch (Exception ex)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -362,7 +358,7 @@ namespace DeviceMessages
             }
             catch (Exception ex)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -496,7 +492,7 @@ namespace DeviceMessages
             }
             catch (Exception ex)
             {
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -817,7 +813,7 @@ namespace DeviceMessages
             {
                 // On failure, Parsed is set to Error and the exception is rethrown, so the caller
                 // is told in both ways.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -156,13 +156,13 @@ namespace DeviceMessages
                 Globals.UnPack<PositionPair>(reader, out first);
                 Globals.UnPack<PositionPair>(reader, out second);
                 // Success is recorded only after both pairs have been read.
-                Parsed = R.Success;
+                Parsed = R.Complete;
             }
             catch (Exception)
             {
                 // On any failure the status becomes Error and the same exception is rethrown to
                 // the caller.
-                Parsed = R.Error;
+                Parsed = R.Failed;
                 throw;
             }
         }

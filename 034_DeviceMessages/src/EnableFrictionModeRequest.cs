@@ -139,13 +139,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out enable);
 
                 // Set only after the value was read.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
                 
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

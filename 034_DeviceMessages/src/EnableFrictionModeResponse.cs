@@ -99,13 +99,13 @@ namespace DeviceMessages
                 {
 
                     // No payload, so this always parses.
-                    Parsed = ParsedStatus.PARSED;
+                    Parsed = ParsedStatus.Complete;
                 }
                 catch(Exception)
                 {
                
                     // The status is reset before rethrowing.
-                    Parsed = ParsedStatus.NOT_PARSED;
+                    Parsed = ParsedStatus.Failed;
                 throw;
                 }
         }

@@ -125,13 +125,13 @@ namespace DeviceMessages
                 Globals.UnPack<TSyncTime>(reader, out this.lapTime);
                 // Parsed becomes OK only after both times are read, so a stream that ends early
                 // leaves EXCEPTION instead.
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is marked on the message and the exception is then rethrown, so the
                 // caller still sees it.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

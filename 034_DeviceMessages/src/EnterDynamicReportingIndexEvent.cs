@@ -97,13 +97,13 @@ namespace DeviceMessages
             {
                 Globals.UnPack<TSyncTime>(reader, out this.indexTime);
                 // Parsed is set to OK only once the index time has been fully read.
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is recorded on the message and the exception is rethrown so it still
                 // reaches the caller.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -96,12 +96,12 @@ namespace DeviceMessages
                 // convert your bits to AnglePair class
                 Globals.UnPack<AnglePair>(reader, out error);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is set to ERROR before rethrowing, so callers can discard the record.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

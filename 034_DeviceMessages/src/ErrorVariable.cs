@@ -95,13 +95,13 @@ namespace DeviceMessages
                 // convert your bits to AnglePair class
                 Globals.UnPack<AnglePair>(reader, out error);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed records the failure before rethrowing, so callers can skip a half-read
                 // record.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

@@ -91,12 +91,12 @@ namespace DeviceMessages
                 Globals.UnPack<TArray<DualAxisValue>>(reader, out this.vertices);
                 Globals.UnPack<TU8>(reader, out this.overlap);
                 // Set only after all three fields have been read.
-                base.Parsed = ParsedStatus.ParsedSuccess;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Records the failure and then rethrows.
-                base.Parsed = ParsedStatus.ParsedFail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -59,12 +59,12 @@ namespace DeviceMessages
             {
                 Globals.UnPack<CaptureProgressValue>(reader, out this.estimation);
                 // Set only after the estimate has been read.
-                base.Parsed = ParsedStatus.ParsedSuccess;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the failure while still passing the exception up.
-                base.Parsed = ParsedStatus.ParsedFail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -59,12 +59,12 @@ namespace DeviceMessages
             {
                 Globals.UnPack<CaptureProgressValue>(reader, out this.estimation);
                 // Set only after the estimate has been read.
-                base.Parsed = ParsedStatus.ParsedSuccess;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the failure and rethrows rather than hiding it.
-                base.Parsed = ParsedStatus.ParsedFail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

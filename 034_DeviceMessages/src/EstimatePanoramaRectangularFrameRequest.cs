@@ -105,13 +105,13 @@ namespace DeviceMessages
                 Globals.UnPack<TU8>(reader, out this.overlap);
                 // Set only after every field has been read, so a partly read message is never
                 // marked as parsed.
-                base.Parsed = ParsedStatus.ParsedSuccess;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Records the failure and then rethrows, so callers both see the status and get
                 // the original exception.
-                base.Parsed = ParsedStatus.ParsedFail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -60,12 +60,12 @@ namespace DeviceMessages
             {
                 Globals.UnPack<CaptureProgressValue>(reader, out this.estimation);
                 // Set only after the estimate has been read in full.
-                base.Parsed = ParsedStatus.ParsedSuccess;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the failure but still rethrows, so the error is not swallowed.
-                base.Parsed = ParsedStatus.ParsedFail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -104,11 +104,11 @@ namespace DeviceMessages
 				// If the stream ends before the TU32 is complete, the exception sets
 				// PARSING_FAILED and is rethrown.
 				Globals.UnPack<TU32>(reader, out this.lifeTime);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -103,11 +103,11 @@ namespace DeviceMessages
 				// If the ScanProgress cannot be unpacked, Parsed becomes PARSING_FAILED and the
 				// exception is rethrown.
 				Globals.UnPack<ScanProgress>(reader, out this.estimation);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

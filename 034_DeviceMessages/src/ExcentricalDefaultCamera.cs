@@ -20,7 +20,7 @@ namespace DeviceMessages
             : base(sensor, cameraId, new PanoramaResolution[1])
         {
             // The serial number comes from aq, unlike the panorama variant, which reads am.
-            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.aq));
+            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.InstrumentSerialNumber));
             imagingProperties.Add(new CameraImagePropertyOrientation("Excentrical"));
         }
 

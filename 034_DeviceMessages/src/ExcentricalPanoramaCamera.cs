@@ -21,7 +21,7 @@ namespace DeviceMessages
         {
             // The serial number comes from the instrument's am value. The excentrical default
             // camera reads aq instead, so keep the two apart.
-            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.am));
+            imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.InstrumentSerialNumber));
             imagingProperties.Add(new CameraImagePropertyOrientation("Excentrical"));
         }
 

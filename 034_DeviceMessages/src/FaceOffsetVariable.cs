@@ -163,7 +163,7 @@ namespace DeviceMessages
             {
                 Globals.UnPack<TD64>(reader, out this.offsetFace1);
                 Globals.UnPack<TD64>(reader, out this.offsetFace2);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -129,11 +129,11 @@ namespace DeviceMessages
 				// rethrows.
 				Globals.UnPack(reader, out fileNumber);
 				Globals.UnPack(reader, out fileName);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch
 			{
-				base.Parsed = ParsedStatus.ERROR;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

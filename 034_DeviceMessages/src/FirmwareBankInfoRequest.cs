@@ -73,11 +73,11 @@ namespace DeviceMessages
 		    {
 		        // The bank byte is the whole body, so the count argument is not needed here.
 		        Globals.UnPack(reader, out bank);
-		        base.Parsed = ParsedStatus.Fully;
+		        base.Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
-		        base.Parsed = ParsedStatus.Fail;
+		        base.Parsed = ParsedStatus.Failed;
 		        throw;
 		    }
 		}

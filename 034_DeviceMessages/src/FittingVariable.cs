@@ -183,7 +183,7 @@ namespace DeviceMessages
 
 				// Set only when all five unpacks have finished. If any one of them throws, the
 				// catch block records Failed instead.
-				Parsed = ParsedStatus.Successful;
+				Parsed = ParsedStatus.Failed;
 				return; 
 			}
 			catch (Exception exception)

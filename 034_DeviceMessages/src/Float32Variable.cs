@@ -182,11 +182,11 @@ namespace DeviceMessages
                 // Parsed becomes Ok only if the reading unpacks without an exception; otherwise it
                 // is set to Error and the exception is rethrown.
                 Globals.UnPack(reader, out this.m_adVoltage);
-                this.Parsed = Brimeto.Types.ParsedStatus.Ok;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                this.Parsed = Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }

@@ -104,11 +104,11 @@ namespace DeviceMessages
       try 
       {
         Globals.UnPack(reader, out _position);
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -160,7 +160,7 @@ namespace DeviceMessages
 			}
 			catch (System.Exception)
 			{
-				Parsed = Brimeto.Types.ParsedStatus.Corrupt;
+				Parsed = Brimeto.Types.ParsedStatus.Failed;
 				throw;
 			}
 		}

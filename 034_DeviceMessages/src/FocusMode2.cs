@@ -6,5 +6,7 @@ namespace DeviceMessages {
 		FocusOff = 0,
 		FocusManual = 1,
 		FocusAuto = 2,
+		Video1 = 1,
+		Video2 = 2,
 	}
 }

@@ -87,13 +87,13 @@ namespace DeviceMessages
 		        // side breaks the round trip.
 		        Globals.UnPack(reader, out success);
 		        Globals.UnPack(reader, out debugMsg);
-		        base.Parsed = ParsedStatus.Fully;
+		        base.Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
 		        // Marks the message as failed before rethrowing, so callers see a failed parse and
 		        // not a stale or partial status.
-		        base.Parsed = ParsedStatus.Fail;
+		        base.Parsed = ParsedStatus.Failed;
 		        throw;
 		    }
 		}

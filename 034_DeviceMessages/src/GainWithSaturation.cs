@@ -201,7 +201,7 @@ namespace DeviceMessages
 
                 // Parsed is set to Success only after both the gain and the saturation have been
                 // read without error.
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)

@@ -141,13 +141,13 @@ namespace DeviceMessages
                 // not define.
                 this.m_OutputRate = (OutputRate)CalrivoSerializeRoot.ReadEnum<OutputRate>(reader);
                 this.m_Mode = (TrackingMode2)CalrivoSerializeRoot.ReadEnum<TrackingMode2>(reader);
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -80,9 +80,9 @@ namespace DeviceMessages {
                 // Reads back the same single enum that ToBinaryStream writes, so a round trip
                 // keeps the camera id.
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

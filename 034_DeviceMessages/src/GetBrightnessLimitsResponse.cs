@@ -79,9 +79,9 @@ namespace DeviceMessages {
                 // UnPack replaces the field with the value read from the stream. The count
                 // argument is not used to check the length.
                 Globals.UnPack<BrightnessRange>(reader, out this.brightnessLimit);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

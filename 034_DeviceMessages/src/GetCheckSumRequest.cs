@@ -77,11 +77,11 @@ namespace DeviceMessages
 				                                // failed read leaves _flashArea as it was.
 				                                _flashAreaEnum = (FlashArea2)CalrivoSerializeRoot.ReadEnum<FlashArea2>(reader);
 				                                                                _flashArea = _flashAreaEnum;
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (System.Exception)
 			{
-				this.Parsed =  ParsedStatus.corrupt;
+				this.Parsed =  ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -68,11 +68,11 @@ namespace DeviceMessages
 				// Reads exactly one TU32 whatever count says; a short stream throws and the
 				// message is marked corrupt.
 				Globals.UnPack(reader, out _checkSum);
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (System.Exception)
 			{
-				this.Parsed =  ParsedStatus.corrupt;
+				this.Parsed =  ParsedStatus.Failed;
 				throw;
 			}
 		}

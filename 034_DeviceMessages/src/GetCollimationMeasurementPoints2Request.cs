@@ -139,11 +139,11 @@ namespace DeviceMessages
 				// The value read is cast to Sensor without any range check.
 				this.camera = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 
-				do { base.Parsed = ParsedStatus.Yes; } while(false);
+				do { base.Parsed = ParsedStatus.Complete; } while(false);
 			}
 			catch (Exception ex)
 			{
-                do { base.Parsed = ParsedStatus.Error; } while(false);
+                do { base.Parsed = ParsedStatus.Failed; } while(false);
                 throw;
 			}
 		}

@@ -92,12 +92,12 @@ namespace DeviceMessages
           try
           {
             // Nothing is read, so parsing always succeeds and count is not used.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; no read in the try can fail.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

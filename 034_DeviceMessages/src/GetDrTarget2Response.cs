@@ -119,12 +119,12 @@ namespace DeviceMessages
             // Reads one LaserPointerSettings and ignores count; a short payload throws into the
             // catch.
             Globals.UnPack<LaserPointerSettings>(reader, out _drTarget2);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Failed;
           }
           catch (Exception er)
           {
             // Marks the reply unparsed so partially read settings are not used.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

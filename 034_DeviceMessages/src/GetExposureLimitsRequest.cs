@@ -78,9 +78,9 @@ namespace DeviceMessages {
             try {
                 // Any exception from the reader marks the message as Error and is rethrown.
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -77,9 +77,9 @@ namespace DeviceMessages {
             try {
                 // Overwrites exposureLimit with the unpacked value. The count argument is ignored.
                 Globals.UnPack<GainTimeRange>(reader, out this.exposureLimit);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -7,32 +7,32 @@ using Brimeto.Types.Devices;
 namespace DeviceMessages
 {
 	/// <summary>
-	/// Response to command 3 on interface 39. It carries one ExposureSettings block read from the
+	/// Response to command 3 on interface 39. It carries one ExposureSettings2 block read from the
 	/// device, and its default timeout is 0.
 	/// </summary>
 	[Response]
 	[Obsolete]
 	internal class GetExposureResponse : DeviceResponse<GetExposureResponse>
 	{
-		private ExposureSettings exposureSettings;
+		private ExposureSettings2 exposureSettings;
 
 		public const byte FunctionCode = 3;
 
 		/// <summary>
-		/// Starts with a new ExposureSettings so that ToBinaryStream has a value to write before
+		/// Starts with a new ExposureSettings2 so that ToBinaryStream has a value to write before
 		/// any parse.
 		/// </summary>
 		public GetExposureResponse()
 		{
-			this.exposureSettings = new ExposureSettings();
+			this.exposureSettings = new ExposureSettings2();
 		}
 
-		public GetExposureResponse(ExposureSettings exposureSettings)
+		public GetExposureResponse(ExposureSettings2 exposureSettings)
 		{
 			this.exposureSettings = exposureSettings;
 		}
 
-		public ExposureSettings ExposureSettings
+		public ExposureSettings2 ExposureSettings2
 		{
 			get
 			{
@@ -105,8 +105,8 @@ namespace DeviceMessages
 		{
 			try
 			{
-				Globals.UnPack<ExposureSettings>(reader, out this.exposureSettings);
-				base.Parsed = ParsedStatus.Success;
+				Globals.UnPack<ExposureSettings2>(reader, out this.exposureSettings);
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

@@ -105,11 +105,11 @@ namespace DeviceMessages
       {
         // Failure marks Error and rethrows.
         Globals.UnPack(reader, out _focusDistance);
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

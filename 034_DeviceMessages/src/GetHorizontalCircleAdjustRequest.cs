@@ -94,12 +94,12 @@ namespace DeviceMessages
             {
 
                 // An empty request reads nothing; it is always PARSED.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

@@ -139,13 +139,13 @@ namespace DeviceMessages
                 // Mirror of the write: exactly one TD64.
                 Globals.UnPack(reader, out haDeltaRadians);
                 // Set only after the read succeeds.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing; haDeltaRadians may be left unchanged.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -128,11 +128,11 @@ namespace DeviceMessages
 				Globals.UnPack(reader, out noSamples);
 				faceSelection = (Mode1)CalrivoSerializeRoot.ReadEnum<Mode1>(reader);
 				cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-				base.Parsed = ParsedStatus.Successful;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.UnSuccessful;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

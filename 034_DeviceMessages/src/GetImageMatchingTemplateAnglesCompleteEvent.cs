@@ -88,9 +88,9 @@ namespace DeviceMessages {
                 // would silently exchange the angle and the deviation.
                 Globals.UnPack<DualAxisValue>(reader, out this.angle);
                 Globals.UnPack<DualAxisValue>(reader, out this.standardDeviation);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -67,11 +67,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Successful;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.UnSuccessful;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -111,11 +111,11 @@ namespace DeviceMessages {
       // The result of ReadEnum is cast to Sensor. If the device sends a number that is not a
       // declared member, it is kept as it is and not rejected.
       this.cameraId_Backing = ((Sensor)(Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<Sensor>(reader)));
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // Parsed is marked as failed before the exception propagates.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -113,11 +113,11 @@ namespace DeviceMessages {
 
       // The backing field is replaced by what UnPack produces through the out parameter.
       Brimeto.Types.Globals.UnPack(reader, out this.intrinsicCamProperties_Backing);
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -92,13 +92,13 @@ namespace DeviceMessages
           try
           {
             // There is nothing to read, so parsing always succeeds whatever count is.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; nothing in the try body reads from
             // the stream.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

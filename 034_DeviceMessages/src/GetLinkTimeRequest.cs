@@ -38,11 +38,11 @@ namespace DeviceMessages
 		    try
 		    {
 		        // With nothing to read, parsing always succeeds.
-		        base.Parsed = ParsedStatus.Fully;
+		        base.Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
-		        base.Parsed = ParsedStatus.Fail;
+		        base.Parsed = ParsedStatus.Failed;
 		        throw;
 		    }
 		}

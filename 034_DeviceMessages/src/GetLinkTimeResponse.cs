@@ -72,11 +72,11 @@ namespace DeviceMessages
 		    {
 		        // The string is the whole body; the count argument is not used.
 		        Globals.UnPack(reader, out linkTime);
-		        base.Parsed = ParsedStatus.Fully;
+		        base.Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
-		        base.Parsed = ParsedStatus.Fail;
+		        base.Parsed = ParsedStatus.Failed;
 		        throw;
 		    }
 		}

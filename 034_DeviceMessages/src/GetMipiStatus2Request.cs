@@ -54,9 +54,9 @@ namespace DeviceMessages {
         /// </summary>
         public override void ParseBinaryStream(BinaryReader reader, int count) {
             try {
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -77,9 +77,9 @@ namespace DeviceMessages {
             try {
                 // Reads exactly one TStringA. The count argument is not used to limit the read.
                 Globals.UnPack<TStringA>(reader, out this.status);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -93,13 +93,13 @@ namespace DeviceMessages
           try
           {
             // There is no payload to read, so parsing always succeeds and count is ignored.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; nothing in the try body reads from
             // the stream.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

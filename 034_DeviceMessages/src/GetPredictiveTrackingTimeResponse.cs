@@ -119,12 +119,12 @@ namespace DeviceMessages
             // ends in the catch.
             Globals.UnPack<TU32>(reader, out _time);
             // Static is set only once the TU32 has been read completely.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Failed;
           }
           catch (Exception er)
           {
             // Marks the reply unparsed so a failed read is not taken as a valid time.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

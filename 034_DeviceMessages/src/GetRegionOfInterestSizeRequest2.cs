@@ -104,11 +104,11 @@ namespace DeviceMessages
 			try
 			{
 				cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-				base.Parsed = ParsedStatus.Successful;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.UnSuccessful;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

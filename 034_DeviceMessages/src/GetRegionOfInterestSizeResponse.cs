@@ -145,11 +145,11 @@ namespace DeviceMessages
 				Globals.UnPack(reader, out this.height);
 
 				// Parsed is set to Yes only after both sizes are read.
-				do { base.Parsed = ParsedStatus.Yes; } while(false);
+				do { base.Parsed = ParsedStatus.Complete; } while(false);
 			}
 			catch (Exception ex)
 			{
-                do { base.Parsed = ParsedStatus.Error; } while(false);
+                do { base.Parsed = ParsedStatus.Failed; } while(false);
                 throw;
 			}
 		}

@@ -73,9 +73,9 @@ namespace DeviceMessages {
       try {
 
         // No fields in this function. No parsing required.
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       } catch( Exception /* ex */ ) {
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
 
@@ -195,11 +195,11 @@ namespace DeviceMessages {
         fRunStatus = (RunState)(CalrivoSerializeRoot.ReadEnum<RunState>(reader));
         // Replaces fHeating with a newly unpacked value rather than filling in the existing one.
         Brimeto.Types.Globals.UnPack(reader, out fHeating);
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       } catch (Exception /* ex */) {
         // Anything already read before the failure stays assigned, so fields can be partly updated
         // when Corrupted is set.
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
 

@@ -108,13 +108,13 @@ namespace DeviceMessages
             {
                 // Replaces the whole array field rather than appending to it.
                 Globals.UnPack<TArray<TaskCommand>>(reader, out this.m_RunningTasks);
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

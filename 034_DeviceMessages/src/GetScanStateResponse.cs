@@ -120,12 +120,12 @@ namespace DeviceMessages
             this._state = (ScanState2)CalrivoSerializeRoot.ReadEnum<ScanState2>(reader);
             // Parsed is set only after the read succeeds, so a half-read payload never reports
             // Static.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // On any read failure the message is marked unparsed before the exception propagates.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

@@ -155,11 +155,11 @@ namespace DeviceMessages
                 Globals.UnPack<TStringA>(reader, out this.firmwareVersion);
                 // Ok is set only after all four fields have been read; a short or bad stream
                 // leaves the state as Error.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -236,11 +236,11 @@ namespace DeviceMessages
         Globals.UnPack<TD64>(reader, out this.drMaxRangeInMeter);
         Globals.UnPack<TD64>(reader, out this.wavelengthInNanoMeter);
         Globals.UnPack<TD64>(reader, out this.groupRefractionIndex);
-        this.Parsed = ParsedStatus.SuccessfullyParsed;
+        this.Parsed = ParsedStatus.Complete;
       }
       catch (Exception ex)
       {
-        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -95,12 +95,12 @@ namespace DeviceMessages
             {
 
                 // An empty request reads nothing, so parsing always succeeds.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing so that callers do not see a stale PARSED.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

@@ -262,13 +262,13 @@ namespace DeviceMessages
               Globals.UnPack(reader, out this.wavelengthInNanoMeter);
               Globals.UnPack(reader, out this.groupRefractionIndex);
               // Set only once all eight reads have completed.
-              Parsed = ParsedStatus.PARSED;
+              Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
               // Fields read before the failure keep their new values while the rest keep the old
               // ones.
-              Parsed = ParsedStatus.NOT_PARSED;
+              Parsed = ParsedStatus.Failed;
               throw;
             }
         }

@@ -87,13 +87,13 @@ namespace DeviceMessages
                 // reflects the parsed data.
                 Globals.UnPack(reader, out _temperatureCompensationCoefficients);
                 //in the end of parse, the tsp_status must set to ParsedStatus.PARSED or ParsedStatus.BAD_PARSED
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception ex)
             {
                 Debug.WriteLine(string.Concat("Exception Error: "), ex.ToString());
-                base.Parsed = ParsedStatus.BadParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

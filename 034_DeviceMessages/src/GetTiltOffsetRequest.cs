@@ -109,13 +109,13 @@ namespace DeviceMessages
                 // The cast keeps whatever value ReadEnum produced, including values outside the
                 // defined members.
                 this.m_NumOfPoints = (CalibrationPointCount)CalrivoSerializeRoot.ReadEnum<CalibrationPointCount>(reader);
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -107,11 +107,11 @@ namespace DeviceMessages {
 
       // The Sensor cast does not check the value against the declared members.
       this.cameraId_Backing = ((Sensor)(Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<Sensor>(reader)));
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

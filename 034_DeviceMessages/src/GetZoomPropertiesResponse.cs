@@ -110,11 +110,11 @@ namespace DeviceMessages {
 
       // UnPack replaces the field through its out parameter.
       Brimeto.Types.Globals.UnPack(reader, out this.cameraZoomProperties_Backing);
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // Parsed is marked as failed before the exception propagates.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

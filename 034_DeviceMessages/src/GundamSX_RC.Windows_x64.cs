@@ -129,7 +129,7 @@ namespace DeviceMessages
             }
             catch (global::System.Exception ex)
             {
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -183,7 +183,7 @@ namespace DeviceMessages
             }
             catch (global::System.Exception ex)
             {
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -240,7 +240,7 @@ namespace DeviceMessages
             }
             catch (global::System.Exception ex)
             {
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -294,7 +294,7 @@ namespace DeviceMessages
             }
             catch (global::System.Exception ex)
             {
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -400,7 +400,7 @@ namespace DeviceMessages
             }
             catch (global::System.Exception ex)
             {
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
@@ -631,9 +631,13 @@ namespace DeviceMessages
             {
                 // The status is set to Error before rethrowing so callers can see the failure on
                 // the object even if they catch the exception.
-                this.Parsed = global::Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = global::Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }
+
+        public DistanceStatus d { get; set; }
+
+        public global::Brimeto.Types.TU32 e { get; set; } = new global::Brimeto.Types.TU32();
     }
 }

@@ -123,13 +123,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out airPressure);
 
                 // Ok is set only after all three fields were read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Fields read before the failure keep their new values, so none of them should be
                 // trusted when Parsed is Error.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -4,13 +4,12 @@ using System.Linq;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Interfaces.Utilities.Types;
 using Brimeto.Brasatec.Interfaces.Vision.Camera;
-using Brimeto.Brasatec.Interfaces.Vision.Camera.Hardware.Types;
 using Brimeto.Brasatec.Interfaces.Vision.Focus;
 using Brimeto.Brasatec.Interfaces.Vision.Image;
 using Brimeto.Brasatec.Interfaces.Vision.Panorama;
 using Brimeto.Brasatec.Interfaces.Vision.Property;
 using Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame;
-using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Feature.Focus;
+using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Focus;
 using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Panorama;
 using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Property;
 
@@ -113,7 +112,7 @@ namespace DeviceMessages
             double verticalFocus = 0, horizontalFocus = 0;
             try
             {
-                sensor.Instrument.GetDefaultAmbientFocus(out verticalFocus, out horizontalFocus);
+                sensor.Instrument.GetFaceOffsets(out verticalFocus, out horizontalFocus);
             }
             catch (BrasatecException)
             { }

@@ -168,11 +168,11 @@ namespace DeviceMessages
 				Globals.UnPack<TD64>(reader, out this._f2ScanLimit);
 				Globals.UnPack<TD64>(reader, out this._joystickHaSpeedLimit);
 				Globals.UnPack<TD64>(reader, out this._joystickVaSpeedLimit);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -6,6 +6,7 @@ using System.Reflection;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.Driver.XNPCommon;
+using Brimeto.Brasatec.Connection;
 using Brimeto.Brasatec.Driver.XNPCommon.Implementation;
 using Brimeto.Brasatec.Interfaces.Vision.Camera;
 
@@ -24,7 +25,7 @@ namespace DeviceMessages
 
         public CameraInformation CameraInfo { get; set; }
 
-        public InstrumentSensor(DriverBase driver) : base(driver)
+        public InstrumentSensor(Brimeto.Brasatec.Driver.XNPCommon.DriverBase driver) : base(driver)
         {
             XnpConnection = new Connection(typeof(InstrumentSensor).GetTypeInfo().Assembly, driver);
             InitXnpConnection();
@@ -147,7 +148,7 @@ namespace DeviceMessages
                 // the steps that actually completed.
                 camerasRegistered = instrumentManagerRegistered = false;
 
-                Instrument.RegisterInstrumentManager();
+                Instrument.GetScannerStatus();
                 instrumentManagerRegistered = true;
                 callback.ThrowIfCanceled();
 
@@ -159,8 +160,8 @@ namespace DeviceMessages
                 camerasRegistered = true;
                 callback.ThrowIfCanceled();
 
-                Instrument.Initialize();
-                Instrument.LoadConfiguration();
+                Instrument.GetDefaults();
+                Instrument.GetCapabilities();
                 EnsureConfigured();
                 // Services depend on the configuration just loaded, so they must be built after
                 // LoadConfiguration and EnsureConfigured, never before.
@@ -269,7 +270,7 @@ namespace DeviceMessages
                 try
                 {
                     if (instrumentManagerRegistered)
-                        Instrument.UnregisterInstrumentManager();
+                        Instrument.RemoveScannerStatus();
 
                     instrumentManagerRegistered = false;
                 }

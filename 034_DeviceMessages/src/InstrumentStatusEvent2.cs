@@ -126,13 +126,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out airPressure);
 
                 // Parsed is set to Ok only after every field was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // A partly read event is marked Error before the exception goes back to the
                 // caller, so callers can tell a half-filled event from a good one.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -131,9 +131,9 @@ namespace DeviceMessages {
         Brimeto.Types.Globals.UnPack( reader, out fOffsetHw );
         Brimeto.Types.Globals.UnPack( reader, out fPacketSize );
         Brimeto.Types.Globals.UnPack( reader, out fPacketsInTransfer );
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       } catch( Exception ) {
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -113,12 +113,12 @@ namespace DeviceMessages {
         Brimeto.Types.Globals.UnPack( reader, out fOffsetHw );
         Brimeto.Types.Globals.UnPack( reader, out fPacketSize );
         Brimeto.Types.Globals.UnPack( reader, out fPacketsInTransfer );
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       }
       catch( Exception ) {
         // Marks the message Corrupted before rethrowing, so a failed parse is never reported as
         // Successful.
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
     }

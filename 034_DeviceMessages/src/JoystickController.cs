@@ -70,7 +70,7 @@ namespace DeviceMessages
 				// Starting marks the span while the instrument call runs; Turning is set only if
 				// that call returns.
 				TurningState = TurningState.Starting;
-				sensor.Instrument.ChangeFaceBottomLimited(yawChange, hDist);
+				sensor.Instrument.SetSpeeds(yawChange, hDist);
 				TurningState = TurningState.Turning;
 			}
 			catch (NotConnectedException exception)
@@ -121,11 +121,11 @@ namespace DeviceMessages
 
 				if (slowDown == false)
 				{
-					sensor.Instrument.CancelJoystick();
+					sensor.Instrument.Halt();
 				}
 				else
 				{
-					sensor.Instrument.StopJoystick();
+					sensor.Instrument.HaltAndWait();
 				}
 
 				TurningState = TurningState.Ready;

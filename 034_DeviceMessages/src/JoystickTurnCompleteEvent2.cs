@@ -80,11 +80,11 @@ namespace DeviceMessages
             {
                 // This event carries no fields, so nothing is read from the stream and parsing
                 // always ends as Ok.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -127,13 +127,13 @@ namespace DeviceMessages
             {
                 Globals.UnPack<TD64>(reader, out this.m_HSpeed);
                 Globals.UnPack<TD64>(reader, out this.m_VSpeed);
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -120,11 +120,11 @@ namespace DeviceMessages
 			{
 				Globals.UnPack<TD64>(reader, out this._hSpeed);
 				Globals.UnPack<TD64>(reader, out this._vSpeed);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

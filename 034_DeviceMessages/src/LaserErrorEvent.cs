@@ -47,11 +47,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -117,12 +117,12 @@ namespace DeviceMessages
           {
             // Reads that one byte; count is not checked.
             Globals.UnPack<TU8>(reader, out _periods);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // A failed read marks the request unparsed before rethrowing.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

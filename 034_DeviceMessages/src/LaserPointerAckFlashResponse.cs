@@ -91,12 +91,12 @@ namespace DeviceMessages
           try
           {
             // No fields to read, so parsing always reports Static and ignores any bytes present.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; nothing in the try body can fail.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

@@ -76,7 +76,7 @@ namespace DeviceMessages
             var step2 = new CalibrationStepAutomatic(AutomaticAction.Measure, MeasureAndUpdateFace1);
             Step2MeasureOnFace1 = step2;
             // Lets a cancel request stop the instrument while it is measuring.
-            step2.SetCancelAction(_sensor.Instrument.Cancel);
+            step2.SetCancelAction(_sensor.Instrument.StopMeasurement);
 
             var step3 = new CalibrationStepAutomatic(AutomaticAction.ChangeFace, ChangeFace);
             Step3ChangeFace = step3;
@@ -86,7 +86,7 @@ namespace DeviceMessages
 
             var step5 = new CalibrationStepAutomatic(AutomaticAction.Measure, MeasureAndUpdateFace2);
             Step5MeasureOnFace2 = step5;
-            step5.SetCancelAction(_sensor.Instrument.Cancel);
+            step5.SetCancelAction(_sensor.Instrument.StopMeasurement);
 
             Step6Result = new CalibrationStepResult(ProcessResults);
 
@@ -164,7 +164,7 @@ namespace DeviceMessages
 
 		private void ChangeFace(IEnumerable<ICalibrationParameter> p)
 		{
-			_sensor.Instrument.ChangeFace();
+			_sensor.Instrument.WaitForCompletion();
 		}
 		
 		private void MeasureAndUpdateFace2(IEnumerable<ICalibrationParameter> p)

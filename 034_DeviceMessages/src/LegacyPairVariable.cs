@@ -115,13 +115,13 @@ namespace DeviceMessages
                 // convert bits to PositionPair class
                 Globals.UnPack<PositionPair>(reader, out va);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed records ERROR before rethrowing, so ha may already be replaced while va
                 // is not.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

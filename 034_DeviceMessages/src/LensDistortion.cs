@@ -168,5 +168,17 @@ namespace DeviceMessages
                 throw;
             }
         }
+
+        public TD64 thirdOrderRadial { get; set; } = new TD64();
+
+        public TD64 thirdOrderTan { get; set; } = new TD64();
+
+        public TD64 fourthOrderTwist { get; set; } = new TD64();
+
+        public TD64 fifthOrderRadial { get; set; } = new TD64();
+
+        public TD64 fifthOrderTan { get; set; } = new TD64();
+
+        public TD64 fifthOrderTwist { get; set; } = new TD64();
     }
 }

@@ -254,13 +254,13 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.element32);
                 Globals.UnPack<TD64>(reader, out this.element33);
                 // Marked VALID only after all nine reads succeed.
-                base.Parsed = ParsedStatus.VALID;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Any read failure marks the message as ERROR and rethrows; elements already read
                 // keep their new values, so the matrix may be partly overwritten.
-                base.Parsed = ParsedStatus.ERROR;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

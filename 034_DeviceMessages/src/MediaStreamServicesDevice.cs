@@ -346,11 +346,11 @@ namespace DeviceMessages
                 // Parsed is set only after the array has been read completely. A throw during
                 // unpacking marks the message as bad data and still propagates to the caller.
                 Globals.UnPack(reader, out images);
-                Parsed = ParsedStatus.Parsed;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.NotParsedBadData;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -563,11 +563,11 @@ namespace DeviceMessages
 
                 // Parsed is set only when all four fields were read. Any exception on the way
                 // marks the event as bad data and is rethrown.
-                Parsed = ParsedStatus.Parsed;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.NotParsedBadData;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -670,11 +670,11 @@ namespace DeviceMessages
                 // A short stream fails here and leaves the event marked as bad data before the
                 // exception propagates.
                 Globals.UnPack(reader, out imageNumber);
-                Parsed = ParsedStatus.Parsed;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.NotParsedBadData;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1398,11 +1398,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.NotParsedBadData;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1480,11 +1480,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.NotParsedBadData;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -290,18 +290,20 @@ namespace DeviceMessages
 
                 // Parsed is set to Parsed_Ok only after all six fields were read without an
                 // exception.
-                Parsed = ParsedStatus.Parsed_Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On failure Parsed records the error before the exception is rethrown, so callers
                 // that catch it can still inspect the status. Fields read before the failure keep
                 // their new values, so the object may hold a mix of old and new data.
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
         #endregion Serialization
+
+        public AngularPosition l { get; set; } = new AngularPosition();
     }
     /// <summary>
     /// This message is used to lock and unlock the tilt and azimuth axis for the laser 
@@ -458,12 +460,12 @@ namespace DeviceMessages
                 this.lockMode = (LockMode)CalrivoSerializeRoot.ReadEnum<LockMode>(reader);
 
                 // Parsed_Ok is set only after the enum was read successfully.
-                Parsed = ParsedStatus.Parsed_Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The error status is recorded before rethrowing so callers can still inspect it.
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -621,13 +623,13 @@ namespace DeviceMessages
                 /// Unpack LaserPointer
                 this.laserPointer = (LaserPointer)CalrivoSerializeRoot.ReadEnum<LaserPointer>(reader);
 
-                Parsed = ParsedStatus.Parsed_Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The error status is recorded before rethrowing, so the failure stays visible on
                 // the object.
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -808,13 +810,13 @@ namespace DeviceMessages
                 /// Unpack Vertical
                 Globals.UnPack(reader, out this.vertical);
 
-                Parsed = ParsedStatus.Parsed_Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The error status is recorded before rethrowing; horizontal may already hold a
                 // new value if reading vertical failed.
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

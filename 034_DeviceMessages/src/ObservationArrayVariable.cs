@@ -123,7 +123,7 @@ namespace DeviceMessages
 				// set to Successful only after the unpack returns.
 				Globals.UnPack(reader, out _observations);
 
-				Parsed = ParsedStatus.Successful;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception exception)
 			{

@@ -268,13 +268,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.m_maxVoltage);
                 Globals.UnPack(reader, out this.m_ignoreWarmUpPulseCount);
                 // Parsed becomes Ok only after all five fields are read.
-                this.Parsed = Brimeto.Types.ParsedStatus.Ok;
+                this.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On failure, fields read before the error keep their new values and Parsed is set
                 // to Error before the exception is rethrown.
-                this.Parsed = Brimeto.Types.ParsedStatus.Error;
+                this.Parsed = Brimeto.Types.ParsedStatus.Failed;
                 throw;
             }
         }

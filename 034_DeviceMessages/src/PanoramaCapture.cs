@@ -76,7 +76,7 @@ namespace DeviceMessages
 		{
 			// The device's counts are narrowed to ushort, so values above 65535 wrap. The
 			// elapsed-time figure is measured from panoramaStartTime, which BeginPanorama sets.
-			PanoramaEstimate estimate = SxSeriesInstrument.CreatePanoramaEstimate((ushort)update.Estimation.ImagesDone, (ushort)update.Estimation.ImagesTotal, panoramaStartTime, (int)update.Estimation.TimeRemaining, instrumentSensor.XnpConnection.UsesCirronet);
+			PanoramaEstimate estimate = SxSeriesInstrument.CreatePanoramaEstimate((ushort)update.Estimation.ImagesCaptured, (ushort)update.Estimation.ImagesTotal, panoramaStartTime, (int)update.Estimation.TimePredicted, instrumentSensor.XnpConnection.UsesCirronet);
 			FirePanoramaStatusUpdate(new PanoramaStatusUpdateEventArgs(estimate));
 		}
 
@@ -87,7 +87,7 @@ namespace DeviceMessages
 			// Panorama images are passed on as bitmap files with auto white balance and the
 			// camera's current zoom step.
 			IImageCapture capture = new StillImageCapture(ImageFormatType.BitmapFile, stream, WhiteBalanceType.Auto, update.ImageProperties, properties, zoomStep, 0);
-			FirePanoramaImageUpdate(new PanoramaUpdateEventArgs(capture, (ushort)update.Estimation.ImagesDone));
+			FirePanoramaImageUpdate(new PanoramaUpdateEventArgs(capture, (ushort)update.Estimation.ImagesCaptured));
 		}
 
 		public override IEnumerable<CaptureParameterType> ListSupportedCaptureParameterTypes()

@@ -112,13 +112,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out imageCount);
 
                 // Ok is set only after the image count was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marked Error before rethrowing, so a failed read is visible in the status as
                 // well as through the exception.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -108,7 +108,7 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.active);
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 // Success is recorded only after both fields are read.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -128,7 +128,7 @@ namespace DeviceMessages
 				// Parsed becomes Successful only when the unpack returns normally.
 				Globals.UnPack(reader, out _passbySteps);
 
-				Parsed = ParsedStatus.Successful;
+				Parsed = ParsedStatus.Complete;
 				return; 
 			}
 			catch (Exception exception)

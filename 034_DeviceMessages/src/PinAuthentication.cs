@@ -32,7 +32,7 @@ namespace DeviceMessages
             _sensor.CommandBegin("SetAuthenticationPin");
             try
             {
-                _sensor.Instrument.SetAuthenticationPin(pin);
+                _sensor.Instrument.SetPin(pin);
             }
             catch (System.Exception ex)
             {
@@ -70,7 +70,7 @@ namespace DeviceMessages
             _sensor.CommandBegin(command);
             try
             {
-                _sensor.Instrument.GetAuthentication(out pin, out puk);
+                _sensor.Instrument.GetPinPuk(out pin, out puk);
             }
             catch (System.Exception ex)
             {

@@ -98,7 +98,7 @@ namespace DeviceMessages {
         public override void ParseBinaryStream(BinaryReader reader, int count) {
             try {
                 Globals.UnPack(reader, out this.points);
-                this.Parsed = ParsedStatus.Parsed;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception) {
                 this.Parsed = ParsedStatus.Failed;

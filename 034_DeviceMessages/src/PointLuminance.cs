@@ -116,7 +116,7 @@ namespace DeviceMessages {
             try {
                 Globals.UnPack(reader, out this.position);
                 Globals.UnPack(reader, out this.luminance);
-                this.Parsed = ParsedStatus.Parsed;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception) {
                 this.Parsed = ParsedStatus.Failed;

@@ -127,11 +127,11 @@ namespace DeviceMessages
 			{
 				this._resolution = (PanoramaResolution3)(object)CalrivoSerializeRoot.ReadEnum<PanoramaResolution3>(reader);
 				Globals.UnPack<TArray<DualAxisValue>>(reader, out this._vertices);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -71,11 +71,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

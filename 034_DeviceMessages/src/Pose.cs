@@ -139,13 +139,13 @@ namespace DeviceMessages
                 // rather than filling them in.
                 Brimeto.Types.Globals.UnPack(reader, out Translation);
                 Brimeto.Types.Globals.UnPack(reader, out Rotation);
-                Parsed = ParsedStatus.PACKAGE_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is set before rethrowing; if the rotation fails, the translation has
                 // already been replaced.
-                Parsed = ParsedStatus.PARSE_ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -128,11 +128,11 @@ namespace DeviceMessages
 				// and rethrows.
 				Globals.UnPack(reader, out x);
 				Globals.UnPack(reader, out y);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch
 			{
-				base.Parsed = ParsedStatus.ERROR;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

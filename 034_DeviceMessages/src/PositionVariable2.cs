@@ -116,13 +116,13 @@ namespace DeviceMessages
                 // convert bits to TSyncTime class
                 Globals.UnPack<TSyncTime>(reader, out dynamicMeasurePosition);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is marked ERROR before rethrowing, so a caller that catches the exception
                 // can tell that the fields may be partly overwritten.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

@@ -75,9 +75,9 @@ namespace DeviceMessages {
             try {
                 // Reads one TBool and ignores count.
                 Globals.UnPack<TBool>(reader, out this.success);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

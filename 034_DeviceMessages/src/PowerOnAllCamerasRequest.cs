@@ -79,9 +79,9 @@ namespace DeviceMessages {
                 // Reads the single enum written by ToBinaryStream. A failure marks the message as
                 // Error and rethrows.
                 this.powerState = (DevicePowerState)CalrivoSerializeRoot.ReadEnum<DevicePowerState>(reader);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -76,9 +76,9 @@ namespace DeviceMessages {
             try {
                 // Reads only the success flag. The count argument is ignored.
                 Globals.UnPack<TBool>(reader, out this.success);
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

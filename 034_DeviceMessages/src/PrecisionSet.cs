@@ -163,12 +163,20 @@ namespace DeviceMessages {
                 Globals.UnPack(reader, out this.vaPrecision);
                 Globals.UnPack(reader, out this.edmPrecisionMeter);
                 Globals.UnPack(reader, out this.edmPrecisionPpm);
-                this.Parsed = ParsedStatus.Parsed;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception) {
                 this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
+
+        public TD64 f { get; set; } = new TD64();
+
+        public TD64 g { get; set; } = new TD64();
+
+        public TD64 h { get; set; } = new TD64();
+
+        public TD64 i { get; set; } = new TD64();
     }
 }

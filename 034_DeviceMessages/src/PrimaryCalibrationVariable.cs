@@ -149,13 +149,13 @@ namespace DeviceMessages
                 // Replaces the wrapped instance with a freshly unpacked one.
                 Globals.UnPack(reader, out _calibrationParams);
                 //in the end of parse, the tsp_status must set to ParsedStatus.PARSED or ParsedStatus.BAD_PARSED
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception e)
             {
                 Debug.WriteLine(string.Concat("Exception Error: "), e.ToString());
-                base.Parsed = ParsedStatus.BadParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

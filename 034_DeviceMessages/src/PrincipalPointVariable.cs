@@ -132,11 +132,11 @@ namespace DeviceMessages {
 
       // The count argument is not used. TArray decoding sets how many entries are read.
       Brimeto.Types.Globals.UnPack(reader, out this.cpp_Backing);
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -31,7 +31,7 @@ namespace DeviceMessages
             var calibrationStep2 = (CalibrationStep)Step2AutolockCalibration;
             // Cancelling step 2 forwards to the instrument so the running measurement is stopped
             // there.
-            calibrationStep2.SetCancelAction(sensor.Instrument.CancelCalibration);
+            calibrationStep2.SetCancelAction(sensor.Instrument.ClearAlignment);
             brasatecCalibrationBase = calibrationBase;
             calibrationRunner = new CalibrationRunner(OnCalibrationStepChanged, Step1AimToTarget, Step2AutolockCalibration, Step3Results);
         }
@@ -46,7 +46,7 @@ namespace DeviceMessages
             {
                 flag = icalibrationParameterIgnoreWarning.Ignore;
             }
-            this.collimationEvent = instrumentSensor.Instrument.GetTrackerCollimationError();
+            this.collimationEvent = instrumentSensor.Instrument.GetInstrumentInfo();
             bool canIgnore;
             // NoTarget, TargetLost and NoDistance abort the step with target exceptions, and any
             // status not listed here aborts it with a CalibrationException. Only Ok, Warning and
@@ -160,7 +160,7 @@ namespace DeviceMessages
                         // The errors are written to the instrument only when the runner reports
                         // Checked. Any other state, apart from Cancelled, leaves the instrument's
                         // stored values unchanged.
-                        instrumentSensor.Instrument.SetTrackerCollimationError(new AnglePair(collimationEvent.Error.HorizontalAngle, collimationEvent.Error.VerticalAngle));
+                        instrumentSensor.Instrument.SetTargetOffset(new AnglePair(collimationEvent.Error.HorizontalAngle, collimationEvent.Error.VerticalAngle));
                         break;
                 }
             }

@@ -75,11 +75,11 @@ namespace DeviceMessages
 			try
 			{
 				Globals.UnPack(reader, out functionInterface);
-				base.Parsed = ParsedStatus.Fully;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.Fail;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -93,11 +93,11 @@ namespace DeviceMessages
 		        // The interface byte comes before the array on the wire and must be read first.
 		        Globals.UnPack(reader, out functionInterface);
 		        Globals.UnPack(reader, out regFunctions);
-		        base.Parsed = ParsedStatus.Fully;
+		        base.Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
-		        base.Parsed = ParsedStatus.Fail;
+		        base.Parsed = ParsedStatus.Failed;
 		        throw;
 		    }
 		}

@@ -90,12 +90,12 @@ namespace DeviceMessages
 			    Globals.UnPack<TArray<RegisterDataValue>>(reader, out _dataRegisterPairs);
 
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Ende der Methode ausgefuehrt werden.
-			    Parsed = ParsedStatus.Ok;
+			    Parsed = ParsedStatus.Failed;
 		    }
 		    catch (Exception)
 		    {
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Anfang des catch-Block ausgefuehrt werden.
-			    Parsed = ParsedStatus.Error;
+			    Parsed = ParsedStatus.Failed;
 			    throw;
 		    }
 	    }

@@ -41,12 +41,12 @@ namespace DeviceMessages
            try
            {
 			   //No Parameters to be Read for this Response
-               this.Parsed = ParsedStatus.OK;
+               this.Parsed = ParsedStatus.Complete;
            }
            catch (System.Exception)
            {
                // Records the corrupt status first, then rethrows the original exception unchanged.
-               this.Parsed = ParsedStatus.corrupt;
+               this.Parsed = ParsedStatus.Failed;
                throw;
            }
        }

@@ -139,11 +139,11 @@ namespace DeviceMessages
 				// message is marked ReceivedInvalid.
 				Globals.UnPack<DualAxisValue>(reader, out this._upperLeftCorner);
 				Globals.UnPack<DualAxisValue>(reader, out this._lowerRightCorner);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

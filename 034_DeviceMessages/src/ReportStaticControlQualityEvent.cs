@@ -96,13 +96,13 @@ namespace DeviceMessages
             try
             {
                 this.quality = (xu) CalrivoSerializeRoot.ReadEnum<xu>(reader);
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is recorded on the message and the exception is rethrown so it still
                 // reaches the caller.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

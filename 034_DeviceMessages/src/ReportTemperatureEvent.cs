@@ -97,13 +97,13 @@ namespace DeviceMessages
             {
                 Globals.UnPack<TD32>(reader, out this.temperature);
                 // Parsed is set to OK only after the temperature has been read.
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is recorded on the message and the exception is rethrown so the
                 // caller still sees it.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

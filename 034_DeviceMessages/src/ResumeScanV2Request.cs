@@ -94,13 +94,13 @@ namespace DeviceMessages
           {
             // The request carries no fields, so parsing reads nothing and always succeeds
             // regardless of count.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; nothing in the try body can fail
             // here.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

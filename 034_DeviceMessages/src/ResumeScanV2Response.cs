@@ -119,12 +119,12 @@ namespace DeviceMessages
             // Reads one TStringA and ignores count; a malformed length makes UnPack throw into the
             // catch.
             Globals.UnPack<TStringA>(reader, out _scanHeaderFileName);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Failed;
           }
           catch (Exception er)
           {
             // Marks the reply unparsed so a half-read file name is not used.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

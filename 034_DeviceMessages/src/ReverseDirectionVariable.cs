@@ -151,11 +151,11 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<TBool>(reader, out this.reverseDirection);
-                base.Parsed = ParsedStatus.SUCCSESS;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.FAILED;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

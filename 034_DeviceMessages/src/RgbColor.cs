@@ -145,11 +145,11 @@ namespace DeviceMessages
 				Globals.UnPack(reader, out red);
 				Globals.UnPack(reader, out green);
 				Globals.UnPack(reader, out blue);
-				base.Parsed = ParsedStatus.Successful;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.UnSuccessful;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

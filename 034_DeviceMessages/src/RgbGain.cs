@@ -210,7 +210,7 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this._Green);
                 Globals.UnPack<TD64>(reader, out this._Blue);
                 // Parsed becomes Success only after all three channels have been read.
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)

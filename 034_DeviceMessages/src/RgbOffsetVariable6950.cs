@@ -182,11 +182,11 @@ namespace DeviceMessages
                 Globals.UnPack<TS32>(reader, out this.offsetGreen);
                 Globals.UnPack<TS32>(reader, out this.offsetBlue);
                 // Marked Parsed only after all three channels have been read.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.NotParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -167,7 +167,7 @@ namespace DeviceMessages
                 Brimeto.Types.Globals.UnPack(reader, out this.predictedDuration);
                 // Set only after all four fields unpacked; if any read throws, earlier fields may
                 // already hold new values while Parsed reports Failed.
-                base.Parsed = Brimeto.Types.ParsedStatus.Parsed;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
@@ -284,7 +284,7 @@ namespace DeviceMessages
             try
             {
                 Brimeto.Types.Globals.UnPack(reader, out this.sweep);
-                base.Parsed = Brimeto.Types.ParsedStatus.Parsed;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {
@@ -784,7 +784,7 @@ namespace DeviceMessages
                 // The count argument is not used here; the array length comes from however UnPack
                 // reads the TArray from the stream.
                 Brimeto.Types.Globals.UnPack(reader, out this.points);
-                base.Parsed = Brimeto.Types.ParsedStatus.Parsed;
+                base.Parsed = Brimeto.Types.ParsedStatus.Complete;
             }
             catch (System.Exception)
             {

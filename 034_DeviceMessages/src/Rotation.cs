@@ -140,13 +140,13 @@ namespace DeviceMessages
                 Brimeto.Types.Globals.UnPack(reader, out Rxx);
                 Brimeto.Types.Globals.UnPack(reader, out Ryy);
                 Brimeto.Types.Globals.UnPack(reader, out Rzz);
-                Parsed = ParsedStatus.PACKAGE_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is set to PARSE_ERROR before rethrowing, so it never stays at
                 // PACKAGE_OK after a failed read.
-                Parsed = ParsedStatus.PARSE_ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -166,13 +166,13 @@ namespace DeviceMessages
             #endregion
             // Full is set only after the field has been read. If the read throws, this line is
             // never reached and the catch below records None instead.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Failed;
          }
          catch(Exception reqEx_)
          {
             // Setting None before rethrowing stops a caller that inspects Parsed after the
             // exception from seeing a status left over from an earlier parse of this instance.
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -284,11 +284,11 @@ namespace DeviceMessages
             #endregion
             // With no fields to read, parsing always reports Full without touching the reader or
             // using count.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -579,11 +579,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // No payload, so parsing always ends Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -694,11 +694,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // There are no fields, so parsing always reports Full, whatever count is.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -808,11 +808,11 @@ namespace DeviceMessages
             #region ... comment
             #pragma warning disable 1591
             #endregion
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -969,11 +969,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // Full is reached only if the unpack above did not throw.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1082,11 +1082,11 @@ namespace DeviceMessages
             #region ... comment
             #pragma warning disable 1591
             #endregion
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1196,11 +1196,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // There is nothing to read, so parsing always reports Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1359,11 +1359,11 @@ namespace DeviceMessages
             #endregion
             // Full only after the state has been read. A short or failed read goes to the catch
             // and leaves Parsed as None.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Failed;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1521,11 +1521,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // Full is set only when the mode was read without an exception.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1636,11 +1636,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // No payload, so parsing always ends Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1750,11 +1750,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // Nothing to read, so parsing always reports Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -1864,11 +1864,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // No payload, so parsing always ends Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -2137,11 +2137,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // No fields, so parsing always reports Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -2252,11 +2252,11 @@ namespace DeviceMessages
             #pragma warning disable 1591
             #endregion
             // The request has no fields, so parsing always reports Full.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }
@@ -2494,11 +2494,11 @@ namespace DeviceMessages
             #endregion
             // Full only after all four limits have been unpacked. The count argument is not
             // checked against the size of the four values.
-            Parsed = ParsedStatus.Full;
+            Parsed = ParsedStatus.Complete;
          }
          catch(Exception reqEx_)
          {
-            Parsed = ParsedStatus.None;
+            Parsed = ParsedStatus.Failed;
             throw ;
          }
       }

@@ -4,14 +4,6 @@ using System.IO;
 using Brimeto.Brasatec.DriverCommon.Core.Windows;
 
 
-using Brimeto.Brasatec.Interfaces.Portable;
-using Brimeto.Brasatec.Interfaces.Scanner.Portable;
-using Brimeto.Brasatec.Interfaces.Vision.Portable;
-using Brimeto.Brasatec.DriverCommon.Interfaces.Windows;
-using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Windows;
-using Brimeto.Brasatec.Interfaces.TotalStation.Portable;
-using Brimeto.Brasatec.DriverCommon.Interfaces.Scanner.Windows;
-using Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Windows;
 
 using Brimeto.Types;
 using Brimeto.Types.Devices;
@@ -193,11 +185,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out distData);
                 Globals.UnPack(reader, out focusProperties);
                 Globals.UnPack(reader, out edmProperties);
-                Parsed = ParsedStatus.ParsedOK;
+                Parsed = ParsedStatus.Complete;
 
                 
             }
-            catch (Exception) { Parsed = ParsedStatus.ParseFail; throw; }
+            catch (Exception) { Parsed = ParsedStatus.Failed; throw; }
         }
     }
     #endregion
@@ -356,9 +348,9 @@ namespace DeviceMessages
             {
                 // Reads only the one double value; the count argument is not used in this method.
                 Globals.UnPack(reader, out storedValue);
-                Parsed = ParsedStatus.ParsedOK;
+                Parsed = ParsedStatus.Complete;
             }
-            catch (Exception) { Parsed = ParsedStatus.ParseFail; throw; }
+            catch (Exception) { Parsed = ParsedStatus.Failed; throw; }
         }
     }
     #endregion

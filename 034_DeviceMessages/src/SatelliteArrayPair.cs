@@ -122,7 +122,7 @@ namespace DeviceMessages {
 				Globals.UnPack(reader, out _device_delta_north);
 				Globals.UnPack(reader, out _device_delta_east);
 			} catch(Exception) {
-				Parsed = ParsedStatus.ParseFailed;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

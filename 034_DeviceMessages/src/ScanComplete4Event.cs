@@ -100,11 +100,11 @@ namespace DeviceMessages {
         Globals.UnPack(reader, out this.tiltAnglesDifference);
         this.scanCompletionStatus = (ScanCompletionStatus)CalrivoSerializeRoot.ReadEnum<ScanCompletionStatus>(reader);
         // Success is set only after every field has been read.
-        base.Parsed = ParsedStatus.Success;
+        base.Parsed = ParsedStatus.Complete;
       } catch (Exception) {
         // Parsed is marked Failure before rethrowing, so callers can inspect the status even after
         // the exception.
-        base.Parsed = ParsedStatus.Failure;
+        base.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -113,13 +113,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out fileCount);
 
                 // Ok is set only after the file count was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The event is marked Error before the exception is passed on, so a failed read is
                 // never left looking parsed.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -123,11 +123,11 @@ namespace DeviceMessages
 			{
 				Globals.UnPack<DualAxisValue>(reader, out this._topLeft);
 				Globals.UnPack<DualAxisValue>(reader, out this._bottomRight);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ReceivedInvalid;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

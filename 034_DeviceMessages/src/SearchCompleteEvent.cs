@@ -115,13 +115,13 @@ namespace DeviceMessages
                     CalrivoSerializeRoot.ReadEnum<SearchResult>(reader);
 
                 // Ok is set only after the result was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marked Error first and then rethrown, so callers see both the failed status and
                 // the original exception.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -157,13 +157,13 @@ namespace DeviceMessages
                 // parsed data.
                 Globals.UnPack(reader, out _stagingCalibrationParameters);
                 //in the end of parse, the tsp_status must set to ParsedStatus.PARSED or ParsedStatus.BAD_PARSED
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception e)
             {
                 Debug.WriteLine(string.Concat("Exception Error: "), e.ToString());
-                base.Parsed = ParsedStatus.BadParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

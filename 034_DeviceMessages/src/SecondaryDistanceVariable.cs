@@ -113,12 +113,12 @@ namespace DeviceMessages
 			try
 			{
 				reader.UnPack(out _principalPointOffset);
-				Parsed = ParsedStatus.VariableParsed;
+				Parsed = ParsedStatus.Complete;
 
 			}
 			catch (Exception)
 			{
-				Parsed = ParsedStatus.VariableParseError;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

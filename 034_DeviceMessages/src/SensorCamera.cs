@@ -50,7 +50,7 @@ namespace DeviceMessages
             sensor.Instrument.RegisterCamera(base.CameraInfo);
         }
 
-        protected virtual void LoadImagingProperties()
+        protected internal virtual void LoadImagingProperties()
         {
             // Starts empty so a failed intrinsics read leaves the camera with no intrinsic
             // properties rather than failing construction.

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation;
+using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.Interfaces.TotalStation.ServoFocusAdvanced;
 using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.ServoFocusAdvanced;
 using Brimeto.Brasatec.Interfaces.Vision.Camera;
@@ -144,7 +145,7 @@ namespace DeviceMessages
             {
                 IServoFocusAdvancedParameterFocusMode focusModeParameterSET = ((IServoFocusAdvancedParameterFocusMode)(parameter));
                 // Any mode other than Auto is sent to the instrument as Manual.
-                _sensor.Instrument.SetMode(((focusModeParameterSET.Mode == FocusMode.Auto) ? FocusMode2.Auto : FocusMode2.Manual), default(CameraInformation), SxSeriesInstrument.ToggleState.On);
+                _sensor.Instrument.SetMode(((focusModeParameterSET.Mode == FocusMode.Auto) ? FocusMode2.FocusAuto : FocusMode2.FocusManual), default(CameraInformation), SxSeriesInstrument.ToggleState.On);
                 // The local mode is updated only after SetMode returns, so a throwing call leaves
                 // the previous value in place.
                 this.focusModeParameterGET = focusModeParameterSET.Mode;

@@ -116,12 +116,12 @@ namespace DeviceMessages
           {
             // Reads one LaserPointerSettings and ignores count; extra bytes after it stay unread.
             Globals.UnPack<LaserPointerSettings>(reader, out _drTarget2);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // A failed unpack leaves the request unparsed and rethrows.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

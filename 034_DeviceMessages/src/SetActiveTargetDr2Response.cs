@@ -91,12 +91,12 @@ namespace DeviceMessages
           try
           {
             // No fields to read, so any bytes present are ignored and the status is always Static.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; the try body cannot fail.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

@@ -87,10 +87,10 @@ namespace DeviceMessages {
     public override void ParseBinaryStream(BinaryReader reader, int count) {
       try {
         Globals.UnPack(reader, out this.prismTarget);
-        base.Parsed = ParsedStatus.Success;
+        base.Parsed = ParsedStatus.Complete;
       } catch (Exception) {
         // Status is set before rethrow so a failed parse is recorded.
-        base.Parsed = ParsedStatus.Failure;
+        base.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

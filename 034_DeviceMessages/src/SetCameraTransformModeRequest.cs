@@ -135,13 +135,13 @@ namespace DeviceMessages
                 // The cast result is not checked against the defined Mode members here.
                 this.mode = (Mode)CalrivoSerializeRoot.ReadEnum<Mode>(reader);
                 // Reached only if the read did not throw.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
                 
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -95,12 +95,12 @@ namespace DeviceMessages
             {
 
                 // No payload; always PARSED.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

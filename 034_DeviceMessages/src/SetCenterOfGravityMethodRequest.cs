@@ -133,11 +133,11 @@ namespace DeviceMessages
                 Globals.UnPack<TU32>(reader, out this.qLimit);
                 // Success is set only after both fields are read. On any exception Parsed becomes
                 // FAILED and the exception is rethrown.
-                base.Parsed = ParsedStatus.SUCCSESS;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.FAILED;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -79,10 +79,10 @@ namespace DeviceMessages {
 		/// </summary>
 		public override void ParseBinaryStream(BinaryReader reader, Int32 count) {
 			try {
-				base.Parsed = ParsedStatus.Ok;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
-				base.Parsed = ParsedStatus.Error;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

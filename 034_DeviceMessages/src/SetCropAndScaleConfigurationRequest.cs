@@ -287,11 +287,11 @@ namespace DeviceMessages
                 Globals.UnPack<TU64>(reader, out this.g);
                 // This is reached only after all seven fields have been read. On failure, the
                 // fields read before the error keep their new values.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -96,13 +96,13 @@ namespace DeviceMessages
             try
             {
 
-                Parsed = ParsedStatus.Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
                 // This can only be reached if setting Parsed itself throws. The exception is
                 // rethrown after the status is recorded.
-                Parsed = ParsedStatus.ParsingError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

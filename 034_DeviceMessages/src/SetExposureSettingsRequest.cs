@@ -144,7 +144,7 @@ namespace DeviceMessages
 				this.mode = (StatusCode1)CalrivoSerializeRoot.ReadEnum<StatusCode1>(reader);
 				Globals.UnPack<TD32>(reader, out this.exposureTime);
 				Globals.UnPack<TU32>(reader, out this.gain);
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

@@ -189,11 +189,11 @@ namespace DeviceMessages
                 Globals.UnPack<TBool>(reader, out this.autoSettings);
                 // Parsed is marked as a success only after all five fields are read. Any read that
                 // throws leaves it marked FAILED and rethrows.
-                base.Parsed = ParsedStatus.SUCCSESS;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.FAILED;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -103,11 +103,11 @@ namespace DeviceMessages
         // The value read back is cast without a range check, so an unknown mode value passes
         // through unchanged.
         this._focusMode = (FocusMode2)CalrivoSerializeRoot.ReadEnum<FocusMode2>(reader);
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

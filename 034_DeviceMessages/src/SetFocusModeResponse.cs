@@ -75,11 +75,11 @@ namespace DeviceMessages
     {
       try 
       {
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

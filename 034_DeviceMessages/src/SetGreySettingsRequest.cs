@@ -171,11 +171,11 @@ namespace DeviceMessages
                 this.a = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 Globals.UnPack<TBool>(reader, out this.b);
                 // This is reached only after both fields have been read without error.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

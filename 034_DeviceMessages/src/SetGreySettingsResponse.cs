@@ -112,13 +112,13 @@ namespace DeviceMessages
             try
             {
                 // The reply carries no body. Only the status is set, and count is ignored.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // This keeps failure reporting the same as in the request classes. The caller
                 // still receives the rethrown exception.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

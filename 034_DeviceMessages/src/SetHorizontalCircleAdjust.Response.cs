@@ -69,11 +69,11 @@ namespace DeviceMessages
     {
       try
       {
-        this.Parsed = ParsedStatus.SuccessfullyParsed;
+        this.Parsed = ParsedStatus.Complete;
       }
       catch (Exception ex)
       {
-        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

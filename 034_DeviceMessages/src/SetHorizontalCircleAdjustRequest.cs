@@ -137,13 +137,13 @@ namespace DeviceMessages
                 // Reads one TD64, the mirror of the write above.
                 Globals.UnPack(reader, out haDeltaRadians);
                 // Reached only after the value was read in full.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
                 
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

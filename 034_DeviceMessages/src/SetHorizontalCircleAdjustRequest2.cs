@@ -106,11 +106,11 @@ namespace DeviceMessages
       try
       {
         Globals.UnPack<TD64>(reader, out this.haDeltaRadians);
-        this.Parsed = ParsedStatus.SuccessfullyParsed;
+        this.Parsed = ParsedStatus.Complete;
       }
       catch (Exception ex)
       {
-        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -98,14 +98,14 @@ namespace DeviceMessages
                 {
 
                     // There is no payload, so parsing cannot fail on content.
-                    Parsed = ParsedStatus.PARSED;
+                    Parsed = ParsedStatus.Complete;
                 }
                 catch(Exception)
                 {
                
                     // The status is reset before rethrowing so the message is not left marked
                     // PARSED.
-                    Parsed = ParsedStatus.NOT_PARSED;
+                    Parsed = ParsedStatus.Failed;
                 throw;
                 }
         }

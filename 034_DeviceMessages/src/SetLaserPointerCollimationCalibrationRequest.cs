@@ -128,12 +128,12 @@ namespace DeviceMessages
             Globals.UnPack<TD64>(reader, out _ha);
             Globals.UnPack<TD64>(reader, out _va);
             // Static only after both values are read.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // A failure on either value marks the request unparsed and rethrows.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

@@ -93,12 +93,12 @@ namespace DeviceMessages
           {
             // Nothing to read, so parsing always reports Static and ignores any bytes in the
             // payload.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; the try body cannot fail.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

@@ -124,7 +124,7 @@ namespace DeviceMessages
 			{
 				this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 				Globals.UnPack<TBool>(reader, out this.enable);
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

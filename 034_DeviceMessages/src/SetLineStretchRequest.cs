@@ -294,11 +294,11 @@ namespace DeviceMessages
                 // Parsed is set only after all seven fields have been read. A partial read leaves
                 // ParseError, even though the fields read before the failure have already been
                 // overwritten.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 // The status is recorded first, then the exception is rethrown so the caller still
                 // sees the failure.
                 throw;

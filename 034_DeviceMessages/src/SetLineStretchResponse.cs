@@ -113,13 +113,13 @@ namespace DeviceMessages
             {
                 // The reply has no body, so no bytes are read and count is ignored. Any bytes the
                 // device sends here are left in the stream.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Setting Parsed alone cannot realistically throw. This handler mirrors the
                 // request classes so that every message reports failure the same way.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

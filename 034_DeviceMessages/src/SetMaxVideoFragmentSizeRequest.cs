@@ -109,11 +109,11 @@ namespace DeviceMessages {
 
       // The field is replaced by the value that was read.
       Brimeto.Types.Globals.UnPack(reader, out this.maxSize_Backing);
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

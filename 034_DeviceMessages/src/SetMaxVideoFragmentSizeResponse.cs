@@ -71,11 +71,11 @@ namespace DeviceMessages {
     public override void ParseBinaryStream(System.IO.BinaryReader reader, int count) {
       try {
       // Receiving the message counts as a successful parse.
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The failure status is set before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -119,12 +119,12 @@ namespace DeviceMessages
             // Mirrors ToBinaryStream; count is ignored, so extra bytes past the TU32 stay in the
             // reader.
             Globals.UnPack<TU32>(reader, out _time);
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // A failed unpack leaves Parsed at None, so the message is not treated as valid.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Failed;
             throw;
           }
         }

@@ -91,13 +91,13 @@ namespace DeviceMessages
           try
           {
             // Nothing is read, so any payload bytes are ignored and parsing always reports Static.
-            this.Parsed = ParsedStatus.Static;
+            this.Parsed = ParsedStatus.Complete;
           }
           catch (Exception er)
           {
             // Kept for the same shape as the other messages; the try body reads nothing that could
             // fail.
-            this.Parsed = ParsedStatus.None;
+            this.Parsed = ParsedStatus.Unknown;
             throw;
           }
         }

@@ -150,11 +150,11 @@ namespace DeviceMessages
                 Globals.UnPack<TS32>(reader, out windowRowOffset);
                 // Parsed is set to Ok only after all three fields have been read. A short stream
                 // throws before this line and leaves ParsingError.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception exception1)
             {
-                base.Parsed = ParsedStatus.ParsingError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

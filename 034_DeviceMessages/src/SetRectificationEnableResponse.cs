@@ -55,11 +55,11 @@ namespace DeviceMessages {
         /// </summary>
         public override void ParseBinaryStream(BinaryReader reader, int count) {
             try {
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             } catch (Exception) {
                 // The status is set to Error before rethrowing, so callers that catch the
                 // exception still see that parsing failed.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

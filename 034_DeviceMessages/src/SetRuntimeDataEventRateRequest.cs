@@ -105,11 +105,11 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<TU16>(reader, out period);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception exception1)
             {
-                base.Parsed = ParsedStatus.ParsingError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -74,11 +74,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception exception1)
             {
-                base.Parsed = ParsedStatus.ParsingError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

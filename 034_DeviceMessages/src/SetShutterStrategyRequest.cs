@@ -152,11 +152,11 @@ namespace DeviceMessages
                 Globals.UnPack<TU8>(reader, out this.staticShutterToUse);
                 // Success is set only after all four fields are read. Any failure marks the
                 // message FAILED and rethrows.
-                base.Parsed = ParsedStatus.SUCCSESS;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.FAILED;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

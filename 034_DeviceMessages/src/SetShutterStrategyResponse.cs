@@ -73,11 +73,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = ParsedStatus.SUCCSESS;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.FAILED;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -109,13 +109,13 @@ namespace DeviceMessages
             {
                 Globals.UnPack<TD64>(reader, out this.deflectionAngle);
                 // Parsed is set to OK only once the whole angle has been read.
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is recorded on the message and the exception is rethrown so it still
                 // reaches the caller.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -108,11 +108,11 @@ namespace DeviceMessages
             try
             {
                 subPixelAlgorithm = (Accuracy)CalrivoSerializeRoot.ReadEnum<Accuracy>(reader);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception exception1)
             {
-                base.Parsed = ParsedStatus.ParsingError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

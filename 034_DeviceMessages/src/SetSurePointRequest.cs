@@ -141,13 +141,13 @@ namespace DeviceMessages
             
                 
                 // Reached only if the enum read did not throw.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing so that a failed read is not treated as
                 // PARSED.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

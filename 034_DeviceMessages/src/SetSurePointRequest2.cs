@@ -108,11 +108,11 @@ namespace DeviceMessages
       try
       {
         this.state = (TiltCompensationState) CalrivoSerializeRoot.ReadEnum<TiltCompensationState>(reader);
-        this.Parsed = ParsedStatus.SuccessfullyParsed;
+        this.Parsed = ParsedStatus.Complete;
       }
       catch (Exception ex)
       {
-        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

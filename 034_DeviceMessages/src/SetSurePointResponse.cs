@@ -99,12 +99,12 @@ namespace DeviceMessages
             {
 
                 // Nothing is read, so any stream length, including zero, parses as PARSED.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing, in the same way as the other messages.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -84,9 +84,9 @@ namespace DeviceMessages {
       try {
         // The cast mirrors the generic read; a bad value makes the catch mark Failure.
         this.state = (TiltCompensationState)CalrivoSerializeRoot.ReadEnum<TiltCompensationState>(reader);
-        base.Parsed = ParsedStatus.Success;
+        base.Parsed = ParsedStatus.Failed;
       } catch (Exception) {
-        base.Parsed = ParsedStatus.Failure;
+        base.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

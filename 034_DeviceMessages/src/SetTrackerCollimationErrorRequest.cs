@@ -85,11 +85,11 @@ namespace DeviceMessages {
 				// A failure here marks the message ParseError before the exception goes on to the
 				// caller.
 				Globals.UnPack(reader, out mError);
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch(Exception)
 			{
-				Parsed = ParsedStatus.ParseError;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

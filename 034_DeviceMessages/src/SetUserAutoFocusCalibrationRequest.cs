@@ -209,13 +209,13 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out offsetFace2);
 
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // Marked Bad before the rethrow; offsetFace1 may already hold the new value when
                 // offsetFace2 fails.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

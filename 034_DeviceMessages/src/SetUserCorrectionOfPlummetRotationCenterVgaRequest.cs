@@ -138,11 +138,11 @@ namespace DeviceMessages {
       Brimeto.Types.Globals.UnPack(reader, out this.columnOffset_Backing);
       Brimeto.Types.Globals.UnPack(reader, out this.rowOffset_Backing);
       // PartialGood is reached only when both offsets have been read.
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // The status is marked as failed before the exception is rethrown.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

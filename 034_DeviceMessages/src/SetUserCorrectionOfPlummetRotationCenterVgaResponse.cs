@@ -70,12 +70,12 @@ namespace DeviceMessages {
     public override void ParseBinaryStream(System.IO.BinaryReader reader, int count) {
       try {
       // Receiving this message is enough to count it as parsed.
-      this.Parsed = Brimeto.Types.ParsedStatus.PartialGood;
+      this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
         // Only the assignment above can throw here. The failure path keeps the same shape as the
         // other messages.
-        this.Parsed = Brimeto.Types.ParsedStatus.BadParseFailure;
+        this.Parsed = Brimeto.Types.ParsedStatus.Failed;
         throw;
       }
       finally {

@@ -206,12 +206,12 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out offsetFace2);
 
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // A partial read can leave offsetFace1 updated while Parsed is Bad.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

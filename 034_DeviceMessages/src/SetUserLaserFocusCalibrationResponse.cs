@@ -144,12 +144,12 @@ namespace DeviceMessages
             try
             {
                 // Successful parse.  Set the Parsed flag appropriately.
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // Bad is kept for a consistent state if this ever throws.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

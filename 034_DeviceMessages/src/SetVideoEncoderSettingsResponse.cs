@@ -93,13 +93,13 @@ namespace DeviceMessages
             try
             {
 
-                Parsed = ParsedStatus.Ok;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
                 // This is only reached if the status assignment throws. The exception is rethrown
                 // after the error is recorded.
-                Parsed = ParsedStatus.ParsingError;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

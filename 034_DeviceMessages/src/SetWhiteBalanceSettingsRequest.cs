@@ -144,7 +144,7 @@ namespace DeviceMessages
 				this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 				this.whiteBalanceMode = (StatusCode2)CalrivoSerializeRoot.ReadEnum<StatusCode2>(reader);
 				Globals.UnPack<RgbGain>(reader, out this.gain);
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

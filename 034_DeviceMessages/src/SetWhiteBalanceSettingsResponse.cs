@@ -71,7 +71,7 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

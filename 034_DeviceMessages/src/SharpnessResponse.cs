@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // No bytes are consumed, so parsing cannot fail.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

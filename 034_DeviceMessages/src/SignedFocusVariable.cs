@@ -237,12 +237,12 @@ namespace DeviceMessages
                 // Parse value from binary stream.
                 Globals.UnPack<TS16>(reader, out value);
 
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // Set before rethrowing; value may keep its old content.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

@@ -184,13 +184,13 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.z);
                 this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 // Marks the message as parsed without a checksum check.
-                base.Parsed = ParsedStatus.ParsedNotCheckSum;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the message as a parse error, then rethrows. Any coordinates already read
                 // stay overwritten.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -150,7 +150,7 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.spotsizePercentOfImage);
                 // Success is recorded only once all four fields are read; any read failure sets
                 // Failed and rethrows.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

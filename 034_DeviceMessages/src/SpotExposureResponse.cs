@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // Nothing is read, so parsing always reports Success.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -97,10 +97,10 @@ namespace DeviceMessages
                 sizeType = (ReflectorStringSizeType) Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<ReflectorStringSizeType>(reader);
                 Globals.UnPack<TU16>(reader, out size);
 
-                this.Parsed = ParsedStatus.OK;
+                this.Parsed = ParsedStatus.Complete;
             } catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -93,12 +93,12 @@ namespace DeviceMessages
             {
 
                 // No payload, so this is always PARSED.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is reset before rethrowing.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

@@ -107,11 +107,11 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<TU8>(reader, out this.deltaTime);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -108,11 +108,11 @@ namespace DeviceMessages
             try
             {
                 this.prismSpeed = (xt) CalrivoSerializeRoot.ReadEnum<xt>(reader);
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

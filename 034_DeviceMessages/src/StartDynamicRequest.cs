@@ -108,11 +108,11 @@ namespace DeviceMessages
             {
                 // Reads the enum written by ToBinaryStream; count is not used.
                 this.prismSpeed = (xt) CalrivoSerializeRoot.ReadEnum<xt>(reader);
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

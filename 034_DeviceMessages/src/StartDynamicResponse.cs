@@ -76,11 +76,11 @@ namespace DeviceMessages
         {
             try
             {
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -107,13 +107,13 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<TU32>(reader, out this.interval);
-                base.Parsed = ParsedStatus.OK;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
                 // The failure is recorded on the message and the exception is rethrown so it still
                 // reaches the caller.
-                base.Parsed = ParsedStatus.EXCEPTION;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

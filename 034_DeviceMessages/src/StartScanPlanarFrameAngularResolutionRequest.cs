@@ -148,11 +148,11 @@ namespace DeviceMessages
 				// The vertex array comes last, after both enums, matching the write order in
 				// ToBinaryStream.
 				Globals.UnPack<TArray<DualAxisValue>>(reader, out this.vertices);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

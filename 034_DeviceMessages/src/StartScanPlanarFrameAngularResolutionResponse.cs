@@ -103,11 +103,11 @@ namespace DeviceMessages
 				// A truncated string makes UnPack throw. Parsed then becomes PARSING_FAILED and
 				// the exception propagates.
 				Globals.UnPack<TStringA>(reader, out this.scanHeaderFileName);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -121,11 +121,11 @@ namespace DeviceMessages
 				Globals.UnPack<TD64>(reader, out this.height);
 				// Parsed is set to OK only after both fields have unpacked. A failure on either
 				// field leaves PARSING_FAILED and rethrows.
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -65,11 +65,11 @@ namespace DeviceMessages
                 // If the read fails, the status is set to Parsed_Error before the exception is
                 // rethrown, so callers can inspect Parsed.
                 _trackerMode = (TrackerMode)CalrivoSerializeRoot.ReadEnum<TrackerMode>(reader);
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -112,11 +112,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -122,14 +122,14 @@ namespace DeviceMessages
 				/// Zoom
 				Globals.UnPack<TU32>(reader, out zoom);
 
-				Parsed = ParsedStatus.Valid;
+				Parsed = ParsedStatus.Complete;
 
 				return;
 			}
 			catch (Exception ex)
 			{
 				// Records the failure and rethrows.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

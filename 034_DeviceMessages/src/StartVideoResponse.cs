@@ -123,14 +123,14 @@ namespace DeviceMessages
 				/// ImgProperties
 				Globals.UnPack<ImageAcquisitionSettings>(reader, out imageProperties);
 
-				Parsed = ParsedStatus.Valid;
+				Parsed = ParsedStatus.Complete;
 
 				return;
 			}
 			catch (Exception ex)
 			{
 				// Records the failure before rethrowing.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -110,11 +110,11 @@ namespace DeviceMessages
         /// <returns>The corresponding BRASATEC startup mode value.</returns>
         private static StartupMode InternalStartModeToBrasatec(Brimeto.Core.Supervisor.LinkTypes startupMode)
         {
-            // Only LINK_Radio maps to RoboticRadio; every other link type, including RS232, reads
+            // Only the radio link (Cirronet) maps to RoboticRadio; every other link type, including RS232, reads
             // as SerialCable.
             switch (startupMode)
             {
-                case Brimeto.Core.Supervisor.LinkTypes.LINK_Radio:
+                case Brimeto.Core.Supervisor.LinkTypes.Cirronet:
                     return StartupMode.RoboticRadio;
                 default:
                     return StartupMode.SerialCable;
@@ -136,7 +136,7 @@ namespace DeviceMessages
             {
                 if ((startupMode == StartupMode.RoboticRadio))
                 {
-                    return Brimeto.Core.Supervisor.LinkTypes.LINK_Radio;
+                    return Brimeto.Core.Supervisor.LinkTypes.Cirronet;
                 }
             }
             // Any mode other than SerialCable or RoboticRadio has no internal equivalent.

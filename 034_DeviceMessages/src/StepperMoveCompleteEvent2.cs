@@ -137,11 +137,11 @@ namespace DeviceMessages
         Globals.UnPack(reader, out _position);
         Globals.UnPack(reader, out _focusDistance);
         Globals.UnPack(reader, out _result);
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

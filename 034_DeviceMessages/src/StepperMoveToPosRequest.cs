@@ -105,11 +105,11 @@ namespace DeviceMessages
       {
         // Failure marks Error and rethrows, so the Parsed state reflects the outcome.
         Globals.UnPack(reader, out _position);
-        this.Parsed = ParsedStatus.Parsed;
+        this.Parsed = ParsedStatus.Complete;
       } 
       catch(Exception) 
       {
-        this.Parsed = ParsedStatus.Error;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

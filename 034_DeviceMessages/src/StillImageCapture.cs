@@ -72,15 +72,15 @@ namespace DeviceMessages
 			AddProperty(new ImagePropertyWhiteBalance(whiteBalance));
 			// Slope distance is added only when the valid field is zero; otherwise the image has
 			// no distance property.
-			if (imageProperties.DistortionData.valid == 0)
+			if (imageProperties.DistortionData.Status == 0)
 			{
 				// The raw distance is divided by 100000, so a raw 250000 gives 2.5.
-				AddProperty(new ImagePropertySlopeDistance((double)(int)imageProperties.DistortionData.distance / 100000.0));
+				AddProperty(new ImagePropertySlopeDistance((double)(int)imageProperties.DistortionData.SlopeDistance / 100000.0));
 			}
 			AddProperty(new ImagePropertyFlip(ConvertImageOrientation(imageProperties.ImageOrientation)));
 			// Intrinsics from the image settings replace any of the same type already passed in
 			// through cameraProperties, so the per-image calibration wins.
-			foreach (IImagingProperty item in GetIntrinsicProperties(imageProperties.CameraProperties.intrinsicCamProperties))
+			foreach (IImagingProperty item in GetIntrinsicProperties(imageProperties.CameraProperties.Intrinsic))
 			{
 				// An existing property is removed first so that each type appears only once.
 				if (HasProperty(item.ImagingPropertyType))
@@ -89,9 +89,9 @@ namespace DeviceMessages
 				}
 				AddProperty(item);
 			}
-			AddProperty(new ImagePropertyExtrinsicCameraRelativeToTelescope(imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.trans.x, imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.trans.y, imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.trans.z, imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.rot.x, imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.rot.y, imageProperties.CameraProperties.camExtrinsic.camRelativeTelescope.rot.z, 0.0, 0.0));
-			AddProperty(new ImagePropertyExtrinsicTelescopeRelativeToInstrument(imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.trans.x, imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.trans.y, imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.trans.z, imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.rot.x, imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.rot.y, imageProperties.CameraProperties.camExtrinsic.teleRelativeInstr.rot.z, 0.0));
-			AddProperty(new ImagePropertyExtrinsicEdmRelativeToTelescope(imageProperties.EdmProperties.target2Tele.trans.x, imageProperties.EdmProperties.target2Tele.trans.y, imageProperties.EdmProperties.target2Tele.trans.z, imageProperties.EdmProperties.target2Tele.rot.x, imageProperties.EdmProperties.target2Tele.rot.y, imageProperties.EdmProperties.target2Tele.rot.z));
+			AddProperty(new ImagePropertyExtrinsicCameraRelativeToTelescope(imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseTranslation.X, imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseTranslation.Y, imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseTranslation.Z, imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseRotation.RotationX, imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseRotation.RotationY, imageProperties.CameraProperties.Extrinsic.CameraToTelescope.PoseRotation.RotationZ, 0.0, 0.0));
+			AddProperty(new ImagePropertyExtrinsicTelescopeRelativeToInstrument(imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseTranslation.X, imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseTranslation.Y, imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseTranslation.Z, imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseRotation.RotationX, imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseRotation.RotationY, imageProperties.CameraProperties.Extrinsic.TelescopeToAlidade.PoseRotation.RotationZ, 0.0));
+			AddProperty(new ImagePropertyExtrinsicEdmRelativeToTelescope(imageProperties.EdmProperties.EdmToTelescope.PoseTranslation.X, imageProperties.EdmProperties.EdmToTelescope.PoseTranslation.Y, imageProperties.EdmProperties.EdmToTelescope.PoseTranslation.Z, imageProperties.EdmProperties.EdmToTelescope.PoseRotation.RotationX, imageProperties.EdmProperties.EdmToTelescope.PoseRotation.RotationY, imageProperties.EdmProperties.EdmToTelescope.PoseRotation.RotationZ));
 			AddProperty(new ImagePropertyIntrinsicImage(imageProperties.SourceColumn, imageProperties.SourceRow, imageProperties.SourceWidth, imageProperties.SourceHeight, imageProperties.ImageWidth, imageProperties.ImageHeight));
 			// Zoom steps of zero or below are treated as absent and add no property.
 			if (opticalZoom > 0)

@@ -89,10 +89,10 @@ namespace DeviceMessages
             try {
                 Globals.UnPack<TU16>(reader, out targetDeviceAddr);
 
-                this.Parsed = ParsedStatus.OK;
+                this.Parsed = ParsedStatus.Complete;
             } catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -56,11 +56,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				Parsed = ParsedStatus.ERROR;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

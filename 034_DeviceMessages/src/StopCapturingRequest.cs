@@ -106,7 +106,7 @@ namespace DeviceMessages
 			try
 			{
 				this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

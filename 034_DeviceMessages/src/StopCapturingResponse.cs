@@ -70,7 +70,7 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Success;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception ex)
 			{

@@ -96,11 +96,11 @@ namespace DeviceMessages
 			{
 
 				// An empty body; parsing consumes no bytes and only marks the message as parsed.
-				do { base.Parsed = ParsedStatus.Yes; } while(false);
+				do { base.Parsed = ParsedStatus.Complete; } while(false);
 			}
 			catch (Exception ex)
 			{
-                do { base.Parsed = ParsedStatus.Error; } while(false);
+                do { base.Parsed = ParsedStatus.Failed; } while(false);
                 throw;
 			}
 		}

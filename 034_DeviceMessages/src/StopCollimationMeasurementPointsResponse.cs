@@ -90,11 +90,11 @@ namespace DeviceMessages
 			{
 
 				// An empty reply; it is marked parsed without reading any bytes.
-				do { base.Parsed = ParsedStatus.Yes; } while(false);
+				do { base.Parsed = ParsedStatus.Complete; } while(false);
 			}
 			catch (Exception ex)
 			{
-                do { base.Parsed = ParsedStatus.Error; } while(false);
+                do { base.Parsed = ParsedStatus.Failed; } while(false);
                 throw;
 			}
 		}

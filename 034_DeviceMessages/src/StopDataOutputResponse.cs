@@ -69,13 +69,13 @@ namespace DeviceMessages
 
             try
             {
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception e)
             {
                 Debug.WriteLine(string.Concat("Exception Error: "), e.ToString());
-                base.Parsed = ParsedStatus.BadParsed;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -81,11 +81,11 @@ namespace DeviceMessages {
       try {
 
         // No fields in this function. No parsing required.
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       } catch( Exception /* ex */ ) {
         // Marks the message Corrupted before rethrowing, so callers that inspect Parsed still see
         // the failure.
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
 
@@ -165,9 +165,9 @@ namespace DeviceMessages {
       try {
 
         // No fields in this function. No parsing required.
-        Parsed = ParsedStatus.Successful;
+        Parsed = ParsedStatus.Complete;
       } catch( Exception /* ex */ ) {
-        Parsed = ParsedStatus.Corrupted;
+        Parsed = ParsedStatus.Failed;
         throw;
       }
 

@@ -75,13 +75,13 @@ namespace DeviceMessages
         {
             try
             {
-                this.Parsed = ParsedStatus.Done;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the parse as failed before rethrowing, so callers can see the error state
                 // as well as the exception.
-                this.Parsed = ParsedStatus.Error;
+                this.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

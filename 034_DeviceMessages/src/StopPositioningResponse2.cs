@@ -70,11 +70,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.PARSING_FAILED;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -63,9 +63,9 @@ namespace DeviceMessages {
     /// </summary>
     public override void ParseBinaryStream(BinaryReader reader, int count) {
       try {
-        base.Parsed = ParsedStatus.Success;
+        base.Parsed = ParsedStatus.Complete;
       } catch (Exception) {
-        base.Parsed = ParsedStatus.Failure;
+        base.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

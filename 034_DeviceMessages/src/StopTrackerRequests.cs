@@ -45,11 +45,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -95,11 +95,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -177,7 +177,7 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.m_arrayProperties);
                 // Success is recorded only after the whole array has been unpacked. If unpacking
                 // throws, the catch marks the parse Failed instead.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Failed;
             }
             catch (Exception)
             {
@@ -602,7 +602,7 @@ namespace DeviceMessages
                 // The read order mirrors ToBinaryStream: camera enum, then the register/data pair.
                 this.m_cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 Globals.UnPack(reader, out this.m_dataRegisterPair);
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
@@ -693,7 +693,7 @@ namespace DeviceMessages
             {
                 // The write reply carries no payload, so reaching this point counts as a
                 // successful parse without consuming any bytes.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
@@ -935,7 +935,7 @@ namespace DeviceMessages
                 // The reply carries only the register/data pair, with no camera field, unlike the
                 // request.
                 Globals.UnPack(reader, out this.m_dataRegisterPair);
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
@@ -1078,7 +1078,7 @@ namespace DeviceMessages
                 // The read order mirrors ToBinaryStream: camera first, then debug task.
                 this.m_cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 this.m_debugTask = (Range)CalrivoSerializeRoot.ReadEnum<Range>(reader);
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
@@ -1169,7 +1169,7 @@ namespace DeviceMessages
             try
             {
                 // The debug reply has no payload. Success is set without reading from the stream.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
@@ -1340,7 +1340,7 @@ namespace DeviceMessages
                 // the wire. Reordering these reads without changing ToBinaryStream to match shifts
                 // every field.
                 Globals.UnPack(reader, out this.m_iterations);
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

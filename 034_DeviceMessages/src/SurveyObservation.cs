@@ -260,13 +260,13 @@ namespace DeviceMessages
                 Globals.UnPack<TiltMeasurement>(reader, out this.tiltData);
                 Globals.UnPack<DistanceDeviation>(reader, out this.stdDev);
                 // Parsed is set only after all eight fields have been read.
-                base.Parsed = ParsedStatus.Parsed;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On any failure the record is flagged as a parse error and the exception still
                 // propagates. Fields already read stay overwritten.
-                base.Parsed = ParsedStatus.ParseError;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -109,17 +109,17 @@ namespace DeviceMessages
             // An OK status should not reach this mapping at all, so it is still turned into an
             // exception rather than treated as success, keeping the error text and code for the
             // caller.
-            if (status == Brimeto.Core.XnpProtocol.RequestStatus.StatusOk)
+            if (status == Brimeto.Core.XnpProtocol.RequestStatus.Ok)
                 return new BrasatecException("Unexpected Exception, RequestStatus = OK " + errorString, (byte)genericError.ErrorCode);
 
             // Only hardware and function errors get detailed messages; every other status keeps
             // the instrument's own text and code.
             switch (status)
             {
-                 case Brimeto.Core.XnpProtocol.RequestStatus.StatusHardwareError:
+                 case Brimeto.Core.XnpProtocol.RequestStatus.HardwareError:
                     return MapHardwareErrorToException(genericError);
 
-                case Brimeto.Core.XnpProtocol.RequestStatus.StatusFunctionError:
+                case Brimeto.Core.XnpProtocol.RequestStatus.FunctionError:
                     return MapFunctionErrorToException(genericError);
 
                 default:

@@ -14,39 +14,9 @@ namespace DeviceMessages
 {
     internal partial class SxSeriesInstrument : Brimeto.Brasatec.Driver.XNPCommon.WelvotroInstrument
     {
-        public double MeasuredValue1 { get; private set; }
-
-        public double CalibrationA { get; private set; }
-
-        public double CalibrationB { get; private set; }
-
-        public double BaseOffset { get; private set; }
-
-        public double FullCircle { get; private set; }
-
-        public double CalibrationC { get; private set; }
-
-        public double CalibrationD { get; private set; }
-
-        public double CalibrationE { get; private set; }
-
-        public string DeviceName { get; private set; }
-
-        public string DeviceSerial { get; private set; }
-
-        public string DeviceVersion { get; private set; }
-
-        public string DeviceModel { get; private set; }
-
-        public string DeviceLabel { get; private set; }
-
-        public int ChannelCount { get; private set; }
-
-        public int ActiveScanId { get; private set; }
-
         internal void ApplyState(bool fromLinkDown)
         {
-            FlagSet flags = this.GetFlags();
+            FlagSet flags = this.DetermineSupportedOverlays();
             // After a lost link, the driver's view of each activity is rebuilt from the instrument
             // flags. On a normal start, activities the flags report as still running are stopped
             // or restarted on the instrument instead.
@@ -189,7 +159,7 @@ namespace DeviceMessages
             IRequestInfo requestInfo = deviceHandler2.SendRequestAndWaitForFiEvent<StartInstrumentStatusResponse2, InstrumentStatusEvent2>(request, 5000, out response, out statusEvent);
             // NotAvailable is not treated as an error, so the status event is still applied when
             // the instrument does not support the request.
-            if (!requestInfo.IsOk && requestInfo.Status != RequestStatus.NotAvailable)
+            if (!requestInfo.IsOk && requestInfo.Status != RequestStatus.CapabilityError)
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);
 
             this.ApplyInstrumentStatus(statusEvent);
@@ -381,8 +351,8 @@ namespace DeviceMessages
             if (currentSession == null)
                 throw new CalibrationException("Video is not running.");
 
-            Sensor runningSensor = currentSession.CameraProperties.Source.Sensor;
-            Sensor requestedSensor = this.ToCameraSlot(cameraInfo);
+            Sensor runningSensor = currentSession.CameraProperties.Extrinsic.CameraId;
+            Sensor requestedSensor = ToCameraSlot(cameraInfo);
             if (runningSensor != requestedSensor)
                 throw new CalibrationException("Video is running with different camera.");
 
@@ -391,12 +361,12 @@ namespace DeviceMessages
             if (requiredDistance.HasValue && !ignorWarning)
             {
                 // A nonzero status means there is no valid distance measurement.
-                if (currentSession.DistortionData.DistanceStatus != 0)
+                if (currentSession.DistortionData.Status != 0)
                     throw new CalibrationException("Video distance measurement is required.");
 
                 // The distance arrives as an integer in units of 1/100000. A raw 250000 gives 2.5,
                 // which is then compared against requiredDistance.
-                double distance = (int)currentSession.DistortionData.Distance / 100000d;
+                double distance = (int)currentSession.DistortionData.SlopeDistance / 100000d;
                 if (distance < requiredDistance)
                     throw new InvalidCalibrationPositionException(0d, distance, false, true, false, false, false);
             }
@@ -427,26 +397,26 @@ namespace DeviceMessages
             // The measurement has a 90 second timeout. The horizontal and vertical fields of each
             // measurement carry the two pixel coordinates.
             this.SendRequestAndAwaitEvent<RotationCenterMeasurementCompleteEvent>(request, 90000, out completeEvent);
-            pixelXF1 = (double)completeEvent.FirstMeasurement.HorizontalAngle;
-            pixelYF1 = (double)completeEvent.FirstMeasurement.VerticalAngle;
-            pixelXF2 = (double)completeEvent.SecondMeasurement.HorizontalAngle;
-            pixelYF2 = (double)completeEvent.SecondMeasurement.VerticalAngle;
+            pixelXF1 = (double)completeEvent.FirstMeasurement.PixelX;
+            pixelYF1 = (double)completeEvent.FirstMeasurement.PixelY;
+            pixelXF2 = (double)completeEvent.SecondMeasurement.PixelX;
+            pixelYF2 = (double)completeEvent.SecondMeasurement.PixelY;
         }
 
         private void GetAngularPositions(CameraInformation cameraInfo, out double haFace1, out double vaFace1, out double haFace2, out double vaFace2)
         {
             GetCollimationMeasurementPoints2Request request = new GetCollimationMeasurementPoints2Request
             {
-                Camera = this.ToCameraSlot(cameraInfo)
+                Camera = ToCameraSlot(cameraInfo)
             };
             CollimationMeasurementCompleteEvent completeEvent;
             // This also has a 90 second timeout. The first and second measurements are the two
             // faces.
             this.SendRequestAndAwaitEvent<CollimationMeasurementCompleteEvent>(request, 90000, out completeEvent);
-            haFace1 = (double)completeEvent.FirstMeasurement.HorizontalAngle;
-            vaFace1 = (double)completeEvent.FirstMeasurement.VerticalAngle;
-            haFace2 = (double)completeEvent.SecondMeasurement.HorizontalAngle;
-            vaFace2 = (double)completeEvent.SecondMeasurement.VerticalAngle;
+            haFace1 = (double)completeEvent.FirstMeasurement.Horizontal;
+            vaFace1 = (double)completeEvent.FirstMeasurement.Vertical;
+            haFace2 = (double)completeEvent.SecondMeasurement.Horizontal;
+            vaFace2 = (double)completeEvent.SecondMeasurement.Vertical;
         }
 
         internal void SyncCalibrationReset()
@@ -501,9 +471,9 @@ namespace DeviceMessages
         private void ReadCameraAngles(CameraInformation cameraInfo, out Point2D error)
         {
             CollimationCalibrationRequest request = new CollimationCalibrationRequest();
-            request.CameraId = this.ToCameraSlot(cameraInfo);
+            request.CameraId = ToCameraSlot(cameraInfo);
             CollimationCalibrationResponse response;
-            IRequestInfo requestInfo = calibrationDeviceHandler.SendRequest<CollimationCalibrationResponse>(request, out response);
+            IRequestInfo requestInfo = arr.SendRequest<CollimationCalibrationResponse>(request, out response);
             // A failed request throws the mapped instrument exception before the out value is
             // read.
             if (!requestInfo.IsOk)

@@ -24,7 +24,7 @@ namespace DeviceMessages
                 RequestPixelPosition(measurementFace1Value1, measurementFace1Value2, measurementFace2Value1, measurementFace2Value2, out column, out row);
                 // PixelSize is read with .Value, so a session whose optics carry no pixel size
                 // fails here after the device request has already been sent.
-                double pixelSize = currentSession.CameraProperties.Optics.PixelSize.Value;
+                double pixelSize = currentSession.CameraProperties.Intrinsic.PixelSize.Value;
                 ComputeAngles(column, row, pixelSize, out error);
             }
             else
@@ -313,8 +313,8 @@ namespace DeviceMessages
             // Start is accepted as successful when the device answers RequestNotApplicable as well
             // as RequestIsOk, so calling it while bubble tilt is already running or not applicable
             // does not throw. Any other status is mapped to an exception through the host.
-            if (requestInfo.Status != RequestStatus.RequestIsOk
-                && requestInfo.Status != RequestStatus.RequestNotApplicable)
+            if (requestInfo.Status != RequestStatus.Ok
+                && requestInfo.Status != RequestStatus.CapabilityError)
             {
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);
             }
@@ -417,7 +417,7 @@ namespace DeviceMessages
             // The position is cast to ushort before TU16, so negative or too large values wrap
             // silently. For example, -1 becomes 65535. Callers should check the value against
             // GetStepperRange first.
-            IRequestInfo requestInfo = PrimarySession.SetStepperPosition((TU16)(ushort)stepperPosition);
+            IRequestInfo requestInfo = PrimarySession.StepperMoveToPos((TU16)(ushort)stepperPosition);
             if (!requestInfo.IsOk)
             {
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);
@@ -429,7 +429,7 @@ namespace DeviceMessages
         /// </summary>
         public void GetStepperRange(out int min, out int max)
         {
-            IRequestInfo requestInfo = PrimarySession.ReadStepperRange(out min, out max);
+            IRequestInfo requestInfo = PrimarySession.GetStepperLimits(out min, out max);
             if (!requestInfo.IsOk)
             {
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);
@@ -441,7 +441,7 @@ namespace DeviceMessages
         /// </summary>
         public void GetStepperPosition(out int position)
         {
-            IRequestInfo requestInfo = PrimarySession.ReadStepperPosition(out position);
+            IRequestInfo requestInfo = PrimarySession.GetCurrentStepperPosition(out position);
             if (!requestInfo.IsOk)
             {
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);
@@ -450,7 +450,7 @@ namespace DeviceMessages
 
         public void GetDistance(out double distance)
         {
-            IRequestInfo requestInfo = PrimarySession.ReadDistance(out distance);
+            IRequestInfo requestInfo = PrimarySession.GetCurrentStepperDistance(out distance);
             if (!requestInfo.IsOk)
             {
                 throw instrumentHost.MapToException(requestInfo.Status, requestInfo.ErrorInfo, Connection.RootCauses);

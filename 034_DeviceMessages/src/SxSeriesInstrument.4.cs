@@ -88,7 +88,7 @@ namespace DeviceMessages
             SendRequestForResponse<PrismTargetResponse>(new PrismTargetRequest(), out prismResponse);
             // Any lock mode other than long range yields a plain prism target, not an advanced
             // one.
-            if (prismResponse.PrismTarget.LockMode != PrismKind.LongRange)
+            if (prismResponse.PrismTarget.LockMode != LockMode.LongRange)
             {
                 target = targets.CreateTarget(TargetType.Prism);
                 return;
@@ -109,7 +109,7 @@ namespace DeviceMessages
             if ((targetType == TargetType.LaserPointerAdvanced) && ((ILaserPointerAdvancedTarget)target).OperationMode != LaserPointerOperationMode.Standard)
             {
 
-                return PrimarySession.IsActive();
+                return PrimarySession.IsReadyForCapture();
             }
 
             return true;
@@ -176,7 +176,7 @@ namespace DeviceMessages
 
         private void ApplyDefaultTarget()
         {
-            var prismRequest = new SetActiveTargetPrismRequest(new LockModeValue { LockMode = PrismKind.Standard });
+            var prismRequest = new SetActiveTargetPrismRequest(new LockModeValue { LockMode = LockMode.Standard });
             SendRequest(prismRequest);
             angleState.IsEnabled = false;
             angleState.IsLocked = false;
@@ -186,12 +186,12 @@ namespace DeviceMessages
         {
             // The initial value is always overwritten by the switch, which throws for any other
             // working mode.
-            var prismKind = PrismKind.Standard;
+            var prismKind = LockMode.Standard;
 
             switch (brasatecPrismTarget.WorkingMode)
             {
-                case WorkingMode.Standard: prismKind = PrismKind.Standard; break;
-                case WorkingMode.IrLongRange: prismKind = PrismKind.LongRange; break;
+                case WorkingMode.Standard: prismKind = LockMode.Standard; break;
+                case WorkingMode.IrLongRange: prismKind = LockMode.LongRange; break;
                 default: throw new ArgumentException("Invalid target working mode.");
             }
 
@@ -332,9 +332,9 @@ namespace DeviceMessages
             // A distance counts only in angles-and-distance mode with an OK distance status.
             observationData.IsApproved = anglesAndDistance && data.DistData.Status == DistanceStatus.Ok;
             observationData.IsStored = data.AngleData.Status == MeasureStatus.Valid;
-            observationData.Reading1 = FromScaledValue((uint)data.DistData.Distance);
-            observationData.Reading2 = Helper.CorrectedRadianAngle((double)data.AngleData.Horizontal);
-            observationData.Reading3 = Helper.CorrectedRadianAngle((double)data.AngleData.Vertical);
+            observationData.Reading1 = FromScaledValue((uint)data.DistData.SlopeDistance);
+            observationData.Reading2 = Helper.CorrectedRadianAngle((double)data.AngleData.HorizontalAngle);
+            observationData.Reading3 = Helper.CorrectedRadianAngle((double)data.AngleData.VerticalAngle);
             observationData.Reading4 = FromScaledValue((double)data.StdDev.Distance);
             observationData.Reading5 = FromScaledValue((double)data.StdDev.Across);
 
@@ -350,8 +350,8 @@ namespace DeviceMessages
 
             if (observationData.IsFlagged)
             {
-                observationData.Offset.X = (double)data.TiltData.Along;
-                observationData.Offset.Y = (double)data.TiltData.Across;
+                observationData.Offset.DeltaX = (double)data.TiltData.Sighting;
+                observationData.Offset.DeltaY = (double)data.TiltData.Trunnion;
             }
 
             // Observations are built before checking the status so that

@@ -214,7 +214,7 @@ namespace DeviceMessages
       }, out StartTrackingResponse2 _);
       // A device-specific failure is tolerated on purpose. Every other non-OK status is raised as
       // an exception.
-      if (!requestInfo1.IsOk && requestInfo1.Status != RequestStatus.DeviceSpecificFailure)
+      if (!requestInfo1.IsOk && requestInfo1.Status != RequestStatus.FunctionError)
         throw this.instrumentHost.MapToException(requestInfo1.Status, requestInfo1.ErrorInfo, Connection.RootCauses);
     }
 

@@ -350,19 +350,19 @@ namespace DeviceMessages
             }
         }
 
-        public void SetMode(CameraMode mode, CameraInformation cameraInfo, ToggleState requester)
+        public void SetMode(FocusMode2 mode, CameraInformation cameraInfo, ToggleState requester)
         {
             switch (requester)
             {
                 case ToggleState.Off:
                     {
-                        isConnected = mode == CameraMode.Video2;
+                        isConnected = mode == FocusMode2.Video2;
                         break;
                     }
 
                 default:
                     {
-                        isCaptureMode = mode == CameraMode.Video2;
+                        isCaptureMode = mode == FocusMode2.Video2;
                         this.SetCaptureLock(isCaptureMode, ToggleState.On);
                         break;
                     }
@@ -371,7 +371,7 @@ namespace DeviceMessages
             // The light mode combines both requesters. For example, if the Off requester asks for
             // Video1 while the other still has Video2, the camera stays in Video2. It returns to
             // Video1 only when both flags are false.
-            CameraMode lightMode = (isConnected || isCaptureMode) ? CameraMode.Video2 : CameraMode.Video1;
+            FocusMode2 lightMode = (isConnected || isCaptureMode) ? FocusMode2.Video2 : FocusMode2.Video1;
             if (GetCamera(cameraInfo) != null)
             {
                 IRequestInfo result = this.GetCamera(cameraInfo).SetCameraMode(lightMode);

@@ -195,7 +195,7 @@ namespace DeviceMessages
 				{
 					using (BinaryWriter writer = new BinaryWriter(stream))
 					{
-						new FileTransferDevice(deviceHandler2).ReadFileFromDevice(FileArea.Measurements, (string)info.FileName, writer);
+						new FileTransferDevice(deviceHandler2).ReadFileFromDevice(FileArea.Scan, (string)info.FileName, writer);
 						// The writer leaves the stream at its end, so it must be rewound before
 						// the points are parsed.
 						stream.Position = 0;  // rewind
@@ -309,7 +309,7 @@ namespace DeviceMessages
 
 		internal bool ReadAllScanHeaders()
 		{
-			IEnumerable<FileInfo> results = ReadFileEntries("Xnp_0205", FileArea.Measurements, scanFileName);
+			IEnumerable<FileInfo> results = ReadFileEntries("Xnp_0205", FileArea.Scan, scanFileName);
 
 			CloudScanner scanner = instrumentHost.GetInterfaceInternal<CloudScanner>();
 

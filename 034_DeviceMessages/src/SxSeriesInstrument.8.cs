@@ -197,7 +197,7 @@ internal partial class SxSeriesInstrument : WelvotroInstrument
             && commandFinishedEvent.EventFiHeader.InterfaceId == 49)
         {
             // On cancel, waits for queued events to drain before reporting.
-            if (commandFinishedEvent.EventFiHeader.RequestStatus == RequestStatus.Cancelled) eventQueue.WaitForIdle();
+            if (commandFinishedEvent.EventFiHeader.RequestStatus == RequestStatus.Aborted) eventQueue.WaitForIdle();
 
             ReportError(instrumentHost.MapToException(commandFinishedEvent.EventFiHeader.RequestStatus, errorEvent.ErrorInfo,
                 Connection.RootCauses));

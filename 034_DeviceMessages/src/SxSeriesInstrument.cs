@@ -263,8 +263,8 @@ namespace DeviceMessages
             break;
           case DriverFeature.bx:
             // Calibration counts as valid if either the factory or the user status is Valid.
-            distanceMeter.IsValid = capability.Valid == CapabilityStatus.Valid ||
-              capability.UserCalibrated == CapabilityStatus.Valid;
+            distanceMeter.IsValid = capability.Valid == CapabilityStatus.Ok ||
+              capability.UserCalibrated == CapabilityStatus.Ok;
             break;
         }
       }
@@ -302,7 +302,7 @@ namespace DeviceMessages
 
     private Boolean Supports(DriverFeature capability)
     {
-      return base.Supports(capability);
+      return base.Supports((Brimeto.Core.CoreCommon.CapabilityId)(ushort)capability);
     }
 
     internal Boolean IfUsingCam2Generic()

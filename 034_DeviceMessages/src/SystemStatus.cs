@@ -169,13 +169,13 @@ namespace DeviceMessages
 				Globals.UnPack<TU8>(reader, out this.cpuLoad);
 				Globals.UnPack<TU32>(reader, out this.usedMemory);
 				Globals.UnPack<TU32>(reader, out this.totalMemory);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// If a read fails partway, the fields read before the failure keep their new
 				// values, and the status is set before the rethrow.
-				base.Parsed = ParsedStatus.ParsedWithError;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

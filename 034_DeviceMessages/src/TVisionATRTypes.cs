@@ -317,7 +317,7 @@ namespace DeviceMessages
                 this.imageOrientation = (Direction)CalrivoSerializeRoot.ReadEnum<Direction>(reader);
                 // Parsed is set to Success only after every field, including the orientation, has
                 // been read; a partial read never reports success.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {
@@ -472,7 +472,7 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.lowThresholdOuterValue);
                 // Success is recorded only after all four levels are read; a failure marks Failed
                 // and rethrows with earlier levels already overwritten.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
 
             }
             catch (Exception )
@@ -607,7 +607,7 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.pixelY);
                 // Success is recorded only after both coordinates are read; if Y fails, X keeps
                 // its new value, Parsed is set to Failed and the exception is rethrown.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )
             {

@@ -65,8 +65,8 @@ namespace DeviceMessages
 
             // Limits are read from the instrument on every call, so each new parameter reflects
             // the connected device.
-            double min = this.sensor.Instrument.mEDM_GetLockTimeMin();
-            double max = this.sensor.Instrument.mEDM_GetLockTimeMax();
+            double min = this.sensor.Instrument.GetMinimumRange();
+            double max = this.sensor.Instrument.GetMaximumRange();
             return new TargetAimingParameterLostTargetFollowTime(min, max);
         }
 
@@ -90,7 +90,7 @@ namespace DeviceMessages
 
             try
             {
-                this.sensor.Instrument.mEDM_SetLockTime(timeInSeconds);
+                this.sensor.Instrument.SetDelay(timeInSeconds);
             }
             catch (Exception exception)
             {
@@ -111,7 +111,7 @@ namespace DeviceMessages
             {
                 // No catch here: instrument errors reach the caller unlogged, but CommandEnd still
                 // runs.
-                return this.sensor.Instrument.mEDM_GetLockTime();
+                return this.sensor.Instrument.GetTimeSeconds();
             }
             finally
             {

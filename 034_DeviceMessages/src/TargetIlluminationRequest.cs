@@ -86,7 +86,7 @@ namespace DeviceMessages
                 this.state = (Step)CalrivoSerializeRoot.ReadEnum<Step>(reader);
                 // Success is set only after the enum is read; a read error marks Failed and
                 // rethrows.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // Reads nothing, so parsing always succeeds.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -49,14 +49,14 @@ namespace DeviceMessages
                 throw new ArgumentNullException("target");
             }
 
-            if (!this.IsTargetTypeSupported(target))
+            if (!this.IsTargetTypeSupported(target.TargetType))
             {
                 throw new ArgumentException("Target not supported.", "target");
             }
 
             // Checked before CommandBegin so an incompatible laser target fails without starting a
             // command.
-            if (!this.sensor.Instrument.GetVersionInfCheckCompatibilityTargetLaser(target))
+            if (!this.sensor.Instrument.ValidateTarget(target))
             {
                 throw new NotSupportedModeException("Laser not compatible with tele camera");
             }
@@ -70,7 +70,7 @@ namespace DeviceMessages
                 // Assigned before the instrument call so the prism state is read into the new
                 // target first; the catch undoes it on failure.
                 this.AssignTarget(target);
-                this.sensor.Instrument.SetTarget(target);
+                this.sensor.Instrument.ApplyTarget(target);
 
                 // Raised only after the instrument accepted the target, so listeners never see a
                 // target that was rolled back.

@@ -66,11 +66,11 @@ namespace DeviceMessages
                 // Overwrites the mode only if ReadEnum returns; on failure the status becomes
                 // Parsed_Error and the exception is rethrown.
                 _targetMode = (TargetMode)CalrivoSerializeRoot.ReadEnum<TargetMode>(reader);
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -113,11 +113,11 @@ namespace DeviceMessages
         {
             try
             {
-                Parsed = ParsedStatus.Parsed_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                Parsed = ParsedStatus.Parsed_Error;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

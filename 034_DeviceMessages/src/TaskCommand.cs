@@ -131,11 +131,11 @@ namespace DeviceMessages
 				// the caller.
 				taskId = (TaskHandle)CalrivoSerializeRoot.ReadEnum<TaskHandle>(reader);
 				Globals.UnPack(reader, out commandHandle);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch
 			{
-				base.Parsed = ParsedStatus.ERROR;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -70,7 +70,7 @@ namespace DeviceMessages
 		/// <summary>
 		/// Left empty so the base loader adds nothing; properties come from the constructor.
 		/// </summary>
-		protected override void LoadImagingProperties()
+		protected internal override void LoadImagingProperties()
 		{
 		}
 

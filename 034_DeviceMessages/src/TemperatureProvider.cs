@@ -16,7 +16,7 @@ namespace DeviceMessages
         {
             // Fails early when not connected instead of querying the instrument.
             this.sensor.CheckConnected();
-            return this.sensor.Instrument.GetInstrTemp();
+            return this.sensor.Instrument.GetTiltY();
         }
     }
 }

@@ -96,12 +96,12 @@ namespace DeviceMessages
                 // convert your bits to TD32 class
                 Globals.UnPack<TD32>(reader, out temperature);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed becomes ERROR before the exception is rethrown.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

@@ -91,13 +91,13 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack(reader, out this.result);
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Status is recorded before the exception propagates so the failure stays visible
                 // on the object.
-                base.Parsed = ParsedStatus.Field;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -113,13 +113,13 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out offset);
 
                 // Ok is set only after the offset was read without an exception.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marked Error first and then rethrown, so a partly read offset is never reported
                 // as parsed.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -187,5 +187,12 @@ namespace DeviceMessages
 
         #endregion Public Methods
 
+        public MeasurementStatus f { get; set; }
+
+        public TD64 g { get; set; } = new TD64();
+
+        public TD64 h { get; set; } = new TD64();
+
+        public TiltCompensationState i { get; set; }
     };
 }

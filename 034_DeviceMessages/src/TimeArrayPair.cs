@@ -119,9 +119,9 @@ namespace DeviceMessages {
 			try {
 				Globals.UnPack(reader, out _device_delta_north);
 				Globals.UnPack(reader, out _device_delta_east);
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			} catch(Exception) {
-				Parsed = ParsedStatus.ParseFailed;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -79,10 +79,10 @@ namespace DeviceMessages
                 // at ERROR and rethrows.
                 Globals.UnPack<TBool>(reader, out result);
 
-                this.Parsed = ParsedStatus.OK;
+                this.Parsed = ParsedStatus.Complete;
             } catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

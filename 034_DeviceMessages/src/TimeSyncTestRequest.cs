@@ -91,10 +91,10 @@ namespace DeviceMessages
             try {
                 Globals.UnPack<TArray<DeviceTypeRequest>>(reader, out scope);
 
-                this.Parsed = ParsedStatus.OK;
+                this.Parsed = ParsedStatus.Complete;
             } catch (Exception)
             {
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -47,7 +47,7 @@ namespace DeviceMessages
 			{
 				int num;
 				int networkID;
-				this.sensor.Instrument.GetRadioConfig(out num, out networkID);
+				this.sensor.Instrument.GetCirronetConfig(out num, out networkID);
 				// Reading back goes through the same factory, so the result carries the same fixed
 				// ranges as a newly created configuration; only channel and network id come from
 				// the instrument.
@@ -95,7 +95,7 @@ namespace DeviceMessages
 			this.sensor.CommandBegin("SetRadioConfiguration");
 			try
 			{
-				this.sensor.Instrument.SetRadioConfig(radioConfiguration.Channel, radioConfiguration.NetworkId);
+				this.sensor.Instrument.SetCirronetConfig(radioConfiguration.Channel, radioConfiguration.NetworkId);
 			}
 			catch (Exception ex)
 			{

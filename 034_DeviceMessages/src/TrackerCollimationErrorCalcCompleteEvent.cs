@@ -189,13 +189,13 @@ namespace DeviceMessages
 
                 // Ok is set only after all six fields were read; one failure anywhere leaves the
                 // status Error.
-                base.Parsed = ParsedStatus.Ok;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Fields read before the failure keep their new values while the rest keep their
                 // old ones, so callers should trust none of them when Parsed is Error.
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -159,13 +159,13 @@ namespace DeviceMessages
                 Brimeto.Types.Globals.UnPack(reader, out Translation_x);
                 Brimeto.Types.Globals.UnPack(reader, out Translation_y);
                 Brimeto.Types.Globals.UnPack(reader, out Translation_z);
-                Parsed = ParsedStatus.PACKAGE_OK;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // The status is marked before rethrowing, so a caller that catches the exception
                 // can still see that the parse failed.
-                Parsed = ParsedStatus.PARSE_ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

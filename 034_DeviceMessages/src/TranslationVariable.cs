@@ -95,13 +95,13 @@ namespace DeviceMessages
                 // convert your bits to AnglePairValue class
                 Globals.UnPack<AnglePairValue>(reader, out translation);
 
-                Parsed = ParsedStatus.COMPLETE;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Parsed is set to ERROR before rethrowing, so a partial read is flagged to
                 // callers.
-                Parsed = ParsedStatus.ERROR;
+                Parsed = ParsedStatus.Failed;
                 throw;
             } // end of try catch block
         }

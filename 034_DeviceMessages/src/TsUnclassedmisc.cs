@@ -57,7 +57,7 @@ public CopyFwBankResponse()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -119,7 +119,7 @@ public GetActiveBankRequest()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -206,7 +206,7 @@ public GetActiveBankResponse()
 			// UnPack replaces the field through its out parameter. A failure part way leaves
 			// Parsed set to Failed, and the exception is rethrown.
 			Types.Globals.UnPack(reader, out activeBank);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -333,7 +333,7 @@ public FlagVariable()
 		try
 		{
 			Types.Globals.UnPack(reader, out _mActiveBank);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -414,7 +414,7 @@ public MeasureCompleteEvent()
 		try
 		{
 			Types.Globals.UnPack(reader, out measureData);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -490,7 +490,7 @@ public TrackingEvent()
 		try
 		{
 			Types.Globals.UnPack(reader, out trackingData);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -567,7 +567,7 @@ public MeasureUpdateEvent()
 		try
 		{
 			Types.Globals.UnPack(reader, out measureData);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -621,7 +621,7 @@ public TurnToCompleteEvent()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -671,7 +671,7 @@ public ChangeFaceCompleteEvent()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -794,7 +794,7 @@ public JoystickTurnCompleteEvent()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -871,7 +871,7 @@ public BubbleTiltUpdateEvent()
 		try
 		{
 			Types.Globals.UnPack(reader, out bubbleTilt);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -944,7 +944,7 @@ public TiltCalibrationCompleteEvent()
 		try
 		{
 			Types.Globals.UnPack(reader, out offset);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1056,7 +1056,7 @@ public ImStatusEvent()
 			status = (lv)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<lv>(reader);
 			Types.Globals.UnPack(reader, out Temp);
 			Types.Globals.UnPack(reader, out Air);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1153,7 +1153,7 @@ public StartTrackingRequest()
 		{
 			outputRate = (OutputRate)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<OutputRate>(reader);
 			mode = (TrackingMode2)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<TrackingMode2>(reader);
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1212,7 +1212,7 @@ public StartTrackingResponse()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1349,7 +1349,7 @@ public MeasureResponse()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1408,7 +1408,7 @@ public StopTrackingRequest()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)
@@ -1463,7 +1463,7 @@ public StopTrackingResponse()
 		
 		try
 		{
-			Parsed = Types.ParsedStatus.Success;
+			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
 		catch (System.Exception __unused__)

@@ -103,14 +103,14 @@ namespace DeviceMessages
 
                     // With an empty payload nothing is read from the stream, so this always ends
                     // as PARSED and the count is not checked.
-                    Parsed = ParsedStatus.PARSED;
+                    Parsed = ParsedStatus.Complete;
                 }
                 catch(Exception)
                 {
                
                     // The status is set before the rethrow so that a caller inspecting the message
                     // after a failure never sees a stale PARSED.
-                    Parsed = ParsedStatus.NOT_PARSED;
+                    Parsed = ParsedStatus.Failed;
                 throw;
                 }
         }

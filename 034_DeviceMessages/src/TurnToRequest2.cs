@@ -121,10 +121,10 @@ namespace DeviceMessages {
         Globals.UnPack(reader, out this.accuracy);
         Globals.UnPack(reader, out this.horizontalAngle);
         Globals.UnPack(reader, out this.verticalAngle);
-        base.Parsed = ParsedStatus.Success;
+        base.Parsed = ParsedStatus.Complete;
       } catch (Exception) {
         // If any read fails, earlier fields may already have been overwritten.
-        base.Parsed = ParsedStatus.Failure;
+        base.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

@@ -154,14 +154,14 @@ namespace DeviceMessages
 
                 // PARSED is set only after both values have been read; a short stream throws
                 // before it is reached.
-                Parsed = ParsedStatus.PARSED;
+                Parsed = ParsedStatus.Complete;
                 
             }
             catch (Exception)
             {
                 // On a failed read, a field already unpacked may hold the new value while the
                 // other keeps its old one.
-                Parsed = ParsedStatus.NOT_PARSED;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
 

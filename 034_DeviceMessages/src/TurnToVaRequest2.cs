@@ -125,11 +125,11 @@ namespace DeviceMessages
       {
         Globals.UnPack<TD64>(reader, out this.vAngle);
         Globals.UnPack<TD64>(reader, out this.accuracy);
-        this.Parsed = ParsedStatus.SuccessfullyParsed;
+        this.Parsed = ParsedStatus.Complete;
       }
       catch (Exception ex)
       {
-        this.Parsed = ParsedStatus.IncorrectBinaryFormat;
+        this.Parsed = ParsedStatus.Failed;
         throw;
       }
     }

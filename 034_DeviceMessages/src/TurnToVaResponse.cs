@@ -98,14 +98,14 @@ namespace DeviceMessages
                 {
 
                     // There is no payload to read, so this succeeds for any stream and count.
-                    Parsed = ParsedStatus.PARSED;
+                    Parsed = ParsedStatus.Complete;
                 }
                 catch(Exception)
                 {
                
                     // The status is reset before rethrowing so that no partly handled message
                     // reports PARSED.
-                    Parsed = ParsedStatus.NOT_PARSED;
+                    Parsed = ParsedStatus.Failed;
                 throw;
                 }
         }

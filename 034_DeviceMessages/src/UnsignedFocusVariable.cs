@@ -235,12 +235,12 @@ namespace DeviceMessages
                 // Parse steps from binary stream.
                 Globals.UnPack<TU16>(reader, out steps);
 
-                Parsed = ParsedStatus.Good;
+                Parsed = ParsedStatus.Complete;
             }
             catch (System.Exception ex)
             {
                 // Set before rethrowing; steps may keep its old value.
-                Parsed = ParsedStatus.Bad;
+                Parsed = ParsedStatus.Failed;
 
                 // Rethrow the exception to let the caller know something went wrong.
                 throw;

@@ -148,12 +148,12 @@ namespace DeviceMessages {
 				// through the properties before parsing is discarded.
 				Globals.UnPack<DualAxisValue>(reader, out this.measurementF1);
 				Globals.UnPack<DualAxisValue>(reader, out this.measurementF2);
-				base.Parsed = ParsedStatus.Ok;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception) {
 				// Parsed is marked Error before the exception is rethrown, so a caller catching it
 				// can still see the failure state.
-				base.Parsed = ParsedStatus.Error;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -104,11 +104,11 @@ namespace DeviceMessages
 				// Parsed is OK only once the whole array has been read. Otherwise it is set to
 				// ERROR and the exception propagates.
 				Globals.UnPack(reader, out updateInfos);
-				base.Parsed = ParsedStatus.OK;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch
 			{
-				base.Parsed = ParsedStatus.ERROR;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -150,13 +150,13 @@ namespace DeviceMessages
                 // partial or default value.
                 Globals.UnPack<DoubleDeviceValue>(reader, out this.principalDistance);
                 // GOOD is set only after the whole payload has been read.
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
                 // Parsed is marked INVALID before the exception propagates, so callers that catch
                 // it can still see that this instance holds no usable value.
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -306,11 +306,11 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.horizontalAngle);
                 Globals.UnPack<TD64>(reader, out this.verticalAngle);
 
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -456,11 +456,11 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.horizontalOffset);
                 Globals.UnPack<TD64>(reader, out this.verticalOffset);
 
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -602,11 +602,11 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.horizontalSpan);
                 Globals.UnPack<TD64>(reader, out this.verticalSpan);
 
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -749,11 +749,11 @@ namespace DeviceMessages
                 Globals.UnPack<TD64>(reader, out this.horizontalRange);
                 Globals.UnPack<TD64>(reader, out this.verticalRange);
 
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -886,11 +886,11 @@ namespace DeviceMessages
                 // UnPack assigns the field directly, so a failure can leave a partly read pair
                 // behind.
                 Globals.UnPack<PositionPair>(reader, out this.referenceValue);
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -1019,11 +1019,11 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack<PositionPair>(reader, out this.storedValue);
-                Parsed = ParsedStatus.GOOD;
+                Parsed = ParsedStatus.Complete;
             }
             catch (Exception ex)
             {
-                Parsed = ParsedStatus.INVALID;
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

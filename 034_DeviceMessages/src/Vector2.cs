@@ -5,5 +5,8 @@ namespace DeviceMessages {
 	internal struct Vector2 {
 		public double DeltaX;
 		public double DeltaY;
+
+		public double a;
+		public double b;
 	}
 }

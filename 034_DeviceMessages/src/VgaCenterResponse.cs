@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // No bytes are read, so Parsed is always Success.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

@@ -138,7 +138,7 @@ namespace DeviceMessages
             var zoom = captureParameterVideoDigitalZoom == null ? 1 : captureParameterVideoDigitalZoom.ZoomStep;
             // The zoom check runs before CommandBegin, so a zoom the laser pointer cannot use
             // throws without touching the instrument or the streaming state.
-            if (!_als.Instrument.CheckLaserPointerCompatability(_camera.CameraInfo, zoom))
+            if (!_als.Instrument.IsZoomStepAllowed(_camera.CameraInfo, zoom))
             {
                 throw new NotSupportedModeException("Tele camera not compatible with laser pointer");
             }
@@ -165,9 +165,9 @@ namespace DeviceMessages
                 // that CreateCaptureParameter offers.
                 _decoderH264.InitDecoder(resolution.Width,resolution.Height);
 
-                _als.Instrument.StartMeasurementCapture(captureParameterArray, _camera.CameraInfo);
+                _als.Instrument.ConfigureCapture(captureParameterArray, _camera.CameraInfo);
                 // QuickFix: Be sure that the video has been started. Otherwise the optical parameters will be overwritten.
-                _opticsVersion = _als.Instrument.GetOpticsVersion(_camera.CameraInfo);
+                _opticsVersion = _als.Instrument.GetZoomStep(_camera.CameraInfo);
                 // Recording this camera on the ALS marks it as the one whose capture is active.
                 // StopVideo depends on this to decide whether it may stop the capture.
                 _als.CameraInfo = _camera.CameraInfo;
@@ -197,7 +197,7 @@ namespace DeviceMessages
             // This keeps the video driver from stopping a capture that belongs to another camera.
             if (_als.CameraInfo == _camera.CameraInfo)
             {
-                StopVideoCapture(_camera.CameraInfo);
+                _als.Instrument.StopVideo(_camera.CameraInfo);
             }
         }
 
@@ -215,7 +215,7 @@ namespace DeviceMessages
 
             var captureParameterVideoDigitalZoom = captureParameters.OfType<ICaptureParameterVideoDigitalZoom>().SingleOrDefault();
             var zoom = captureParameterVideoDigitalZoom == null ? 1 : captureParameterVideoDigitalZoom.ZoomStep;
-            if (!_als.Instrument.CheckLaserPointerCompatability(_camera.CameraInfo, zoom))
+            if (!_als.Instrument.IsZoomStepAllowed(_camera.CameraInfo, zoom))
             {
                 throw new NotSupportedModeException("Tele camera not compatible with laser pointer");
             }
@@ -235,9 +235,9 @@ namespace DeviceMessages
 
                 IVideoCaptureParameter[] captureParameterArray = captureParameters.ToArray();
 
-                requestInfo = _als.Instrument.ChangeMeasurementCapture(captureParameterArray.ToArray(), _camera.CameraInfo);
+                requestInfo = _als.Instrument.ApplyCaptureParameters(captureParameterArray.ToArray(), _camera.CameraInfo);
                 //QuickFix: Be sure that the characteristic parameters of the camera are updated correctly
-                _opticsVersion = _als.Instrument.GetOpticsVersion(_camera.CameraInfo);
+                _opticsVersion = _als.Instrument.GetZoomStep(_camera.CameraInfo);
 
                 // The request status is checked only after the optics version has been read again,
                 // so _opticsVersion is refreshed even when the change is rejected.
@@ -307,9 +307,9 @@ namespace DeviceMessages
                     }
                     else
                     {
-                        zoom = _als.Instrument.GetOpticsVersion(_camera.CameraInfo);
+                        zoom = _als.Instrument.GetZoomStep(_camera.CameraInfo);
                     }
-                    return new CaptureParameterVideoDigitalZoom(_als.Instrument.GetOpticsBitmap(_camera.CameraInfo), zoom);
+                    return new CaptureParameterVideoDigitalZoom(_als.Instrument.GetCameraValues(_camera.CameraInfo), zoom);
                 case CaptureParameterType.VideoQuality:
                     // The default video quality is 0.3 when the connection uses Cirronet, and 0.5
                     // otherwise.

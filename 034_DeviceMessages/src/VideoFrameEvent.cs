@@ -171,7 +171,7 @@ namespace DeviceMessages
 			_data = new TBlob();
 			// The default result is UnknownError, so an event that was built but never filled does
 			// not look like a successful frame.
-			_eventResult = RequestStatus.UnknownError;
+			_eventResult = RequestStatus.Failed;
 		}
 
 		/// <summary>
@@ -484,7 +484,7 @@ namespace DeviceMessages
 			_imgProperties = new ImageAcquisitionSettings();
 			_exposureSettings = new ExposureSettings2();
 			_data = new TBlob();
-			_eventResult = RequestStatus.UnknownError;
+			_eventResult = RequestStatus.Failed;
 			// Standby is the default until a parsed or supplied value replaces it.
 			_movementStatus = MovementStatus.Standby;
 		}
@@ -554,14 +554,14 @@ namespace DeviceMessages
 				_movementStatus = (MovementStatus)CalrivoSerializeRoot.ReadEnum<MovementStatus>(reader);
 				// Parsed is set only after the last field has been read. A partly read stream
 				// therefore never reports success.
-				Parsed = ParsedStatus.Parsed;
+				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// A failed read marks the event as Error and then rethrows. Callers get both the
 				// status and the exception, and fields read before the failure keep their new
 				// values.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -47,7 +47,7 @@ namespace DeviceMessages
 			frameProperties = new CameraImageSettings();
 			exposureSettings = new ExposureSettings2();
 			imageData = new TBlob();
-			eventResult = RequestStatus.OK;
+			eventResult = RequestStatus.Ok;
 			movementStatus = MovementStatus.Stopped;
 		}
 
@@ -313,7 +313,7 @@ namespace DeviceMessages
 				movementStatus = (MovementStatus)CalrivoSerializeRoot.ReadEnum<MovementStatus>(reader);
 
 				// Reached only after every field read without an exception.
-				Parsed = ParsedStatus.Valid;
+				Parsed = ParsedStatus.Complete;
 
 				return;
 			}
@@ -321,7 +321,7 @@ namespace DeviceMessages
 			{
 				// Marks the message as failed before passing the exception on, so callers can see
 				// the partial parse.
-				Parsed = ParsedStatus.Error;
+				Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -40,7 +40,7 @@ namespace DeviceMessages
         /// Left empty on purpose: no imaging properties are loaded beyond the one added in the
         /// constructor.
         /// </summary>
-        protected override void LoadImagingProperties()
+        protected internal override void LoadImagingProperties()
         {
             //Not applicable
         }

@@ -109,7 +109,7 @@ namespace DeviceMessages
                 this.whiteBalanceType = (Phase)CalrivoSerializeRoot.ReadEnum<Phase>(reader);
                 // Parsed is set only after both fields are read, so a short stream leaves it
                 // Failed and rethrows.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

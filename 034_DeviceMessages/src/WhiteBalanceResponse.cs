@@ -56,7 +56,7 @@ namespace DeviceMessages
             try
             {
                 // No bytes are read, so parsing always succeeds whatever count is.
-                this.Parsed = ParsedStatus.Success;
+                this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {

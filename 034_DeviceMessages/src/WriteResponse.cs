@@ -40,11 +40,11 @@ namespace DeviceMessages
 			try
 			{
 				//No Parameters to be Read for this Response
-				this.Parsed = ParsedStatus.OK;
+				this.Parsed = ParsedStatus.Complete;
 			}
 			catch (System.Exception)
 			{
-				this.Parsed =  ParsedStatus.corrupt;
+				this.Parsed =  ParsedStatus.Failed;
 				throw;
 			}
 		}

@@ -101,12 +101,12 @@ namespace DeviceMessages
 			    _cameraId = (Sensor) Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
 
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Ende der Methode ausgefuehrt werden.
-			    Parsed = ParsedStatus.Ok;
+			    Parsed = ParsedStatus.Complete;
 		    }
 		    catch (Exception)
 		    {
 			    // Setzt den Parsestatus der zugrundeliegenden Instanz. -- Muss am Anfang des catch-Block ausgefuehrt werden.
-			    Parsed = ParsedStatus.Error;
+			    Parsed = ParsedStatus.Failed;
 			    throw;
 		    }
 	    }

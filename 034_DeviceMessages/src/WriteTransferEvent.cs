@@ -86,14 +86,14 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.offsetHw);
                 // Parsed is set to Success only after every field unpacked; a partial read leaves
                 // it Fail and rethrows.
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)
             {
                 // Fail is recorded before rethrowing, so a caller that swallows the exception can
                 // still see the message was not parsed.
-                base.Parsed = ParsedStatus.Fail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -228,12 +228,12 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out this.file);
                 Globals.UnPack(reader, out this.totalSizeLw);
                 Globals.UnPack(reader, out this.totalSizeHw);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)
             {
-                base.Parsed = ParsedStatus.Fail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -357,12 +357,12 @@ namespace DeviceMessages
             try
             {
                 Globals.UnPack(reader, out this.file);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)
             {
-                base.Parsed = ParsedStatus.Fail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -415,12 +415,12 @@ namespace DeviceMessages
             {
                 // The pose is the whole payload, so any bytes after it are not read here.
                 Globals.UnPack(reader, out this.transformParams);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
                 return;
             }
             catch (System.Exception)
             {
-                base.Parsed = ParsedStatus.Fail;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

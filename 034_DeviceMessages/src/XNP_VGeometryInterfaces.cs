@@ -382,14 +382,14 @@ namespace DeviceMessages
                 // On success the field is replaced by a newly unpacked array, and Parsed is marked
                 // Success only after the unpack returns.
                 Globals.UnPack(reader, out m_extrinsicCamProperties);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // On failure Parsed is set to Failure before the exception is rethrown, so a
                 // caller that catches it can still check the status. The field may already have
                 // been replaced.
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -557,11 +557,11 @@ namespace DeviceMessages
                 Globals.UnPack(reader, out m_scanDeviceColomn);
                 Globals.UnPack(reader, out m_scanDeviceRow);
                 // Success is recorded only after both values have been read.
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -713,12 +713,12 @@ namespace DeviceMessages
                 // The out parameter replaces the field with a newly unpacked instance, so earlier
                 // references returned by Settings keep the old values.
                 Globals.UnPack(reader, out m_scanDeviceTxAlgoControl);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
                 // Marks the failure before rethrowing so the status and the exception agree.
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -870,11 +870,11 @@ namespace DeviceMessages
                 // The unpack replaces the field with a new instance. Success is set only once it
                 // returns.
                 Globals.UnPack(reader, out m_requestFovSettings);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -1019,11 +1019,11 @@ namespace DeviceMessages
                 // The unpack replaces the field with a new instance, and a failure leaves Parsed
                 // as Failure before rethrowing.
                 Globals.UnPack(reader, out m_presentFovSettings);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -1172,11 +1172,11 @@ namespace DeviceMessages
                 // The unpack replaces the field with a new instance, and a failure leaves Parsed
                 // as Failure before rethrowing.
                 Globals.UnPack(reader, out m_minFovSettings);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }
@@ -1328,11 +1328,11 @@ namespace DeviceMessages
                 // The unpack replaces the field with a new instance, and a failure leaves Parsed
                 // as Failure before rethrowing.
                 Globals.UnPack(reader, out m_zoomSettings);
-                base.Parsed = ParsedStatus.Success;
+                base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
             {
-                base.Parsed = ParsedStatus.Failure;
+                base.Parsed = ParsedStatus.Failed;
                 // Should never fail
                 throw;
             }

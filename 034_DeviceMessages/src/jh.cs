@@ -149,14 +149,14 @@ namespace DeviceMessages
 				// second; swapping either side breaks round-tripping with the instrument.
 				Globals.UnPack<TD64>(reader, out this.firstAngle);
 				Globals.UnPack<TD64>(reader, out this.secondAngle);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
 				// The status is set to ParseFailed before rethrowing, so callers that catch the
 				// exception can still see that the fields may be partly overwritten. For example,
 				// the first angle may already be read when the second read fails.
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -417,13 +417,13 @@ namespace DeviceMessages
 		{
 			try
 			{
-				this.powerMode = CalrivoSerializeRoot.ReadEnum<LaserPointerPowerMode>(reader);
-				this.flashingMode = CalrivoSerializeRoot.ReadEnum<LaserPointerFlashingMode>(reader);
-				base.Parsed = ParsedStatus.Parsed;
+				this.powerMode = (LaserPointerPowerMode)CalrivoSerializeRoot.ReadEnum<LaserPointerPowerMode>(reader);
+				this.flashingMode = (LaserPointerFlashingMode)CalrivoSerializeRoot.ReadEnum<LaserPointerFlashingMode>(reader);
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -583,14 +583,14 @@ namespace DeviceMessages
 		{
 			try
 			{
-				this.lockMode = CalrivoSerializeRoot.ReadEnum<LockMode>(reader);
-				this.powerMode = CalrivoSerializeRoot.ReadEnum<LaserPointerPowerMode>(reader);
-				this.flashingMode = CalrivoSerializeRoot.ReadEnum<LaserPointerFlashingMode>(reader);
-				base.Parsed = ParsedStatus.Parsed;
+				this.lockMode = (LockMode)CalrivoSerializeRoot.ReadEnum<LockMode>(reader);
+				this.powerMode = (LaserPointerPowerMode)CalrivoSerializeRoot.ReadEnum<LaserPointerPowerMode>(reader);
+				this.flashingMode = (LaserPointerFlashingMode)CalrivoSerializeRoot.ReadEnum<LaserPointerFlashingMode>(reader);
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -690,11 +690,11 @@ namespace DeviceMessages
 				// The whole payload is one SurveyObservation; the count argument is not used to
 				// bound the read.
 				Globals.UnPack<SurveyObservation>(reader, out this.data);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -783,11 +783,11 @@ namespace DeviceMessages
 				// The whole tracking payload is a single TiltReading unpacked from the current
 				// reader position.
 				Globals.UnPack<TiltReading>(reader, out this.data);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -878,11 +878,11 @@ namespace DeviceMessages
 			try
 			{
 				Globals.UnPack<SurveyObservation>(reader, out this.data);
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -942,11 +942,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}
@@ -1006,11 +1006,11 @@ namespace DeviceMessages
 		{
 			try
 			{
-				base.Parsed = ParsedStatus.Parsed;
+				base.Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception)
 			{
-				base.Parsed = ParsedStatus.ParseFailed;
+				base.Parsed = ParsedStatus.Failed;
 				throw;
 			}
 		}

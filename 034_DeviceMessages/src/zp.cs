@@ -70,7 +70,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -179,7 +179,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

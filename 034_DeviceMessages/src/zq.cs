@@ -75,7 +75,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -180,7 +180,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

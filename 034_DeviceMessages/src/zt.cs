@@ -115,7 +115,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -186,7 +186,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -256,7 +256,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -356,7 +356,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -108,7 +108,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -178,7 +178,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -247,7 +247,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -313,7 +313,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -439,7 +439,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -509,7 +509,7 @@ namespace DeviceMessages
         }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

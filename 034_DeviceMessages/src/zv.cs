@@ -164,7 +164,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }
@@ -265,7 +265,7 @@ namespace DeviceMessages
             }
             catch (Exception exc_1)
             {
-                base.Parsed = ParsedStatus.Error;
+                base.Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

@@ -5,7 +5,7 @@ namespace Brimeto.Brasatec.Connection
     /// </summary>
     public class AuthorizationException : BrasatecException
     {
-        public AuthorizationException(string message, byte errorCode, int pinTriesRemaining, bool pinLocked, bool wrongPin, bool pukLocked, bool wrongPuk)
+        public AuthorizationException(string message, int errorCode, int pinTriesRemaining, bool pinLocked, bool wrongPin, bool pukLocked, bool wrongPuk)
             : base(message, errorCode)
         {
             PinTriesRemaining = pinTriesRemaining;

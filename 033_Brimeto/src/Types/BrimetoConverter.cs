@@ -1,8 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.Globalization;
-using com;
-using com.brimeto;
 
 namespace Brimeto.Types
 {

@@ -276,6 +276,11 @@ namespace Brimeto.Types
             Insert(index, item, null);
         }
 
+        public void RemoveAt(int index)
+        {
+            RemoveRange(index, 1);
+        }
+
         
         public T this[int index]
         {

@@ -7,9 +7,6 @@ using System.IO;
 using System.Text;
 using System.Collections.Generic;
 using Brimeto.Brasatec.DriverCommon;
-using Brimeto.Brasatec.Core;
-using Brimeto.Brasatec.Common;
-using Brimeto.Brasatec.PelrizaXNP;
 using System.Reflection;
 
 namespace Brimeto.Types
@@ -372,6 +369,25 @@ namespace Brimeto.Types
 
             //write the encoded string bytes
             writer.Write(nData);
+        }
+
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                //read the byte length (TU32) and the encoded string bytes
+                uint length = reader.ReadUInt32();
+                byte[] nData = reader.ReadBytes((int)length);
+                if (nData.Length != length)
+                    throw new EndOfStreamException();
+                Value = (IsUnicode ? Encoding.Unicode : Encoding.ASCII).GetString(nData);
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (Exception)
+            {
+                Parsed = ParsedStatus.Failed;
+                throw;
+            }
         }
         #endregion 
 
@@ -760,6 +776,14 @@ namespace Brimeto.Types.Devices
 
 		#endregion
 
+		/// <summary>
+		/// Parses one value from the reader (a count of 1).
+		/// </summary>
+		public void ParseBinaryStream(System.IO.BinaryReader reader)
+		{
+			((ICalrivoTypeSerialize)this).ParseBinaryStream(reader, 1);
+		}
+
 		#region Static methods
 
 		/// <summary>
@@ -806,6 +830,11 @@ namespace Brimeto.Types.Devices
 				return Enum.ToObject(enumType, reader.ReadUInt64());
 			// Only reached for an underlying type not listed above; nothing is consumed.
 			return default (T);
+		}
+
+		protected static void WriteEnum<T>(T value, BinaryWriter writer) where T : struct
+		{
+			WriteEnum<T>((object)value, writer);
 		}
 
 		protected static void WriteEnum<T>(object value, BinaryWriter writer)
@@ -953,8 +982,13 @@ namespace Brimeto.Types.Devices
 
 		#region Abstract methods
 
-		public abstract void ParseBinaryStream(System.IO.BinaryReader reader, int count);
-		public abstract void ToBinaryStream(System.IO.BinaryWriter writer);
+		public virtual void ParseBinaryStream(System.IO.BinaryReader reader, int count)
+		{
+		}
+
+		public virtual void ToBinaryStream(System.IO.BinaryWriter writer)
+		{
+		}
 		#endregion
 
 

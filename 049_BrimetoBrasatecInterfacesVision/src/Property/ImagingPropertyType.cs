@@ -21,6 +21,10 @@ namespace Brimeto.Brasatec.Interfaces.Vision.Property
         /// <summary>
         /// Defined Image properties.
         /// </summary>
+        public static readonly ImagingPropertyType<ICameraImagePropertySocketLocation> SocketLocation = new ImagingPropertyType<ICameraImagePropertySocketLocation>("SocketLocation");
+        /// <summary>
+        /// Defined Image properties.
+        /// </summary>
         public static readonly ImagingPropertyType<ICameraImagePropertyCalibrationDate> CalibrationDate = new ImagingPropertyType<ICameraImagePropertyCalibrationDate>("Calibration date");
         /// <summary>
         /// Defined Image properties.

@@ -2,7 +2,6 @@ using System;
 using System.IO;
 using System.ComponentModel;
 using Brimeto.Types;
-using Brimeto.Types.Brimeto;
 using Brimeto.Types.Devices;
 using Brimeto.Core.XnpProtocol;
 

@@ -1,7 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.IO;
-using BrimetoType = Brimeto.Types.Type;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
 using Brimeto.Core;

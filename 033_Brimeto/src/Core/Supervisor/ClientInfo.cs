@@ -2,7 +2,6 @@ using System.IO;
 
 using Brimeto.Core.CommonTypes;
 using Brimeto.Types;
-using Brimeto.Types.Attributes;
 using Brimeto.Types.Devices;
 
 namespace Brimeto.Core.Supervisor

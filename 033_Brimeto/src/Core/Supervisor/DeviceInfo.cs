@@ -3,7 +3,6 @@ using System.IO;
 
 using Brimeto.Types;
 using Brimeto.Types.Devices;
-using Brimeto.Types.Attributes;
 
 namespace Brimeto.Core.Supervisor
 {

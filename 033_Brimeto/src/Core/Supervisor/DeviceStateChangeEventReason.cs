@@ -6,6 +6,7 @@ namespace Brimeto.Core.Supervisor
     /// </summary>
     internal enum DeviceStateChangeEventReason : uint
     {
+        None = 0,
         EnteredToState = 1
     }
 }

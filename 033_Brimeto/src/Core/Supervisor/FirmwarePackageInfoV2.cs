@@ -5,7 +5,6 @@ namespace Brimeto.Core.Supervisor
 	using System.IO;
 
 	using Brimeto.Types;
-	using Brimeto.Types.Common;
 	using Brimeto.Types.Devices;
 	using Brimeto.Core.CommonTypes;
 

@@ -1,6 +1,5 @@
 using Brimeto.Core.CommonTypes;
 using Brimeto.Core.DeviceCommon;
-using Brimeto.Core.NetworkingCommon;
 using Brimeto.Core.OneWireManagement;
 using System;
 

@@ -7,6 +7,7 @@ namespace Brimeto.Core.Supervisor
     {
         Invalid     = 0x00,
         Usb         = 0x01,
+        LINK_RS232  = 0x03,
         Ethernet    = 0x02,
         Bluetooth   = 0x81,
         WiFi        = 0x82,

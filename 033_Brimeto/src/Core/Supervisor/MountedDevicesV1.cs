@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.IO;
 using Brimeto.Core.CommonTypes;
-using Brimeto.Tps;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
 

@@ -5,6 +5,8 @@ namespace Brimeto.Core.Supervisor
     /// </summary>
     internal enum ServerEventReason : uint
     {
-        CapabilitiesChanged = 1
+        None = 0,
+        CapabilitiesChanged = 1,
+        DeviceQuestion = 2
     }
 }

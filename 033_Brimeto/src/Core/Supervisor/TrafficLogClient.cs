@@ -5,12 +5,7 @@ namespace Brimeto.Core.Supervisor
     using System.Linq;
     using System.IO;
     using Brimeto.Types;
-    using Brimeto.Types.Serializable;
     using Brimeto.Core.CommonTypes;
-    using Brimeto.Core.SupervisorData.Helpers;
-    using Brimeto.Core.SupervisorData;
-    using Brimeto.Core.ChargerBase;
-    using Brimeto.Core.SupervisorData.LogMemFlashError;
     using Brimeto.Core.XnpProtocol;
 
 

@@ -3,12 +3,7 @@ namespace Brimeto.Core.Supervisor
 {
     using System;
     using Brimeto.Types;
-    using Brimeto.Types.Serializable;
     using Brimeto.Core.CommonTypes;
-    using Brimeto.Core.SupervisorData.Helpers;
-    using Brimeto.Core.SupervisorData;
-    using Brimeto.Core.ChargerBase;
-    using Brimeto.Core.SupervisorData.LogMemFlashError;
     using Brimeto.Core.XnpProtocol;
 
 

@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.IO;
 using Brimeto.Core.CommonTypes;
 using Brimeto.Core.Variables;
-using Brimeto.Tps;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
 

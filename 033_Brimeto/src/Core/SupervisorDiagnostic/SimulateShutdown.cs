@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.IO;
 
 using Brimeto.Types;
-using Brimeto.Types.Attributes;
 using Brimeto.Types.Devices;
 
 namespace Brimeto.Core.SupervisorDiagnostic

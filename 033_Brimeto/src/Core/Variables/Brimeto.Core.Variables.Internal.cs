@@ -2,7 +2,6 @@ using System;
 using System.IO;
 using System.ComponentModel; // defaultvalue
 using Brimeto.Core.CommonTypes; // for tsyncTime
-using Brimeto.Core.Device;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
 

@@ -17,6 +17,7 @@ namespace Brimeto.Core.Variables
         UserConfiguration       = 0x0010,
         Test                    = 0x0020,
         Constant                = 0x0040,
+        Connectivity            = 0x0080,
         All                     = 0xFFFF
     }
 }

@@ -46,6 +46,12 @@ namespace Brimeto.Core.WirelessNetworking
             this.Authentication_value = authentication;
         }
         
+        /// <summary>
+        /// The WLAN key, when one is known (a DefaultWlanKey); this reply does not carry it on the
+        /// wire, so it stays null after parsing.
+        /// </summary>
+        public DeviceValueType Wlankey { get; set; }
+
         public Brimeto.Types.TStringW Ssid
         {
             get

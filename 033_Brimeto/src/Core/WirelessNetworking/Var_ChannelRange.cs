@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
+using Brimeto.Core.Variables;
 
 namespace Brimeto.Core.WirelessNetworking
 {

@@ -3,6 +3,7 @@ using System.IO;
 
 using Brimeto.Types;
 using Brimeto.Types.Devices;
+using Brimeto.Core.Variables;
 
 namespace Brimeto.Core.WirelessNetworking
 {

@@ -2,7 +2,6 @@ using Brimeto.Types.Devices;
 using System;
 using System.IO;
 using Brimeto.Types;
-using Brimeto.Core.Proxy;
 using System.Xml.Serialization;
 using System.ComponentModel;
 #pragma warning disable 179

@@ -3,7 +3,6 @@ using System;
 using Brimeto.Types;
 using Brimeto.Core.CommonTypes;
 using System.IO;
-using Brimeto.Core.Proxy;
 using System.Xml.Serialization;
 using System.ComponentModel;
 #pragma warning disable 179

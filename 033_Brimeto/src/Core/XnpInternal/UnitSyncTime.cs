@@ -1,10 +1,8 @@
 using System;
 using Brimeto.Core.CommonTypes;
 using Brimeto.Types;
-using Brimeto.Types.Data;
 using Brimeto.Types.Devices;
 using System.IO;
-using Brimeto.Core.Proxy;
 using System.Xml.Serialization;
 #pragma warning disable 179
 

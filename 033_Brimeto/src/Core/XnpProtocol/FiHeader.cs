@@ -1,8 +1,6 @@
 using System;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
-using Brimeto.Types.Utilities;
-using Brimeto.Types.Collections;
 
 
 namespace Brimeto.Core.XnpProtocol

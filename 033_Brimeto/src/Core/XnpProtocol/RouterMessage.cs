@@ -2,8 +2,6 @@ using System;
 using System.IO;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
-using Brimeto.Types.Utilities;
-using Brimeto.Types.Collections;
 
 
 namespace Brimeto.Core.XnpProtocol

@@ -100,7 +100,7 @@ namespace Brimeto.Xnp.Wrapper
             {
                 if (HandleIdIsReserved(handleId))
                 {
-                    result = new RequestInfo(RequestStatus.InvalidParameters, new GenericError(0x01, "Trying to send event with a reserved handle!"));
+                    result = new RequestInfo(RequestStatus.ClientSoftwareError, new GenericError(0x01, "Trying to send event with a reserved handle!"));
                     return result;
                 }
 
@@ -115,7 +115,7 @@ namespace Brimeto.Xnp.Wrapper
             }
             catch (Exception ex)
             {
-                result = new RequestInfo(RequestStatus.UnknownError, new GenericError(0x01, ex.Message));            
+                result = new RequestInfo(RequestStatus.Failed, new GenericError(0x01, ex.Message));            
             }
             return result;
         }
@@ -233,7 +233,7 @@ namespace Brimeto.Xnp.Wrapper
                 {
                     // The request itself went through, so the timeout is reported as in progress
                     // rather than as an error; the events gathered so far are still returned.
-                    commandResponse = new RequestInfo(RequestStatus.RequestInProgress, new GenericError(0, "Timeout waiting for event(s)"));
+                    commandResponse = new RequestInfo(RequestStatus.Timeout, new GenericError(0, "Timeout waiting for event(s)"));
                 }
             }
 
@@ -326,7 +326,7 @@ namespace Brimeto.Xnp.Wrapper
 
             if (!h)
             {
-                requestInfo = new RequestInfo(RequestStatus.UnknownError,
+                requestInfo = new RequestInfo(RequestStatus.Failed,
                     new GenericError(2, "Waiting for event timed out!"));
             }
 
@@ -345,7 +345,7 @@ namespace Brimeto.Xnp.Wrapper
             {
                 if (HandleIdIsReserved(handleId))
                 {
-                    result = new RequestInfo(RequestStatus.InvalidParameters, new GenericError(0x01, "Trying to send request with a reserved handle!"));
+                    result = new RequestInfo(RequestStatus.ClientSoftwareError, new GenericError(0x01, "Trying to send request with a reserved handle!"));
                     return result;
                 }
 
@@ -360,7 +360,7 @@ namespace Brimeto.Xnp.Wrapper
             }
             catch (Exception ex)
             {
-                result = new RequestInfo(RequestStatus.UnknownError, new GenericError(0x01, ex.Message));
+                result = new RequestInfo(RequestStatus.Failed, new GenericError(0x01, ex.Message));
             }
             return result;
         }

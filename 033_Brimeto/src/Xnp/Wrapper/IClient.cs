@@ -1,11 +1,9 @@
 using System;
 using System.Collections.Generic;
 using System.Reflection;
-using Brimeto.Brasatec.Driver.XNPCommon.Client;
 using Brimeto.Brasatec.DriverCommon.Interfaces;
 using Brimeto.Types;
 using Brimeto.Types.Devices;
-using Brimeto.Types.Xnp_Primitives;
 using Brimeto.Core.CommonTypes;
 using Brimeto.Core.Supervisor;
 using Brimeto.Core.XnpProtocol;

@@ -207,7 +207,7 @@ namespace Brimeto.Xnp.Wrapper
             else
             {
                 // impossible to unlock with level "locked" - any other level does unlock the instrument
-                result = new RequestInfo( RequestStatus.ServiceNotAvailable, new GenericError( 0, "Attempting to unlock instrument with access level = Locked." ) );
+                result = new RequestInfo( RequestStatus.Failed, new GenericError( 0, "Attempting to unlock instrument with access level = Locked." ) );
             }
 
             return result;
@@ -248,7 +248,7 @@ namespace Brimeto.Xnp.Wrapper
             // call returns an error without touching the link.
             if( mConnectActive )
             {
-                return new RequestInfo( RequestStatus.ServiceNotAvailable, new GenericError( 1, "Connect already called." ) );
+                return new RequestInfo( RequestStatus.Failed, new GenericError( 1, "Connect already called." ) );
             }
 
             mConnectActive = true;
@@ -286,7 +286,7 @@ namespace Brimeto.Xnp.Wrapper
             }
             catch( ConnectionCanceledException )
             {
-                requestInfo = new RequestInfo( RequestStatus.ConnectionFailure );
+                requestInfo = new RequestInfo( RequestStatus.Aborted );
             }
             catch( Exception e )
             {
@@ -327,7 +327,7 @@ namespace Brimeto.Xnp.Wrapper
             }
             else
             {
-                return new RequestInfo( RequestStatus.ServiceNotAvailable );
+                return new RequestInfo( RequestStatus.Failed );
             }
         }
 
@@ -670,13 +670,13 @@ namespace Brimeto.Xnp.Wrapper
                             if( result == XnpClientResult.Ok )
                             {
                                 String errorMessage = "Parse failed, error response is missing.";
-                                return new RequestInfo( RequestStatus.ServiceNotAvailable, new GenericError( ( byte )0x00, errorMessage ), ( byte )responseHeader.CommandHandle );
+                                return new RequestInfo( RequestStatus.Failed, new GenericError( ( byte )0x00, errorMessage ), ( byte )responseHeader.CommandHandle );
                             }
                             else
                             {
                                 String errorMessage = String.Format( "Parse of response failed, error response is missing. Return code: {0} {1}",
                                     result, XnpClientApi.ParseXnpClientResult( result ) );
-                                return new RequestInfo( RequestStatus.Error, new GenericError( ( byte )result, errorMessage ), ( byte )responseHeader.CommandHandle );
+                                return new RequestInfo( RequestStatus.Failed, new GenericError( ( byte )result, errorMessage ), ( byte )responseHeader.CommandHandle );
                             }
 
                         }
@@ -686,7 +686,7 @@ namespace Brimeto.Xnp.Wrapper
                 {
                     String errorMessage = String.Format( "XnpClientApi.XnpSendRequest call failed. Code: {0} {1}",
                         result, XnpClientApi.ParseXnpClientResult( result ) );
-                    return new RequestInfo( RequestStatus.Error, new GenericError( ( byte )result, errorMessage ), ( byte )responseHeader.CommandHandle );
+                    return new RequestInfo( RequestStatus.Failed, new GenericError( ( byte )result, errorMessage ), ( byte )responseHeader.CommandHandle );
                 }
             }
         }
@@ -785,7 +785,7 @@ namespace Brimeto.Xnp.Wrapper
                     {
                         String errorMessage = String.Format( "XnpClientApi.XnpSendEvent call failed: {0} {1}",
                             xncrResult, XnpClientApi.ParseXnpClientResult( xncrResult ) );
-                        return new RequestInfo( RequestStatus.Error, new GenericError( ( byte )xncrResult, errorMessage ) );
+                        return new RequestInfo( RequestStatus.Failed, new GenericError( ( byte )xncrResult, errorMessage ) );
                     }
                 }
             }
@@ -1137,7 +1137,7 @@ namespace Brimeto.Xnp.Wrapper
             }
             catch( ConnectionCanceledException )
             {
-                requestInfo = new RequestInfo( RequestStatus.ConnectionFailure );
+                requestInfo = new RequestInfo( RequestStatus.Aborted );
             }
             catch( Exception e )
             {

@@ -74,14 +74,14 @@ namespace Brimeto.Xnp.Wrapper
                 {
                     if (evt.CurrentState != StateId.Run)
                     {
-                        return new RequestInfo(RequestStatus.GeneralError, new GenericError(0, $"Current state {evt.CurrentState} does not equal desired state {StateId.Run}"));
+                        return new RequestInfo(RequestStatus.Failed, new GenericError(0, $"Current state {evt.CurrentState} does not equal desired state {StateId.Run}"));
                     }
 
                     // The event must belong to this client's prepare request. A different client
                     // ID is reported as an error.
                     if (!string.Equals((string)evt.ClientId, Name))
                     {
-                        return new RequestInfo(RequestStatus.GeneralError, new GenericError(0, $"Client ID in prepare response '{evt.ClientId}' does not equal client ID in request '{Name}'"));
+                        return new RequestInfo(RequestStatus.Failed, new GenericError(0, $"Client ID in prepare response '{evt.ClientId}' does not equal client ID in request '{Name}'"));
                     }
 
                     lock (m_deviceHandlers)
@@ -143,7 +143,7 @@ namespace Brimeto.Xnp.Wrapper
                 }
                 else
                 {
-                    return new RequestInfo(RequestStatus.GeneralError, new GenericError(0, "Event type is incorrect."));
+                    return new RequestInfo(RequestStatus.Failed, new GenericError(0, "Event type is incorrect."));
                 }
             }
 
@@ -249,7 +249,7 @@ namespace Brimeto.Xnp.Wrapper
             // Type 0 and type 255 (the supervisor) cannot be added.
             if (deviceType == 0 || deviceType == byte.MaxValue)
             {
-                return new RequestInfo(RequestStatus.GeneralError, new GenericError(0, "DeviceType of 0 or 255 is not valid"));
+                return new RequestInfo(RequestStatus.Failed, new GenericError(0, "DeviceType of 0 or 255 is not valid"));
             }
 
             DeviceMatcher deviceMatcher = new DeviceMatcher((TU8)deviceType, (TU32)serialNumber);
@@ -279,7 +279,7 @@ namespace Brimeto.Xnp.Wrapper
                 }
                 else
                 {
-                    return new RequestInfo(RequestStatus.GeneralError, new GenericError(0, "Device is already in list"));
+                    return new RequestInfo(RequestStatus.Failed, new GenericError(0, "Device is already in list"));
                 }
             }
         }
@@ -330,7 +330,7 @@ namespace Brimeto.Xnp.Wrapper
                 }
                 else
                 {
-                    reqInfo = new RequestInfo(RequestStatus.GeneralError, new GenericError(0, "Could not find a matching device."));
+                    reqInfo = new RequestInfo(RequestStatus.Failed, new GenericError(0, "Could not find a matching device."));
                 }
             }
 

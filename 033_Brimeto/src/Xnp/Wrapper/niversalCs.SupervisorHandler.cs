@@ -77,7 +77,7 @@ namespace Brimeto.Xnp.Wrapper
             if (stateChangeTimeout <= 0 && millisecondsTimeout > 0)
             {
                 // Timeout
-                return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state (wanted state = {0}), command timed out after {1} ms", wantedState, millisecondsTimeout)));
+                return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}), command timed out after {1} ms", wantedState, millisecondsTimeout)));
             }
 
             StateId currentState;
@@ -129,14 +129,14 @@ namespace Brimeto.Xnp.Wrapper
                 if (stateChangeTimeout <= 0 && millisecondsTimeout > 0)
                 {
                     // Timeout
-                    return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), command timed out after {2} ms", wantedState, currentState, millisecondsTimeout)));
+                    return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), command timed out after {2} ms", wantedState, currentState, millisecondsTimeout)));
                 }
 
                 // Wait only for max the remaining timeout
                 if (!stateChangedEvent.WaitOne(stateChangeTimeout))
                 {
                     // Timeout
-                    return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), state change event not received", wantedState, currentState)));
+                    return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), state change event not received", wantedState, currentState)));
                 }
             }
             else
@@ -144,7 +144,7 @@ namespace Brimeto.Xnp.Wrapper
                 // Wait until we actually get the state changed event
                 if (!stateChangedEvent.WaitOne())
                 {
-                    return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), state change event not received", wantedState, currentState)));
+                    return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), state change event not received", wantedState, currentState)));
                 }
             }
 
@@ -159,7 +159,7 @@ namespace Brimeto.Xnp.Wrapper
             if (stateChangeTimeout <= 0 && millisecondsTimeout > 0)
             {
                 // Timeout
-                return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), command timed out after {2} ms", wantedState, currentState, millisecondsTimeout)));
+                return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), command timed out after {2} ms", wantedState, currentState, millisecondsTimeout)));
             }
 
             // The state is read again after the event because the event only reports entry into
@@ -178,7 +178,7 @@ namespace Brimeto.Xnp.Wrapper
 
             if (wantedState == StateId.Boot && currentState != StateId.Configure)
             {
-                return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state Boot where the current state shuld be Configure, wanted state = {0}, current state = {1}", wantedState, currentState)));
+                return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state Boot where the current state shuld be Configure, wanted state = {0}, current state = {1}", wantedState, currentState)));
             }
 
             if (wantedState != currentState)
@@ -188,7 +188,7 @@ namespace Brimeto.Xnp.Wrapper
                     return requestStatus;
                 }
 
-                return new RequestInfo(RequestStatus.Error, new GenericError(0, string.Format("Failed to set state, wanted state = {0}, current state = {1}", wantedState, currentState)));
+                return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state, wanted state = {0}, current state = {1}", wantedState, currentState)));
             }
 
             return requestStatus;

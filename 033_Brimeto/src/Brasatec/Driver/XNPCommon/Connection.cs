@@ -6,6 +6,7 @@ using System.Reflection;
 using System.Threading;
 using System.Threading.Tasks;
 using Brimeto.Xnp.Wrapper;
+using Brimeto.Brasatec.Connection;
 
 namespace Brimeto.Brasatec.Driver.XNPCommon
 {
@@ -628,7 +629,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
         private void xnpClient_ServerEvent(object sender, Brimeto.Core.Supervisor.Server_Event serverEvent)
         {
             // Only device questions are forwarded. All other server events are dropped.
-            if (serverEvent.EventType == Brimeto.Core.Supervisor.ServerEventType.DeviceQuestion)
+            if (serverEvent.Reason == Brimeto.Core.Supervisor.ServerEventReason.DeviceQuestion)
             {
                 Task.Run(() => this.ServerEvent(sender, serverEvent));
             }
@@ -737,8 +738,8 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
         private void ResetState()
         {
             // State 3 - clean all services.
-            this.xnpClient.SupervisorHandler.SetState(Brimeto.Core.Supervisor.StateId.Idle); // state 3
-            this.xnpClient.SupervisorHandler.SetState(Brimeto.Core.Supervisor.StateId.Ready); // state 1
+            this.xnpClient.SupervisorHandler.SetState(Brimeto.Core.Supervisor.StateId.Idle);
+            this.xnpClient.SupervisorHandler.SetState(Brimeto.Core.Supervisor.StateId.Run);
         }
 
         private void EnablePowerInformation()

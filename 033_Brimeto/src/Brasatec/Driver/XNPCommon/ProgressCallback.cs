@@ -1,8 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Brimeto.Core.SurveyStylusCommon;
-using Brimeto.Brasatec.Configuration;
-using Brimeto.Brasatec.Exceptions;
 
 namespace Brimeto.Brasatec.Driver.XNPCommon
 {

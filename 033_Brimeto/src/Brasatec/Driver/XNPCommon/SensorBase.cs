@@ -184,7 +184,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
         {
             switch (serverEvent.Reason)
             {
-                case Brimeto.Core.Supervisor.ServerEventReason.ServerEventReasonChangedCapabilities:
+                case Brimeto.Core.Supervisor.ServerEventReason.CapabilitiesChanged:
                     {
                         try
                         {
@@ -291,8 +291,8 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             // A missing battery pack is treated as recoverable, for example during a battery swap,
             // so it pauses instead of disconnecting. Its check comes before the power-off flags
             // and wins over them.
-            if ((this.Instrument.LastBatteryStatus.BatteryFlag & Brimeto.Core.Battery.Flag.BatteryPackMissing) ==
-                Brimeto.Core.Battery.Flag.BatteryPackMissing)
+            if ((this.Instrument.LastBatteryStatus.BatteryFlag & Brimeto.Core.Battery.Flag.NoBattery) ==
+                Brimeto.Core.Battery.Flag.NoBattery)
             {
                 return ConnectionState.Paused;
             }
@@ -379,6 +379,15 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
         {
             var args = new SensorErrorEventArgs(this, exception);
             this.OnErrorOccurred(args);
+        }
+
+        /// <summary>
+        /// Begins a command that carries no name; a busy instrument then gives the plain busy
+        /// exception.
+        /// </summary>
+        public void CommandBegin()
+        {
+            this.CommandBegin(string.Empty);
         }
 
         public void CommandBegin(string command)
@@ -705,7 +714,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                 this.DoDisconnect(disconnectMode);
                 // A Shutdown disconnect leaves the sensor Paused instead of Disconnected, so
                 // Connect can be called again only if the connection reports it has restarted.
-                this.ConnectionState = disconnectMode == DisconnectMode.Shutdown ?
+                this.ConnectionState = disconnectMode == DisconnectMode.ShutDown ?
                     ConnectionState.Paused : ConnectionState.Disconnected;
             }
             catch
@@ -913,6 +922,16 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             List<string> rootCauses)
         {
             return this.MapToException(status, genericError, string.Empty, rootCauses);
+        }
+
+        /// <summary>
+        /// Maps the status with the root causes the connection last read.
+        /// </summary>
+        public BrasatecException MapToException(
+            Brimeto.Core.XnpProtocol.RequestStatus status,
+            Brimeto.Core.XnpProtocol.GenericError genericError)
+        {
+            return this.MapToException(status, genericError, string.Empty, this.XnpConnection.RootCauses);
         }
 
         /// <summary>

@@ -4,11 +4,7 @@ using System.Linq;
 using Brimeto.Core.Battery;
 using Brimeto.Core.CommonTypes;
 using Brimeto.Core.CoreCommon;
-using Brimeto.Brasatec.Configuration;
 using Brimeto.Brasatec.Connection;
-using Brimeto.Brasatec.Gnss;
-using Brimeto.Brasatec.Hal;
-using Brimeto.Brasatec.StonexConfiguration;
 using Brimeto.Types;
 
 namespace Brimeto.Brasatec.Driver.XNPCommon

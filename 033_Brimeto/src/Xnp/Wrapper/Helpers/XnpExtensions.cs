@@ -1,11 +1,8 @@
 using System;
 using Brimeto.Core;
 using Brimeto.Core.Error;
-using Brimeto.Core.StandardNode.Supervisor;
-using Brimeto.Core.WirelessDevice;
 using Brimeto.Core.WirelessNetworking;
 using Brimeto.Core.XnpProtocol;
-using Brimeto.Core.XnpProtocol.Interfaces;
 using Brimeto.Types.Devices;
 using Brimeto.Xnp.Wrapper.Reflection;
 using Brimeto.Xnp.XnpClient.Interop;

@@ -20,6 +20,23 @@ namespace Brimeto.Xnp.Wrapper.Reflection {
         private static List<Assembly> loadedAssemblies;
         #endregion
 
+        static DeviceSetupHelper() {
+            ValueTypes = new TypeCollection("ValueTypes");
+            RequestFunctions = new FunctionMap();
+            ResponseFunctions = new FunctionMap();
+            DeviceEventFunctions = new FunctionMap();
+            ClientEventFunctions = new FunctionMap();
+            TraceChannels = new TraceChannelMap();
+            Variables = new VariableMap();
+            AdditionalAssemblyPatterns = new List<string>();
+            deviceTypeEnumTypes = new List<Type>();
+            capabilityIdEnumTypes = new List<Type>();
+            enumTypes = new List<Type>();
+            additionalAssemblySearchPatterns = new List<string>();
+            additionalAssemblyPaths = new List<string>();
+            loadedAssemblies = new List<Assembly>();
+        }
+
         #region properties
         private static List<string> _additionalAssemblyPatterns = null;
         private static List<string> AdditionalAssemblyPatterns {

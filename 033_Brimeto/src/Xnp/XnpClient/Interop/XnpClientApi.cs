@@ -3,7 +3,7 @@ using System.Runtime.InteropServices;
 using System.Text;
 
 namespace Brimeto.Xnp.XnpClient.Interop {
-    internal class XnpClientApi {
+    internal partial class XnpClientApi {
         /// <summary>
         /// The name of the interop library.
         /// </summary>

@@ -56,7 +56,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             this.backupInternalBattery = new InternalBattery("Backup", 0, default(BatteryChargingState), BatteryState.Unknown);
 
             // create the external power instance
-            this.externalPower = new ExternalPower("External", ExternalPowerState.Unavailable);
+            this.externalPower = new ExternalPower("External", ExternalPowerState.Unknown);
 
             // subscribe to battery updates
             this.xnpInstrument.BatteryUpdated += this.MSM_BatteryUpdated;
@@ -130,9 +130,9 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             switch (externalPowerState)
             {
                 case Ac.Online:
-                    return ExternalPowerState.Available;
+                    return ExternalPowerState.Connected;
                 default:
-                    return ExternalPowerState.Unavailable;
+                    return ExternalPowerState.Unknown;
             }
         }
 
@@ -164,7 +164,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             // ChargingState.
             if ((flag == Flag.High) || (flag == Flag.Charging))
             {
-                return BatteryState.Available;
+                return BatteryState.Ok;
             }
 
             // Any other flag, including combinations not listed above, reports Unknown rather than
