@@ -1,0 +1,42 @@
+using System;
+using System.Threading;
+using Brimeto.Brasatec.Interfaces.Gnss;
+using Brimeto.Brasatec.Interfaces.Gnss.Positioning;
+using Xunit;
+
+namespace CsTests.MockDrivers
+{
+    public class MockGnssTests
+    {
+        [Fact]
+        public void StreamsPositionsAroundTheInstalledInitialPosition()
+        {
+            using (var sensor = MockTotalStationTests.ConnectMockSensor("Brimeto.Brasatec.Driver.MockGnss.Windows.dll"))
+            {
+                // "initpos:lat,lon,height;" moves the simulated receiver; positions then vary by
+                // at most 0.00034 rad and 1 m around it.
+                sensor.GetInterface<IBrasatecOptionCode>().InstallOptionCode("initpos:0.8,0.15,400;");
+
+                var positioning = sensor.GetInterface<IBrasatecPositioning>();
+                Coordinates received = null;
+                var arrived = new ManualResetEvent(false);
+                positioning.NewPositioningObservations += (s, e) =>
+                {
+                    var observations = e.GetObservations();
+                    if (observations.HasObservation<ICoordinateObservation>(ObservationType.Coordinate))
+                    {
+                        received = observations.GetObservation<ICoordinateObservation>(ObservationType.Coordinate).Coordinates;
+                        arrived.Set();
+                    }
+                };
+                positioning.StartPositioning(new PositioningSettings());
+
+                Assert.True(arrived.WaitOne(3000), "no position streamed");
+                Assert.InRange(received.Latitude, 0.8 - 0.00034, 0.8 + 0.00034);
+                Assert.InRange(received.Longitude, 0.15 - 0.00034, 0.15 + 0.00034);
+                Assert.InRange(received.Height, 399, 401);
+                positioning.StopPositioning();
+            }
+        }
+    }
+}
