@@ -118,12 +118,6 @@ Public Module Funktionen
         RaiseEvent EventWarteDialogSchließen()
     End Sub
 
-    Public Function Bluetooth_Geräte_Auswahldialog() As DialogResult
-        Dim dlgResult As DialogResult = DialogResult.Cancel
-        RaiseEvent EventBluetooth_Geräte_Auswahldialog(dlgResult)
-        Return dlgResult
-    End Function
-
     Public Sub Init_Verbindungstest_GNSS()
         RaiseEvent EventInit_Verbindungstest_GNSS()
     End Sub
@@ -303,11 +297,12 @@ Public Module Funktionen
         Return New String(Text.Where(Function(c) Not Char.IsControl(c)).ToArray)
     End Function
 
-    ''' <summary>Device text (decimal point) to Double; text that is no number gives 0.</summary>
+    ''' <summary>Device text (decimal point) to Double; without the current culture a decimal comma is read too
+    ''' (GNSS_Datensatz keeps its GGA values as "5131,015"); text that is no number gives 0.</summary>
     Public Function StringToDouble(ByVal Text As String, Optional ByVal aktuelle_Kultur_verwenden As Boolean = False) As Double
         Dim Wert As Double
         Dim Kultur As CultureInfo = If(aktuelle_Kultur_verwenden, CultureInfo.CurrentCulture, CultureInfo.InvariantCulture)
-        If Text IsNot Nothing AndAlso Double.TryParse(Text.Trim, NumberStyles.Float, Kultur, Wert) Then Return Wert
+        If Text IsNot Nothing AndAlso Double.TryParse(If(aktuelle_Kultur_verwenden, Text.Trim, Text.Trim.Replace(",", ".")), NumberStyles.Float, Kultur, Wert) Then Return Wert
         Return 0
     End Function
 

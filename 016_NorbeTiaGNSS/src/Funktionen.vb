@@ -518,6 +518,12 @@ Public NotInheritable Class Funktionen
     Public Enum unterstützte_KQ_Werte
         zweiDimensional
         dreiDimensional
+        ' Die Namen, unter denen die Aufrufer dieselben Werte nennen
+        KQ_2D_RMS = zweiDimensional
+        KQ_3D_RMS = dreiDimensional
+        KQ_Lage = zweiDimensional
+        KQ_Lage_3D = dreiDimensional
+        gps_kq_2d = zweiDimensional
     End Enum
 
     ''' <summary>
@@ -922,5 +928,57 @@ Public NotInheritable Class Funktionen
 
         Return (latitude, longitude)
     End Function
+
+#Region "NorbeTia.Basis.Funktionen unter diesem Namen"
+    ' Inside NorbeTia.GNSS the name Funktionen means this class: these hand the calls on to
+    ' NorbeTia.Basis.Funktionen, whose events the program handles.
+
+    Public Shared Sub Fehlerdialog(ex As Exception, Optional InfoText As String = "")
+        Basis.Funktionen.Fehlerdialog(ex, InfoText)
+    End Sub
+
+    Public Shared Sub Fehler_Log_Datei_schreiben(ex_Log As Exception, Optional InfoText As String = "", Optional Fehler_Messagebox_wurde_angezeigt As Boolean = False)
+        Basis.Funktionen.Fehler_Log_Datei_schreiben(ex_Log, InfoText, Fehler_Messagebox_wurde_angezeigt)
+    End Sub
+
+    Public Shared Function Messagebox_mit_Standardbuttons_anzeigen(text As String, Optional buttons As MessageBoxButtons = MessageBoxButtons.OK, Optional defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1,
+                                                                   Optional Icon As MessageBoxIcon = MessageBoxIcon.None, Optional CancelButton As MessageBoxDefaultButton = -1) As MsgBoxResult
+        Return Basis.Funktionen.Messagebox_mit_Standardbuttons_anzeigen(text, buttons, defaultButton, Icon, CancelButton)
+    End Function
+
+    Public Shared Sub WarteDialogAnzeigen(ByRef ParentForm As Form, ByVal Anzahl_Schritte As Integer, Optional ByVal Text_Überschrift As String = "",
+                                          Optional ByVal Text_Info As String = "Bitte warten...", Optional ByVal Marquee As Boolean = False, Optional ByVal Abbruch_möglich As Boolean = False)
+        Basis.Funktionen.WarteDialogAnzeigen(ParentForm, Anzahl_Schritte, Text_Überschrift, Text_Info, Marquee, Abbruch_möglich)
+    End Sub
+
+    Public Shared Sub WarteDialogPerformStep(Optional ByVal Add As Integer = 1)
+        Basis.Funktionen.WarteDialogPerformStep(Add)
+    End Sub
+
+    Public Shared Sub WarteDialogPerformStepMitInfoText(ByVal Infotext As String)
+        Basis.Funktionen.WarteDialogPerformStepMitInfoText(Infotext)
+    End Sub
+
+    Public Shared Sub WarteDialogSchließen()
+        Basis.Funktionen.WarteDialogSchließen()
+    End Sub
+
+    Public Shared Sub Cursor_Default()
+        Basis.Funktionen.Cursor_Default()
+    End Sub
+
+    Public Shared Sub Cursor_Waitcursor()
+        Basis.Funktionen.Cursor_Waitcursor()
+    End Sub
+
+    Public Shared Function IsBitSet(ByVal Wert As Integer, ByVal Bit As Integer) As Boolean
+        Return Basis.Funktionen.IsBitSet(Wert, Bit)
+    End Function
+
+    Public Shared Function ByteArrayToString(ByVal Daten As Byte()) As String
+        Return Basis.Funktionen.ByteArrayToString(Daten)
+    End Function
+
+#End Region
 
 End Class

@@ -59,7 +59,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
     ''' arguments stay unchanged.
     ''' </summary>
     Public Sub Korrektursignal_String_aus_Einstellungen(ByRef Signal As String, ByRef RTCM_Version As String)
-        Select Case NorbeTia.GNSS.Einstellungen.KorrekturSignal
+        Select Case Einstellungen.KorrekturSignal
             Case GNSS_Antenne_Einstellungen.eKorrekturSignal.CMR
                 Signal = "9"
                 RTCM_Version = "0"
@@ -77,7 +77,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
     End Sub
 
     Protected Function RefNetworkTyp() As String
-        Dim CurrentRefNetwork As String = NorbeTia.Basis.ParameterGNSS.Spezielle_Einstellung(NorbeTia.Basis.ParameterGNSS.eSpezielle_Einstellung.GNSS_RefNetworkType).Trim.ToUpper
+        Dim CurrentRefNetwork As String = ParameterGNSS.Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.GNSS_RefNetworkType).Trim.ToUpper
         Select Case CurrentRefNetwork
             Case "VRS"
                 Return "1"
@@ -251,16 +251,16 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
             'Verbindung aufbauen
             Antenne_verbinden(False)
             If Antenne_verbunden Then
-                NorbeTia.Basis.Log_Verbindung.Log("Antennenverbindung OK", False)
+                Log_Verbindung.Log("Antennenverbindung OK", False)
                 Antenne_trennen(False)
                 ' Only NTRIP connections also test internet access, by checking that the
                 ' mountpoint list is non-empty.
-                If Einstellungen.Verbindungsart = GNSS_Antenne_Einstellungen.eVerbindungsart.NTRIP Then
-                    NorbeTia.Basis.Log_Verbindung.Log("Abfrage der Mountpointliste...", False)
+                If Einstellungen.Verbindungsart = RTK_Profil.mögliche_Profilarten.NTRIP Then
+                    Log_Verbindung.Log("Abfrage der Mountpointliste...", False)
                     If Mountpointliste_ermitteln().Count > 0 Then
-                        NorbeTia.Basis.Log_Verbindung.Log("Internetverbindung OK", False)
+                        Log_Verbindung.Log("Internetverbindung OK", False)
                     Else
-                        NorbeTia.Basis.Log_Verbindung.Log("Internetverbindung fehlgeschlagen!", True)
+                        Log_Verbindung.Log("Internetverbindung fehlgeschlagen!", True)
                     End If
                     If Antenne_verbunden Then
                         Antenne_trennen(False)
@@ -273,7 +273,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
 
         ' Exceptions from the connection steps are written to the error log and do not prevent
         ' the log display or the flag reset.
-        NorbeTia.Basis.Log_Verbindung.Log_anzeigen()
+        Log_Verbindung.Log_anzeigen()
 
         _Verbindungstest_läuft = False
     End Sub
@@ -720,7 +720,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
                 Status = Lese()
                 If Stoppuhr.ElapsedMilliseconds > 2000 Then Exit Do
             Loop
-            NorbeTia.Basis.Log_Verbindung.Log(Status)
+            Log_Verbindung.Log(Status)
             If Status.Contains("$PLEIR") AndAlso Status.Contains("*") Then
                 '  Beispiel von GS18: $PLEIR,DCT,0,|4:GNSS INTERNAL|,-104,6,0,0|3:BLUETOOTH|,-491,15,0,0*4
                 '  Beispiel von GS08: $PLEIR,DCT,0,|4:GNSS INTERNAL|,-309,6,0,0|3:BLUETOOTH|,-488,15,0,0*42
@@ -781,7 +781,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
                             ' choice restarts the 30 s timer.
                             If NorbeTia.Basis.Funktionen.Messagebox_mit_Auswahlliste_anzeigen("Die Antenne hat noch keine aktuelle Position ermittelt!" & System.Environment.NewLine _
                                             & "Dies ist jedoch erforderlich, damit die NTRIP-Verbindung aufgebaut werden kann." & System.Environment.NewLine & System.Environment.NewLine _
-                                            & "Möchten Sie nun weiter warten oder den Vorgang abbrechen?", enumMeldungsArt.Warnung, New String() {"Warten", "Abbrechen"}, 1) = 1 Then
+                                            & "Möchten Sie nun weiter warten oder den Vorgang abbrechen?", 1, New String() {"Warten", "Abbrechen"}, 1) = 1 Then
                                 Connect = False
                                 Antenne_trennen(True)
                                 Exit Do
@@ -790,7 +790,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
                             Stoppuhr.Reset()
                             Stoppuhr.Start()
                         Else
-                            NorbeTia.Basis.Log_Verbindung.Log("Antenne hat keine aktuelle Position ermittelt!", True)
+                            Log_Verbindung.Log("Antenne hat keine aktuelle Position ermittelt!", True)
                             '' --- für den "Verbindungstest" nicht blockieren
                             Result = True
                         End If
@@ -812,7 +812,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
         Get
             Select Case Antennentyp
                 Case mögliche_Antennentypen.ALRINOR_GS15, mögliche_Antennentypen.ALRINOR_GS10_UHF, mögliche_Antennentypen.ALRINOR_GS10_UHF_und_GPRS, mögliche_Antennentypen.ALRINOR_CS10_UHF_und_GPRS
-                    Return (NorbeTia.Basis.ParameterGNSS.Spezielle_Einstellung(NorbeTia.Basis.ParameterGNSS.eSpezielle_Einstellung.Alrinor_StaticMode) = "1")
+                    Return (ParameterGNSS.Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.Alrinor_StaticMode) = "1")
                 Case mögliche_Antennentypen.ALRINOR_GS18_mit_Schrägmessung
                     Return True
                 Case Else

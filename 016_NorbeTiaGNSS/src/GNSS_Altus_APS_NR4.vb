@@ -825,11 +825,11 @@ Partial Public Class GNSS_Altus_APS_NR4
 
             Antenne_trennen()
 
-            If Einstellungen.Verbindungsart = mögliche_Verbindungsarten.Handy Then
+            If Einstellungen.Verbindungsart = RTK_Profil.mögliche_Profilarten.Internet Then
 
                 System.Threading.Thread.Sleep(5000)
 
-                ' For the Handy connection type, a non-empty mountpoint list is taken as proof
+                ' For an internet (NTRIP) profile, a non-empty mountpoint list is taken as proof
                 ' that the internet connection works.
                 If Mountpointliste_ermitteln.Count > 0 Then
 

@@ -48,11 +48,23 @@ Public MustInherit Class GNSS_Antenne_Basis
         BRIMETO_R12
         BRIMETO_R12_mit_Schrägmessung
         BRIMETO_MOCK
+        ' Empfänger, die die Aufrufer nennen, ohne Bezeichnung (nicht in der Auswahlliste): sie
+        ' stehen am Ende, damit die Listenindizes der Typen davor gleich bleiben.
+        ALRINOR_GS12
+        ALRINOR_GS10_UHF
+        ALRINOR_GS10_UHF_und_GPRS
+        ALRINOR_CS10_UHF_und_GPRS
+        ' Der ältere Name desselben Typs (GNSS_Brimeto_R8)
+        BRIMETO_R6_R8 = BRIMETO_R4_R6_R8
     End Enum
 
     Public Enum mögliche_Verbindungsarten
         serielle_Schnittstelle
         Bluetooth
+        ' Die Namen, unter denen die Aufrufer dieselben Werte nennen
+        Seriell = serielle_Schnittstelle
+        COMPort = serielle_Schnittstelle
+        Fest_über_COM_Schnittstelle = serielle_Schnittstelle
     End Enum
 
     Protected _NmeaLines As New List(Of String)

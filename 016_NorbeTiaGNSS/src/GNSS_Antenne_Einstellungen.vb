@@ -23,6 +23,11 @@ Public Class GNSS_Antenne_Einstellungen
         CMRplus
         RTCM_V2_3
         RTCM_V3
+        ' Weitere Einstellungen, die der Brimeto-Treiber unterscheidet; sie stehen am Ende, damit die
+        ' gespeicherten Werte gleich bleiben (die Profilauswahl bietet die ersten vier an).
+        Automatisch
+        CMRx
+        CMR_plus = CMRplus
     End Enum
 
     ''' <summary>

@@ -7,6 +7,11 @@ Public NotInheritable Class GNSS_Datensatz
         GA_GALILEO              'Galileo
         BD_BEIDOU               'BeiDou
         nicht_definiert
+        ' Die Namen, unter denen die Aufrufer dieselben Werte nennen
+        GPS = GP_GPS
+        GLONASS = GL_GLONASS
+        GALILEO = GA_GALILEO
+        BEIDOU = BD_BEIDOU
     End Enum
 
 
@@ -20,6 +25,14 @@ Public NotInheritable Class GNSS_Datensatz
         RMC_empfohlene_Minimum_spezifische_GNSS_Daten
         GST_GNSS_Pseudorange_Error_STatistics
         nicht_definiert
+        ' Die Namen, unter denen die Aufrufer dieselben Werte nennen
+        GSA = GSA_GNSS_DOP_und_aktive_Satelliten
+        GGA = GGA_GNSS_Positionsdaten
+        GPGGA = GGA_GNSS_Positionsdaten
+        GGQ = GGQ_Echtzeitposition_mit_Koordinatenqualität
+        LLQ = LLQ_Alrinor_lokale_Position_und_Qualität
+        GST = GST_GNSS_Pseudorange_Error_STatistics
+        Unbekannt = nicht_definiert
     End Enum
 
     Public Enum mögliche_Hemisphären

@@ -330,15 +330,15 @@ Public Class GNSS_ProNivo_PNR21 : Inherits GNSS_Antenne_Basis
 
                         _Netz_Mobilfunkstandard = strListe(6)
 
-                        Dim mobilfunkstandard As Basis.Funktionen.eMobilfunkstandard
+                        Dim mobilfunkstandard As Funktionen.eMobilfunkstandard
                         ' Any network type other than "4G" is converted with the 2G scale.
                         Select Case Netz_Mobilfunkstandard
                             Case "4G"
-                                mobilfunkstandard = Basis.Funktionen.eMobilfunkstandard.e4G
+                                mobilfunkstandard = Funktionen.eMobilfunkstandard.e4G
                             Case Else
-                                mobilfunkstandard = Basis.Funktionen.eMobilfunkstandard.e2G
+                                mobilfunkstandard = Funktionen.eMobilfunkstandard.e2G
                         End Select
-                        _Signalstärke = Basis.Funktionen.SignalstärkeAusRSSI(CInt(strListe(7)), mobilfunkstandard)
+                        _Signalstärke = Funktionen.SignalstärkeAusRSSI(CInt(strListe(7)), mobilfunkstandard)
 
                         If _Signalstärke > 0 Then
                             ' The log entry is marked as an error at 33 % or less.

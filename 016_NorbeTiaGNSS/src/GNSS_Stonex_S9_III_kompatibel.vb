@@ -98,8 +98,8 @@ Public MustInherit Class GNSS_Stonex_S9_III_kompatibel
         Antenne_verbinden()
         If Antenne_verbunden Then
             Antenne_trennen()
-            If Einstellungen.Verbindungsart = GNSS_Antenne_Einstellungen.eVerbindungsart.Bluetooth Then
-                ' For Bluetooth, after a 2.5 s pause, a non-empty mountpoint list counts as a
+            If Einstellungen.Verbindungsart = RTK_Profil.mögliche_Profilarten.Internet Then
+                ' For an internet (NTRIP) profile, after a 2.5 s pause, a non-empty mountpoint list counts as a
                 ' working internet connection. Mountpointliste_ermitteln opens and closes the
                 ' antenna itself.
                 Thread.Sleep(2500)

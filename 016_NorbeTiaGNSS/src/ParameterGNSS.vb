@@ -79,6 +79,17 @@ Public Class ParameterGNSS
 
 #End Region
 
+#Region "Funk-, TCP/IP- und WIFI-Verbindung (Brimeto TPSDK)"
+        ' Read by Funktionen_Brimeto_TPSDK, which names them Parameter.Verbindung in both libraries.
+        Public Shared Property Funk_externer_Empfänger As Boolean = False
+        Public Shared Property Funk_Kanal As String = String.Empty
+        Public Shared Property Funk_NetzwerkID As String = String.Empty
+        Public Shared Property TCP_IP_Adresse As String = String.Empty
+        Public Shared Property TCP_IP_Port As Integer
+        Public Shared Property WIFI_SSID As String = String.Empty
+        Public Shared Property WIFI_Kennwort As String = String.Empty
+#End Region
+
     End Class
 #End Region
 
@@ -100,6 +111,15 @@ Public Class ParameterGNSS
         internes_GPS_COM_Port
 
         Erdradius
+
+        BRIMETO_Funk_COM_Port
+
+        ' Die Namen, unter denen die Aufrufer dieselben Einstellungen nennen
+        GPS_Elevationswinkel = GNSS_Elevationswinkel
+        Elevationswinkel = GNSS_Elevationswinkel
+        GPS_RefNetworkType = GNSS_RefNetworkType
+        DORTATOR_GRIL_Refernzantenne = DORTATOR_GRIL_Referenzantenne
+        Ellipsoid_GRS80_Erdradius = Erdradius
     End Enum
 
     ''' <summary>
@@ -164,6 +184,9 @@ Public Class ParameterGNSS
 
         ' Erdradius
         Spezielle_Einstellungen_initialisiere_Defaultwert(eSpezielle_Einstellung.Erdradius, "6381")
+
+        ' Brimeto TPSDK – COM-Port des Funkempfängers
+        Spezielle_Einstellungen_initialisiere_Defaultwert(eSpezielle_Einstellung.BRIMETO_Funk_COM_Port, "1")
 
     End Sub
 #End Region

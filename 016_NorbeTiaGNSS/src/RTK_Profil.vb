@@ -17,6 +17,11 @@ Public NotInheritable Class RTK_Profil
         Internet
         Telefon
 
+        ' Die Namen, unter denen die Aufrufer dieselben Werte nennen
+        NTRIP = Internet
+        NTRIP_Client = Internet
+        GSM_Telefonverbindung = Telefon
+
     End Enum
 
     Public Profilname As String = "Standard"
