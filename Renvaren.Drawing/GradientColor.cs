@@ -41,34 +41,10 @@ namespace Renvaren.Drawing
 			set { m_startColor = value; }
 		}
 
-		public Color MiddleColor1
-		{
-			get { return m_middleColor1; }
-			set { m_middleColor1 = value; }
-		}
-
-		public Color MiddleColor2
-		{
-			get { return m_middleColor2; }
-			set { m_middleColor2 = value; }
-		}
-
 		public Color EndColor
 		{
 			get { return m_endColor; }
 			set { m_endColor = value; }
-		}
-
-		public float MiddleColor1Offset
-		{
-			get { return m_middleColor1Offset; }
-			set { m_middleColor1Offset = value; }
-		}
-
-		public float MiddleColor2Offset
-		{
-			get { return m_middleColor2Offset; }
-			set { m_middleColor2Offset = value; }
 		}
 
 		public FillDirection FillDirection

@@ -224,7 +224,6 @@ namespace Renvaren.Controls.SmartGrid
 		/// <summary>No image.</summary>
 		None = 4,
 		// The names GEO mobile's designer code uses.
-		Far = Right,
 		RightOfText = Right,
 		ImageOnly = Foreground,
 		Hide = None

@@ -42,12 +42,9 @@ namespace Brimeto.Licensing.V2
     /// <summary>A logged-in session at the licence server.</summary>
     public class Session
     {
-        internal Session(string brimetoId)
+        internal Session()
         {
-            BrimetoId = brimetoId;
         }
-
-        public string BrimetoId { get; private set; }
     }
 
     /// <summary>The features one application is licensed for.</summary>

@@ -21,14 +21,13 @@ namespace Renvaren.Controls.ScrollBar
         public GradientColor(Color startColor, Color middleColor1, Color middleColor2, Color endColor, float distance1, float distance2, FillDirection fillDirection)
         {
             StartColor = startColor; MiddleColor1 = middleColor1; MiddleColor2 = middleColor2; EndColor = endColor;
-            Distance1 = distance1; Distance2 = distance2; FillDirection = fillDirection;
+            Distance1 = distance1; FillDirection = fillDirection;
         }
         public Color StartColor { get; set; }
         public Color MiddleColor1 { get; set; }
         public Color MiddleColor2 { get; set; }
         public Color EndColor { get; set; }
         public float Distance1 { get; set; }
-        public float Distance2 { get; set; }
         public FillDirection FillDirection { get; set; }
         internal void Draw(Graphics g, Rectangle r) => Painter.Fill(g, r, StartColor, MiddleColor1, MiddleColor2, EndColor, Distance1, (int)FillDirection);
     }

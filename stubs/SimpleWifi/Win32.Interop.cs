@@ -6,21 +6,13 @@ namespace SimpleWifi.Win32.Interop
 {
     public enum WlanInterfaceState
     {
-        NotReady = 0,
         Connected = 1,
-        AdHocNetworkFormed = 2,
-        Disconnecting = 3,
         Disconnected = 4,
-        Associating = 5,
-        Discovering = 6,
-        Authenticating = 7,
     }
 
     [Flags]
     public enum WlanGetAvailableNetworkFlags
     {
-        IncludeAllAdhocProfiles = 0x00000001,
-        IncludeAllManualHiddenProfiles = 0x00000002,
     }
 
     public struct Dot11Ssid

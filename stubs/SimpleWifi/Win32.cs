@@ -1,5 +1,7 @@
-// Stand-in for SimpleWifi.Win32 (the library's client over wlanapi.dll): this machine has no
-// wireless LAN interface, so the client lists no interface and no network is ever found.
+// Stand-in for SimpleWifi.Win32 (the library's client over wlanapi.dll): the client lists the machine's
+// wireless LAN interfaces, connected while they are up. Listing networks and their profiles needs
+// wlanapi's scan, which Linux does not offer, so no network and no profile name is found.
+using System.Linq;
 using System.Net.NetworkInformation;
 using SimpleWifi.Win32.Interop;
 
@@ -9,7 +11,9 @@ namespace SimpleWifi.Win32
     {
         public WlanClient()
         {
-            Interfaces = new WlanInterface[0];
+            Interfaces = NetworkInterface.GetAllNetworkInterfaces()
+                .Where(n => n.NetworkInterfaceType == NetworkInterfaceType.Wireless80211)
+                .Select(n => new WlanInterface(n)).ToArray();
         }
 
         public WlanInterface[] Interfaces { get; }
@@ -20,7 +24,7 @@ namespace SimpleWifi.Win32
         internal WlanInterface(NetworkInterface networkInterface)
         {
             NetworkInterface = networkInterface;
-            InterfaceState = WlanInterfaceState.NotReady;
+            InterfaceState = networkInterface.OperationalStatus == OperationalStatus.Up ? WlanInterfaceState.Connected : WlanInterfaceState.Disconnected;
         }
 
         public WlanInterfaceState InterfaceState { get; }

@@ -13,7 +13,6 @@ namespace Windows.Devices.Bluetooth
 {
     public enum BluetoothCacheMode
     {
-        Cached = 0,
         Uncached = 1,
     }
 
@@ -25,9 +24,6 @@ namespace Windows.Devices.Bluetooth
 
     public enum BluetoothAddressType
     {
-        Public = 0,
-        Random = 1,
-        Unspecified = 2,
     }
 
     public sealed class BluetoothLEDevice : IDisposable
@@ -80,24 +76,15 @@ namespace Windows.Devices.Bluetooth.GenericAttributeProfile
     {
         Success = 0,
         Unreachable = 1,
-        ProtocolError = 2,
         AccessDenied = 3,
     }
 
     [Flags]
     public enum GattCharacteristicProperties : uint
     {
-        None = 0,
-        Broadcast = 1,
         Read = 2,
-        WriteWithoutResponse = 4,
-        Write = 8,
         Notify = 16,
         Indicate = 32,
-        AuthenticatedSignedWrites = 64,
-        ExtendedProperties = 128,
-        ReliableWrites = 256,
-        WritableAuxiliaries = 512,
     }
 
     public enum GattClientCharacteristicConfigurationDescriptorValue
@@ -109,8 +96,6 @@ namespace Windows.Devices.Bluetooth.GenericAttributeProfile
 
     public enum GattSessionStatus
     {
-        Closed = 0,
-        Active = 1,
     }
 
     public sealed class GattDeviceServicesResult

@@ -19,41 +19,25 @@ namespace Windows.Devices.Enumeration
 
     public enum DeviceInformationKind
     {
-        Unknown = 0,
-        DeviceInterface = 1,
-        DeviceContainer = 2,
-        Device = 3,
-        DeviceInterfaceClass = 4,
-        AssociationEndpoint = 5,
-        AssociationEndpointContainer = 6,
-        AssociationEndpointService = 7,
     }
 
     [Flags]
     public enum DevicePairingKinds : uint
     {
-        None = 0,
         ConfirmOnly = 1,
-        DisplayPin = 2,
-        ProvidePin = 4,
-        ConfirmPinMatch = 8,
     }
 
     public enum DevicePairingResultStatus
     {
         Paired = 0,
         NotReadyToPair = 1,
-        NotPaired = 2,
         AlreadyPaired = 3,
-        Failed = 19,
     }
 
     public enum DeviceUnpairingResultStatus
     {
         Unpaired = 0,
         AlreadyUnpaired = 1,
-        OperationAlreadyInProgress = 2,
-        AccessDenied = 3,
         Failed = 4,
     }
 

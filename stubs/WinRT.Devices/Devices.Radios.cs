@@ -1,6 +1,9 @@
-// Stand-in for Windows.Devices.Radios (WinRT): access to the radios is allowed, but this machine has
-// no radio, so the list of radios is empty.
+// Stand-in for Windows.Devices.Radios (WinRT): access to the radios is allowed; the radios are the
+// machine's Wi-Fi and Bluetooth rfkill switches (/sys/class/rfkill), off while a switch blocks them.
+using System;
 using System.Collections.Generic;
+using System.IO;
+using System.Linq;
 using System.Threading.Tasks;
 using Windows.Foundation;
 
@@ -8,27 +11,19 @@ namespace Windows.Devices.Radios
 {
     public enum RadioAccessStatus
     {
-        Unspecified = 0,
         Allowed = 1,
-        DeniedByUser = 2,
-        DeniedBySystem = 3,
     }
 
     public enum RadioKind
     {
-        Other = 0,
         WiFi = 1,
-        MobileBroadband = 2,
         Bluetooth = 3,
-        FM = 4,
     }
 
     public enum RadioState
     {
-        Unknown = 0,
         On = 1,
         Off = 2,
-        Disabled = 3,
     }
 
     public sealed class Radio
@@ -52,8 +47,19 @@ namespace Windows.Devices.Radios
 
         public static Task<IReadOnlyList<Radio>> GetRadiosAsync()
         {
-            IReadOnlyList<Radio> radios = new Radio[0];
-            return Task.FromResult(radios);
+            const string rfkill = "/sys/class/rfkill";
+            var radios = new List<Radio>();
+            if (Directory.Exists(rfkill))
+            {
+                foreach (var entry in Directory.GetFileSystemEntries(rfkill, "rfkill*").OrderBy(d => d, StringComparer.Ordinal))
+                {
+                    var type = File.ReadAllText(Path.Combine(entry, "type")).Trim();
+                    if (type != "wlan" && type != "bluetooth") continue;
+                    var blocked = File.ReadAllText(Path.Combine(entry, "soft")).Trim() == "1" || File.ReadAllText(Path.Combine(entry, "hard")).Trim() == "1";
+                    radios.Add(new Radio(type == "wlan" ? RadioKind.WiFi : RadioKind.Bluetooth, blocked ? RadioState.Off : RadioState.On));
+                }
+            }
+            return Task.FromResult<IReadOnlyList<Radio>>(radios);
         }
     }
 }

@@ -114,7 +114,7 @@ Namespace FormelnTests
             ' Quarter circle, radius 10, clockwise from BA (north of BM) to BE (east of BM): arc
             ' 15.708 m; one point in the middle at 50 gon, heights halfway.
             Dim Z As New ZwischenPunktberechnung With {.BA = New Ortho(0, 10, 100), .BM = New Ortho(0, 0, 0), .BE = New Ortho(10, 0, 102),
-                                                       .Typ = ZwischenPunktberechnung.Typen.Bogen, .Zwischenpunktanzahl = 1}
+                                                       .Typ = ZwischenPunktberechnung.Typen.Bogenlänge_und_Zwischenpunktanzahl_ist_egal, .Zwischenpunktanzahl = 1}
             Z.Init()
             Z.Berechnen()
             Assert.Equal(ZwischenPunktberechnung.StatusCodes.OK, Z.Status)

@@ -7,7 +7,6 @@ namespace Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums
 
     internal enum BluetoothCacheMode
     {
-        Cached = 0,
         Uncached = 1,
     }
 
@@ -21,24 +20,15 @@ namespace Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums
     {
         Success = 0,
         Unreachable = 1,
-        ProtocolError = 2,
         AccessDenied = 3,
     }
 
     [Flags]
     internal enum GattCharacteristicProperties : uint
     {
-        None = 0,
-        Broadcast = 1,
         Read = 2,
-        WriteWithoutResponse = 4,
-        Write = 8,
         Notify = 16,
         Indicate = 32,
-        AuthenticatedSignedWrites = 64,
-        ExtendedProperties = 128,
-        ReliableWrites = 256,
-        WritableAuxiliaries = 512,
     }
 
     internal enum GattClientCharacteristicConfigurationDescriptorValue
@@ -60,13 +50,5 @@ namespace Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums
 
     internal enum DeviceInformationKind
     {
-        Unknown = 0,
-        DeviceInterface = 1,
-        DeviceContainer = 2,
-        Device = 3,
-        DeviceInterfaceClass = 4,
-        AssociationEndpoint = 5,
-        AssociationEndpointContainer = 6,
-        AssociationEndpointService = 7,
     }
 }
