@@ -224,6 +224,7 @@ namespace Renvaren.Controls.SmartGrid
 		/// <summary>No image.</summary>
 		None = 4,
 		// The names GEO mobile's designer code uses.
+		Far = Right,
 		RightOfText = Right,
 		ImageOnly = Foreground,
 		Hide = None

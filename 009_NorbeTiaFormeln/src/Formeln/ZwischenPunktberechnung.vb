@@ -12,6 +12,8 @@ Public NotInheritable Class ZwischenPunktberechnung
         Bogenlänge_und_Zwischenpunktanzahl_ist_egal = 0
         ''' <summary>Bogenlänge is the length between two points; the count follows from it.</summary>
         Zwischenpunktlänge = 1
+        ''' <summary>Zwischenpunktanzahl points dividing the arc equally.</summary>
+        Bogen = 2
         ''' <summary>Zwischenpunktanzahl points one after the other from BA to BE.</summary>
         aufeinanderfolgendeOrtho = 3
     End Enum
