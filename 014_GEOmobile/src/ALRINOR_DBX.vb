@@ -316,18 +316,18 @@ Fehlerbehandlung:
                 End If
 
                 'GPS-Berechnung vorhanden?
-                SQL_Datenbankzugriff.Transaction_Begin()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                 Dim pGPSBerechnung As Berechnung = Nothing
                 Dim pGPSBerechnungsschritte As New List(Of Berechnungsschritt)
 
                 Dim i As Integer
 
                 ' Only the first GPS_erfassen calculation of the stack is used.
-                Dim Berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+                Dim Berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
                 For i = 0 To Berechnungen.Count - 1
                     If Berechnungen.Item(i).Typ = Berechnung.Typdefinitionen.GPS_erfassen Then
                         pGPSBerechnung = Berechnungen.Item(i)
-                        pGPSBerechnungsschritte = SQL_Datenbankzugriff.getBerechnungsschritte(pGPSBerechnung.ID)
+                        pGPSBerechnungsschritte = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(pGPSBerechnung.ID)
                         Exit For
                     End If
                 Next i
@@ -339,7 +339,7 @@ Fehlerbehandlung:
                                                                      MessageBoxDefaultButton.Button2, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = MsgBoxResult.Cancel Then
 
                         ' Nothing has been written yet, so the commit only closes the transaction.
-                        SQL_Datenbankzugriff.Transaction_Commit()
+                        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                         Import_Messdaten_über_Datei = False
                         Exit Function
                     End If
@@ -447,7 +447,7 @@ Fehlerbehandlung:
 
                 ' Committing only here means a failure on any point also undoes the deletion of
                 ' the old GPS steps.
-                SQL_Datenbankzugriff.Transaction_Commit()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
 
                 Messagebox_mit_Standardbuttons_anzeigen(anz_pkte_importiert & " Messungen wurden importiert." & _
                                                         If(anz_pkte_schon_vorhanden > 0,
@@ -466,7 +466,7 @@ Fehlerbehandlung:
 
 Fehlerbehandlung:
             ' A failure before the transaction began leaves none to roll back.
-            If SQL_Datenbankzugriff.Transaction_Aktiv Then SQL_Datenbankzugriff.Transaction_Rollback()
+            If Globale_Objekte.SQL_Datenbankzugriff.Transaction_Aktiv Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Rollback()
             Import_Messdaten_über_Datei = False
         End Function
 

@@ -120,6 +120,16 @@ Public NotInheritable Class Polarpunkt
     Public Z2 As Double = 100
     Public Exz_Lin As Double
     Public Exz_Seit As Double
+
+    ''' <summary>
+    ''' Slots of the line-and-angle measurement (frmPolarpunktberechnung._GW_Messdaten): the two
+    ''' points of the reference line, then the measured point.
+    ''' </summary>
+    Public Enum GW_PunkteReihenfolge As Integer
+      HP1 = 0
+      HP2 = 1
+      P = 2
+    End Enum
   End Class
 
   ''' <summary>

@@ -417,6 +417,21 @@ Public NotInheritable Class Berechnungsschritt
         Kontrollpunkt
         Abmarkungskontrolle
         GNSS_Kontrolle
+        ''' <summary>
+        ''' Codes that some callers test for but the point-code list never offers. They start at
+        ''' 100 so no stored Punktcode_Index matches them.
+        ''' </summary>
+        Achse = 100
+        Kirchturm
+        Schornstein
+        Ankathetensystem_X_Y
+        Ankathetensystem_Y_X
+        Bestehender_Punkt
+        Festpunkt
+        Lagestandpunkt
+        Anfang_Leitungslinie
+        Ende_Leitungslinie
+        Leitungsänderung
     End Enum
 
     ''' <summary>

@@ -145,7 +145,7 @@ Partial Public NotInheritable Class Datenaustausch
                     Dim ctrlPro As ctrlBitteWarten = Nothing
                     ' The existing target file is read only to learn how many easting digits it
                     ' already uses. Empty strings are passed so that no range limits the read.
-                    Dim ImportListeDBX As List(Of Datenaustausch.Import_Daten) = Datenaustausch.Lese_ALRINOR_DBX(sIFile, ctrlPro, "", "")
+                    Dim ImportListeDBX As List(Of Datenaustausch.Import_Daten) = Datenaustausch.ALRINOR_DBX.Lese_ALRINOR_DBX(sIFile, ctrlPro, "", "")
 
 #Region "Y-Koordinaten-Länge überprüfen (GIM vs. DBX)"
                     max_YVKSt_Export = ALRINOR_DBX.Ermittle_größte_Anzahl_Y_Vorkommastellen_in_Exportdaten(PointList, max_Y_Export)

@@ -248,7 +248,7 @@ Partial Public Class Datenaustausch
                     ' In this mode an existing point is only touched when its position or height
                     ' in the matching status is missing. Its symbol and ALKIS attributes are never
                     ' changed.
-                    If Überschreibmodus = Überschreibmodus_Typ.gar_nicht Then
+                    If Überschreibmodus = Überschreibmodus_Typ.alt_beibehalten Then
                         'nicht überschreiben: Punkt nur bearbeiten, wenn Lage oder Höhe noch fehlen
                         If bestehende_Lage IsNot Nothing Then
                             If bestehende_Höhe IsNot Nothing Then Continue For
@@ -326,7 +326,7 @@ Partial Public Class Datenaustausch
                         End If
                     End If
 
-                    If Überschreibmodus <> Überschreibmodus_Typ.gar_nicht OrElse bestehender_Punkt Is Nothing Then
+                    If Überschreibmodus <> Überschreibmodus_Typ.alt_beibehalten OrElse bestehender_Punkt Is Nothing Then
                         If bestehender_Punkt Is Nothing Then
                             ' A new Punkt already carries default entries (the helper points below
                             ' write to Lagen(0) without adding), so they are cleared to keep only
@@ -340,7 +340,7 @@ Partial Public Class Datenaustausch
                         bestehender_Punkt.ALKIS_Objektart = Import_Punkt.OA
                         bestehender_Punkt.ALKIS_Abmarkung = Import_Punkt.ABM
                     End If
-                    If Überschreibmodus <> Überschreibmodus_Typ.gar_nicht OrElse bestehende_Lage Is Nothing Then
+                    If Überschreibmodus <> Überschreibmodus_Typ.alt_beibehalten OrElse bestehende_Lage Is Nothing Then
                         'Lagebezug
                         If Math.Abs(Import_Punkt.X) < 999999999 AndAlso Math.Abs(Import_Punkt.Y) < 999999999 Then 'einzelne Punkte, die außerhalb dieses Wertebereiches liegen (eingebettet in eine SI30x-Datei) werden sonst vom Filter abgelehnt.
                             If bestehende_Lage Is Nothing Then
@@ -361,7 +361,7 @@ Partial Public Class Datenaustausch
                             End If
                         End If
                     End If
-                    If Überschreibmodus <> Überschreibmodus_Typ.gar_nicht OrElse bestehende_Höhe Is Nothing Then
+                    If Überschreibmodus <> Überschreibmodus_Typ.alt_beibehalten OrElse bestehende_Höhe Is Nothing Then
                         ' The height status falls back to the project HST, so a point gets no
                         ' height only when both are empty.
                         If aktuelle_HST.Trim <> "" Then
@@ -686,13 +686,13 @@ Partial Public Class Datenaustausch
                         LST_zum_Projekt_hinzu(LST_Name)
                         Anzahl_neu_hinzugefügter_LST += 1
                     Else
-                        ' For an existing 489 in TM mapping, the mean easting and mean terrain
+                        ' For an existing 489 in local (transverse Mercator) mapping, the mean easting and mean terrain
                         ' height are recalculated and the status list is saved and reloaded.
                         If LST_Name = "489" Then
                             For Each projekt_lst In Globale_Objekte.Parameter.Lagestati
                                 If projekt_lst.LST.Trim = LST_Name.Trim Then
                                     Select Case projekt_lst.Abbildungsvorschrift
-                                        Case Lagestatus.Abbildungsvorschriften.TM, Lagestatus.Abbildungsvorschriften.Transversmercator
+                                        Case Lagestatus.Abbildungsvorschriften.lokal, Lagestatus.Abbildungsvorschriften.lokal
                                             projekt_lst.mittlerer_Rechtswert = Mittlerer_Rechtswert_zu_LST(LST_Name)
                                             projekt_lst.mittlere_Gelände_Höhe = Mittlere_Geländehöhe_zu_HST(Globale_Objekte.Parameter.HST)
                                     End Select

@@ -464,7 +464,7 @@ Partial Public NotInheritable Class Datenaustausch
                                     ' immer dann, wenn es noch nicht importiert werden konnte
                                     If Not ctrlProgress Is Nothing Then
 
-                                        Dim pgb As GeoInt_Controls.ProgressBar_GeoInt = ctrlProgress.ProgressBar1
+                                        Dim pgb As MideVo_Controls.ProgressBar_MideVo = ctrlProgress.ProgressBar1
                                         ' A line that adds nothing shrinks the bar's range instead
                                         ' of advancing it.
                                         pgb.Maximum = pgb.Maximum - 1
@@ -752,7 +752,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                                             If Not ctrlProgress Is Nothing Then
 
-                                                Dim pgb As GeoInt_Controls.ProgressBar_GeoInt = ctrlProgress.ProgressBar1
+                                                Dim pgb As MideVo_Controls.ProgressBar_MideVo = ctrlProgress.ProgressBar1
                                                 ' An entry with neither is skipped and shrinks the
                                                 ' bar's range.
                                                 pgb.Maximum = pgb.Maximum - 1

@@ -389,7 +389,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                             Select Case BSt_liste(i2).Typ
 
-                                Case Berechnungsschritt.Typdefinitionen_BS.Foto_anfertigen, Berechnungsschritt.Typdefinitionen_BS.Schlagfoto_anfertigen
+                                Case Berechnungsschritt.Typdefinitionen_BS.Ziele_erfassen, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen, Berechnungsschritt.Typdefinitionen_BS.Fotoaustausch
                                     Foto_Dateinamen.AddRange(Funktionen.Foto_Dateinamen_aus_Berechnungsschritt_ermitteln(BSt_liste(i2)))
 
                             End Select

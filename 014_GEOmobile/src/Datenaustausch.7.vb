@@ -416,7 +416,7 @@ Partial Public NotInheritable Class Datenaustausch
             Dim Index_Progress As Integer
 
 
-            Dim CSV_Felddefinitionen As Dictionary(Of String, Integer) = Datenaustausch.CSV_Feldindizes_ermitteln()
+            Dim CSV_Felddefinitionen As Dictionary(Of String, Integer) = Datenaustausch.TOPCON_und_BRIMETO.CSV_Feldindizes_ermitteln()
 
             ' PNR, Y and X are the only required columns. Every other column is optional and
             ' is checked with ContainsKey and a length check before use.
@@ -548,7 +548,7 @@ Partial Public NotInheritable Class Datenaustausch
 
             ' The licence is checked before any file access, so no dialog or read happens
             ' without it.
-            If Globale_Objekte.Lizenz.Modul_GPS_Punktaustausch = Import_Daten._Lizenz_Kennzeichen.keine_Lizenz Then
+            If Globale_Objekte.Lizenz.Modul_GPS_Punktaustausch = Softlock.Lizenz.eModulstatus.keine_Lizenz Then
                 Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Für das Modul 'GPS-Datenaustausch' liegt keine Lizenz vor!" & Environment.NewLine & Environment.NewLine & "Bitte wenden Sie sich an IXRITRA, um eine (Demo-) Lizenz zu erhalten.")
                 Return False
             End If

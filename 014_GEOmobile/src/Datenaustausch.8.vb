@@ -237,7 +237,7 @@ Partial Public NotInheritable Class Datenaustausch
         ''' Maps each known field name to its column position. Names are case-insensitive and
         ''' trimmed, and ";" and "/" count as separators like ",".
         ''' </summary>
-        Private Shared Function CSV_Feldindizes_ermitteln() As Dictionary(Of String, Integer)
+        Friend Shared Function CSV_Feldindizes_ermitteln() As Dictionary(Of String, Integer)
             Dim csv_Felder As New Dictionary(Of String, Integer)
 
             Dim csv_Feldnamen As String = GEOINT_INI.INI_Wert_lesen(GEOINT_INI.INIWert.CSV_Format).Trim.Replace(";", ",").Replace("/", ",")

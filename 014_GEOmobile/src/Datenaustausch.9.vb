@@ -28,8 +28,8 @@ Partial Public NotInheritable Class Datenaustausch
 
             Try
                 Dim Anzahl_Datensätze As Integer = 13
-                Dim Start As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
-                Dim Baud As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
+                Dim Start As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
+                Dim Baud As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
                 Schnittstelle_Seriell.Öffnen(Start, Baud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
                 ' The first record must be the point count. It gets a longer wait (10000) than the
                 ' point records (5000).
@@ -262,8 +262,8 @@ Partial Public NotInheritable Class Datenaustausch
                     ' its first record, just as the import does.
                     Ausgabedaten.Insert(0, CStr(Ausgabedaten.Count) & ZK)
                     'Datei fertig geschrieben.... dann nun senden!
-                    Dim aktPort As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
-                    Dim aktBaud As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
+                    Dim aktPort As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
+                    Dim aktBaud As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
                     Schnittstelle_Seriell.Öffnen(aktPort, aktBaud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
 
                     Dim ok As Boolean = True
@@ -347,7 +347,7 @@ Partial Public NotInheritable Class Datenaustausch
 
 
                 'Alle Messungen ermitteln
-                Dim Berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+                Dim Berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
 
                 If Berechnungen.Count > 0 Then
                     For i As Integer = 0 To Berechnungen.Count - 1
@@ -355,7 +355,7 @@ Partial Public NotInheritable Class Datenaustausch
                         ' the two step types below, in the order they are returned.
                         If Berechnungen(i).Typ = Berechnung.Typdefinitionen.Ziele_erfassen Then
                             'nach Berechnungsschritte suchen
-                            Dim Berechnungsschritte_zu_Berechnung As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnungen(i).ID)
+                            Dim Berechnungsschritte_zu_Berechnung As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnungen(i).ID)
                             If Berechnungsschritte_zu_Berechnung.Count > 0 Then
                                 For ii As Integer = 0 To Berechnungsschritte_zu_Berechnung.Count - 1
                                     Select Case Berechnungsschritte_zu_Berechnung(ii).Typ
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class Datenaustausch
                                 Dim Init_String As String = Space(107)
                                 Mid(Init_String, 1, 2) = "01"
                                 Mid(Init_String, 4, 7) = Left(Projektname, 7)
-                                Dim BerechnungInit As Berechnung = SQL_Datenbankzugriff.getBerechnung(Berechnungsschritte(i).gehört_zu_Berechnung_ID)
+                                Dim BerechnungInit As Berechnung = Globale_Objekte.SQL_Datenbankzugriff.getBerechnung(Berechnungsschritte(i).gehört_zu_Berechnung_ID)
                                 Mid(Init_String, 12, 6) = BerechnungInit.Datum.ToString("ddMMyy")
                                 Mid(Init_String, 93, 15) = Left(Berechnungsschritte(i).hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Beobachter), 15)
                                 'und senden!
@@ -564,8 +564,8 @@ Partial Public NotInheritable Class Datenaustausch
                     Ausgabedaten.Insert(0, CStr(Ausgabedaten.Count) & ZK)
                     'Datei fertig geschrieben.... dann nun senden!
                     Dim Übertragung_ok As Boolean = True
-                    Dim aktPort As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
-                    Dim aktBaud As String = SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
+                    Dim aktPort As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
+                    Dim aktBaud As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
                     Schnittstelle_Seriell.Öffnen(aktPort, aktBaud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
 
 

@@ -1,7 +1,7 @@
 Imports Renvaren.Controls.DetailView
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports GEO_mobile.MideVo_Controls
+Imports MideVo_Controls
 Public NotInheritable Class DetailView_MideVo
     Inherits DetailView
     Public Shadows Property GradientColor_erzwingen As Boolean = False
@@ -124,7 +124,7 @@ Public NotInheritable Class DetailView_MideVo
                     CType(MyBase.SelectedItem, ItemCombobox_MideVo).DroppedDown = False
                 Else
                     '-----------------
-                    If Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen <> Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.deaktiviert Then
+                    If Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen <> Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine Then
                         If _DetailView_MideVo_ItemGotFocus_Deselektieren Then
                             ' In alle_Felder mode, text and numeric items are deselected on focus
                             ' unless the flag is False, so input goes through a tap.
@@ -185,7 +185,7 @@ Public NotInheritable Class DetailView_MideVo
         Try
             Dim Bildschirmtastatur_gültig As Boolean = True
             Select Case Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen
-                Case Is = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.deaktiviert
+                Case Is = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine
                     If Bildschirmtastatur_gültig = False Then Exit Sub
             End Select
             Dim pnt_main As Point = myMDIParentform.PointToScreen(myMDIParentform.ActiveMdiChild.Location)
@@ -233,7 +233,7 @@ Public NotInheritable Class DetailView_MideVo
                         If Not klick_auf_Label Then
                             '''-----------------------------------------------------------------------------------------
                             Select Case Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen
-                                Case Is = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.deaktiviert
+                                Case Is = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine
                                     Exit Sub
                                 Case Is = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.nur_Textfelder
                                     ' In nur_Textfelder mode, numeric items and PNR text fields

@@ -1,4 +1,5 @@
 Imports NorbeTia.Formeln
+Imports NorbeTia.Formeln.Formeln
 Imports NorbeTia.Basis
 Imports NorbeTia.GNSS
 Imports NorbeTia.Tachymeter
@@ -353,10 +354,10 @@ Partial Public NotInheritable Class Funktionen
     Public Shared Sub Grafik_Flächen_initialisieren()
 
         ' Modus "ohne QS"
-        Dim basis_QStr As Double = QStr
+        Dim basis_QStr As Double = Rechenparameter.QStr
         ' QStr stays at 1 for the whole run and is restored at the end. The per-area Try keeps a
         ' failing area from skipping the restore.
-        QStr = 1 ' Modus ohne QS aktuell aktivieren
+        Rechenparameter.QStr = 1 ' Modus ohne QS aktuell aktivieren
 
         ' alle Flächen hintereinander arbeiten und dann die Stützpunkte übernehmen.
         For Flächen_Index As Integer = 0 To Flächen_aus_DB.Count - 1
@@ -469,7 +470,7 @@ Fläche_neu_prüfen:
         Next
 
         ' Modus zurück
-        QStr = basis_QStr
+        Rechenparameter.QStr = basis_QStr
 
     End Sub
 
@@ -632,7 +633,7 @@ Fläche_neu_prüfen:
 
             ' S is the horizontal distance divided by QStr. ΔY 0.030 and ΔX 0.040 give 0.050 when
             ' QStr is 1.
-            SAlt = Math.Sqrt((DY_Alt * DY_Alt) + (DX_Alt * DX_Alt)) / QStr
+            SAlt = Math.Sqrt((DY_Alt * DY_Alt) + (DX_Alt * DX_Alt)) / Rechenparameter.QStr
 
             msg &= "Altpunkt:" & Environment.NewLine &
                              "ΔY: " & fns(DY_Alt).ToString("0.000") & Environment.NewLine &
@@ -659,7 +660,7 @@ Fläche_neu_prüfen:
             DY_Neu *= -1
             DZ_Neu *= -1
 
-            SNeu = Math.Sqrt((DY_Neu * DY_Neu) + (DX_Neu * DX_Neu)) / QStr
+            SNeu = Math.Sqrt((DY_Neu * DY_Neu) + (DX_Neu * DX_Neu)) / Rechenparameter.QStr
 
             msg &= "Neupunkt:" & Environment.NewLine &
                              "ΔY: " & fns(DY_Neu).ToString("0.000") & Environment.NewLine &

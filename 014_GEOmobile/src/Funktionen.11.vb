@@ -67,7 +67,7 @@ Partial Public NotInheritable Class Funktionen
     Public Shared Function Bemerkungen_im_Projekt_ermitteln() As List(Of String)
         Dim Bemerkungen As New List(Of String)
         Try
-            Bemerkungen = SQL_Datenbankzugriff.getBemerkungen(UserControls_Update_Intervall_ms)
+            Bemerkungen = Globale_Objekte.SQL_Datenbankzugriff.getBemerkungen(UserControls_Update_Intervall_ms)
         Catch ex As Exception
             If Debugger.IsAttached Then Debugger.Break()
         End Try

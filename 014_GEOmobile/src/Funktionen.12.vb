@@ -40,7 +40,7 @@ Partial Public NotInheritable Class Funktionen
 
         cmb.Tag = False
 
-        If Achsen Is Nothing Then Achsen = SQL_Datenbankzugriff.getAchsen_für_Achsabsteckung(MeßstapelIndex)
+        If Achsen Is Nothing Then Achsen = Globale_Objekte.SQL_Datenbankzugriff.getAchsen_für_Achsabsteckung(MeßstapelIndex)
         Dim Ausgewählter_Index As Integer = cmb.SelectedIndex
 
         cmb.Clear()
@@ -561,7 +561,7 @@ Partial Public NotInheritable Class Funktionen
 
             'Löschen aus Berechnung
             If ret = True AndAlso Berechnungsschritt_ID > 0 Then
-                SQL_Datenbankzugriff.deleteBerechnungsschritt(Berechnungsschritt_ID)
+                Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritt(Berechnungsschritt_ID)
             End If
 
             ' The point store is touched only when a calculation step ID above 0 and a point

@@ -6,16 +6,16 @@ Imports Renvaren.Controls.OutlookControls
 Imports Renvaren.Controls.DetailView
 Imports Renvaren.Controls.SmartGrid
 Imports System.Net
-Imports GeoInt_Controls
+Imports MideVo_Controls
 Imports NorbeTia_Images
 
 Partial Public NotInheritable Class Funktionen
 #Region "Fotos"
-    Public Shared Function DetailView_Eingabefeld_selektiert(ByVal DV As DetailView_GeoInt) As Boolean
+    Public Shared Function DetailView_Eingabefeld_selektiert(ByVal DV As DetailView_MideVo) As Boolean
         If DV IsNot Nothing Then
             If DV.SelectedItem IsNot Nothing Then
                 'Eingabefelder
-                If TypeOf DV.SelectedItem Is ItemTextBox_GeoInt OrElse TypeOf DV.SelectedItem Is ItemNumeric_GeoInt Then Return True
+                If TypeOf DV.SelectedItem Is ItemTextBox_MideVo OrElse TypeOf DV.SelectedItem Is ItemNumeric_MideVo Then Return True
                 ' Both the GeoInt and the plain Renvaren text and number items count as input fields.
                 ' Any other item type, or no selection, gives False.
                 If TypeOf DV.SelectedItem Is Renvaren.Controls.DetailView.ItemTextBox OrElse TypeOf DV.SelectedItem Is Renvaren.Controls.DetailView.ItemNumeric Then Return True
@@ -539,10 +539,10 @@ Partial Public NotInheritable Class Funktionen
             Return String.Empty
         End If
     End Function
-    Public Shared Function RegRead_GEOINT(ByVal Pfad As String, ByVal Feldname As String, Optional ByVal DefaultWert As String = "") As String
+    Public Shared Function RegRead_MIDEVO(ByVal Pfad As String, ByVal Feldname As String, Optional ByVal DefaultWert As String = "") As String
         Return RegRead_CurrentUser(GetRegPfad_GEOINT(Pfad), Feldname, DefaultWert)
     End Function
-    Public Shared Sub RegWrite_GEOINT(ByVal Pfad As String, ByVal Feldname As String, ByVal Wert As Object)
+    Public Shared Sub RegWrite_MIDEVO(ByVal Pfad As String, ByVal Feldname As String, ByVal Wert As Object)
         RegWrite_CurrentUser(GetRegPfad_GEOINT(Pfad), Feldname, Wert)
     End Sub
     Public Shared Sub RegDelete_GEOINT(ByVal Pfad As String, Optional ByVal Feldname As String = "")

@@ -288,7 +288,7 @@ Partial Public NotInheritable Class Funktionen
                     For Each GSA As KeyValuePair(Of GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten, List(Of GNSS_Datensatz.GSA.verwendeter_Satellit)) In Global.NorbeTia.GNSS.Funktionen.getVerwendeteSatelliten(letzte_Epoche.GSA)
                         Dim Satellitenart As GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten = GSA.Key
                         Select Case Satellitenart
-                            Case GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten.Unbekannt,
+                            Case GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten.nicht_definiert,
                                  GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten.GPS,
                                  GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten.GLONASS,
                                  GNSS_Datensatz.GSA.verwendeter_Satellit.mögliche_Satelliten_Arten.GALILEO

@@ -7,7 +7,7 @@ Imports Renvaren.Controls.CommonControls
 Imports Renvaren.Controls.AdvancedList
 Imports Renvaren.Controls.OutlookControls
 
-Imports GeoInt_Controls
+Imports MideVo_Controls
 
 Imports NorbeTia.Basis
 Imports NorbeTia.Formeln
@@ -284,7 +284,7 @@ Partial Public NotInheritable Class Funktionen
         Public Shared Function GPS_Messung_im_aktuellen_Meßstapel_ermitteln() As Berechnung
             ' Returns the first GPS_erfassen calculation of the current stack, or Nothing if there
             ' is none.
-            Dim Berechnungen As Generic.List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+            Dim Berechnungen As Generic.List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
             Dim B As Berechnung
 
             For i As Integer = 0 To Berechnungen.Count - 1

@@ -212,10 +212,10 @@ Partial Public NotInheritable Class Funktionen
         ''' </summary> 
         Public Shared Property Punktverschub_Punktnummernliste As String
             Get
-                Return SQL_Datenbankzugriff.getParameter("GPS_Punktverschub_PNR", "")
+                Return Globale_Objekte.SQL_Datenbankzugriff.getParameter("GPS_Punktverschub_PNR", "")
             End Get
             Set(ByVal value As String)
-                SQL_Datenbankzugriff.setParameter("GPS_Punktverschub_PNR", value)
+                Globale_Objekte.SQL_Datenbankzugriff.setParameter("GPS_Punktverschub_PNR", value)
             End Set
         End Property
 

@@ -25,19 +25,19 @@ Partial Public NotInheritable Class Funktionen
 				'Tachymeter automatisch einloggen
 				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_automatisch_Einloggen) = If(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen, "1", "0")
 
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Topcon_Sektor_H) = RegRead_GEOINT("Prismensuche", "Sektor_H", "100")
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Topcon_Sektor_V) = RegRead_GEOINT("Prismensuche", "Sektor_V", "100")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Topcon_Sektor_H) = RegRead_MIDEVO("Prismensuche", "Sektor_H", "100")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Topcon_Sektor_V) = RegRead_MIDEVO("Prismensuche", "Sektor_V", "100")
 
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Joystick_Geschwindigkeit_DORTATOR) = RegRead_GEOINT("Tachymeter", "Joystick_Geschwindigkeit_DORTATOR", "8")
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Joystick_Geschwindigkeit) = RegRead_GEOINT("Tachymeter", "Joystick_Geschwindigkeit", "25")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Joystick_Geschwindigkeit_DORTATOR) = RegRead_MIDEVO("Tachymeter", "Joystick_Geschwindigkeit_DORTATOR", "8")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Joystick_Geschwindigkeit) = RegRead_MIDEVO("Tachymeter", "Joystick_Geschwindigkeit", "25")
 
 				' Only this registry value is trimmed, so surrounding blanks in the stored prism
 				' name are not passed on.
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Prisma) = RegRead_GEOINT("Tachymeter", "Prisma", "").Trim
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_Prisma) = RegRead_MIDEVO("Tachymeter", "Prisma", "").Trim
 
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.PPM_Temperatur) = RegRead_GEOINT("PPM", "Temperatur", "20")
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.PPM_Luftdruck) = RegRead_GEOINT("PPM", "Luftdruck", "1000")
-				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_CheckIDMode) = RegRead_GEOINT("Tachymeter", "CheckIDMode", "0")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.PPM_Temperatur) = RegRead_MIDEVO("PPM", "Temperatur", "20")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.PPM_Luftdruck) = RegRead_MIDEVO("PPM", "Luftdruck", "1000")
+				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Tachymeter_CheckIDMode) = RegRead_MIDEVO("Tachymeter", "CheckIDMode", "0")
 
 				Tachymeter_Parameter.Spezielle_Einstellung(Tachymeter_Parameter.eSpezielle_Einstellung.Sollwertabsteckung_Interpretiert) = CStr(Globale_Objekte.Parameter.Sollwertabsteckung_Interpretiert)
 
@@ -383,7 +383,7 @@ Partial Public NotInheritable Class Funktionen
 		Höhe = 2
 	End Enum
 	' Soundeffekt Konstanten für Signalklänge
-	Public Enum Geoint_Sound As Integer
+	Public Enum Midevo_Sound As Integer
 		Messung_läuft = 0
 		Messung_beendet = 1
 		Messung_gespeichert = 2

@@ -644,7 +644,7 @@ Partial Public NotInheritable Class Funktionen
     Public Shared Function Meßstapelindex_aktuellen_Dateinamen_ermitteln(Optional ByVal Index As Integer = -1, Optional ByVal mit_Projektnamen As Boolean = True) As String
         ' An index of -1 selects the current one.
         If Index = -1 Then Index = MeßstapelIndex
-        Dim Dateiname As String = SQL_Datenbankzugriff.getBerechnungsdateiname(CStr(Index))
+        Dim Dateiname As String = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiname(CStr(Index))
         ' Example: project "Arbeitsprojekt", index 3 and name "Netz" give Arbeitsprojekt.M03
         ' "Netz". Without a name, the quoted part is left out. Indexes of 100 and above have three
         ' digits.

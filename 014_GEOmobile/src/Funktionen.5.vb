@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
 Imports System.Math
-Imports GeoInt_Controls
+Imports MideVo_Controls
 
 Imports NorbeTia.Basis
 Imports NorbeTia.GNSS
@@ -26,6 +26,28 @@ Partial Public NotInheritable Class Funktionen
         Public Suchradius As Double
         Public Sperrobjekt As Object
         Public Ergebnisliste As List(Of PNR_Suchmessung_Daten)
+
+        ''' <summary>
+        ''' Body of the parallel search for point index i: every position of the point in the
+        ''' project's LST (old and new) within Suchradius of the centre goes into Ergebnisliste,
+        ''' with the point's height in the project's HST.
+        ''' </summary>
+        Public Sub Alle_Altpunkte_auslesen(ByVal i As Integer)
+            Dim P As Punkt = Punkte(i)
+            If P Is Nothing Then Exit Sub
+            Dim Z As Double = 0
+            For Each H As Höhe In P.Höhen
+                If H IsNot Nothing AndAlso H.Höhenstatus = Globale_Objekte.Parameter.HST Then Z = H.cs : Exit For
+            Next
+            For Each L As Lage In P.Lagen
+                If L Is Nothing OrElse L.Lagestatus <> Globale_Objekte.Parameter.LST Then Continue For
+                Dim Strecke As Double = Math.Sqrt((L.Y - Y_Koordinate) ^ 2 + (L.X - X_Koordinate) ^ 2)
+                If Strecke > Suchradius Then Continue For
+                SyncLock Sperrobjekt
+                    Ergebnisliste.Add(New PNR_Suchmessung_Daten With {.PNR = P.Punktnummer, .Strecke = Strecke, .X = L.X, .Y = L.Y, .Z = Z, .ist_Altpunkt = L.ist_Alt_Lage})
+                End SyncLock
+            Next
+        End Sub
     End Class
 
     Public Shared Function PNR_im_Umkreis_suchen(Y_Koordinate As Double, X_Koordinate As Double,
@@ -211,7 +233,7 @@ Partial Public NotInheritable Class Funktionen
         If strFeldbezeichnung = String.Empty Then Return New List(Of String)
 
         'Alle Einträge aus der Registry lesen
-        Return NorbeTia.Basis.Funktionen.String_zu_Generic_List(RegRead_GEOINT("Auswahlhilfe_Recent", strFeldbezeichnung, ""), ",")
+        Return NorbeTia.Basis.Funktionen.String_zu_Generic_List(RegRead_MIDEVO("Auswahlhilfe_Recent", strFeldbezeichnung, ""), ",")
 
     End Function
 
@@ -249,7 +271,7 @@ Partial Public NotInheritable Class Funktionen
         Next
 
         'Alle Einträge in Registry schreiben
-        RegWrite_GEOINT("Auswahlhilfe_Recent", strFeldbezeichnung, NorbeTia.Basis.Funktionen.Generic_List_zu_String(Ergebnisliste, ", "))
+        RegWrite_MIDEVO("Auswahlhilfe_Recent", strFeldbezeichnung, NorbeTia.Basis.Funktionen.Generic_List_zu_String(Ergebnisliste, ", "))
 
     End Sub
 
@@ -351,11 +373,11 @@ Partial Public NotInheritable Class Funktionen
 
                             'Abgelaufenes Demodatum in Registry speichern, um zu verhindern, dass nach der Löschung
                             'der Lizenzdatei die Programmversion ohne neue Lizenz genutzt werden kann
-                            RegWrite_GEOINT("Datenaustausch", "DA", geladeneLizenz.Modul_GEOINT_Demo_bis.Date)
+                            RegWrite_MIDEVO("Datenaustausch", "DA", geladeneLizenz.Modul_GEOINT_Demo_bis.Date)
                         Else
                             ' An expiry date stored earlier blocks any licence with the same demo
                             ' date, even if the device clock is set back.
-                            Dim DA_Demo As String = RegRead_GEOINT("Datenaustausch", "DA", "")
+                            Dim DA_Demo As String = RegRead_MIDEVO("Datenaustausch", "DA", "")
                             If DA_Demo <> "" AndAlso IsDate(DA_Demo) Then
                                 If Convert.ToDateTime(DA_Demo).Date = geladeneLizenz.Modul_GEOINT_Demo_bis.Date Then
                                     Messagebox_mit_Standardbuttons_anzeigen("Demoversion abgelaufen - Programm kann nicht gestartet werden!" & Environment.NewLine & Environment.NewLine &

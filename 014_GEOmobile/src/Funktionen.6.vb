@@ -1,3 +1,4 @@
+Imports GEO_mobile.Funktionen_Auswahlhilfe
 Imports GEO_mobile.MideVo_Controls.Midevo_Steuerelemente
 Imports GEO_mobile.MideVo_Controls
 Imports GEO_mobile.MIDEVO_MSG
@@ -15,13 +16,13 @@ Imports Renvaren.Controls
 Imports Renvaren.Controls.DetailView
 Imports NorbeTia.Sharp
 
-Partial Public Module Funktionen
+Partial Public NotInheritable Class Funktionen
 
 
 
 #Region "Punktsuche"
 
-   Public Function PNR_Eingabefeld_Inkrement_und_OA_Automatik(ByRef Eingabefeld As ItemTextBox_MideVo,
+   Public Shared Function PNR_Eingabefeld_Inkrement_und_OA_Automatik(ByRef Eingabefeld As ItemTextBox_MideVo,
                                                               ByRef Combo_OA As ItemCombobox_MideVo,
                                                               ByVal Ausgangs_PNR_für_Inkrement As String) As Boolean
       Try
@@ -55,7 +56,7 @@ Partial Public Module Funktionen
 
 #End Region
 
-   Public Sub PNR_Eigenschaftsfelder_vorbelegen(ByVal PNR As String, ByVal ist_Alt As Boolean,
+   Public Shared Sub PNR_Eigenschaftsfelder_vorbelegen(ByVal PNR As String, ByVal ist_Alt As Boolean,
                                                 ByRef SY As Item, ByRef ABM As ItemNumeric,
                                                 ByRef OA As Item, ByRef GST As ItemNumeric,
                                                 ByRef KST As ItemNumeric, ByRef DES As ItemNumeric)
@@ -126,7 +127,7 @@ Partial Public Module Funktionen
 #Region "Beziehung SY / Bemerkung"
 
    'Ist das SY gemäß Beziehung nicht in der Auswahlhilfe vorhanden, so wird der reguläre Wert belassen.
-   Public Sub Beziehung_SY_Bemerkung(ByRef SY As Item,
+   Public Shared Sub Beziehung_SY_Bemerkung(ByRef SY As Item,
                                      ByRef BEM As Item,
                                      ByVal SY_geändert As Boolean,
                                      ByVal BEM_geändert As Boolean,
@@ -303,7 +304,7 @@ Partial Public Module Funktionen
 
 #Region "Alrinor Y-Wert"
 
-   Public Function Import_Y_Koordinate_bei_LST_489_prüfen(ByVal Y_Koordinate As Double) As Double
+   Public Shared Function Import_Y_Koordinate_bei_LST_489_prüfen(ByVal Y_Koordinate As Double) As Double
       Try
          ' The comma search relies on the current culture's Double.ToString. Under a culture that
          ' writes a point, the index is -1 and only the integer length check can match.
@@ -329,7 +330,7 @@ Partial Public Module Funktionen
 
 #Region "Location Control"
 
-   Public Function zentrierte_Location_für_Control(ByVal ctrl As Control, Optional ByVal ParentForm As Form = Nothing) As Point
+   Public Shared Function zentrierte_Location_für_Control(ByVal ctrl As Control, Optional ByVal ParentForm As Form = Nothing) As Point
       If ParentForm Is Nothing Then
          ' Without a parent form, the control is centered on a 320x240 base scaled by the factors.
          ' E.g. with factor 2, a 200x100 control lands at (220, 190).
@@ -343,13 +344,13 @@ Partial Public Module Funktionen
 
 #Region "Inputbox"
 
-   Public ReadOnly Property Inputbox_wird_angezeigt As Boolean
+   Public Shared ReadOnly Property Inputbox_wird_angezeigt As Boolean
       Get
          Return _Inputbox_wird_angezeigt
       End Get
    End Property
 
-   Public Function Inputbox(ByVal Titel As String,
+   Public Shared Function Inputbox(ByVal Titel As String,
                             ByVal Pflichteingabe As Boolean,
                             Optional ByVal Text_Vorbelegung As String = "",
                             Optional ByVal Feld_Beschriftung As String = "",
@@ -369,7 +370,7 @@ Partial Public Module Funktionen
          ' and restored afterwards.
          Dim Cursor_Default As Boolean = ((Cursor.Current Is Cursors.WaitCursor))
 
-         Using OverlayForm As New NorbeTia_OverlayForm
+         Using OverlayForm As New MideVo_Controls.NorbeTia_OverlayForm
 
             If Cursor_Default Then Funktionen.Cursor_Default()
 
@@ -418,7 +419,7 @@ Partial Public Module Funktionen
 
 #End Region
 
-   Public Function Messwerte_Punktnavigation_Dialog(ByVal aktueller_Index As Integer,
+   Public Shared Function Messwerte_Punktnavigation_Dialog(ByVal aktueller_Index As Integer,
                                                     ByVal Maximum As Integer,
                                                     ByVal Punkte_in_Berechnung As List(Of ctrlPunktnavigation.PNR_Suche_Daten),
                                                     Optional ByVal Punktcode_anzeigen As Boolean = True) As Integer
@@ -470,16 +471,16 @@ Partial Public Module Funktionen
       Return Index_jetzt
    End Function
 
-   Private Sub _OverlayForm_Punktnavigation_KeyDown(sender As Object, e As KeyEventArgs) Handles _OverlayForm_Punktnavigation.KeyDown
+   Private Shared Sub _OverlayForm_Punktnavigation_KeyDown(sender As Object, e As KeyEventArgs) Handles _OverlayForm_Punktnavigation.KeyDown
       _myPunktnavigation.KeyDown(sender, e)
    End Sub
 
-   Private Sub _OverlayForm_Punktnavigation_KeyPress(sender As Object, e As KeyPressEventArgs) Handles _OverlayForm_Punktnavigation.KeyPress
+   Private Shared Sub _OverlayForm_Punktnavigation_KeyPress(sender As Object, e As KeyPressEventArgs) Handles _OverlayForm_Punktnavigation.KeyPress
       _myPunktnavigation.KeyPress(sender, e)
    End Sub
 
 
-   Public Function Höhe_zu_PNR_anhand_Punktspeicher(ByVal PNR As String) As Double
+   Public Shared Function Höhe_zu_PNR_anhand_Punktspeicher(ByVal PNR As String) As Double
 
       'HEIGHT bzw. HSP codieren
       'Durchsuchen aller Höhenbestimmungen aller Punkte nach Höhen zu PNR
@@ -507,7 +508,7 @@ Partial Public Module Funktionen
    ''' This returns Nothing when the file does not exist, and also after a read error has been
    ''' shown.
    ''' </summary>
-   Public Function ReadAllBytes(ByVal Dateiname As String) As Byte()
+   Public Shared Function ReadAllBytes(ByVal Dateiname As String) As Byte()
       Try
          If System.IO.File.Exists(Dateiname) Then
             Return System.IO.File.ReadAllBytes(Dateiname)
@@ -521,7 +522,7 @@ Partial Public Module Funktionen
    ''' <summary>
    ''' This returns False after showing a write error.
    ''' </summary>
-   Public Function WriteAllBytes(ByVal Dateiname As String, ByVal bytes As Byte()) As Boolean
+   Public Shared Function WriteAllBytes(ByVal Dateiname As String, ByVal bytes As Byte()) As Boolean
       Try
          System.IO.File.WriteAllBytes(Dateiname, bytes)
          Return True
@@ -534,7 +535,7 @@ Partial Public Module Funktionen
 
 #End Region
 
-   Public Function Nummernliste_anhand_Bereich(ByVal von As String, ByVal bis As String,
+   Public Shared Function Nummernliste_anhand_Bereich(ByVal von As String, ByVal bis As String,
                                                ByVal nur_mit_im_Projekt_vorhandenen_Punkten As Boolean,
                                                Optional ByVal mögliche_Werte As List(Of String) = Nothing,
                                                Optional ByVal ist_Integer_Liste As Boolean = False) As List(Of String)
@@ -634,7 +635,7 @@ Partial Public Module Funktionen
 
 #Region "Sounds"
 
-   Public Sub Sound_abspielen(ByVal Sound As Midevo_Sound)
+   Public Shared Sub Sound_abspielen(ByVal Sound As Midevo_Sound)
       Dim pfad As String = Nothing
       Try
          Select Case Sound
@@ -666,4 +667,4 @@ Partial Public Module Funktionen
 
 #End Region
 
-End Module
+End Class

@@ -314,9 +314,9 @@ Partial Public NotInheritable Class Funktionen
         ' new values equal the mean. In that case the ByRef values and ignore flags keep what the
         ' caller passed.
         If akt_Lage.entstanden_bei_BerechnungsschrittID = 0 AndAlso
-           CDbl(Neu_Y).fns = myfrmMittelung.Mittel_Y AndAlso
-           CDbl(Neu_X).fns = myfrmMittelung.Mittel_X AndAlso
-           CDbl(Neu_Z).fns = myfrmMittelung.Mittel_Z Then
+           NorbeTia.Basis.Funktionen.fns(CDbl(Neu_Y)) = myfrmMittelung.Mittel_Y AndAlso
+           NorbeTia.Basis.Funktionen.fns(CDbl(Neu_X)) = myfrmMittelung.Mittel_X AndAlso
+           NorbeTia.Basis.Funktionen.fns(CDbl(Neu_Z)) = myfrmMittelung.Mittel_Z Then
             ' Bei erstmaliger Messung - wenn Gleichheit zwischen Mittel und neuen Daten besteht, braucht kein Dialog angezeigt werden.
             ' Das Programm hat bereits automatisch gemittelt, somit wird der Mittelungsdialog nicht angezeigt.
         Else

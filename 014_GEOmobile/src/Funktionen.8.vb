@@ -193,7 +193,7 @@ End Sub
         '1 Zeile für das Hauptprojekt einfügen
 
         If Projektname <> "" Then
-            If Not SQL_Datenbank.SQL_Connection Is Nothing AndAlso SQL_Datenbank.SQL_Connection.State = ConnectionState.Open Then
+            If Not Globale_Objekte.SQL_Datenbank.SQL_Connection Is Nothing AndAlso Globale_Objekte.SQL_Datenbank.SQL_Connection.State = ConnectionState.Open Then
 
                 ' The open project always gets ID 0. Projects from files get p + 1, so their IDs
                 ' cannot collide with it.
@@ -203,23 +203,23 @@ End Sub
 
                 Dim mUnterindexliste As List(Of String)
 
-                mUnterindexliste = SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
+                mUnterindexliste = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
 
                 For j = 0 To mUnterindexliste.Count - 1
 
                     ' Batches without calculations are skipped, but the ID still comes from the
                     ' list position j + 1, so IDs can have gaps here.
-                    If SQL_Datenbankzugriff.getBerechnungenAnzahl(mUnterindexliste(j)) <> 0 Then
+                    If Globale_Objekte.SQL_Datenbankzugriff.getBerechnungenAnzahl(mUnterindexliste(j)) <> 0 Then
 
 
                         'Meßstapelnummer
 
                         'Messtapeldatum hernehmen
-                        Bearbeitungsdatum = SQL_Datenbankzugriff.getBerechnungsdatei_jüngstes_Datum(mUnterindexliste(j))
+                        Bearbeitungsdatum = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdatei_jüngstes_Datum(mUnterindexliste(j))
 
-                        BerechnungsdateiName = SQL_Datenbankzugriff.getBerechnungsdateiname(mUnterindexliste(j))
+                        BerechnungsdateiName = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiname(mUnterindexliste(j))
 
-                        BerechnungsdateiÜbertragungsdatum = SQL_Datenbankzugriff.getBerechnungsdatei_Übertragungsdatum(
+                        BerechnungsdateiÜbertragungsdatum = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdatei_Übertragungsdatum(
                                                         mUnterindexliste(j)
                                                         )
 

@@ -1,6 +1,7 @@
 Option Infer On
 
 Imports System.Drawing
+Imports GEO_mobile.Funktionen_Auswahlhilfe
 
 Imports System.Xml
 

@@ -127,7 +127,7 @@ Partial Public NotInheritable Class Funktionen
     Return Nothing
   End Function
 
-  Public Shared Sub Detailview_Enabled(ByRef Detailview As DetailView_GeoInt, Enabled As Boolean)
+  Public Shared Sub Detailview_Enabled(ByRef Detailview As DetailView_MideVo, Enabled As Boolean)
     ' Aktiviert oder inaktiviert die über die gesamte Detailview  aller Items
     Dim myItem As Renvaren.Controls.DetailView.Item
     For i As Integer = 0 To Detailview.Items.Count - 1
@@ -146,20 +146,20 @@ Partial Public NotInheritable Class Funktionen
     Detailview.Enabled = Enabled
   End Sub
 
-  Public Shared Sub Detailview_ReadOnly(ByRef Detailview As DetailView_GeoInt, Read_Only As Boolean)
+  Public Shared Sub Detailview_ReadOnly(ByRef Detailview As DetailView_MideVo, Read_Only As Boolean)
     ' Only text box, numeric and link items are switched. Other item types keep their state.
     For i As Integer = 0 To Detailview.Items.Count - 1
-      If TypeOf Detailview.Items(i) Is ItemTextBox_GeoInt Then
-        DirectCast(Detailview.Items(i), ItemTextBox_GeoInt).ReadOnly = Read_Only
-      ElseIf TypeOf Detailview.Items(i) Is ItemNumeric_GeoInt Then
-        DirectCast(Detailview.Items(i), ItemNumeric_GeoInt).ReadOnly = Read_Only
-      ElseIf TypeOf Detailview.Items(i) Is ItemLink_GeoInt Then
-        DirectCast(Detailview.Items(i), ItemLink_GeoInt).ReadOnly = Read_Only
+      If TypeOf Detailview.Items(i) Is ItemTextBox_MideVo Then
+        DirectCast(Detailview.Items(i), ItemTextBox_MideVo).ReadOnly = Read_Only
+      ElseIf TypeOf Detailview.Items(i) Is ItemNumeric_MideVo Then
+        DirectCast(Detailview.Items(i), ItemNumeric_MideVo).ReadOnly = Read_Only
+      ElseIf TypeOf Detailview.Items(i) Is ItemLink_MideVo Then
+        DirectCast(Detailview.Items(i), ItemLink_MideVo).ReadOnly = Read_Only
       End If
     Next
   End Sub
 
-  Public Shared Function Detailview_Focus_NächstesControl(ByRef Detailview1 As DetailView_GeoInt, _
+  Public Shared Function Detailview_Focus_NächstesControl(ByRef Detailview1 As DetailView_MideVo, _
                                                    Optional Rückwärts As Boolean = False, _
                                                    Optional nur_auf_aktuellem_Reiter As Boolean = False, _
                                                    Optional Readonly_überspringen As Boolean = False) As Boolean
@@ -203,12 +203,12 @@ Partial Public NotInheritable Class Funktionen
             ' Only numeric and text box items are checked for ReadOnly. Link items are selected
             ' even when read-only.
             If Readonly_überspringen Then
-              If TypeOf Detailview1.Items(index) Is ItemNumeric_GeoInt Then
-                If DirectCast(Detailview1.Items(index), ItemNumeric_GeoInt).ReadOnly Then
+              If TypeOf Detailview1.Items(index) Is ItemNumeric_MideVo Then
+                If DirectCast(Detailview1.Items(index), ItemNumeric_MideVo).ReadOnly Then
                   Continue For
                 End If
-              ElseIf TypeOf Detailview1.Items(index) Is ItemTextBox_GeoInt Then
-                If DirectCast(Detailview1.Items(index), ItemTextBox_GeoInt).ReadOnly Then
+              ElseIf TypeOf Detailview1.Items(index) Is ItemTextBox_MideVo Then
+                If DirectCast(Detailview1.Items(index), ItemTextBox_MideVo).ReadOnly Then
                   Continue For
                 End If
               End If
@@ -225,7 +225,7 @@ Partial Public NotInheritable Class Funktionen
     Return False
   End Function
 
-  Public Shared Sub Detailview_Reiter_per_F_Taste_wechseln(ByRef DV As DetailView_GeoInt, zur_nächsten_Reiterkarte As Boolean)
+  Public Shared Sub Detailview_Reiter_per_F_Taste_wechseln(ByRef DV As DetailView_MideVo, zur_nächsten_Reiterkarte As Boolean)
     ' Steps one page in the given direction and keeps stepping past pages whose tab is disabled or
     ' hidden. For example, from page 0 going right with page 1 disabled, it lands on page 2.
     Dim Index As Integer = DV.CurrentPageIndex + If(zur_nächsten_Reiterkarte, 1, -1)
@@ -253,7 +253,7 @@ Partial Public NotInheritable Class Funktionen
   ''' </summary>
   Private Shared Detailview_Selektiere_erstes_oder_letztes_Item_auf_aktuellem_Reiter_Suche_läuft As Boolean = False
 
-  Public Shared Sub Detailview_Selektiere_erstes_oder_letztes_Item_auf_aktuellem_Reiter(ByRef Detailview1 As DetailView_GeoInt, _
+  Public Shared Sub Detailview_Selektiere_erstes_oder_letztes_Item_auf_aktuellem_Reiter(ByRef Detailview1 As DetailView_MideVo, _
                                                                                   Optional Nur_falls_noch_kein_Item_auf_aktuellem_Reiter_gewählt As Boolean = False, _
                                                                                   Optional letztes_Item As Boolean = False, _
                                                                                   Optional PageIndex As Integer = -1)
@@ -334,7 +334,7 @@ Partial Public NotInheritable Class Funktionen
     Detailview_Selektiere_erstes_oder_letztes_Item_auf_aktuellem_Reiter_Suche_läuft = False
   End Sub
 
-  Public Shared Function Detailview_Reiter_per_Tastendruck_wechseln(Detailview As DetailView_GeoInt, _
+  Public Shared Function Detailview_Reiter_per_Tastendruck_wechseln(Detailview As DetailView_MideVo, _
                                                              Key As String) As Boolean
     ' Der Text der Reiterkarten wird auch mit Vorsatz "&" berücksichtigt
     If Detailview.Pages.Count > 1 Then
@@ -462,7 +462,7 @@ Partial Public NotInheritable Class Funktionen
       Messagebox_mit_Standardbuttons_anzeigen(Fehlermeldung_Messagebox_Langtext.ToString, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
     Catch ex2 As Exception
       ' If the Renvaren message box fails, the standard MessageBox shows the same text.
-      MessageBox.Show(Fehlermeldung_Messagebox_Langtext.ToString, _
+      System.Windows.Forms.MessageBox.Show(Fehlermeldung_Messagebox_Langtext.ToString, _
                       "NorbeTia", MessageBoxButtons.OK, _
                       MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
     End Try
@@ -557,7 +557,7 @@ Partial Public NotInheritable Class Funktionen
     End If
   End Sub
 
-  Public Shared Sub Combobox_Liste_OA_Füllen(ByRef Combobox As ItemCombobox_GeoInt)
+  Public Shared Sub Combobox_Liste_OA_Füllen(ByRef Combobox As ItemCombobox_MideVo)
     Dim Liste As List(Of String) = Combobox_Liste_OA_Objektarten()
     ' Replaces the whole list. Entries keep the order returned by Combobox_Liste_OA_Objektarten.
     Combobox.Clear()

@@ -259,6 +259,7 @@ Public Class Funktionen_Auswahlhilfe
     End Function
 
     Public Shared Function XML_Liste_zu_Typ(Auswahltyp As Typ) As List(Of Globale_Objekte.Auswahlhilfe.XML_Objekt)
+        Lade_XMLs()
         If Globale_Objekte.Auswahlhilfe.XML_Objekt_Listen(Auswahltyp) IsNot Nothing Then
             Return Globale_Objekte.Auswahlhilfe.XML_Objekt_Listen(Auswahltyp)
         Else

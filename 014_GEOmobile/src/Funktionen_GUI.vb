@@ -554,7 +554,7 @@ Partial Public NotInheritable Class Funktionen
                 If mittleren_RW_und_GH_berechnen Then
                     Select Case Lagestatus.Abbildungsvorschrift
                         Case Lagestatus.Abbildungsvorschriften.lokal,
-                             Lagestatus.Abbildungsvorschriften.unbestimmt
+                             Lagestatus.Abbildungsvorschriften.keine
 
                             Lagestatus.mittlerer_Rechtswert = Mittlerer_Rechtswert_zu_LST(LST)
                             Lagestatus.mittlere_Gelände_Höhe = Mittlere_Geländehöhe_zu_HST(Parameter.HST)
@@ -563,7 +563,7 @@ Partial Public NotInheritable Class Funktionen
 
                 Select Case Lagestatus.Abbildungsvorschrift
                     Case Lagestatus.Abbildungsvorschriften.lokal,
-                         Lagestatus.Abbildungsvorschriften.unbestimmt
+                         Lagestatus.Abbildungsvorschriften.keine
 
                         ' Zero means "not given": a non-zero, finite MRW or MGH overrides the
                         ' computed mean; NaN and infinity are ignored.

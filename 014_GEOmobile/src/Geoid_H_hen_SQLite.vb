@@ -298,7 +298,7 @@ Public NotInheritable Class Geoid_Höhen_SQLite
     Public Shared Function Geoid_DB_öffnen(Optional Testmodus_Tabelle As String = Nothing) As Boolean
         ' This check runs before the previous database is closed, so a failed licence check leaves
         ' an already open database in use.
-        If Not Lizenzfreie_Datenbank_vorhanden() AndAlso Lizenz.Modul_Geoid = WinProgLic_MIT.Nicht_vorhanden Then Return False
+        If Not Lizenzfreie_Datenbank_vorhanden() AndAlso Lizenz.Modul_Geoid = Softlock.Lizenz.eModulstatus.keine_Lizenz Then Return False
 
         ' Closing first clears the neighbour cache, so no points from a previous table are reused.
         Geoid_DB_schließen()
@@ -339,7 +339,7 @@ Public NotInheritable Class Geoid_Höhen_SQLite
         Dim Undulationstabellenname As String = IO.Path.GetFileNameWithoutExtension(geöffnete_Datenbank)
 
         ' A table that is not licence-free needs the geoid module licence.
-        If Testmodus_Tabelle Is Nothing AndAlso Not ist_Undulationstabelle_lizenzfrei(geöffnete_Datenbank) AndAlso Lizenz.Modul_Geoid = WinProgLic_MIT.Nicht_vorhanden Then Return False
+        If Testmodus_Tabelle Is Nothing AndAlso Not ist_Undulationstabelle_lizenzfrei(geöffnete_Datenbank) AndAlso Lizenz.Modul_Geoid = Softlock.Lizenz.eModulstatus.keine_Lizenz Then Return False
 
         Try
 

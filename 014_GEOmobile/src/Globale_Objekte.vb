@@ -60,8 +60,8 @@ Public NotInheritable Class Globale_Objekte
     ''' </summary>
     Public Shared SQL_Datenbank As New SQL_Datenbank
     Public Shared SQL_Datenbankzugriff As New SQL_Datenbankzugriff(SQL_Datenbank)
-    Public Shared Skalierungsfaktor_X As Double = 1.0
-    Public Shared Skalierungsfaktor_Y As Double = 1.0
+    Public Shared Skalierungsfaktor_X As Single = 1.0
+    Public Shared Skalierungsfaktor_Y As Single = 1.0
     Public Shared Font_Scaling As Boolean = True
     Public Shared ctrlAuswahlhilfe_LostFocus_prüfen As Boolean = True
     Public Shared ctrlAuswahlhilfe_Aufrufzeitpunkt As Long = 0
@@ -473,11 +473,11 @@ Public NotInheritable Class Globale_Objekte
     ''' </summary>
     Public Shared Property Linienerfassung_Standard_Linienarten As List(Of String)
         Get
-            Return String_zu_Generic_List(RegRead_GEOINT("Linienerfassung_Einstellungen_Default", "Linienarten", ""), "|-|")
+            Return String_zu_Generic_List(RegRead_MIDEVO("Linienerfassung_Einstellungen_Default", "Linienarten", ""), "|-|")
         End Get
         Set(value As List(Of String))
-            Dim strWert As String = Generic_List_zu_String(Of String)(value, "|-|")
-            RegWrite_GEOINT("Linienerfassung_Einstellungen_Default", "Linienarten", strWert)
+            Dim strWert As String = NorbeTia.Basis.Funktionen.Generic_List_zu_String(value, "|-|")
+            RegWrite_MIDEVO("Linienerfassung_Einstellungen_Default", "Linienarten", strWert)
         End Set
     End Property
 
@@ -490,9 +490,9 @@ Public NotInheritable Class Globale_Objekte
     Private Shared Function TABLET_Verzeichnispfad_generieren(Verzeichnisname As String) As String
         Dim strProgrammPfadParent As String = Directory.GetParent(ProgrammPfad).FullName
 
-        Dim strPfad As String = IO.Path.Combine(strProgrammPfadParent, Verzeichnisname)
+        Dim strPfad As String = IO.Path.Combine(strProgrammPfadParent, Verzeichnisname.Replace("\"c, IO.Path.DirectorySeparatorChar))
         If Not IO.Directory.Exists(strPfad) Then
-            Dim strPfad_AlterVerzeichnispfad As String = IO.Path.Combine(ProgrammPfad, Verzeichnisname)
+            Dim strPfad_AlterVerzeichnispfad As String = IO.Path.Combine(ProgrammPfad, Verzeichnisname.Replace("\"c, IO.Path.DirectorySeparatorChar))
             If IO.Directory.Exists(strPfad_AlterVerzeichnispfad) Then
                 ' Only reached when the target does not exist, because Directory.Move throws if
                 ' the destination is already there.
@@ -1075,7 +1075,7 @@ Public NotInheritable Class Globale_Objekte
         ''' </summary>
         Public Property TachymeterALRINOR_LongRange_Bluetooth_Device As String
             Get
-                Dim newValue As String = RegRead_GEOINT("Verbindungen", "CTR16_DeviceName", "")
+                Dim newValue As String = RegRead_MIDEVO("Verbindungen", "CTR16_DeviceName", "")
                 If newValue = String.Empty Then
                     newValue = SQL_Datenbankzugriff.getParameter("TachymeterCTR16_Device", "")
                 End If
@@ -1084,7 +1084,7 @@ Public NotInheritable Class Globale_Objekte
 
             End Get
             Set(value As String)
-                RegWrite_GEOINT("Verbindungen", "CTR16_DeviceName", value)
+                RegWrite_MIDEVO("Verbindungen", "CTR16_DeviceName", value)
             End Set
         End Property
 
@@ -1303,7 +1303,7 @@ Public NotInheritable Class Globale_Objekte
         ''' </summary>
         Public Property Bluetooth_DeviceAddress_Tachymeter As ULong
             Get
-                Dim strID As String = RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceAddress", 0)
+                Dim strID As String = RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress", 0)
                 If IsNumeric(strID) Then
                     Return CULng(strID)
                 End If
@@ -1311,17 +1311,17 @@ Public NotInheritable Class Globale_Objekte
             End Get
 
             Set(ByVal value As ULong)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceAddress", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress", value)
             End Set
         End Property
 
         Public Property Bluetooth_DeviceName_Tachymeter As String
             Get
-                Return RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceName", "")
+                Return RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceName", "")
             End Get
 
             Set(ByVal value As String)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceName", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceName", value)
             End Set
         End Property
 
@@ -1330,7 +1330,7 @@ Public NotInheritable Class Globale_Objekte
         ''' </summary>
         Public Property Bluetooth_DeviceAddress_GPS As Long
             Get
-                Dim strID As String = RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceAddress_GPS", 0)
+                Dim strID As String = RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress_GPS", 0)
                 If IsNumeric(strID) Then
                     Return CLng(strID)
                 End If
@@ -1338,24 +1338,24 @@ Public NotInheritable Class Globale_Objekte
             End Get
 
             Set(ByVal value As Long)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceAddress_GPS", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress_GPS", value)
             End Set
         End Property
 
         Public Property Bluetooth_DeviceName_GPS As String
             Get
-                Return RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceName_GPS", "")
+                Return RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceName_GPS", "")
             End Get
 
             Set(ByVal value As String)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceName_GPS", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceName_GPS", value)
             End Set
         End Property
 
         <CLSCompliant(False)>
         Public Property Bluetooth_DeviceAddress_Disto As ULong
             Get
-                Dim strID As String = RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceAddress_Disto", 0)
+                Dim strID As String = RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress_Disto", 0)
                 If IsNumeric(strID) Then
                     Return CULng(strID)
                 End If
@@ -1363,17 +1363,17 @@ Public NotInheritable Class Globale_Objekte
             End Get
 
             Set(ByVal value As ULong)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceAddress_Disto", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceAddress_Disto", value)
             End Set
         End Property
 
         Public Property Bluetooth_DeviceName_Disto As String
             Get
-                Return RegRead_GEOINT("Verbindungen", "Bluetooth_DeviceName_Disto", "")
+                Return RegRead_MIDEVO("Verbindungen", "Bluetooth_DeviceName_Disto", "")
             End Get
 
             Set(ByVal value As String)
-                RegWrite_GEOINT("Verbindungen", "Bluetooth_DeviceName_Disto", value)
+                RegWrite_MIDEVO("Verbindungen", "Bluetooth_DeviceName_Disto", value)
             End Set
         End Property
 
@@ -1757,10 +1757,10 @@ Public NotInheritable Class Globale_Objekte
         ''' </summary>
         Public Property Tachymeter_automatisch_Einloggen As Boolean
             Get
-                Return RegRead_GEOINT("Tachymeter", "automatisch_Einloggen", "1") = "1"
+                Return RegRead_MIDEVO("Tachymeter", "automatisch_Einloggen", "1") = "1"
             End Get
             Set(value As Boolean)
-                RegWrite_GEOINT("Tachymeter", "automatisch_Einloggen", If(value, "1", "0"))
+                RegWrite_MIDEVO("Tachymeter", "automatisch_Einloggen", If(value, "1", "0"))
                 If Tachymetertreiber IsNot Nothing Then
                     Tachymeter_Basis.automatisch_Einloggen = value
                 End If
@@ -1791,7 +1791,7 @@ Public NotInheritable Class Globale_Objekte
                     If _höchste_Neupunkt_PNR_bisher_je_Objektart(OA_Index) Is Nothing Then
                         Dim strValue As String = SQL_Datenbankzugriff.getParameter("NEU_PNR_" & OA_Index, String.Empty)
                         If strValue = String.Empty Then
-                            strValue = RegRead_GEOINT("Grundeinstellungen_Default", "nächste_PNR_" & OA_Index, String.Empty)
+                            strValue = RegRead_MIDEVO("Grundeinstellungen_Default", "nächste_PNR_" & OA_Index, String.Empty)
                             If strValue <> String.Empty Then
                                 ' Goes through the setter so the registry default is also written
                                 ' into the project database, and the next project load finds it
@@ -1810,7 +1810,7 @@ Public NotInheritable Class Globale_Objekte
                     If _höchste_Neupunkt_PNR_bisher Is Nothing Then
                         _höchste_Neupunkt_PNR_bisher = SQL_Datenbankzugriff.getParameter("NEU_PNR", String.Empty)
                         If _höchste_Neupunkt_PNR_bisher = String.Empty Then
-                            Dim strValue As String = RegRead_GEOINT("Grundeinstellungen_Default", "nächste_PNR_0", String.Empty)
+                            Dim strValue As String = RegRead_MIDEVO("Grundeinstellungen_Default", "nächste_PNR_0", String.Empty)
                             If strValue <> String.Empty Then
                                 ' Seeds the shared "NEU_PNR" key from the registry entry for
                                 ' object type 0. The setter runs in the same mode as this getter,

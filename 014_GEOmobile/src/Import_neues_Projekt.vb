@@ -713,14 +713,14 @@ Fehler:
             ' file.
             If mittleren_RW_und_GH_berechnen Then
                 Select Case V.Abbildungsvorschrift
-                    Case Lagestatus.Abbildungsvorschriften.default, Lagestatus.Abbildungsvorschriften.lokal
+                    Case Lagestatus.Abbildungsvorschriften.keine, Lagestatus.Abbildungsvorschriften.lokal
                         V.mittlerer_Rechtswert = Funktionen.Mittlerer_Rechtswert_zu_LST(LST, "", 0, _Punkte)
                         V.mittlere_Gelände_Höhe = Funktionen.Mittlere_Geländehöhe_zu_HST(_Default_HST, 0, _Punkte)
                 End Select
             End If
 
             Select Case V.Abbildungsvorschrift
-                Case Lagestatus.Abbildungsvorschriften.default, Lagestatus.Abbildungsvorschriften.lokal
+                Case Lagestatus.Abbildungsvorschriften.keine, Lagestatus.Abbildungsvorschriften.lokal
                     If MRW <> 0 AndAlso Not Double.IsInfinity(MRW) OrElse Double.IsNaN(MRW) Then
                         V.mittlerer_Rechtswert = MRW
                     End If

@@ -4,7 +4,7 @@ Imports Renvaren.Controls.AdvancedList
 Imports System.Windows.Forms.Keys
 Imports System.Drawing
 
-Public NotInheritable Class ItemPicture_GeoInt
+Public NotInheritable Class ItemPicture_MideVo
 
 
     Inherits Item
@@ -122,7 +122,7 @@ Public NotInheritable Class ItemPicture_GeoInt
     End Sub
 End Class
 
-Public NotInheritable Class ItemPageBreak_GeoInt
+Public NotInheritable Class ItemPageBreak_MideVo
     Inherits ItemPageBreak
 
     Public Sub New()

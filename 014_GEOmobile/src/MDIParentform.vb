@@ -179,7 +179,7 @@ Public Class MDIParentform
                     End If
                 Else
                     e.Cancel = True
-                    SendKeys("{ESC}")
+                    Funktionen.SendKeys("{ESC}")
                 End If
             End If
         End If
@@ -300,15 +300,15 @@ Public Class MDIParentform
             CustomKeyboard1.ActiveLayoutIndex = 2
             ' --------------------------------------------------------------------------------
         ElseIf e.Key.Text = "Escape" Then
-            SendKeys("{ESC}")
+            Funktionen.SendKeys("{ESC}")
 
         ElseIf e.Key.Text = "&" Then
             ' The key is sent as Shift+6, which types & on a German layout.
-            SendKeys("+6")
+            Funktionen.SendKeys("+6")
 
         ElseIf e.Key.Keys = System.Windows.Forms.Keys.Return Then
             e.Handled = True
-            SendKeys("{ENTER}")
+            Funktionen.SendKeys("{ENTER}")
             CustomKeyboard1.ForceRefresh()
 
             ' alle sonstigen tasten schicken falls nötig als zusätzliche Tasten mit aufrufen von SendKeys - Funktion mit { TASTE: STRING } -> zB: SendKeys("{TAB}")
@@ -320,7 +320,7 @@ Public Class MDIParentform
             If key_string = "+" OrElse key_string = "-" OrElse key_string = "%" OrElse _
                 key_string = "(" OrElse key_string = ")" Then
                 e.Handled = True
-                SendKeys("{" + e.Key.KeyText.Trim + "}")
+                Funktionen.SendKeys("{" + e.Key.KeyText.Trim + "}")
                 CustomKeyboard1.ForceRefresh()
             End If
         End If
@@ -451,7 +451,7 @@ Public Class MDIParentform
                     ' been processed.
                     If erfolgt Then
                         Application.DoEvents()
-                        SendKeys("{ENTER}")
+                        Funktionen.SendKeys("{ENTER}")
                     End If
                 Else
                     If Debugger.IsAttached Then Debugger.Break()

@@ -1,7 +1,9 @@
+Imports GEO_mobile
 ''' <summary>
 ''' Program entry. The order matters: the main form is created first, then checks that may end
 ''' startup, then library wiring, and finally the message loop.
 ''' </summary>
+Namespace Global.NorbeTia
 Module NorbeTia
 
     Public Enum ORIENTATION_PREFERENCE As Integer
@@ -274,3 +276,4 @@ Module NorbeTia
     End Sub
 
 End Module
+End Namespace

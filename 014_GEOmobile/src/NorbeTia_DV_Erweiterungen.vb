@@ -109,12 +109,12 @@ Public NotInheritable Class ItemTextBox_MideVo
                     Using labelShortcutForeBrush As New SolidBrush(If(Me.Enabled AndAlso Not [ReadOnly] AndAlso DirectCast(Parent, DetailView).Enabled, Me.LabelShortcutForeColor, DirectCast(Parent, DetailView).DisabledForeColor))
                         ' This is an underlined copy of the label font, used only for shortcut
                         ' characters. It is created and disposed on every paint.
-                        Using LabelShortcutFont As New Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style + System.Drawing.FontStyle.Underline)
+                        Using LabelShortcutFont As New Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style Or System.Drawing.FontStyle.Underline)
                             ' The label background is filled only for an enabled, editable
                             ' item. Otherwise the area behind the label stays as drawn before.
                             If labelBackBrush.Color <> Color.Transparent AndAlso Me.Enabled AndAlso Not [ReadOnly] AndAlso DirectCast(Parent, DetailView).Enabled Then gr.FillRectangle(labelBackBrush, labelBounds)
                             If Me.Label.Length > 0 Then
-                                Dim actualX As Double = 0
+                                Dim actualX As Single = 0
                                 Dim s_nextCharIsShortcut As Boolean = False
                                 For i As Integer = 0 To Me.Label.Length - 1
                                     'wenn aktuelles Zeichen ist "&" dann als next char Shortcut markieren, ansonsten
@@ -260,9 +260,9 @@ Public NotInheritable Class ItemNumeric_MideVo
             Using labelShortcutBackBrush As New SolidBrush(Me.LabelShortcutBackColor)
                 Using labelForeBrush As New SolidBrush(If(Me.Enabled AndAlso Not [ReadOnly] AndAlso DirectCast(Parent, DetailView).Enabled, Me.LabelForeColor, DirectCast(Parent, DetailView).DisabledForeColor))
                     Using labelShortcutForeBrush As New SolidBrush(If(Me.Enabled AndAlso Not [ReadOnly] AndAlso DirectCast(Parent, DetailView).Enabled, Me.LabelShortcutForeColor, DirectCast(Parent, DetailView).DisabledForeColor))
-                        Using LabelShortcutFont As New System.Drawing.Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style + System.Drawing.FontStyle.Underline)
+                        Using LabelShortcutFont As New System.Drawing.Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style Or System.Drawing.FontStyle.Underline)
                             If labelBackBrush.Color <> Color.Transparent AndAlso Me.Enabled AndAlso Not [ReadOnly] AndAlso DirectCast(Parent, DetailView).Enabled Then gr.FillRectangle(labelBackBrush, labelBounds)
-                            Dim actualX As Double = 0
+                            Dim actualX As Single = 0
                             If Me.Label.Length > 0 Then
                                 Dim s_nextCharIsShortcut As Boolean = False
                                 For i As Integer = 0 To Me.Label.Length - 1
@@ -575,8 +575,8 @@ Public NotInheritable Class ItemLink_MideVo
                     If Me.Text.Length > 0 Then
                         If Not text_breite_pro_zeichen Is Nothing Then
                             Dim s_nextCharIsShortcut As Boolean = False
-                            Dim actualX As Double = 0
-                            Using shortcutFont As New Font(Me.TextFont.Name, Me.TextFont.Size, Me.TextFont.Style + System.Drawing.FontStyle.Underline)
+                            Dim actualX As Single = 0
+                            Using shortcutFont As New Font(Me.TextFont.Name, Me.TextFont.Size, Me.TextFont.Style Or System.Drawing.FontStyle.Underline)
                                 ' The shortcut back fill here uses Me.Height and falls back to
                                 ' LabelHeight only when Height is 0 or less. The label path
                                 ' does the reverse.
@@ -625,7 +625,7 @@ Public NotInheritable Class ItemLink_MideVo
                 ' disabled colour. ReadOnly is not checked.
                 Using labelForeBrush As New SolidBrush(If(Me.Enabled AndAlso DirectCast(Parent, DetailView).Enabled, Me.LabelForeColor, DirectCast(Parent, DetailView).DisabledForeColor))
                     Using labelShortcutForeBrush As New SolidBrush(If(Me.Enabled AndAlso DirectCast(Parent, DetailView).Enabled, Me.LabelShortcutForeColor, DirectCast(Parent, DetailView).DisabledForeColor))
-                        Using LabelShortcutFont As New Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style + System.Drawing.FontStyle.Underline)
+                        Using LabelShortcutFont As New Font(Me.LabelFont.Name, LabelFont.Size, LabelFont.Style Or System.Drawing.FontStyle.Underline)
                             ' The link label background is filled whenever LabelBackColor is
                             ' not transparent, whether or not the item is enabled.
                             If labelBackBrush.Color <> Color.Transparent Then gr.FillRectangle(labelBackBrush, labelBounds)

@@ -5,7 +5,7 @@ Imports NorbeTia.Formeln
 Imports NorbeTia.Basis
 Imports NorbeTia.DA_Server
 
-Public NotInheritable Class Polarpunktberechnung_GeoInt
+Public NotInheritable Class Polarpunktberechnung_MideVo
 
     Public Const PPMax = 50
     Public Const FSTATY = 1000
@@ -373,9 +373,9 @@ Public NotInheritable Class Polarpunktberechnung_GeoInt
         End If
 
         If runden Then
-            y = Funktionen.fns(y)
-            x = Funktionen.fns(x)
-            sz = Funktionen.fns(sz)
+            y = NorbeTia.Basis.Funktionen.fns(y)
+            x = NorbeTia.Basis.Funktionen.fns(x)
+            sz = NorbeTia.Basis.Funktionen.fns(sz)
         End If
     End Sub
 
@@ -393,14 +393,14 @@ Public NotInheritable Class Polarpunktberechnung_GeoInt
                 ' The weight falls with the distance to each control point's target position.
                 DisQ = Math.Sqrt((y - Trafo.NSys(i).y) ^ 2 + (x - Trafo.NSys(i).x) ^ 2)
                 If DisQ > 0 Then
-                    If Polarpunktberechnung_GeoInt.Grund.RestVertArt = 0 Then
+                    If Polarpunktberechnung_MideVo.Grund.RestVertArt = 0 Then
                         ' Type 0 uses 1/d^1.5 and type 2 uses 1/d². Example: d = 4 m gives 1/8 and
                         ' 1/16.
                         nGew = 1 / (DisQ * System.Math.Sqrt(DisQ)) '' ²*wurzel² indem Link: formelpolverfahren
-                    ElseIf Polarpunktberechnung_GeoInt.Grund.RestVertArt = 1 Then
+                    ElseIf Polarpunktberechnung_MideVo.Grund.RestVertArt = 1 Then
                         ' e^0.69315 ≈ 2, so the weight is 2^-((d/100)²). At d = 100 m it is 0.5.
                         nGew = 1 / 2.71828 ^ ((DisQ / 100) ^ 2 * 0.69315) '2 ^ ... indem Link: formelpolverfahren
-                    ElseIf Polarpunktberechnung_GeoInt.Grund.RestVertArt = 2 Then
+                    ElseIf Polarpunktberechnung_MideVo.Grund.RestVertArt = 2 Then
                         nGew = 1 / (DisQ * DisQ) '³ indem Link: formelpolverfahren
                     End If
                     ' Keeps far points from dropping to exactly 0 through underflow.

@@ -987,7 +987,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
         ' The TYP Unbekannt row of a DATEI carries that file's name and transfer date, not a
         ' calculation, so it is left out of the count.
         Using cmd As New SQLiteCommand("SELECT COUNT(*) FROM BERECHNUNGEN WHERE (NOT GELOESCHT=1) AND " &
-                                     "TYP != " & Berechnung.Typdefinitionen.Unbekannt & If(Dateiname = "", "", " AND DATEI = '" & SQL_Text(Dateiname) & "'"), _SQL.SQL_Connection)
+                                     "TYP != " & Berechnung.Typdefinitionen.Dateibeginn & If(Dateiname = "", "", " AND DATEI = '" & SQL_Text(Dateiname) & "'"), _SQL.SQL_Connection)
             Log(cmd.CommandText)
             Using sqldatareader As SQLiteDataReader = cmd.ExecuteReader()
                 If sqldatareader.Read Then
@@ -1001,7 +1001,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
 
     Public Function getBerechnungsdateiname(DateiIndex As String) As String
         ' The name of a Berechnungsdatei is kept in BEMERKUNG of its TYP Unbekannt row.
-        Using cmd As New SQLiteCommand("SELECT BEMERKUNG FROM BERECHNUNGEN WHERE (NOT GELOESCHT=1) AND TYP = " & Berechnung.Typdefinitionen.Unbekannt & " AND DATEI = '" & SQL_Text(DateiIndex) & "'", _SQL.SQL_Connection)
+        Using cmd As New SQLiteCommand("SELECT BEMERKUNG FROM BERECHNUNGEN WHERE (NOT GELOESCHT=1) AND TYP = " & Berechnung.Typdefinitionen.Dateibeginn & " AND DATEI = '" & SQL_Text(DateiIndex) & "'", _SQL.SQL_Connection)
             Log(cmd.CommandText)
             Using sqldatareader As SQLiteDataReader = cmd.ExecuteReader()
                 If sqldatareader.Read Then
@@ -1013,7 +1013,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
     End Function
 
     Public Function getBerechnungsdatei_Übertragungsdatum(DateiIndex As String) As Date
-        Using cmd As New SQLiteCommand("SELECT UEBERTRAGUNGSDATUM FROM BERECHNUNGEN WHERE (NOT GELOESCHT=1) AND TYP = " & Berechnung.Typdefinitionen.Unbekannt & " AND DATEI = '" & SQL_Text(DateiIndex) & "'", _SQL.SQL_Connection)
+        Using cmd As New SQLiteCommand("SELECT UEBERTRAGUNGSDATUM FROM BERECHNUNGEN WHERE (NOT GELOESCHT=1) AND TYP = " & Berechnung.Typdefinitionen.Dateibeginn & " AND DATEI = '" & SQL_Text(DateiIndex) & "'", _SQL.SQL_Connection)
             Log(cmd.CommandText)
             Using sqldatareader As SQLiteDataReader = cmd.ExecuteReader()
                 If sqldatareader.Read Then
@@ -1066,16 +1066,17 @@ Public NotInheritable Class SQL_Datenbankzugriff
     Private _Ausgangswerte_Typen As String = ""
     Public Function getBerechnungsschritt_Ausgangswerte(Berechnung_ID As Integer) As List(Of Berechnungsschritt)
         ' The list of step types is built once per instance and reused by later calls.
-        If _Ausgangswerte_Typen = "" Then _Ausgangswerte_Typen = Berechnungsschritt.Typdefinitionen_BS.Ausgangswerte_Punkt_1 & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Ausgangswerte_Punkt_2 & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Linien_Ankopplung_Anfangspunkt & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Linien_Ankopplung_Endpunkt & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Ausgangswerte_Linienpunkt & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Mivimextionspunktkoordinaten & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Uebertragungspunktkoordinaten & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.Kreiszentrumskoordinaten & "," &
+        If _Ausgangswerte_Typen = "" Then _Ausgangswerte_Typen = Berechnungsschritt.Typdefinitionen_BS.Bogenschnitt_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Flächenberechnung & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Geraden_Parallelenschnitt_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Kreis_Geradenschnitt_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Kreisbogenberechnung_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.orthogonale_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Richtungswinkel_und_Entfernung & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.Mivimextion_Ausgangswerte & "," &
                                                         Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen_Ausgangswerte & "," &
-                                                        Berechnungsschritt.Typdefinitionen_BS.InBerechnung_verwendete_Punktkoordinaten
+                                                        Berechnungsschritt.Typdefinitionen_BS.Ziele_erfassen_Ausgangswerte & "," &
+                                                        Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen
         Using cmd As New SQLiteCommand("SELECT * FROM BERECHNUNGSSCHRITTE WHERE BERECHNUNG_ID = " & Berechnung_ID & " AND TYP IN(" & _Ausgangswerte_Typen & ") AND (NOT GELOESCHT=1)", _SQL.SQL_Connection)
             Log(cmd.CommandText)
             Using sqldatareader As SQLiteDataReader = cmd.ExecuteReader()
@@ -1133,7 +1134,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
         If Not nur_manuell_angelegte Then
             ' With any other sort setting, the list stays empty.
             Select Case INI_Werte.Liniensortierung
-                Case INI_Werte_Klasse.enum_Liniensortierung.aus_DB
+                Case INI_Werte_Klasse.enum_Liniensortierung.keine
                     Using cmd As New SQLiteCommand("SELECT * FROM LINIEN", SQLConnection)
                         Log(cmd.CommandText)
                         Using sqldatareader As SQLiteDataReader = cmd.ExecuteReader()
@@ -1666,7 +1667,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
     Public Sub setBerechnungsdateiname(DateiIndex As String, Name As String)
         Using cmd As New SQLiteCommand(_SQL.SQL_Connection)
             cmd.Parameters.AddWithValue("@BEMERKUNG", Name.Trim)
-            UpdateDs(cmd, "BERECHNUNGEN", "TYP = " & Berechnung.Typdefinitionen.Unbekannt & " AND DATEI = '" & SQL_Text(DateiIndex) & "' AND (NOT GELOESCHT=1)")
+            UpdateDs(cmd, "BERECHNUNGEN", "TYP = " & Berechnung.Typdefinitionen.Dateibeginn & " AND DATEI = '" & SQL_Text(DateiIndex) & "' AND (NOT GELOESCHT=1)")
         End Using
         BACKUP_Projekt_sichern(, , _SQL)
     End Sub
@@ -1680,7 +1681,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
             Else
                 cmd.Parameters.AddWithValue("@UEBERTRAGUNGSDATUM", DBNull.Value)
             End If
-            UpdateDs(cmd, "BERECHNUNGEN", "TYP = " & Berechnung.Typdefinitionen.Unbekannt & " AND DATEI = '" & SQL_Text(DateiIndex) & "' AND (NOT GELOESCHT=1)")
+            UpdateDs(cmd, "BERECHNUNGEN", "TYP = " & Berechnung.Typdefinitionen.Dateibeginn & " AND DATEI = '" & SQL_Text(DateiIndex) & "' AND (NOT GELOESCHT=1)")
         End Using
         BACKUP_Projekt_sichern(, , _SQL)
     End Sub

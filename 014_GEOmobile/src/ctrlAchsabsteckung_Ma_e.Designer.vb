@@ -20,7 +20,7 @@ Partial Class ctrlAchsabsteckung_Maße
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlAchsabsteckung_Maße))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.itmMaßA = New Renvaren.Controls.DetailView.Item()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
@@ -252,7 +252,7 @@ Partial Class ctrlAchsabsteckung_Maße
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo

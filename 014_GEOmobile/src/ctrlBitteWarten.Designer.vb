@@ -20,7 +20,7 @@ Partial Class ctrlBitteWarten
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.ProgressBar1 = New MideVo_Controls.ProgressBar_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.itmTitel = New Renvaren.Controls.DetailView.Item()
         Me.itmInfotext = New Renvaren.Controls.DetailView.Item()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()

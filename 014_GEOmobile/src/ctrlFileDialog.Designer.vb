@@ -21,7 +21,7 @@ Partial Class ctrlFileDialog
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlFileDialog))
         Me.Label1 = New System.Windows.Forms.Label
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView_MideVo1 = New DetailView_MideVo
         Me.Item3 = New Renvaren.Controls.DetailView.Item
         Me.ItemFilter = New Renvaren.Controls.DetailView.Item
         Me.Item1 = New Renvaren.Controls.DetailView.Item
@@ -263,7 +263,7 @@ Partial Class ctrlFileDialog
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo

@@ -20,7 +20,7 @@ Partial Class ctrlFotos
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlFotos))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo
         Me.Label1 = New System.Windows.Forms.Label
         Me.cmdFotoLöschen = New MideVo_Controls.ImageButton_MideVo
@@ -213,7 +213,7 @@ Partial Class ctrlFotos
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmdFotoLöschen As MideVo_Controls.ImageButton_MideVo

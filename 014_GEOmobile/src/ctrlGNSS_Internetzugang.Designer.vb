@@ -20,22 +20,22 @@ Partial Class ctrlGNSS_Internetzugang
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlGNSS_Internetzugang))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.txtProfilname = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtProfilname = New ItemTextBox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtAPN = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtAPN = New ItemTextBox_MideVo()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPIN = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPIN = New ItemTextBox_MideVo()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
-        Me.txtBenutzername = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtBenutzername = New ItemTextBox_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.txtKennwort = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtKennwort = New ItemTextBox_MideVo()
         Me.lbTitel = New System.Windows.Forms.Label()
-        Me.cmdOK = New GEO_mobile.MideVo_Controls.ImageButton_MideVo()
-        Me.cmdAbbrechen = New GEO_mobile.MideVo_Controls.ImageButton_MideVo()
+        Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
+        Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
         CType(Me.cmdOK, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdAbbrechen, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -221,7 +221,7 @@ Partial Class ctrlGNSS_Internetzugang
         Me.cmdOK.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.WhiteSmoke, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.SouthToNorth)
         Me.cmdOK.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.WestToEast)
         Me.cmdOK.GradientColorsPressed = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Gainsboro, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Black, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.SouthToNorth)
-        Me.cmdOK.Image_aus_Enum = GEO_mobile.MideVo_Controls.ImageButton_MideVo.Image_Enum.Haken
+        Me.cmdOK.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.Haken
         Me.cmdOK.ImageAlignment = Renvaren.Controls.OutlookControls.Alignment.Left
         Me.cmdOK.ImageDefault = CType(resources.GetObject("cmdOK.ImageDefault"), System.Drawing.Image)
         Me.cmdOK.ImageVgaDefault = CType(resources.GetObject("cmdOK.ImageVgaDefault"), System.Drawing.Image)
@@ -245,7 +245,7 @@ Partial Class ctrlGNSS_Internetzugang
         Me.cmdAbbrechen.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.WhiteSmoke, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.SouthToNorth)
         Me.cmdAbbrechen.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.WestToEast)
         Me.cmdAbbrechen.GradientColorsPressed = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Gainsboro, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Black, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.SouthToNorth)
-        Me.cmdAbbrechen.Image_aus_Enum = GEO_mobile.MideVo_Controls.ImageButton_MideVo.Image_Enum.Schließen
+        Me.cmdAbbrechen.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.Schließen
         Me.cmdAbbrechen.ImageAlignment = Renvaren.Controls.OutlookControls.Alignment.Left
         Me.cmdAbbrechen.ImageDefault = CType(resources.GetObject("cmdAbbrechen.ImageDefault"), System.Drawing.Image)
         Me.cmdAbbrechen.ImageVgaDefault = CType(resources.GetObject("cmdAbbrechen.ImageVgaDefault"), System.Drawing.Image)
@@ -275,22 +275,22 @@ Partial Class ctrlGNSS_Internetzugang
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
 
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtProfilname As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtProfilname As ItemTextBox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtAPN As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtAPN As ItemTextBox_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPIN As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPIN As ItemTextBox_MideVo
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtBenutzername As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtBenutzername As ItemTextBox_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtKennwort As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtKennwort As ItemTextBox_MideVo
 
 End Class

@@ -21,30 +21,30 @@ Partial Class ctrlGNSS_RTK_Profil
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlGNSS_RTK_Profil))
         Me.lbTitel = New System.Windows.Forms.Label()
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.txtProfilname = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtProfilname = New ItemTextBox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbProfilart = New GEO_mobile.ItemCombobox_MideVo()
-        Me.txtBenutzername = New GEO_mobile.ItemTextBox_MideVo()
+        Me.cmbProfilart = New ItemCombobox_MideVo()
+        Me.txtBenutzername = New ItemTextBox_MideVo()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
-        Me.txtKennwort = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtKennwort = New ItemTextBox_MideVo()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
-        Me.txtMountPoint = New GEO_mobile.ItemTextBox_MideVo()
-        Me.cmdMountPoint_Abfrage = New GEO_mobile.ItemLink_MideVo()
+        Me.txtMountPoint = New ItemTextBox_MideVo()
+        Me.cmdMountPoint_Abfrage = New ItemLink_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.txtIP = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtIP = New ItemTextBox_MideVo()
         Me.Item8 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPort = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPort = New ItemTextBox_MideVo()
         Me.Item9 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbKorrektursignal = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbKorrektursignal = New ItemCombobox_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
-        Me.txtServerURL = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtServerURL = New ItemTextBox_MideVo()
         Me.Item10 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdIPAnhandURLErmitteln = New GEO_mobile.ItemLink_MideVo()
+        Me.cmdIPAnhandURLErmitteln = New ItemLink_MideVo()
         CType(Me.cmdOK, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdAbbrechen, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -455,24 +455,24 @@ Partial Class ctrlGNSS_RTK_Profil
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtProfilname As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtProfilname As ItemTextBox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtBenutzername As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtBenutzername As ItemTextBox_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtKennwort As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtKennwort As ItemTextBox_MideVo
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMountPoint As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtMountPoint As ItemTextBox_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtIP As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtIP As ItemTextBox_MideVo
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPort As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPort As ItemTextBox_MideVo
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbKorrektursignal As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents cmdMountPoint_Abfrage As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmbProfilart As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents txtServerURL As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents cmbKorrektursignal As ItemCombobox_MideVo
+    Friend WithEvents cmdMountPoint_Abfrage As ItemLink_MideVo
+    Friend WithEvents cmbProfilart As ItemCombobox_MideVo
+    Friend WithEvents txtServerURL As ItemTextBox_MideVo
     Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdIPAnhandURLErmitteln As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdIPAnhandURLErmitteln As ItemLink_MideVo
 End Class

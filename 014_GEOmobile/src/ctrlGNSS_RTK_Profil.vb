@@ -190,7 +190,7 @@ Public Class ctrlGNSS_RTK_Profil
         If Not e.KeyCode = Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(CInt(e.KeyCode)) = Tastaturbelegung.Taste_TAB Then
             'Tabulator soll verarbeitet werden, wenn Weiterschalten abgeschaltet ist!!!
             e.Handled = True
-            SendKeys((If(e.Shift, "+", "")) & "{TAB}")
+            Funktionen.SendKeys((If(e.Shift, "+", "")) & "{TAB}")
         ElseIf Tastaturbelegung.Bereinige_Keycode(CInt(e.KeyCode)) = Tastaturbelegung.Taste_F10 Then
             e.Handled = True
             If cmdOK.Enabled Then cmdOK_Click(cmdOK, New EventArgs)

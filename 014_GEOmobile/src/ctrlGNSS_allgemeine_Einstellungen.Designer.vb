@@ -20,36 +20,36 @@ Partial Class ctrlGNSS_allgemeine_Einstellungen
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlGNSS_allgemeine_Einstellungen))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbKQ = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbKQ = New ItemCombobox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.txtKQ = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtKQ = New ItemNumeric_MideVo()
         Me.Item11 = New Renvaren.Controls.DetailView.Item()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbDOP = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbDOP = New ItemCombobox_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtDOP = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtDOP = New ItemNumeric_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
         Me.Item8 = New Renvaren.Controls.DetailView.Item()
-        Me.txtAbweichungEpochen = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtAbweichungEpochen = New ItemNumeric_MideVo()
         Me.Item18 = New Renvaren.Controls.DetailView.Item()
         Me.Item9 = New Renvaren.Controls.DetailView.Item()
-        Me.txtElevationswinkel = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtElevationswinkel = New ItemNumeric_MideVo()
         Me.Item10 = New Renvaren.Controls.DetailView.Item()
         Me.Item13 = New Renvaren.Controls.DetailView.Item()
-        Me.txtHöhenoffset = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtHöhenoffset = New ItemNumeric_MideVo()
         Me.Item14 = New Renvaren.Controls.DetailView.Item()
         Me.Item12 = New Renvaren.Controls.DetailView.Item()
         Me.Item15 = New Renvaren.Controls.DetailView.Item()
         Me.chkMessung_auto_beenden = New Renvaren.Controls.DetailView.ItemCheckBox()
-        Me.txtMessung_auto_beenden_Epochen = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtMessung_auto_beenden_Epochen = New ItemNumeric_MideVo()
         Me.Item16 = New Renvaren.Controls.DetailView.Item()
         Me.Item17 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbMivimextionssatz = New GEO_mobile.ItemCombobox_MideVo()
-        Me.cmdMivimextionssatz_Info = New GEO_mobile.ItemLink_MideVo()
+        Me.cmbMivimextionssatz = New ItemCombobox_MideVo()
+        Me.cmdMivimextionssatz_Info = New ItemLink_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
         Me.lbTitel = New System.Windows.Forms.Label()
@@ -548,15 +548,15 @@ Partial Class ctrlGNSS_allgemeine_Einstellungen
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbKQ As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents txtKQ As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents cmbDOP As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents txtDOP As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents cmbKQ As ItemCombobox_MideVo
+    Friend WithEvents txtKQ As ItemNumeric_MideVo
+    Friend WithEvents cmbDOP As ItemCombobox_MideVo
+    Friend WithEvents txtDOP As ItemNumeric_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
@@ -565,21 +565,21 @@ Partial Class ctrlGNSS_allgemeine_Einstellungen
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtElevationswinkel As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtElevationswinkel As ItemNumeric_MideVo
     Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMivimextionssatz As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents txtHöhenoffset As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents cmbMivimextionssatz As ItemCombobox_MideVo
+    Friend WithEvents txtHöhenoffset As ItemNumeric_MideVo
     Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents chkMessung_auto_beenden As Renvaren.Controls.DetailView.ItemCheckBox
-    Friend WithEvents txtMessung_auto_beenden_Epochen As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtMessung_auto_beenden_Epochen As ItemNumeric_MideVo
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdMivimextionssatz_Info As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents txtAbweichungEpochen As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents cmdMivimextionssatz_Info As ItemLink_MideVo
+    Friend WithEvents txtAbweichungEpochen As ItemNumeric_MideVo
     Friend WithEvents Item18 As Renvaren.Controls.DetailView.Item
 
 End Class

@@ -20,9 +20,9 @@ Partial Class ctrlGPS_Absteckmodus_konfigurieren
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlGPS_Absteckmodus_konfigurieren))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbAbsteckmodus = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbAbsteckmodus = New ItemCombobox_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
         Me.itmBeschreibung = New Renvaren.Controls.DetailView.Item()
         Me.itmRichtung_berechnet = New Renvaren.Controls.DetailView.Item()
@@ -276,12 +276,12 @@ Partial Class ctrlGPS_Absteckmodus_konfigurieren
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbAbsteckmodus As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbAbsteckmodus As ItemCombobox_MideVo
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmBeschreibung As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmRichtung_berechnet As Renvaren.Controls.DetailView.Item

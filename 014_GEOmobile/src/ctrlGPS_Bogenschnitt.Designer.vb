@@ -26,47 +26,47 @@ Partial Class ctrlGPS_Bogenschnitt
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlGPS_Bogenschnitt))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
         Me.txtKQ_2D_3D = New Renvaren.Controls.DetailView.Item()
         Me.txtDOP = New Renvaren.Controls.DetailView.Item()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
-        Me.txtStreckeS1 = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtStreckeS1 = New ItemNumeric_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdMessen_P2 = New GEO_mobile.ItemLink_MideVo()
-        Me.picMessungOK = New GEO_mobile.ItemPicture_MideVo()
+        Me.cmdMessen_P2 = New ItemLink_MideVo()
+        Me.picMessungOK = New ItemPicture_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.txtStreckeS2 = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtStreckeS2 = New ItemNumeric_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbHöhe = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbHöhe = New ItemCombobox_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
         Me.itmSchnittwinkel = New Renvaren.Controls.DetailView.Item()
-        Me.ItemPic_Satelliten_Summe = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Antennenstatus = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Datenstatus = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Fix = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Skizze = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPageBreak_MideVo1 = New GEO_mobile.ItemPageBreak_MideVo()
+        Me.ItemPic_Satelliten_Summe = New ItemPicture_MideVo()
+        Me.ItemPic_Antennenstatus = New ItemPicture_MideVo()
+        Me.ItemPic_Datenstatus = New ItemPicture_MideVo()
+        Me.ItemPic_Fix = New ItemPicture_MideVo()
+        Me.ItemPic_Skizze = New ItemPicture_MideVo()
+        Me.ItemPageBreak_MideVo1 = New ItemPageBreak_MideVo()
         Me.Item8 = New Renvaren.Controls.DetailView.Item()
         Me.Item9 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbReferenz = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbReferenz = New ItemCombobox_MideVo()
         Me.Item10 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdReferenzPNR = New GEO_mobile.ItemLink_MideVo()
-        Me.txtReferenzPNR = New GEO_mobile.ItemTextBox_MideVo()
+        Me.cmdReferenzPNR = New ItemLink_MideVo()
+        Me.txtReferenzPNR = New ItemTextBox_MideVo()
         Me.Item13 = New Renvaren.Controls.DetailView.Item()
         Me.itmDatumUhrzeit = New Renvaren.Controls.DetailView.Item()
         Me.Item15 = New Renvaren.Controls.DetailView.Item()
         Me.Item11 = New Renvaren.Controls.DetailView.Item()
         Me.Item14 = New Renvaren.Controls.DetailView.Item()
-        Me.txtStrecke = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtStrecke = New ItemNumeric_MideVo()
         Me.Item12 = New Renvaren.Controls.DetailView.Item()
         Me.itmWinkel = New Renvaren.Controls.DetailView.Item()
-        Me.ItemPic_Satelliten_Summe2 = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Antennenstatus2 = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Datenstatus2 = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPic_Skizze_Referenzrichtung = New GEO_mobile.ItemPicture_MideVo()
-        Me.ItemPageBreak_MideVo2 = New GEO_mobile.ItemPageBreak_MideVo()
+        Me.ItemPic_Satelliten_Summe2 = New ItemPicture_MideVo()
+        Me.ItemPic_Antennenstatus2 = New ItemPicture_MideVo()
+        Me.ItemPic_Datenstatus2 = New ItemPicture_MideVo()
+        Me.ItemPic_Skizze_Referenzrichtung = New ItemPicture_MideVo()
+        Me.ItemPageBreak_MideVo2 = New ItemPageBreak_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
         Me.tmr_GPS_Daten = New System.Windows.Forms.Timer()
@@ -716,50 +716,50 @@ Partial Class ctrlGPS_Bogenschnitt
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtStreckeS1 As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents cmdMessen_P2 As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents txtStreckeS1 As ItemNumeric_MideVo
+    Friend WithEvents cmdMessen_P2 As ItemLink_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtStreckeS2 As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtStreckeS2 As ItemNumeric_MideVo
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmSchnittwinkel As Renvaren.Controls.DetailView.Item
-    Friend WithEvents picMessungOK As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Satelliten_Summe As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Antennenstatus As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Datenstatus As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents picMessungOK As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Satelliten_Summe As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus As ItemPicture_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents txtKQ_2D_3D As Renvaren.Controls.DetailView.Item
     Friend WithEvents txtDOP As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPic_Fix As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents ItemPic_Fix As ItemPicture_MideVo
     Friend WithEvents tmr_GPS_Daten As System.Windows.Forms.Timer
-    Friend WithEvents ItemPic_Skizze As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents cmbHöhe As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents ItemPic_Skizze As ItemPicture_MideVo
+    Friend WithEvents cmbHöhe As ItemCombobox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ImageList_Referenzrichtung As System.Windows.Forms.ImageList
-    Friend WithEvents ItemPageBreak_MideVo1 As GEO_mobile.ItemPageBreak_MideVo
-    Friend WithEvents ItemPageBreak_MideVo2 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo2 As ItemPageBreak_MideVo
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPic_Satelliten_Summe2 As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Antennenstatus2 As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Datenstatus2 As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents ItemPic_Satelliten_Summe2 As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus2 As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus2 As ItemPicture_MideVo
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbReferenz As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbReferenz As ItemCombobox_MideVo
     Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdReferenzPNR As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents txtReferenzPNR As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents cmdReferenzPNR As ItemLink_MideVo
+    Friend WithEvents txtReferenzPNR As ItemTextBox_MideVo
     Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmDatumUhrzeit As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmWinkel As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtStrecke As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtStrecke As ItemNumeric_MideVo
     Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
     Friend WithEvents tmrUhrzeit As System.Windows.Forms.Timer
     Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPic_Skizze_Referenzrichtung As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents ItemPic_Skizze_Referenzrichtung As ItemPicture_MideVo
 End Class

@@ -1,6 +1,7 @@
 Imports NorbeTia.GNSS
 Imports NorbeTia.Tachymeter
 Imports NorbeTia.Formeln
+Imports NorbeTia.Formeln.Formeln
 Imports Renvaren.Controls.DetailView
 Imports Berechnung
 Imports Globale_Objekte
@@ -39,7 +40,7 @@ Public Class ctrlGPS_Bogenschnitt
     ''' zweiter Messpunkt P2
     ''' </summary>
     ''' <remarks></remarks>
-    Private _GPS_Punkt2 As New GPS_Punkt()
+    Private _GPS_Punkt2 As New GPS_Punkt(0)
 
     Private _Schrägmessung_durchgeführt As Boolean = False
     Private _Messung_läuft As Boolean = False
@@ -171,7 +172,7 @@ Public Class ctrlGPS_Bogenschnitt
         cmbHöhe.SelectedIndex = CInt(Funktionen.RegRead_MIDEVO("GPS_Bogenschnitt", "Höhenart", "0"))
 
         'Referenzpunkt, falls belegt
-        txtReferenzPNR.Text = SQL_Datenbankzugriff.getParameter("GPS_ID_Referenzpunkt", String.Empty)
+        txtReferenzPNR.Text = Globale_Objekte.SQL_Datenbankzugriff.getParameter("GPS_ID_Referenzpunkt", String.Empty)
         ' A stored reference ID selects the point reference. The tab page is restored last.
         If txtReferenzPNR.Text <> String.Empty Then
             ' Referenzpunkt war beim letzten Mal belegt
@@ -412,11 +413,11 @@ Public Class ctrlGPS_Bogenschnitt
                         ' Einlesen von Datei / Einspielen wieder deaktivieren:
                         _Daten_aus_Datei_Testmodus = False
                         GPS_Antenne = Nothing
-                        GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Parameter.GPS_Antennentyp, Parameter.GPS_Schnittstelle)
+                        GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Globale_Objekte.Parameter.GPS_Antennentyp, Globale_Objekte.Parameter.GPS_Schnittstelle)
                     End If
                 Else
                     GPS_Antenne = Nothing
-                    GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Parameter.GPS_Antennentyp, Parameter.GPS_Schnittstelle)
+                    GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Globale_Objekte.Parameter.GPS_Antennentyp, Globale_Objekte.Parameter.GPS_Schnittstelle)
                     ' Leaving test mode closes the reader, so the next F2 opens the file again
                     ' from the start.
                     If _Daten_aus_Datei_StreamReader Is Nothing = False Then _Daten_aus_Datei_StreamReader.Close()
@@ -570,9 +571,9 @@ Public Class ctrlGPS_Bogenschnitt
             If cmbReferenz.SelectedIndex = 1 Then
                 ' The reference ID is stored only for the point reference and cleared for the sun.
                 ' The constructor then picks the point reference again when an ID is present.
-                SQL_Datenbankzugriff.setParameter("GPS_ID_Referenzpunkt", txtReferenzPNR.Text)
+                Globale_Objekte.SQL_Datenbankzugriff.setParameter("GPS_ID_Referenzpunkt", txtReferenzPNR.Text)
             Else
-                SQL_Datenbankzugriff.setParameter("GPS_ID_Referenzpunkt", String.Empty)
+                Globale_Objekte.SQL_Datenbankzugriff.setParameter("GPS_ID_Referenzpunkt", String.Empty)
             End If
         End If
 
@@ -946,7 +947,7 @@ Public Class ctrlGPS_Bogenschnitt
                 Dim akt_Epochen As Integer = _Messung_GGA.Count
                 Me.cmdMessen_P2.Text = "Stop (" & akt_Epochen & ")"
 
-                If Parameter.GPS_Messung_beenden AndAlso akt_Epochen >= CDbl(Parameter.GPS_Messung_beenden_Epochen) Then
+                If Globale_Objekte.Parameter.GPS_Messung_beenden AndAlso akt_Epochen >= CDbl(Globale_Objekte.Parameter.GPS_Messung_beenden_Epochen) Then
                     ' Auto-stop. This runs the click handler again, which takes the stop branch
                     ' because the running flag is still True. Example: with the parameter at 10,
                     ' the tenth GGA epoch ends the measurement.
@@ -1362,7 +1363,7 @@ Public Class ctrlGPS_Bogenschnitt
     ''' </summary>
     Public ReadOnly Property GPS_Punkt_nach_Schnitt() As GPS_Punkt
         Get
-            Dim GPS_Punkt As New GPS_Punkt
+            Dim GPS_Punkt As New GPS_Punkt(0)
 
             Dim akt_GPS_Y As Double
             Dim akt_GPS_X As Double

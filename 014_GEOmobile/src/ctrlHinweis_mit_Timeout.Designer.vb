@@ -21,9 +21,9 @@ Partial Class ctrlHinweis_mit_Timeout
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlHinweis_mit_Timeout))
         Me.ImageList1 = New System.Windows.Forms.ImageList()
-        Me.DetailView1 = New GEO_mobile.DetailView_GeoInt()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.ItemHinweis = New Renvaren.Controls.DetailView.Item()
-        Me.ItemPicture_GeoInt1 = New GEO_mobile.ItemPicture_GeoInt()
+        Me.ItemPicture_GeoInt1 = New ItemPicture_MideVo()
         Me.ImageList_VGA = New System.Windows.Forms.ImageList()
         Me.SuspendLayout()
         '
@@ -91,10 +91,10 @@ Partial Class ctrlHinweis_mit_Timeout
 
     End Sub
 
-    Friend WithEvents DetailView1 As DetailView_GeoInt
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents ItemHinweis As Renvaren.Controls.DetailView.Item
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents ItemPicture_GeoInt1 As ItemPicture_GeoInt
+    Friend WithEvents ItemPicture_GeoInt1 As ItemPicture_MideVo
     Friend WithEvents ImageList_VGA As System.Windows.Forms.ImageList
 
 End Class

@@ -20,7 +20,7 @@ Partial Class ctrlInputbox
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlInputbox))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.itmBeschreibung = New Renvaren.Controls.DetailView.Item()
         Me.lbTitel = New System.Windows.Forms.Label()
         Me.TextBox1 = New MideVo_Controls.Textbox_MideVo()
@@ -171,7 +171,7 @@ Partial Class ctrlInputbox
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As MideVo_Controls.Textbox_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo

@@ -20,7 +20,7 @@ Partial Class ctrlInputbox_Liste
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlInputbox_Liste))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.lbTitel = New System.Windows.Forms.Label()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()

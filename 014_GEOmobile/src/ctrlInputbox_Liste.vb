@@ -233,7 +233,7 @@ Public Class ctrlInputbox_Liste
         ' for moving backwards.
         If e.KeyCode <> Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then
             e.Handled = True
-            SendKeys((If(e.Shift, "+", "") & "{TAB}"))
+            Funktionen.SendKeys((If(e.Shift, "+", "") & "{TAB}"))
         ElseIf Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_F10 Then
             e.Handled = True
             ' F10 confirms only while OK is enabled.

@@ -21,7 +21,7 @@ Partial Class ctrlLizenzübersicht
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlLizenzübersicht))
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.ItemBüroname = New Renvaren.Controls.DetailView.Item()
@@ -265,7 +265,7 @@ Partial Class ctrlLizenzübersicht
 
     End Sub
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemBüroname As Renvaren.Controls.DetailView.Item

@@ -21,12 +21,12 @@ Partial Class ctrlMenü
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlMenü))
         Me.Timer1 = New System.Windows.Forms.Timer()
-        Me.cmdTitel = New GeoInt_Controls.ImageButton_GeoInt()
-        Me.cmdBlättern_Rechts = New GeoInt_Controls.ImageButton_GeoInt()
-        Me.cmdBlättern_links = New GeoInt_Controls.ImageButton_GeoInt()
+        Me.cmdTitel = New MideVo_Controls.ImageButton_MideVo()
+        Me.cmdBlättern_Rechts = New MideVo_Controls.ImageButton_MideVo()
+        Me.cmdBlättern_links = New MideVo_Controls.ImageButton_MideVo()
         Me.ImageList1 = New System.Windows.Forms.ImageList()
         Me.ImageList_VGA = New System.Windows.Forms.ImageList()
-        Me.AdvancedList1 = New GeoInt_Controls.AdvancedList_GeoInt()
+        Me.AdvancedList1 = New MideVo_Controls.AdvancedList_MideVo()
         Me.VScrollBar1 = New Renvaren.Controls.ScrollBar.VScrollBar()
         Me.ScrollBarTrack1 = New Renvaren.Controls.ScrollBar.ScrollBarTrack()
         Me.ScrollBarThumb1 = New Renvaren.Controls.ScrollBar.ScrollBarThumb()
@@ -55,7 +55,7 @@ Partial Class ctrlMenü
         Me.cmdTitel.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Black, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Horizontal)
         Me.cmdTitel.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
         Me.cmdTitel.GradientColorsPressed = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Silver, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.WhiteSmoke, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
-        Me.cmdTitel.Image_aus_Enum = GeoInt_Controls.ImageButton_GeoInt.Image_Enum.nicht_festgelegt
+        Me.cmdTitel.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.nicht_festgelegt
         Me.cmdTitel.ImageAlignment = Renvaren.Controls.OutlookControls.Alignment.RightCenter
         Me.cmdTitel.Location = New System.Drawing.Point(22, 0)
         Me.cmdTitel.Name = "cmdTitel"
@@ -80,7 +80,7 @@ Partial Class ctrlMenü
         Me.cmdBlättern_Rechts.ForeColor = System.Drawing.Color.RoyalBlue
         Me.cmdBlättern_Rechts.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Black, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Horizontal)
         Me.cmdBlättern_Rechts.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
-        Me.cmdBlättern_Rechts.Image_aus_Enum = GeoInt_Controls.ImageButton_GeoInt.Image_Enum.Weiter
+        Me.cmdBlättern_Rechts.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.Weiter
         Me.cmdBlättern_Rechts.ImageDefault = CType(resources.GetObject("cmdBlättern_Rechts.ImageDefault"), System.Drawing.Image)
         Me.cmdBlättern_Rechts.ImageVgaDefault = CType(resources.GetObject("cmdBlättern_Rechts.ImageVgaDefault"), System.Drawing.Image)
         Me.cmdBlättern_Rechts.Location = New System.Drawing.Point(154, 0)
@@ -104,7 +104,7 @@ Partial Class ctrlMenü
         Me.cmdBlättern_links.ForeColor = System.Drawing.Color.RoyalBlue
         Me.cmdBlättern_links.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Black, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Horizontal)
         Me.cmdBlättern_links.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50, 50, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
-        Me.cmdBlättern_links.Image_aus_Enum = GeoInt_Controls.ImageButton_GeoInt.Image_Enum.Zurück
+        Me.cmdBlättern_links.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.Zurück
         Me.cmdBlättern_links.ImageDefault = CType(resources.GetObject("cmdBlättern_links.ImageDefault"), System.Drawing.Image)
         Me.cmdBlättern_links.ImageVgaDefault = CType(resources.GetObject("cmdBlättern_links.ImageVgaDefault"), System.Drawing.Image)
         Me.cmdBlättern_links.Location = New System.Drawing.Point(0, 0)
@@ -237,12 +237,12 @@ Partial Class ctrlMenü
 
     End Sub
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents cmdTitel As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents cmdBlättern_Rechts As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents cmdBlättern_links As GeoInt_Controls.ImageButton_GeoInt
+    Friend WithEvents cmdTitel As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdBlättern_Rechts As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdBlättern_links As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents ImageList_VGA As System.Windows.Forms.ImageList
-    Friend WithEvents AdvancedList1 As GeoInt_Controls.AdvancedList_GeoInt
+    Friend WithEvents AdvancedList1 As MideVo_Controls.AdvancedList_MideVo
     Friend WithEvents RowTemplate1 As Renvaren.Controls.AdvancedList.RowTemplate
     Friend WithEvents TextCell1 As Renvaren.Controls.AdvancedList.TextCell
     Friend WithEvents RowTemplate2 As Renvaren.Controls.AdvancedList.RowTemplate

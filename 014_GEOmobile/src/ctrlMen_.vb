@@ -471,7 +471,7 @@ Public Class ctrlMenü
         End Get
     End Property
 
-    Private Sub Titelleiste_Button_anpassen(ByRef cmd As GeoInt_Controls.ImageButton_GeoInt)
+    Private Sub Titelleiste_Button_anpassen(ByRef cmd As MideVo_Controls.ImageButton_MideVo)
         'Statt Outlook soll das gradient verwendet werden
         cmd.ButtonStyle = Renvaren.Controls.OutlookControls.ImageButton.ButtonType.Gradient
         'Gradient Schwarz > Grau, gleichzeitig auch Gradient Farben Focused übertragen

@@ -12,7 +12,7 @@ Public Class ctrlMenüpunkt
             Return DisplayWidth / Ausgangswert
         End Get
     End Property
-    Private Shared ReadOnly Property SkalierungY As Double
+    Private Shared ReadOnly Property SkalierungY As Single
         Get
             Dim Ausgangswert As Double = 1920
             Dim DisplayWidth As Double = Bildschirm_width()

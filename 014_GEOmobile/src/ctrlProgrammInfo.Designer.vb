@@ -32,7 +32,7 @@ Partial Class ctrlProgrammInfo
         Me.ScrollBarThumb_Helligkeit = New Renvaren.Controls.ScrollBar.ScrollBarThumb()
         Me.cmdHilfe = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdVerbindung_trennen = New MideVo_Controls.ImageButton_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.itmVersion = New Renvaren.Controls.DetailView.Item()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
@@ -325,7 +325,7 @@ Partial Class ctrlProgrammInfo
     Friend WithEvents itmVersion As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmIXRITRA As Renvaren.Controls.DetailView.Item
     Friend WithEvents ImageButton_IXRITRA As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents cmdLizenzInfo As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ScrollBarButton2 As Renvaren.Controls.ScrollBar.ScrollBarButton

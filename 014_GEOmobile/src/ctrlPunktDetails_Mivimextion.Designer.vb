@@ -20,7 +20,7 @@ Partial Class ctrlPunktDetails_Mivimextion
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlPunktDetails_Mivimextion))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item8 = New Renvaren.Controls.DetailView.Item()
         Me.txtPNR = New Renvaren.Controls.DetailView.Item()

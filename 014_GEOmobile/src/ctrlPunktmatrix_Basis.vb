@@ -940,7 +940,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
             For i = 0 To _Punkte.Count - 1
                 If Not _Punkte(i).ist_ALT_Punkt OrElse AltbestandAnzeige <> eAltbestandAnzeige.nicht_anzeigen Then
                     If Math.Abs(_Punkte(i).X - _Punkte(Index).X) <= Umkreis AndAlso Math.Abs(_Punkte(i).Y - _Punkte(Index).Y) <= Umkreis Then
-                        Richtungswinkel(_Punkte(i).Umkreissuche_Entfernung_zum_gewählten_Punkt, 0, _Punkte(i).Y, _Punkte(i).X, _Punkte(Index).Y, _Punkte(Index).X, True, 1)
+                        Funktionen.Richtungswinkel(_Punkte(i).Umkreissuche_Entfernung_zum_gewählten_Punkt, 0, _Punkte(i).Y, _Punkte(i).X, _Punkte(Index).Y, _Punkte(Index).X, True, 1)
                         Punkte_im_Umkreis.Add(_Punkte(i))
                     End If
                 End If
@@ -1708,7 +1708,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                     Select Case _Linien(i).Herkunft
                         Case Punktmatrix.Linie.mögliche_Herkunft.AUTOGRAF,
                            Punktmatrix.Linie.mögliche_Herkunft.Datenbank,
-                           Punktmatrix.Linie.mögliche_Herkunft.Arbeitsprojekt
+                           Punktmatrix.Linie.mögliche_Herkunft.Datenbank_manuell_angelegt
                             _Linien.RemoveAt(i)
                     End Select
                 Next i
@@ -1726,10 +1726,10 @@ Public MustInherit Class ctrlPunktmatrix_Basis
             ' one shows its dialog and the others are still loaded.
             Try
                 ' Rohdatenübergabe an Auswertemodul
-                Dim Log_Projekt_Berechnungen = SQL_Datenbankzugriff.getBerechnungen_für_AUTOGRAF_Auswertung("")
+                Dim Log_Projekt_Berechnungen = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen_für_AUTOGRAF_Auswertung("")
                 For ib = 0 To Log_Projekt_Berechnungen.Count - 1
 
-                    Dim Berechnungsschritte = SQL_Datenbankzugriff.getBerechnungsschritte_für_AUTOGRAF_Auswertung(Log_Projekt_Berechnungen.Item(ib).ID)
+                    Dim Berechnungsschritte = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte_für_AUTOGRAF_Auswertung(Log_Projekt_Berechnungen.Item(ib).ID)
 
                     For ibe = 0 To Berechnungsschritte.Count - 1
 
@@ -1760,9 +1760,9 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                             Dim BerechnungsschrittLinienerfassung = Linienerfassung.FromXMLString(.hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Linienerfassungen))
                             For Each EinzelErfassung As Linienerfassung In BerechnungsschrittLinienerfassung
                                 Select Case EinzelErfassung.Linienfunktion
-                                    Case Linienerfassung.eLinienfunktion.Linie,
-                                         Linienerfassung.eLinienfunktion.Spline,
-                                         Linienerfassung.eLinienfunktion.Bogen_Anfang_Ende
+                                    Case Linienerfassung.eLinienfunktion.Linienpunkt,
+                                         Linienerfassung.eLinienfunktion.Linienende,
+                                         Linienerfassung.eLinienfunktion.Linienschluss
                                         Dim LinieRohdatenexport As New Linienerfassung.Auswertung.Rohdatensatz()
                                         LinieRohdatenexport.PNR = .hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.PNR1).Trim
                                         LinieRohdatenexport.BerechnungID = Log_Projekt_Berechnungen.Item(ib).ID
@@ -1912,7 +1912,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                         Dim LinieDB = Linien_DB(i)
                         If Punkte_Linien_Zuordnung(i, 0) > -1 AndAlso Punkte_Linien_Zuordnung(i, 1) > -1 Then
                             Linie_Hinzufügen(LinieDB.PNR1, LinieDB.PNR2,
-                                             If(LinieDB.manuell_angelegt, Punktmatrix.Linie.mögliche_Herkunft.Arbeitsprojekt, Punktmatrix.Linie.mögliche_Herkunft.Datenbank),
+                                             If(LinieDB.manuell_angelegt, Punktmatrix.Linie.mögliche_Herkunft.Datenbank_manuell_angelegt, Punktmatrix.Linie.mögliche_Herkunft.Datenbank),
                                              LinieDB.Radius, LinieDB.Art, Datenbank_ID:=LinieDB.ID,
                                              PunktIndex1:=Punkte_Linien_Zuordnung(i, 0), PunktIndex2:=Punkte_Linien_Zuordnung(i, 1))
                         End If
@@ -2125,12 +2125,12 @@ Public MustInherit Class ctrlPunktmatrix_Basis
 
         ' nur auf die Datenbank zugreifen, wenn überhaupt Änderungen vorliegen
         Dim Cnt As Integer = 0
-        For io = 0 To _Linien_Löschen_Cache.Count - 1
+        For io As Integer = 0 To _Linien_Löschen_Cache.Count - 1
             If _Linien_Löschen_Cache.Item(io).Datenbank_ID > 0 Then
                 Cnt += 1
             End If
         Next
-        For io = 0 To Linien.Count - 1
+        For io As Integer = 0 To Linien.Count - 1
             If Linien.Item(io).Herkunft = Punktmatrix.Linie.mögliche_Herkunft.manuell_und_nicht_gespeichert Then
                 Cnt += 1
             End If
@@ -2139,16 +2139,16 @@ Public MustInherit Class ctrlPunktmatrix_Basis
         If Cnt <> 0 Then
             ' A transaction is opened only if none is active, and only the one opened here is
             ' committed. An enclosing transaction stays in the caller's hands.
-            Dim Transaktion_gestartet As Boolean = Not SQL_Datenbankzugriff.Transaction_Aktiv
-            If Transaktion_gestartet Then SQL_Datenbankzugriff.Transaction_Begin()
+            Dim Transaktion_gestartet As Boolean = Not Globale_Objekte.SQL_Datenbankzugriff.Transaction_Aktiv
+            If Transaktion_gestartet Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
             'Löschen:
-            For io = 0 To _Linien_Löschen_Cache.Count - 1
+            For io As Integer = 0 To _Linien_Löschen_Cache.Count - 1
                 ' Cached lines without a database ID were never stored and need no delete. Stored
                 ' ones are also removed from Linien_aus_DB.
                 If _Linien_Löschen_Cache.Item(io).Datenbank_ID > 0 Then
                     'Löschen aus der Datenbank
-                    SQL_Datenbankzugriff.deleteLinie(_Linien_Löschen_Cache.Item(io).Datenbank_ID)
+                    Globale_Objekte.SQL_Datenbankzugriff.deleteLinie(_Linien_Löschen_Cache.Item(io).Datenbank_ID)
                     For iy = 0 To Linien_aus_DB.Count - 1
                         'auch aus der zwischengespeicherten Liste entfernen
                         If Linien_aus_DB.Item(iy).ID = _Linien_Löschen_Cache.Item(io).Datenbank_ID Then
@@ -2170,13 +2170,13 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                         LAD.PNR2 = linienpointer.Punkt_2_Nummer
                         LAD.Art = linienpointer.Art
                         LAD.manuell_angelegt = True
-                        SQL_Datenbankzugriff.setLinie(LAD, True)
+                        Globale_Objekte.SQL_Datenbankzugriff.setLinie(LAD, True)
                         Linien_aus_DB.Add(LAD)
                     End If
                     linienpointer = Nothing
                 End If
             Next
-            If Transaktion_gestartet Then SQL_Datenbankzugriff.Transaction_Commit()
+            If Transaktion_gestartet Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
         End If
     End Sub
 

@@ -20,9 +20,9 @@ Partial Class ctrlPunktnavigation
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlPunktnavigation))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNR_Suche = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPNR_Suche = New ItemTextBox_MideVo()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmdRechtsEnde = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdLinksAnfang = New MideVo_Controls.ImageButton_MideVo()
@@ -295,14 +295,14 @@ Partial Class ctrlPunktnavigation
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmdRechtsEnde As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdLinksAnfang As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPNR_Suche As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPNR_Suche As ItemTextBox_MideVo
     Friend WithEvents GridPunkte As Renvaren.Controls.SmartGrid.SmartGrid
     Friend WithEvents Column0 As Renvaren.Controls.SmartGrid.Column
     Friend WithEvents Column1 As Renvaren.Controls.SmartGrid.Column

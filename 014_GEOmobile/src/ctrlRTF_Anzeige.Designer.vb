@@ -22,7 +22,7 @@ Partial Class ctrlRTF_Anzeige
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlRTF_Anzeige))
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.RichTextBox1 = New MideVo_Controls.RichTextBox()
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         CType(Me.cmdOK, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '

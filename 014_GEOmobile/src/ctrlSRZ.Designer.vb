@@ -19,13 +19,13 @@ Partial Public Class ctrlSRZ
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlSRZ))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.itmStrecke = New GEO_mobile.ItemNumeric_MideVo()
+        Me.itmStrecke = New ItemNumeric_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.itmRichtung = New GEO_mobile.ItemNumeric_MideVo()
+        Me.itmRichtung = New ItemNumeric_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.itmZenit = New GEO_mobile.ItemNumeric_MideVo()
+        Me.itmZenit = New ItemNumeric_MideVo()
         Me.lbTitel = New System.Windows.Forms.Label()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
@@ -273,16 +273,16 @@ Partial Public Class ctrlSRZ
 
     End Sub
 
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents lbTitel As System.Windows.Forms.Label
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents itmStrecke As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents itmStrecke As ItemNumeric_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents itmRichtung As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents itmRichtung As ItemNumeric_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents itmZenit As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents itmZenit As ItemNumeric_MideVo
     Friend WithEvents txtStrecke As MideVo_Controls.Textbox_MideVo
     Friend WithEvents txtRichtung As MideVo_Controls.Textbox_MideVo
     Friend WithEvents txtZenit As MideVo_Controls.Textbox_MideVo

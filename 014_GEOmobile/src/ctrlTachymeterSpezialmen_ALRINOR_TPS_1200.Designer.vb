@@ -20,21 +20,21 @@ Partial Class ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200))
-    Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+    Me.DetailView1 = New DetailView_MideVo()
     Me.Item1 = New Renvaren.Controls.DetailView.Item()
-    Me.HeaderATR1 = New GEO_mobile.ItemTextBox_MideVo()
+    Me.HeaderATR1 = New ItemTextBox_MideVo()
     Me.HeaderATR2 = New Renvaren.Controls.DetailView.Item()
-    Me.cmdATR = New GEO_mobile.ItemLink_MideVo()
+    Me.cmdATR = New ItemLink_MideVo()
     Me.Item3 = New Renvaren.Controls.DetailView.Item()
-    Me.HeaderTracklight1 = New GEO_mobile.ItemTextBox_MideVo()
+    Me.HeaderTracklight1 = New ItemTextBox_MideVo()
     Me.HeaderTracklight2 = New Renvaren.Controls.DetailView.Item()
-    Me.cmdTracklight = New GEO_mobile.ItemLink_MideVo()
+    Me.cmdTracklight = New ItemLink_MideVo()
     Me.Item2 = New Renvaren.Controls.DetailView.Item()
-    Me.HeaderLaserpointer1 = New GEO_mobile.ItemTextBox_MideVo()
+    Me.HeaderLaserpointer1 = New ItemTextBox_MideVo()
     Me.HeaderLaserpointer2 = New Renvaren.Controls.DetailView.Item()
-    Me.cmdLaserpointer = New GEO_mobile.ItemLink_MideVo()
-    Me.ItemPageBreak_MideVo1 = New GEO_mobile.ItemPageBreak_MideVo()
-    Me.ItemPageBreak_MideVo2 = New GEO_mobile.ItemPageBreak_MideVo()
+    Me.cmdLaserpointer = New ItemLink_MideVo()
+    Me.ItemPageBreak_MideVo1 = New ItemPageBreak_MideVo()
+    Me.ItemPageBreak_MideVo2 = New ItemPageBreak_MideVo()
     Me.Label1 = New System.Windows.Forms.Label()
     Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo()
     Me.lbStatus = New System.Windows.Forms.Label()
@@ -344,16 +344,16 @@ End Sub
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderATR2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmdATR As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdATR As ItemLink_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents HeaderLaserpointer1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderATR1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderTracklight1 As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents HeaderLaserpointer1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderATR1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderTracklight1 As ItemTextBox_MideVo
     Friend WithEvents HeaderTracklight2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdTracklight As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdTracklight As ItemLink_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderLaserpointer2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdLaserpointer As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdLaserpointer As ItemLink_MideVo
     Friend WithEvents lbStatus As System.Windows.Forms.Label
     Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
     Friend WithEvents ItemPageBreak_MideVo2 As ItemPageBreak_MideVo

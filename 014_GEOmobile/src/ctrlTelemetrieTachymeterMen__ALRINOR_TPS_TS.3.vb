@@ -139,7 +139,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
 
 
     Private Sub DetailView1_ItemClick(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles DetailView1.ItemClick
-        If Not TypeOf e.item Is ItemCombobox_GeoInt Then
+        If Not TypeOf e.item Is ItemCombobox_MideVo Then
             ' Sends the same letter as the keyboard shortcut for pressure or temperature. DoEvents
             ' lets it be processed before the selection is cleared.
             If e.item Is txtLuftdruck Then
@@ -156,7 +156,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
     End Sub
 
     Private Sub DetailView1_ItemGotFocus(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles DetailView1.ItemGotFocus
-        If Not TypeOf e.item Is ItemCombobox_GeoInt Then
+        If Not TypeOf e.item Is ItemCombobox_MideVo Then
             DetailView1.SelectedItem = Nothing
         End If
     End Sub

@@ -55,7 +55,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
                 End If
             Else 'letzten Wert aus Registry laden
                 ' The registry is only consulted when the instrument reports no selected prism.
-                Dim Prisma_aus_Registry As String = Funktionen.RegRead_GEOINT("Tachymeter", "Prisma", String.Empty)
+                Dim Prisma_aus_Registry As String = Funktionen.RegRead_MIDEVO("Tachymeter", "Prisma", String.Empty)
                 If Prisma_aus_Registry <> String.Empty Then Combobox_finde_Prisma(Prisma_aus_Registry)
 
             End If
@@ -92,7 +92,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
         If _Prismen IsNot Nothing Then
             '-------------------------------------------------------------------------------------------
             'Prisma in RAM und Registry speichern 
-            Funktionen.RegWrite_GEOINT("Tachymeter", "Prisma", Prismenbezeichnung_bereinigt(CStr(cmbPrisma.SelectedItem)))
+            Funktionen.RegWrite_MIDEVO("Tachymeter", "Prisma", Prismenbezeichnung_bereinigt(CStr(cmbPrisma.SelectedItem)))
             '-------------------------------------------------------------------------------------------
             'Prisma am Tachymeter setzen
             Globale_Objekte.Tachymetertreiber.wähle_Prisma(CType(_Prismen(cmbPrisma.SelectedIndex), Parameter.Prisma_aus_XML))

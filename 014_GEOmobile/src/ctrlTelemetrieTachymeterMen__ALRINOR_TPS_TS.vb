@@ -35,12 +35,12 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
     Friend WithEvents ItemZenit As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemPageBreak_MideVo4 As ItemPageBreak_MideVo
     Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbPrisma As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbPrisma As ItemCombobox_MideVo
     Friend WithEvents ItemPrismaADD As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtTemperatur As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtTemperatur As ItemNumeric_MideVo
     Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtLuftdruck As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtLuftdruck As ItemNumeric_MideVo
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemPPM As Renvaren.Controls.DetailView.Item
@@ -48,7 +48,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
     Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemPageBreak_MideVo5 As ItemPageBreak_MideVo
     Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdFoto As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdFoto As ItemLink_MideVo
     Friend WithEvents picKamera As System.Windows.Forms.PictureBox
     Friend WithEvents pbBatterie As Renvaren.Controls.ProgressBar.ProgressBar
 

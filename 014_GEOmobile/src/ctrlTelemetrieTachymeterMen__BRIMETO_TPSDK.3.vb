@@ -171,9 +171,9 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
     ''' </summary>
     Private Sub cmdAutoLock_Clicked(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmdAutoLock.Clicked
         'Status des Autolocks wechseln
-        Parameter.Tachymeter_automatisch_Einloggen = Not Parameter.Tachymeter_automatisch_Einloggen
+        Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen = Not Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen
         'Anzeige bzgl. automatischen Einloggen wechseln
-        Zeige_automatisch_Einloggen_Status(Parameter.Tachymeter_automatisch_Einloggen)
+        Zeige_automatisch_Einloggen_Status(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen)
 
     End Sub
 
@@ -229,7 +229,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
         Zeige_Batteriestatus(_Batteriestatus)
         Zeige_Lockstatus(_Lockstatus_ein)
 
-        Zeige_automatisch_Einloggen_Status(Parameter.Tachymeter_automatisch_Einloggen)
+        Zeige_automatisch_Einloggen_Status(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen)
         Zeige_ATR_Status(_ATR_ein)
         Zeige_Tracklight_Status(_Tracklight_ein)
         Zeige_Laserpointer_Status(_Laserpointer_ein)
@@ -501,18 +501,18 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
         If TypeOf e.item Is ItemCombobox_MideVo = False Then
             'ein Klick auf ein Texteingabe-Item soll die Texteingabe starten
             If e.item Is txtLuftdruck Then
-                SendKeys("D")
+                Funktionen.SendKeys("D")
                 ' Lets the keystroke be processed before the selection is cleared below. Each
                 ' numeric item gets its own key.
                 System.Windows.Forms.Application.DoEvents()
             ElseIf e.item Is txtTemperatur Then
-                SendKeys("T")
+                Funktionen.SendKeys("T")
                 System.Windows.Forms.Application.DoEvents()
             ElseIf e.item Is txtSuchsektor_H Then
-                SendKeys("H")
+                Funktionen.SendKeys("H")
                 System.Windows.Forms.Application.DoEvents()
             ElseIf e.item Is txtSuchsektor_V Then
-                SendKeys("V")
+                Funktionen.SendKeys("V")
                 System.Windows.Forms.Application.DoEvents()
             End If
 

@@ -52,7 +52,6 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
     ''' These values start at 0 until assigned.
     ''' </summary>
     Private _Batteriestatus As Double
-    Private _VSpeed As Double
 
     Private _Tachymetername_bestimmt As Boolean
     ''' <summary>

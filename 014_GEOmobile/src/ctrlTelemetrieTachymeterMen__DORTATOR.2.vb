@@ -284,7 +284,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
             End If
             Tachymetertreiber.ATR_Anzielhilfe_An_Aus(_ATR_ein)
             ' Runs last, after the prism is written and the ATR setting is sent.
-            Tachymeter.Globalen_Tachymetertreiber_laden_und_initialisieren()
+            Funktionen.Tachymeter.Globalen_Tachymetertreiber_laden_und_initialisieren()
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler beim Speichern der Einstellungen!")
         End Try
@@ -352,10 +352,10 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
             Dim ret As Int32
             ' The prism search runs with automatic locking forced on, and the user's setting is
             ' written back right after it.
-            Dim bak As Boolean = Parameter.Tachymeter_automatisch_Einloggen
-            If Not bak Then Parameter.Tachymeter_automatisch_Einloggen = True
-            ret = Tachymetertreiber.Prismensuche
-            Parameter.Tachymeter_automatisch_Einloggen = bak
+            Dim bak As Boolean = Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen
+            If Not bak Then Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen = True
+            ret = Tachymetertreiber.Prismensuche(Tachymeter_Basis.ePrismensucheModus.Standard)
+            Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen = bak
             ' A result of -2 shows no message, but like every nonzero result it leaves the lock
             ' off.
             If ret <> 0 Then '-2 not fed 0 richtig
@@ -370,8 +370,8 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
     Private Sub cmdAutoLock_Clicked(sender As Object, e As ItemEventArgs) Handles cmdAutoLock.Clicked
         ' This only changes the parameter and its display; no command is sent to the instrument
         ' here.
-        Parameter.Tachymeter_automatisch_Einloggen = Not Parameter.Tachymeter_automatisch_Einloggen
-        Zeige_automatisch_Einloggen_Status(Parameter.Tachymeter_automatisch_Einloggen)
+        Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen = Not Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen
+        Zeige_automatisch_Einloggen_Status(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen)
     End Sub
 
 End Class

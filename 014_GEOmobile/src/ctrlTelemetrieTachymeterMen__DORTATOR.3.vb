@@ -83,7 +83,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
 
         If Tachymetertreiber.SchnittstellenManager_empfange_Daten_letzter_Status Then
 
-            ItemPPM2.Text = fnr(Tachymetertreiber.PPM)
+            ItemPPM2.Text = NorbeTia.Basis.Funktionen.fnr(Tachymetertreiber.PPM)
 
             If Temperatur_und_Luftdruck_aktualisieren Then
 
@@ -376,23 +376,23 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
 
     Private Sub DetailView1_ItemClick(ByVal sender As Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles DetailView1.ItemClick
         ' Combo box items keep their selection. All other items are deselected after a click.
-        If Not TypeOf e.item Is GEO_mobile.ItemCombobox_MideVo Then
+        If Not TypeOf e.item Is ItemCombobox_MideVo Then
             If e.item Is txtLuftdruck Then
                 ' Each numeric field sends its own letter as a keystroke. DoEvents lets that
                 ' keystroke be processed before the selection is cleared.
-                Call SendKeys("D")
+                Call Funktionen.SendKeys("D")
                 Call Application.DoEvents()
 
             ElseIf e.item Is txtTemperatur Then
-                Call SendKeys("T")
+                Call Funktionen.SendKeys("T")
                 Call Application.DoEvents()
 
             ElseIf e.item Is txtSuchsektor_H Then
-                Call SendKeys("H")
+                Call Funktionen.SendKeys("H")
                 Call Application.DoEvents()
 
             ElseIf e.item Is txtSuchsektor_V Then
-                Call SendKeys("V")
+                Call Funktionen.SendKeys("V")
                 Call Application.DoEvents()
 
             End If
@@ -404,7 +404,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
     End Sub
 
     Private Sub DetailView1_ItemGotFocus(ByVal sender As Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles DetailView1.ItemGotFocus
-        If Not TypeOf e.item Is GEO_mobile.ItemCombobox_MideVo Then
+        If Not TypeOf e.item Is ItemCombobox_MideVo Then
             DetailView1.SelectedItem = Nothing
         End If
     End Sub
@@ -564,7 +564,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
         Call Speichere_aktuelle_Einstellungen()
         ' The search only starts after the joystick is stopped, any lock is released and the
         ' settings are saved.
-        Fehlernummer = Tachymetertreiber.Prismensuche()
+        Fehlernummer = Tachymetertreiber.Prismensuche(Tachymeter_Basis.ePrismensucheModus.Standard)
 
         ' Only a successful search sets the lock flag.
         If Fehlernummer = 0 Then

@@ -10,8 +10,6 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
     'schnittstellenmanager_dataReceived nicht abgehandelt werden, nun wird
     'das danach nachgeholt!)
 
-    Private Property HzSpeed As Double
-    Private Property VSpeed As Double
 
     ''' <summary>
     ''' Keyboard shortcuts for the three menu pages. The handler is attached to the view and the
@@ -201,7 +199,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
                 End If
             ' A running prism search is aborted and nothing else happens. Otherwise the abort flag
             ' is set, as described at _ist_abgebrochen.
-            Case Char.ToLower(vbEsc)
+            Case Char.ToLower(ChrW(Keys.Escape))
                 e.Handled = True
                 '-- Abbruch der Prismensuche
                 If Globale_Objekte.Tachymetertreiber.Prismensuche_läuft Then

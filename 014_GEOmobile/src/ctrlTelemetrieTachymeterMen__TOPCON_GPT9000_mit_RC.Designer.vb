@@ -20,22 +20,22 @@ Partial Class ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderAutoLogin1 = New GEO_mobile.ItemTextBox_MideVo()
+        Me.HeaderAutoLogin1 = New ItemTextBox_MideVo()
         Me.HeaderAutoLogin2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdAutoLogin = New GEO_mobile.ItemLink_MideVo()
+        Me.cmdAutoLogin = New ItemLink_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderTracklight1 = New GEO_mobile.ItemTextBox_MideVo()
+        Me.HeaderTracklight1 = New ItemTextBox_MideVo()
         Me.HeaderTracklight2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdTracklight = New GEO_mobile.ItemLink_MideVo()
+        Me.cmdTracklight = New ItemLink_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderLagenwechsel1 = New GEO_mobile.ItemTextBox_MideVo()
+        Me.HeaderLagenwechsel1 = New ItemTextBox_MideVo()
         Me.HeaderLagenwechsel2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdLagenwechsel = New GEO_mobile.ItemLink_MideVo()
+        Me.cmdLagenwechsel = New ItemLink_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtADD = New GEO_mobile.ItemNumeric_MideVo()
-        Me.cmdADD = New GEO_mobile.ItemLink_MideVo()
+        Me.txtADD = New ItemNumeric_MideVo()
+        Me.cmdADD = New ItemLink_MideVo()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo()
         Me.lbStatus = New System.Windows.Forms.Label()
@@ -386,25 +386,25 @@ Partial Class ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAutoLogin2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmdAutoLogin As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdAutoLogin As ItemLink_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents HeaderLagenwechsel1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderAutoLogin1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderTracklight1 As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents HeaderLagenwechsel1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderAutoLogin1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderTracklight1 As ItemTextBox_MideVo
     Friend WithEvents HeaderTracklight2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdTracklight As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdTracklight As ItemLink_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderLagenwechsel2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdLagenwechsel As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdLagenwechsel As ItemLink_MideVo
     Friend WithEvents lbStatus As System.Windows.Forms.Label
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtADD As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents cmdADD As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents txtADD As ItemNumeric_MideVo
+    Friend WithEvents cmdADD As ItemLink_MideVo
     Friend WithEvents pbBatterie As Renvaren.Controls.ProgressBar.ProgressBar
 
 End Class

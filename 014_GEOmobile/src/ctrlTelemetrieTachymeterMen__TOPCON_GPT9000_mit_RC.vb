@@ -118,11 +118,11 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC
 
         Zeige_Lagenwechsel_Status(False)
 
-        If Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt >= 0 And Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt <= 4 Then
+        If NorbeTia.Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt >= 0 And NorbeTia.Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt <= 4 Then
             ' hBatt counts down from 0 to 4, so the bar is inverted. For example, hBatt 0 gives a
             ' full bar (4 of 4) and hBatt 3 gives 1 of 4. Any value outside 0..4 hides the bar
             ' instead of showing a wrong level.
-            pbBatterie.Value = 4 - Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt
+            pbBatterie.Value = 4 - NorbeTia.Tachymeter.Topcon_GPT9000_mit_RC.TOPCON_GTS_GPT_mit_RC.hBatt
             pbBatterie.Visible = True
         Else
             pbBatterie.Visible = False

@@ -21,9 +21,9 @@ Partial Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlTelemetrieTachymeterMenü_TOPCON_PS))
         Dim Margins1 As Renvaren.Controls.ProgressBar.MarginPadding = New Renvaren.Controls.ProgressBar.MarginPadding(0, 0, 0, 0)
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.Item1 = New Renvaren.Controls.DetailView.Item
-        Me.cmbPrisma = New GEO_mobile.ItemCombobox_MideVo
+        Me.cmbPrisma = New ItemCombobox_MideVo
         Me.ItemPrismaAdd = New Renvaren.Controls.DetailView.Item
         Me.Item8 = New Renvaren.Controls.DetailView.Item
         Me.ItemRichtung = New Renvaren.Controls.DetailView.Item
@@ -31,33 +31,33 @@ Partial Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
         Me.Item11 = New Renvaren.Controls.DetailView.Item
         Me.HeaderLockstatus1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderLockstatus2 = New Renvaren.Controls.DetailView.Item
-        Me.cmdLockStatus = New GEO_mobile.ItemLink_MideVo
+        Me.cmdLockStatus = New ItemLink_MideVo
         Me.Item3 = New Renvaren.Controls.DetailView.Item
         Me.HeaderAutoLock1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderAutoLock2 = New Renvaren.Controls.DetailView.Item
-        Me.cmdAutoLock = New GEO_mobile.ItemLink_MideVo
+        Me.cmdAutoLock = New ItemLink_MideVo
         Me.Item6 = New Renvaren.Controls.DetailView.Item
         Me.HeaderATR1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderATR2 = New Renvaren.Controls.DetailView.Item
-        Me.cmdATR = New GEO_mobile.ItemLink_MideVo
+        Me.cmdATR = New ItemLink_MideVo
         Me.Item2 = New Renvaren.Controls.DetailView.Item
         Me.HeaderTracklight1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderTracklight2 = New Renvaren.Controls.DetailView.Item
-        Me.cmdTracklight = New GEO_mobile.ItemLink_MideVo
+        Me.cmdTracklight = New ItemLink_MideVo
         Me.Item5 = New Renvaren.Controls.DetailView.Item
         Me.HeaderLaserpointer1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderLaserpointer2 = New Renvaren.Controls.DetailView.Item
-        Me.cmdLaserpointer = New GEO_mobile.ItemLink_MideVo
+        Me.cmdLaserpointer = New ItemLink_MideVo
         Me.Item7 = New Renvaren.Controls.DetailView.Item
         Me.HeaderPowersearch = New Renvaren.Controls.DetailView.Item
         Me.Item10 = New Renvaren.Controls.DetailView.Item
-        Me.cmdPowersearch_R = New GEO_mobile.ItemLink_MideVo
+        Me.cmdPowersearch_R = New ItemLink_MideVo
         Me.Label1 = New System.Windows.Forms.Label
         Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo
         Me.lbStatus = New System.Windows.Forms.Label
         Me.pbBatterie = New Renvaren.Controls.ProgressBar.ProgressBar
         Me.tmrWinkel = New System.Windows.Forms.Timer
-        Me.cmdLageWechseln = New GEO_mobile.ItemLink_MideVo
+        Me.cmdLageWechseln = New ItemLink_MideVo
         CType(Me.cmdSchließen, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -632,37 +632,37 @@ Partial Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderLockstatus2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmdLockStatus As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdLockStatus As ItemLink_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderPowersearch As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPowersearch_R As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdPowersearch_R As ItemLink_MideVo
     Friend WithEvents lbStatus As System.Windows.Forms.Label
     Friend WithEvents HeaderLockstatus1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderTracklight1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderTracklight2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdTracklight As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdTracklight As ItemLink_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderATR1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderATR2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdATR As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdATR As ItemLink_MideVo
     Friend WithEvents HeaderLaserpointer1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderLaserpointer2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdLaserpointer As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdLaserpointer As ItemLink_MideVo
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAutoLock1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAutoLock2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdAutoLock As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdAutoLock As ItemLink_MideVo
     Friend WithEvents pbBatterie As Renvaren.Controls.ProgressBar.ProgressBar
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbPrisma As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbPrisma As ItemCombobox_MideVo
     Friend WithEvents ItemPrismaAdd As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemRichtung As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemZenit As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item11 As Renvaren.Controls.DetailView.Item
     Friend WithEvents tmrWinkel As System.Windows.Forms.Timer
-    Friend WithEvents cmdLageWechseln As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdLageWechseln As ItemLink_MideVo
 
 End Class

@@ -226,8 +226,8 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
 
     Private Sub cmdAutoLock_Clicked(ByVal sender As System.Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmdAutoLock.Clicked
         ' Only the stored parameter is toggled. No command goes to the instrument.
-        Parameter.Tachymeter_automatisch_Einloggen = Not Parameter.Tachymeter_automatisch_Einloggen
-        Zeige_automatisch_Einloggen_Status(Parameter.Tachymeter_automatisch_Einloggen)
+        Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen = Not Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen
+        Zeige_automatisch_Einloggen_Status(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen)
 
     End Sub
 
@@ -257,7 +257,7 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
         End If
         Zeige_Batteriestatus(_Batteriestatus)
         Zeige_Lockstatus(_Lockstatus_ein)
-        Zeige_automatisch_Einloggen_Status(Parameter.Tachymeter_automatisch_Einloggen)
+        Zeige_automatisch_Einloggen_Status(Globale_Objekte.Parameter.Tachymeter_automatisch_Einloggen)
         Zeige_ATR_Status(_ATR_ein)
         Zeige_Tracklight_Status(_Tracklight_ein)
         Zeige_Laserpointer_Status(_Laserpointer_ein)

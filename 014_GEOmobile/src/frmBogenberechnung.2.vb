@@ -249,7 +249,7 @@ Partial Public Class frmBogenberechnung
         ' kept as the "+" prefix.
         If e.KeyCode <> Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then
             e.Handled = True
-            SendKeys((If(e.Shift, "+", "") & "{TAB}"))
+            Funktionen.SendKeys((If(e.Shift, "+", "") & "{TAB}"))
 
         ElseIf Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_F6 Then
             e.Handled = True
@@ -422,15 +422,15 @@ Partial Public Class frmBogenberechnung
 
         ' In edit mode, or with the on-screen keyboard shown, Esc cancels the form at once.
         ' Otherwise it cancels only from the first point field and elsewhere first returns there.
-        If e.KeyChar = ControlChars.Esc Then
+        If e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
             _Verarbeite_Tastendruck = True
             'ESC im ersten Altpunkt-Feld aktiviert cmdAbbrechen_Click, wenn die Bildschirmtastatur aus ist
             If Not Me._Bearbeiten_Modus AndAlso
-               INI_Werte.Bildschirmtastatur_anzeigen = NorbeTia.Tastatur_Modi.Aus Then
+               INI_Werte.Bildschirmtastatur_anzeigen = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine Then
                 If Me.DetailView1.Focused AndAlso
                   (Me.DetailView1.SelectedItem Is txtPNR_1 OrElse
-                    INI_Werte.Bildschirmtastatur_anzeigen <> NorbeTia.Tastatur_Modi.Aus AndAlso
+                    INI_Werte.Bildschirmtastatur_anzeigen <> Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine AndAlso
                      Me.DetailView1.SelectedItem Is Nothing) Then
                     cmdAbbrechen_Click(cmdAbbrechen, New EventArgs())
                 Else
@@ -502,7 +502,7 @@ Partial Public Class frmBogenberechnung
             ' Outside the point fields a typed period is suppressed and a comma sent instead when
             ' the current culture uses a comma as decimal separator.
             e.Handled = True
-            SendKeys(",")
+            Funktionen.SendKeys(",")
         End If
     End Sub
 End Class

@@ -9,6 +9,12 @@ Partial Public Class frmBogenberechnung
     Inherits MideVo_Controls.Form
 
 #Region " Declarations "
+    ''' <summary>Slots of the three given points in _Punkt, _Punkt_Lagen and _Punkt_Höhen.</summary>
+    Private Enum Pkt_Index As Integer
+        Pkt1 = 0
+        Pkt2 = 1
+        Pkt3 = 2
+    End Enum
 
 #End Region
 

@@ -155,7 +155,7 @@ Partial Public Class frmBogenberechnung
         ' Everything up to Transaction_Commit runs in one transaction. There is no Exit Sub
         ' between here and the commit, and adding one would leave the transaction open and the
         ' form disabled.
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         ' This is reset per run so that the first point of this run creates a fresh step instead
         ' of reusing the one from an earlier click.
@@ -223,7 +223,7 @@ Partial Public Class frmBogenberechnung
             Else
                 ' In edit mode, the old steps are deleted and the existing calculation record is
                 ' reused, so its ID stays the same.
-                SQL_Datenbankzugriff.deleteBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
+                Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
                 Datenbank_Berechnung = _Berechnung_zum_Bearbeiten
             End If
 
@@ -322,7 +322,7 @@ Partial Public Class frmBogenberechnung
                         End If
                     End If
 
-                    If Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+                    If Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                         Dim Mittelung_erfolgt As Boolean
                         If _Berechnungschritt_Neupunkte IsNot Nothing Then
                             ' The step ID is passed once the step exists; before that, 0 is
@@ -333,7 +333,7 @@ Partial Public Class frmBogenberechnung
                         End If
                         ' Differences are only recorded when no averaging took place and outside
                         ' edit mode.
-                        If Mittelung_erfolgt = False AndAlso Punktnummer <> "" AndAlso Punktnummer <> "0" AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neupunkt AndAlso Not _Bearbeiten_Modus Then
+                        If Mittelung_erfolgt = False AndAlso Punktnummer <> "" AndAlso Punktnummer <> "0" AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso Not _Bearbeiten_Modus Then
                             'Wenn der Punkt neu ist, machen Differenzen keinen Sinn
                             If _Berechnung.Zwischenpunkte(i).X <> 0 OrElse _Berechnung.Zwischenpunkte(i).Y <> 0 OrElse _Berechnung.Zwischenpunkte(i).Z <> 0 Then
                                 'wenn ein Altpunkt dabei ist: dann Differenzen berechnen aber keine Dublette anlegen.
@@ -432,7 +432,7 @@ Partial Public Class frmBogenberechnung
             Next
         End If
 
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
         _myctrlBitteWarten.Stoppen()
         Funktionen.Cursor_Default()
         Enabled = True

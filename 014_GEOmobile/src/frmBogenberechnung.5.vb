@@ -70,7 +70,7 @@ Partial Public Class frmBogenberechnung
         _Default_HST = Default_HST
 
 
-        Dim myBerechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim myBerechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         Dim bereits_gefunden As Boolean = False
         If myBerechnungsschritte.Count > 0 Then
             For i = 0 To myBerechnungsschritte.Count - 1

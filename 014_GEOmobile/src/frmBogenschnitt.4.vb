@@ -1,3 +1,4 @@
+Imports GEO_mobile.Funktionen_Auswahlhilfe
 Imports Renvaren.Controls.DetailView
 Imports NorbeTia.Basis
 Imports NorbeTia.Formeln

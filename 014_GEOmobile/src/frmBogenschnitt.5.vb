@@ -15,8 +15,6 @@ Partial Public Class frmBogenschnitt
 
 
 #Region "Eigenschaften"
-    Private Property Position_aktuell As Integer
-    Private Property Punktcode_in_Combobox As Berechnungsschritt.mögliche_Punktcodes
 
 #End Region
 
@@ -168,7 +166,7 @@ Partial Public Class frmBogenschnitt
         ' dummy combobox is shown in its place.
         cmbNeupunktArt.Enabled = _Bearbeiten_Modus OrElse Position_aktuell < _Neupunkte.Count - 1 OrElse _
                                  _Neupunkte(Position_aktuell).Berechnungsschritt_ID > 0 OrElse _
-                                 Parameter.Punktcode_Kontrollpunkt_anbieten
+                                 Globale_Objekte.Parameter.Punktcode_Kontrollpunkt_anbieten
 
         cmbNeupunktArt.Visible = cmbNeupunktArt.Enabled
         cmbNeupunktArt_Dummy.Visible = Not cmbNeupunktArt.Visible
@@ -195,7 +193,7 @@ Partial Public Class frmBogenschnitt
 
         ' Berechne Werte Einzelpunkte
         Select Case _Neupunkte(Position_aktuell).Punktcode
-            Case Berechnungsschritt.mögliche_Punktcodes.Punkt
+            Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
                 ' Berechnung
                 Berechnen()
         End Select
@@ -351,7 +349,7 @@ Partial Public Class frmBogenschnitt
         _Neupunkte(Position_aktuell) = NP
         Dim Punkt_geändert As Boolean = wurde_aktueller_Punkt_geändert(_Neupunkte_Eintrag_vor_Änderungen, NP, False)
 
-        If NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Punkt Then
+        If NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
             'prüfe ob Punkt auch derselbe bleiben soll. Versuche, ohne nachzufragen die neuen Messungen rein zu mitteln
             Dim Bisherige_Koordinaten_übernommen As Boolean = False
             Dim Antwort_Mittelung_Differenzen_Speichern As Boolean = False
@@ -365,7 +363,7 @@ Partial Public Class frmBogenschnitt
                 ' Bedingung K
                 If Punkt_geändert OrElse Not alle_Punkte_Prüfen Then
 
-                    If NP.PNR <> "" AndAlso NP.PNR <> "0" AndAlso NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Punkt AndAlso
+                    If NP.PNR <> "" AndAlso NP.PNR <> "0" AndAlso NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso
                          Not _Bearbeiten_Modus Then
 
 
@@ -386,7 +384,7 @@ Partial Public Class frmBogenschnitt
 
                                 'die zuletzt gespeichert Lage und Höhe für diese Punktnummer rausfinden
                                 Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(Punkt_Neu, Lage_ALT, Höhe_ALT,
-                                                                                      Parameter.LST, Parameter.HST, False, True, True)
+                                                                                      Globale_Objekte.Parameter.LST, Globale_Objekte.Parameter.HST, False, True, True)
 
                                 'Faktor ermitteln, weil die Differenzen sonst von NEU zu ALT sind und die Richtung gesprochen aber von ALT zu NEU passen soll
                                 If Lage_ALT IsNot Nothing OrElse Höhe_ALT IsNot Nothing Then
@@ -427,7 +425,7 @@ Partial Public Class frmBogenschnitt
 
             Dim PNR_temp As String = NP.PNR
             Dim Antwort_Mittelung_Differenzen_Speichern As Boolean = False
-            Funktionen.Kontrollpunkt_Differenzen_prüfen(PNR_temp, Parameter.LST, Parameter.HST, NP.Y, NP.X, NP.Z, Antwort_Mittelung_Differenzen_Speichern)
+            Funktionen.Kontrollpunkt_Differenzen_prüfen(PNR_temp, Globale_Objekte.Parameter.LST, Globale_Objekte.Parameter.HST, NP.Y, NP.X, NP.Z, Antwort_Mittelung_Differenzen_Speichern)
         End If
 
 
@@ -435,9 +433,9 @@ Partial Public Class frmBogenschnitt
         ' case no transaction is opened here. Entries without a number are never saved.
         If Punktspeicher_updaten AndAlso (Punkt_geändert OrElse Not alle_Punkte_Prüfen) Then
             If NP.PNR <> "" AndAlso NP.PNR <> "0" Then
-                If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Begin()
+                If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                 Punkt_im_Punktspeicher_speichern(NP)
-                If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Commit()
+                If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
             End If
         End If
 
@@ -468,7 +466,7 @@ Partial Public Class frmBogenschnitt
         MideVo_Punkt.ALKIS_Abmarkung = NP.ABM
 
         'erste Lage gleich zuweisen, es wird nur eine Lage unterstützt
-        MideVo_Punkt.Lagen(0).Lagestatus = Parameter.LST
+        MideVo_Punkt.Lagen(0).Lagestatus = Globale_Objekte.Parameter.LST
         MideVo_Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = NP.GST
         MideVo_Punkt.Lagen(0).ALKIS_Description = NP.DES
         MideVo_Punkt.Lagen(0).ALKIS_Koordinatenstatus = NP.KST
@@ -482,7 +480,7 @@ Partial Public Class frmBogenschnitt
             If MideVo_Punkt.Höhen.Count = 0 AndAlso NP.Z <> 0 Then MideVo_Punkt.Höhen.Add(New Höhe())
             If MideVo_Punkt.Höhen.Count > 0 Then
                 MideVo_Punkt.Höhen(0).cs = NP.Z
-                MideVo_Punkt.Höhen(0).Höhenstatus = Parameter.HST
+                MideVo_Punkt.Höhen(0).Höhenstatus = Globale_Objekte.Parameter.HST
                 MideVo_Punkt.Höhen(0).entstanden_bei_BerechnungsschrittID = NP.Berechnungsschritt_ID
             End If
         End If
@@ -493,7 +491,7 @@ Partial Public Class frmBogenschnitt
         Dim dbnr_temp As Integer = -1
         Dim obj_alter_Punkt As Punkt = Funktionen.Ermittle_Punkt_zu_PNR(pnr_temp, dbnr_temp)
 
-        Funktionen.Neupunkt_zu_MIDEVO_Punkt_Lagen_und_Höhen_Beibehalten(obj_alter_Punkt, MideVo_Punkt, Parameter.LST, Parameter.HST)
+        Funktionen.Neupunkt_zu_GEOINT_Punkt_Lagen_und_Höhen_Beibehalten(obj_alter_Punkt, MideVo_Punkt, Globale_Objekte.Parameter.LST, Globale_Objekte.Parameter.HST)
 
         ' Runs after the call above, so it sees the final value. An empty or "0" accuracy level is
         ' replaced by a default derived from whichever of the two known positions exist.

@@ -4,7 +4,7 @@ Imports Softlock
 Imports NorbeTia.GNSS
 Imports NorbeTia.Schnittstellen
 Imports Renvaren.Controls.DetailView
-Imports GeoInt_Controls
+Imports MideVo_Controls
 Imports NorbeTia.Basis.Funktionen
 Imports GeoInt_Controls.Working_Unit_Mul2d
 Imports WinRT_Extensions.Full2Half
@@ -26,7 +26,7 @@ Partial Public Class frmBogenschnitt
         Leeren(True, 0)
         _Neupunkte.Clear() ' Initialisiert die Liste
 
-        tmpBerechnungsschritte = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        tmpBerechnungsschritte = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         If tmpBerechnungsschritte.Count > 0 Then
             For cnt1 As Integer = 0 To tmpBerechnungsschritte.Count - 1
                 ' Steps are read in the order returned. Each Bogenschnitt step becomes one new
@@ -340,7 +340,7 @@ Partial Public Class frmBogenschnitt
         If Not _Bearbeiten_Modus Then
             Select Case NP.Punktcode
                 Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
-                    Dim tmpPunkt = Neupunkt_zu_GeoIntPunkt(NP)
+                    Dim tmpPunkt = Neupunkt_zu_MideVoPunkt(NP)
 
                     Funktionen.Punkt_Global_aktualisieren(tmpPunkt, False, False, -1)
             End Select

@@ -5,7 +5,7 @@ Imports NorbeTia.Formeln
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmBogenschnitt
-    Inherits GEO_mobile.MideVo_Controls.Form
+    Inherits MideVo_Controls.Form
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,12 +25,12 @@ Partial Public Class frmBogenschnitt
 
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_N As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents txtPNR_1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_2 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_N As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents cmdNeupunktposition As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmbNeupunktArt_Dummy As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmdPNR_N As ItemLink_MideVo
+    Friend WithEvents txtPNR_1 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_2 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_N As ItemTextBox_MideVo
+    Friend WithEvents cmdNeupunktposition As ItemLink_MideVo
+    Friend WithEvents cmbNeupunktArt_Dummy As ItemCombobox_MideVo
     Friend WithEvents Item1_XY As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item2_XY As Renvaren.Controls.DetailView.Item
 

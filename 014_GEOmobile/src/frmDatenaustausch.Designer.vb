@@ -21,31 +21,31 @@ Partial Class frmDatenaustausch
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDatenaustausch))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbDatenaustauschTyp = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbDatenaustauschTyp = New ItemCombobox_MideVo()
         Me.ItemTrenner1 = New Renvaren.Controls.DetailView.Item()
         Me.HeaderExportArt = New Renvaren.Controls.DetailView.Item()
-        Me.cmbCOMPort = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbCOMPort = New ItemCombobox_MideVo()
         Me.ItemTrenner2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbCOMParameter = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbCOMParameter = New ItemCombobox_MideVo()
         Me.itmCOMPort_Parameter = New Renvaren.Controls.DetailView.Item()
-        Me.txtAustauschdatei = New GEO_mobile.ItemTextBox_MideVo()
-        Me.cmdAustauschdatei = New GEO_mobile.ItemLink_MideVo()
+        Me.txtAustauschdatei = New ItemTextBox_MideVo()
+        Me.cmdAustauschdatei = New ItemLink_MideVo()
         Me.ItemTrenner5 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNR_von = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtPNR_bis = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtPNR_nummerieren_ab = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtPNR_von = New ItemTextBox_MideVo()
+        Me.txtPNR_bis = New ItemTextBox_MideVo()
+        Me.txtPNR_nummerieren_ab = New ItemNumeric_MideVo()
         Me.ItemTrenner3 = New Renvaren.Controls.DetailView.Item()
         Me.chkVorhandeneMessungenEntfernen = New Renvaren.Controls.DetailView.ItemCheckBox()
         Me.ItemTrenner6 = New Renvaren.Controls.DetailView.Item()
         Me.chkUndulation_anbringen = New Renvaren.Controls.DetailView.ItemCheckBox()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbMittelungsoption = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbMittelungsoption = New ItemCombobox_MideVo()
         Me.ItemTrenner4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtAustauschVerzeichnis = New GEO_mobile.ItemTextBox_MideVo()
-        Me.cmdAustauschVerzeichnis = New GEO_mobile.ItemLink_MideVo()
+        Me.txtAustauschVerzeichnis = New ItemTextBox_MideVo()
+        Me.cmdAustauschVerzeichnis = New ItemLink_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
         Me.ItemDateiTitel = New Renvaren.Controls.DetailView.Item()
         Me.ItemInfoText = New Renvaren.Controls.DetailView.Item()
@@ -693,17 +693,17 @@ Partial Class frmDatenaustausch
     Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbDatenaustauschTyp As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbDatenaustauschTyp As ItemCombobox_MideVo
     Friend WithEvents ItemTrenner1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtAustauschdatei As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents cmdAustauschdatei As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents txtAustauschdatei As ItemTextBox_MideVo
+    Friend WithEvents cmdAustauschdatei As ItemLink_MideVo
     Friend WithEvents ItemTrenner3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMittelungsoption As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbMittelungsoption As ItemCombobox_MideVo
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmbCOMPort As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbCOMPort As ItemCombobox_MideVo
     Friend WithEvents itmCOMPort_Parameter As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbCOMParameter As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbCOMParameter As ItemCombobox_MideVo
     Friend WithEvents ItemTrenner2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents GridDateien As Renvaren.Controls.SmartGrid.SmartGrid
     Friend WithEvents Column1 As Renvaren.Controls.SmartGrid.Column
@@ -716,10 +716,10 @@ Partial Class frmDatenaustausch
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemInfoText As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemTrenner5 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPNR_von As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_bis As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtAustauschVerzeichnis As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents cmdAustauschVerzeichnis As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents txtPNR_von As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_bis As ItemTextBox_MideVo
+    Friend WithEvents txtAustauschVerzeichnis As ItemTextBox_MideVo
+    Friend WithEvents cmdAustauschVerzeichnis As ItemLink_MideVo
     Friend WithEvents cmd_in_Datei As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents ItemInfoText2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents rbExport_Meßwerte As Renvaren.Controls.CommonControls.TouchRadioButton

@@ -480,8 +480,8 @@ Public Class frmDatenaustausch
 
         ' The serial routines below receive only the progress control. Port and baud are stored as
         ' parameters here, before any transfer starts.
-        SQL_Datenbankzugriff.setParameter("Datenaustausch_COM_Port", cmbCOMPort.Text)
-        SQL_Datenbankzugriff.setParameter("Datenaustausch_COM_Baud", cmbCOMParameter.Text)
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Datenaustausch_COM_Port", cmbCOMPort.Text)
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Datenaustausch_COM_Baud", cmbCOMParameter.Text)
 
         Me._ctrlProgress.Starten(Me, 1, If(_Exportmodus, "exportiere Daten", "importiere Daten"), "Bitte warten...", False, False)
 
@@ -1408,7 +1408,7 @@ Public Class frmDatenaustausch
                     tmpDir = Geo8.Export_Projekt_Punktdaten_über_XML(Globale_Objekte.Projektname, tmpResult)
                     _ctrlProgress.PerformStep(1)
                 ElseIf Me.rbExport_Meßwerte.Checked Then
-                    Dim BerechnungsIndizes As List(Of String) = SQL_Datenbankzugriff.getBerechnungsdateiIndizes
+                    Dim BerechnungsIndizes As List(Of String) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiIndizes
                     Me._ctrlProgress.Starten(Me, BerechnungsIndizes.Count, "", "exportiere Meßstapel", False, False)
                     ' Only the first file is written with Neues_Projekt True; every later one
                     ' passes False.

@@ -20,28 +20,28 @@ Partial Class frmDreiecksberechnung
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDreiecksberechnung))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbModus = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbModus = New ItemCombobox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.txtSeiteA = New GEO_mobile.ItemNumeric_MideVo()
-        Me.txtWinkelA = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtSeiteA = New ItemNumeric_MideVo()
+        Me.txtWinkelA = New ItemNumeric_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.txtSeiteB = New GEO_mobile.ItemNumeric_MideVo()
-        Me.txtWinkelB = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtSeiteB = New ItemNumeric_MideVo()
+        Me.txtWinkelB = New ItemNumeric_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtSeiteC = New GEO_mobile.ItemNumeric_MideVo()
-        Me.txtWinkelC = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtSeiteC = New ItemNumeric_MideVo()
+        Me.txtWinkelC = New ItemNumeric_MideVo()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdOK = New GEO_mobile.ItemLink_MideVo()
+        Me.cmdOK = New ItemLink_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderP = New GEO_mobile.ItemTextBox_MideVo()
-        Me.HeaderQ = New GEO_mobile.ItemTextBox_MideVo()
+        Me.HeaderP = New ItemTextBox_MideVo()
+        Me.HeaderQ = New ItemTextBox_MideVo()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderH = New GEO_mobile.ItemTextBox_MideVo()
-        Me.HeaderFläche = New GEO_mobile.ItemTextBox_MideVo()
-        Me.ItemGrafik = New GEO_mobile.ItemPicture_MideVo()
+        Me.HeaderH = New ItemTextBox_MideVo()
+        Me.HeaderFläche = New ItemTextBox_MideVo()
+        Me.ItemGrafik = New ItemPicture_MideVo()
         Me.ImageList1 = New System.Windows.Forms.ImageList()
         Me.SuspendLayout()
         '
@@ -448,27 +448,27 @@ Partial Class frmDreiecksberechnung
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbModus As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbModus As ItemCombobox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtSeiteA As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents txtWinkelA As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtSeiteA As ItemNumeric_MideVo
+    Friend WithEvents txtWinkelA As ItemNumeric_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtSeiteB As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents txtWinkelB As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtSeiteB As ItemNumeric_MideVo
+    Friend WithEvents txtWinkelB As ItemNumeric_MideVo
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtSeiteC As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents txtWinkelC As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtSeiteC As ItemNumeric_MideVo
+    Friend WithEvents txtWinkelC As ItemNumeric_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents HeaderFläche As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderP As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderQ As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents HeaderH As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents HeaderFläche As ItemTextBox_MideVo
+    Friend WithEvents HeaderP As ItemTextBox_MideVo
+    Friend WithEvents HeaderQ As ItemTextBox_MideVo
+    Friend WithEvents HeaderH As ItemTextBox_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdOK As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents ItemGrafik As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents cmdOK As ItemLink_MideVo
+    Friend WithEvents ItemGrafik As ItemPicture_MideVo
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
 End Class

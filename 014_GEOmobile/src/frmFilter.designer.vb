@@ -23,27 +23,27 @@ Partial Class frmFilter
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdReset = New MideVo_Controls.ImageButton_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderFilter = New Renvaren.Controls.DetailView.Item()
         Me.Item8 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNR = New GEO_mobile.ItemTextBox_MideVo()
-        Me.cmdPNR_von_Vervollständigen = New GEO_mobile.ItemLink_MideVo()
+        Me.txtPNR = New ItemTextBox_MideVo()
+        Me.cmdPNR_von_Vervollständigen = New ItemLink_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNR_bis = New GEO_mobile.ItemTextBox_MideVo()
-        Me.cmdPNR_bis_Vervollständigen = New GEO_mobile.ItemLink_MideVo()
+        Me.txtPNR_bis = New ItemTextBox_MideVo()
+        Me.cmdPNR_bis_Vervollständigen = New ItemLink_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbLST = New GEO_mobile.ItemCombobox_MideVo()
-        Me.cmbHST = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbLST = New ItemCombobox_MideVo()
+        Me.cmbHST = New ItemCombobox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.txtSY = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtOA = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtABM = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtSY = New ItemTextBox_MideVo()
+        Me.txtOA = New ItemTextBox_MideVo()
+        Me.txtABM = New ItemTextBox_MideVo()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.txtGST = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtKST = New GEO_mobile.ItemTextBox_MideVo()
-        Me.txtDES = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtGST = New ItemTextBox_MideVo()
+        Me.txtKST = New ItemTextBox_MideVo()
+        Me.txtDES = New ItemTextBox_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.cmbAltNeu = New GEO_mobile.ItemCombobox_MideVo()
+        Me.cmbAltNeu = New ItemCombobox_MideVo()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
         Me.chkLST_nur_aktuelle = New Renvaren.Controls.DetailView.ItemCheckBox()
         Me.Item5 = New Renvaren.Controls.DetailView.Item()
@@ -509,11 +509,11 @@ Partial Class frmFilter
 
     End Sub
 
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPNR As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtOA As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtABM As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPNR As ItemTextBox_MideVo
+    Friend WithEvents txtOA As ItemTextBox_MideVo
+    Friend WithEvents txtABM As ItemTextBox_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
@@ -522,19 +522,19 @@ Partial Class frmFilter
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdReset As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents txtSY As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_bis As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtGST As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtKST As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtDES As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_bis As ItemTextBox_MideVo
+    Friend WithEvents txtGST As ItemTextBox_MideVo
+    Friend WithEvents txtKST As ItemTextBox_MideVo
+    Friend WithEvents txtDES As ItemTextBox_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbLST As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents cmbHST As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbLST As ItemCombobox_MideVo
+    Friend WithEvents cmbHST As ItemCombobox_MideVo
     Friend WithEvents chkLST_nur_aktuelle As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_von_Vervollständigen As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmdPNR_bis_Vervollständigen As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdPNR_von_Vervollständigen As ItemLink_MideVo
+    Friend WithEvents cmdPNR_bis_Vervollständigen As ItemLink_MideVo
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbAltNeu As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbAltNeu As ItemCombobox_MideVo
 End Class

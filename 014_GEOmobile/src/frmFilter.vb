@@ -365,7 +365,7 @@ Public Class frmFilter
                     ' Neuen Filter ausführen
                     Cursor_Waitcursor()
                     Filter_Punkte = New List(Of Punkt)
-                    Filter_Punkte = SQL_Datenbankzugriff.getPunkte(NeuerFilter, Nothing)
+                    Filter_Punkte = Globale_Objekte.SQL_Datenbankzugriff.getPunkte(NeuerFilter, Nothing)
                     Cursor_Default()
                 End If
             Else

@@ -413,7 +413,7 @@ Public Class frmFlächenberechnung
             Else
                 'zwischenspeicherung für Zugriff BeforeValidation-event bei addressierter  1)Zeile 2)Spalte  ungleich der aktuellen
                 Try
-                    Return SmartGrid1.Rows.Item(Zeile).StringData.Item(Spalte).Trim
+                    Return SmartGrid1.Rows.Item(Zeile).StringData(Spalte).Trim
                 Catch ex As Exception
                     Return ""
                 End Try
@@ -424,8 +424,8 @@ Public Class frmFlächenberechnung
             If Spalte < 0 Then Spalte = SmartGrid1.ActiveColumnIndex
             If Not (Zeile = -1 OrElse Spalte = -1) Then
                 Try
-                    If SmartGrid1.Rows.Item(Zeile).StringData.Item(Spalte) <> value.Trim Then
-                        SmartGrid1.Rows.Item(Zeile).StringData.Item(Spalte) = value.Trim
+                    If SmartGrid1.Rows.Item(Zeile).StringData(Spalte) <> value.Trim Then
+                        SmartGrid1.Rows.Item(Zeile).StringData(Spalte) = value.Trim
                     End If
                 Catch ex As Exception
 
@@ -671,7 +671,7 @@ Public Class frmFlächenberechnung
     ''' the ALT flag and the radius, which Initialisiere_Berechnung reads back.
     ''' </summary>
     Private Sub Berechnung_speichern()
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If _Bearbeiten_Modus = False Then
             If Globale_Objekte.MeßstapelIndex > 0 Then
@@ -696,7 +696,7 @@ Public Class frmFlächenberechnung
             End If
         Else
             'Berechnungsschritte löschen und neu anlegen
-            Call SQL_Datenbankzugriff.deleteBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
+            Call Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
             ' When correcting, the calculation keeps its ID. Its old steps are dropped and
             ' rewritten in the current row order.
             For i As Integer = 0 To _Punkte.Count - 1
@@ -710,7 +710,7 @@ Public Class frmFlächenberechnung
             Next
         End If
 
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
     Private Sub Nächstes_Control()
@@ -747,7 +747,7 @@ Public Class frmFlächenberechnung
         _Default_LST = Default_LST
         _Default_HST = Default_HST
 
-        Dim Liste As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim Liste As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         If Liste.Count > 0 Then
             For Bs As Integer = 0 To Liste.Count - 1
                 If Liste.Item(Bs).Typ = Berechnungsschritt.Typdefinitionen_BS.Flächenberechnung Then

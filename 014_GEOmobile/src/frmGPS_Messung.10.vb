@@ -24,7 +24,7 @@ Partial Public Class frmGPS_Messung
 #Region "Hilfsfunktionen"
 
     Private Shared Function Lese_Berechnungsschritt_GPS_Punkt(Schritt As Berechnungsschritt) As GPS_Punkt
-        Dim GPS As New GPS_Punkt With {
+        Dim GPS As New GPS_Punkt(0) With {
             .PNR = Schritt.hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.PNR1),
             .Punktcode_SelectedIndex = Schritt.hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Punktcode_Index),
             .ABM = Schritt.hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.ABM_Abmarkungsart),
@@ -105,13 +105,13 @@ Partial Public Class frmGPS_Messung
                     If gem_Koords IsNot Nothing Then
                         ' The averaged coordinates go in crosswise: the averaged Y becomes GPS_X
                         ' and the averaged X becomes GPS_Y, while Z is passed as is. Keep this
-                        ' pairing with the argument order of GPS_Neupunkt_zu_MideVoPunkt.
+                        ' pairing with the argument order of GPS_Neupunkt_zu_GeoIntPunkt.
                         GPS_X = gem_Koords.Y
                         GPS_Y = gem_Koords.X
                         GPS_Z = gem_Koords.Z
                     End If
                 End If
-                GPS = Funktionen.GPS.GPS_Neupunkt_zu_MideVoPunkt(NP, GPS_X, GPS_Y, GPS_Z)
+                GPS = Funktionen.GPS.GPS_Neupunkt_zu_GeoIntPunkt(NP, GPS_X, GPS_Y, GPS_Z)
                 Funktionen.Punkt_Global_aktualisieren(GPS, False, False)
             End If
         End If
@@ -307,7 +307,7 @@ Partial Public Class frmGPS_Messung
             _Verarbeite_Tastendruck = True
             ' If the user declines to enter data for an unknown number, the field goes back to "0"
             ' and keeps focus.
-            If Funktionen.Abfrage_Punktdaten_jetzt_eingeben(txtPNR_Control.Value) = False Then
+            If Funktionen.Abfrage_Punktdaten_jetzt_eingeben(txtPNR_Control.Value, Funktionen.Abfrage_Punktdaten_Art.Punkt) = False Then
                 txtPNR_Control.Value = "0"
                 DetailView1.SelectedItem = txtPNR_Control
                 txtPNR_Control.SetFocus()
@@ -316,9 +316,9 @@ Partial Public Class frmGPS_Messung
             Else
                 Dim NeuPunkt As New Punkt()
                 NeuPunkt.Punktnummer = txtPNR_Control.Text
-                NeuPunkt.Lagen(0).Lagestatus = Parameter.LST
+                NeuPunkt.Lagen(0).Lagestatus = Globale_Objekte.Parameter.LST
                 If NeuPunkt.Höhen.Count > 0 Then
-                    NeuPunkt.Höhen(0).Höhenstatus = Parameter.HST
+                    NeuPunkt.Höhen(0).Höhenstatus = Globale_Objekte.Parameter.HST
                 End If
                 _Verarbeite_Tastendruck = True
                 ' Mode 0 edits a complete new point. Mode 1 below only adds a position to a point
@@ -355,9 +355,9 @@ Partial Public Class frmGPS_Messung
                 Else
                     Dim NeuPunkt As New Punkt()
                     NeuPunkt.Punktnummer = txtPNR_Control.Text
-                    NeuPunkt.Lagen(0).Lagestatus = Parameter.LST
+                    NeuPunkt.Lagen(0).Lagestatus = Globale_Objekte.Parameter.LST
                     If NeuPunkt.Höhen.Count > 0 Then
-                        NeuPunkt.Höhen(0).Höhenstatus = Parameter.HST
+                        NeuPunkt.Höhen(0).Höhenstatus = Globale_Objekte.Parameter.HST
                     End If
                     _Verarbeite_Tastendruck = True
                     myfrmPunktBearbeitung.ReInit(NeuPunkt, 1)

@@ -365,7 +365,7 @@ Partial Public Class frmGPS_Messung
 
             ElseIf HeaderAbsteckungDelta Is HeaderAbsteckungDZ Then
                 ' ** delta Z anz.
-                If AbsteckungZModus = eAbsteckungZ.Delta_Z Then
+                If AbsteckungZModus = eAbsteckungZ.DeltaZ Then
                     If Not (als_ungültig_anzeigen) Then
                         If Wert <> Double.MinValue Then
                             HeaderAbsteckungDZ.Value = NorbeTia.Basis.Funktionen.fns(Math.Abs(Wert)).ToString("0.000")
@@ -449,7 +449,7 @@ Partial Public Class frmGPS_Messung
 
             ElseIf HeaderAbsteckungDelta Is HeaderAchsabsteckungDZ Then
                 ' ** delta Z anz.
-                If AchsabsteckungZModus = eAchsabsteckungZ.Delta_Z Then
+                If AchsabsteckungZModus = eAchsabsteckungZ.DeltaZ Then
                     If Not (als_ungültig_anzeigen) Then
                         If Wert <> Double.MinValue Then
                             HeaderAchsabsteckungDZ.Value = NorbeTia.Basis.Funktionen.fns(Math.Abs(Wert)).ToString("0.000")

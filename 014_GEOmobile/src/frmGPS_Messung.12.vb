@@ -490,14 +490,14 @@ Partial Public Class frmGPS_Messung
                 _Berechnung_zum_Bearbeiten = Messung_fortsetzen
                 Dim Zähler As Integer
                 Dim ctrl_Bitte_warten_GPS_erfassen_Punkte As ctrlBitteWarten = Nothing
-                Dim Berechnungsschrittanzahl As Integer = SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(_Berechnung_zum_Bearbeiten.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
+                Dim Berechnungsschrittanzahl As Integer = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(_Berechnung_zum_Bearbeiten.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
                 ' The progress dialog appears only above 100 GNSS point steps. It advances in
                 ' batches of 5, so up to 4 trailing points are not reported before it stops.
                 If Berechnungsschrittanzahl > 100 Then
                     ctrl_Bitte_warten_GPS_erfassen_Punkte = New ctrlBitteWarten
                     ctrl_Bitte_warten_GPS_erfassen_Punkte.Starten(myfrmMain, Berechnungsschrittanzahl, "lese GPS-Punkte", "Bitte warten...", False, False)
                 End If
-                Dim Alle_Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
+                Dim Alle_Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
                 ' The point list is only replaced when the stored calculation has steps; otherwise
                 ' the existing list is kept.
                 If Alle_Berechnungsschritte.Count > 0 Then

@@ -395,12 +395,12 @@ Partial Public Class frmGPS_Messung
                 ' is reloaded only when its name differs, ignoring case and surrounding blanks.
                 If cmbMivimextionssatz.SelectedIndex = 0 Then
                     'GNSS-Position
-                    Parameter.GPS_Mivimextionssatz = String.Empty
+                    Globale_Objekte.Parameter.GPS_Mivimextionssatz = String.Empty
                     Mivimextionssatz_für_GPS = Nothing
                     Mivimextionssatz_geändert = True
                     Mivimextionssatz_Auswahl_anzeigen(False)
-                ElseIf (cmbMivimextionssatz.Text.ToLower.Trim <> Parameter.GPS_Mivimextionssatz.ToLower.Trim) Then
-                    Parameter.GPS_Mivimextionssatz = cmbMivimextionssatz.Text
+                ElseIf (cmbMivimextionssatz.Text.ToLower.Trim <> Globale_Objekte.Parameter.GPS_Mivimextionssatz.ToLower.Trim) Then
+                    Globale_Objekte.Parameter.GPS_Mivimextionssatz = cmbMivimextionssatz.Text
                     Mivimextionssatz_für_Projekt_initialisieren(cmbMivimextionssatz.Text)
                     Mivimextionssatz_geändert = True
                 End If
@@ -615,10 +615,10 @@ Partial Public Class frmGPS_Messung
         GPS_NMEA_Daten_holen()
 
         ' The compass is updated only on the stakeout tab (page 2), only on devices that report a
-        ' compass, and only in the Henne_Ei mode.
+        ' compass, and only in the Nord mode, where Kompass_aktualisieren drives the mode button.
         If DetailView1.CurrentPageIndex = 2 AndAlso
             Geräteinformationen.unterstützt_Kompass = True AndAlso
-            Absteckwerte_Bestimmungsart = enumAbsteckwerte_Bestimmungsart.Henne_Ei Then
+            Absteckwerte_Bestimmungsart = Absteckwerte_mögliche_Bestimmungsarten.Nord Then
             Kompass_aktualisieren(Kompassrichtung)
         End If
 

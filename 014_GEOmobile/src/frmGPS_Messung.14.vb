@@ -227,7 +227,7 @@ Partial Public Class frmGPS_Messung
             _Daten_Log_Modus = True
             Dim Pfad As String = IO.Path.Combine(Globale_Objekte.ProgrammPfad, "gps_log.txt")
             _Daten_Log_Modus_FileStream = New IO.FileStream(Pfad, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.ReadWrite)
-            _Daten_Log_Modus_StreamWriter = New IO.StreamWriter(_Daten_Log_Modus_FileStream, Text.Encoding.Default)
+            _Daten_Log_Modus_StreamWriter = New IO.StreamWriter(_Daten_Log_Modus_FileStream, System.Text.Encoding.Default)
         End If
     End Sub
 

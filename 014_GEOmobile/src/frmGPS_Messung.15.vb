@@ -19,11 +19,9 @@ Partial Public Class frmGPS_Messung
 #End Region
 
     ' nachzumessende Punkte
-    Private Property Position_aktuell As Integer
 
     'Nachmessung
 
-    Private Property Messung_läuft As Boolean
 
     'Libelle
 

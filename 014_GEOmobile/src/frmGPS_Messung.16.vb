@@ -360,7 +360,7 @@ Partial Public Class frmGPS_Messung
                     cmdMessung_StartStop_Absteckung.Focus()
                 End If
                 If _Absteckpunkt Is Nothing OrElse _Absteckpunkt_Lage Is Nothing Then
-                    Messagebox_mit_Standardbuttons_anzeigen("Keine Koordinaten zum Absteckpunkt vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                    Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Keine Koordinaten zum Absteckpunkt vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
                     txtPNR_Absteckung.SetFocus()
                     Exit Sub
                 End If
@@ -425,13 +425,13 @@ Partial Public Class frmGPS_Messung
             ' The start is cancelled after the buffers were already cleared; Messung_läuft stays
             ' False.
             Messung_läuft = False
-            Messagebox_mit_Standardbuttons_anzeigen("Für das Modul 'GPS-Erfassung' liegt keine Lizenz vor!" & Environment.NewLine & Environment.NewLine & "Bitte wenden Sie sich an IXRITRA, um eine (Demo-) Lizenz zu erhalten.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Für das Modul 'GPS-Erfassung' liegt keine Lizenz vor!" & Environment.NewLine & Environment.NewLine & "Bitte wenden Sie sich an IXRITRA, um eine (Demo-) Lizenz zu erhalten.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
             Exit Sub
         End If
 
         If Messung_starten AndAlso _GPS_Daten_Übertragung_aktiv = False Then    'Prüfen, ob bereits Daten am Empfänger anliegen
             Messung_läuft = False
-            Messagebox_mit_Standardbuttons_anzeigen("Keine aktuellen GPS-Daten vorhanden!" & System.Environment.NewLine & System.Environment.NewLine & "Bitte prüfen Sie, ob eine Verbindung zum Empfänger besteht.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Keine aktuellen GPS-Daten vorhanden!" & System.Environment.NewLine & System.Environment.NewLine & "Bitte prüfen Sie, ob eine Verbindung zum Empfänger besteht.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
             Exit Sub
         End If
 

@@ -6,7 +6,6 @@ Imports NorbeTia.Sharp.Enums
 Partial Public Class frmGPS_Messung
     Inherits MideVo_Controls.Form
 
-    Private Property Position_aktuell As Integer
 
     ''' <summary>
     ''' Toggles the antenna connection, then refreshes the battery display, the status texts and the

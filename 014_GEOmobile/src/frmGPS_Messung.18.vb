@@ -9,18 +9,15 @@ Partial Public Class frmGPS_Messung
 
 #Region "Bearbeitungsmodus"
 
-    Private Property Position_aktuell As Integer
 
 #End Region
 
 
-    Public Property Neuauswertung_wurde_abgebrochen As Boolean
 
 #End Region
 
 #Region "Eigenschaften"
 
-    Private Property Punktcode_in_Combobox As Berechnungsschritt.mögliche_Punktcodes
 
 
 #End Region
@@ -404,8 +401,8 @@ Partial Public Class frmGPS_Messung
 
                     ' A transaction is opened only when none is active, and committed only by the
                     ' call that opened it, so an outer transaction is joined, not ended.
-                    Dim Start_Transaction_intern_1 = Not SQL_Datenbankzugriff.Transaction_Aktiv
-                    If Start_Transaction_intern_1 Then SQL_Datenbankzugriff.Transaction_Begin()
+                    Dim Start_Transaction_intern_1 = Not Globale_Objekte.SQL_Datenbankzugriff.Transaction_Aktiv
+                    If Start_Transaction_intern_1 Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                     For i = 0 To abweichende_GPS_Punkte.Count - 1
                         ' Reads the dialog's list at the same positions as _GPS_Punkte. That list
                         ' must keep the order and length passed to Initialisiere_Werte.
@@ -414,12 +411,12 @@ Partial Public Class frmGPS_Messung
                         ' Berechnungsschritt ID above 0 also get the code written to the database.
                         If Position_aktuell <> abweichende_GPS_Punkte(i) AndAlso
                             _GPS_Punkte(abweichende_GPS_Punkte(i)).BerechnungsschrittID > 0 Then
-                            Dim BS = SQL_Datenbankzugriff.getBerechnungsschritt_einzeln(_GPS_Punkte(abweichende_GPS_Punkte(i)).BerechnungsschrittID)
+                            Dim BS = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritt_einzeln(_GPS_Punkte(abweichende_GPS_Punkte(i)).BerechnungsschrittID)
                             BS.setze_Wert(Berechnungsschritt.mögliche_Eigenschaften.Punktcode_Index, przn_GPS_Punkte(abweichende_GPS_Punkte(i)).Punktcode_SelectedIndex)
                             BS.Speichern(Nothing)
                         End If
                     Next
-                    If Start_Transaction_intern_1 Then SQL_Datenbankzugriff.Transaction_Commit()
+                    If Start_Transaction_intern_1 Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
 
                     akt_PNR_gemittelte_Koordinaten.Y = myfrmGPSMessung_Mittelung.Mittel_Y
                     akt_PNR_gemittelte_Koordinaten.X = myfrmGPSMessung_Mittelung.Mittel_X

@@ -183,7 +183,7 @@ Partial Public Class frmGPS_Messung
                 End If
             Next
             If keine_Berechnungsschritt_gefunden Then
-                SQL_Datenbankzugriff.Transaction_Begin()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                 ' Automatic edit mode without info lets the points be saved without user prompts.
                 ' It is switched off again after the commit.
                 _Bearbeiten_Modus = True
@@ -198,7 +198,7 @@ Partial Public Class frmGPS_Messung
                         Angezeigten_GPS_Punkt_in_Liste_aktualisieren(True, False, True, True)
                     End If
                 Next
-                SQL_Datenbankzugriff.Transaction_Commit()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                 _Bearbeiten_Modus = False
                 _Bearbeiten_Automatikmodus = False
                 _Bearbeiten_Automatik_mit_Info = False
@@ -208,7 +208,7 @@ Partial Public Class frmGPS_Messung
         ' coordinates, that step is removed from the database.
         If _GPS_Punkte.Count > 1 AndAlso _GPS_Punkte(_GPS_Punkte.Count - 1).BerechnungsschrittID > -1 Then
             If Not _GPS_Punkte(_GPS_Punkte.Count - 1).GPS_Koordinaten_vorhanden() Then
-                SQL_Datenbankzugriff.deleteBerechnungsschritt(_GPS_Punkte(_GPS_Punkte.Count - 1).BerechnungsschrittID)
+                Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritt(_GPS_Punkte(_GPS_Punkte.Count - 1).BerechnungsschrittID)
             End If
         End If
         ' An edited calculation is deleted when nothing usable remains: an empty list, or a single
@@ -233,7 +233,7 @@ Partial Public Class frmGPS_Messung
             RegWrite_MIDEVO("GNSS_Einstellungen_Default", "Absteckmodus_Bezugsrichtung", _Absteckwerte_Bezugsrichtung)
         End If
         RegWrite_MIDEVO("GPS", "letzte_Achse", cmbAchse.Text)
-        SQL_Datenbankzugriff.setAchsen_für_Achsabsteckung(_Achsabsteckung_Achsen, MeßstapelIndex)
+        Globale_Objekte.SQL_Datenbankzugriff.setAchsen_für_Achsabsteckung(_Achsabsteckung_Achsen, MeßstapelIndex)
         _Achsabsteckung_Achsen = Nothing
         Geoid_Höhen_SQLite.Geoid_DB_schließen()
         Mivimextionssatz_prüfen_und_ggf_laden()

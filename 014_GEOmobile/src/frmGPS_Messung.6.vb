@@ -350,9 +350,9 @@ Partial Public Class frmGPS_Messung
             'Mit der Tab-Taste werden die bekannten Punktnummern vervollständigt
 
             If DetailView1.SelectedItem Is txtPNR_N OrElse DetailView1.SelectedItem Is txtPNR_Absteckung OrElse DetailView1.SelectedItem Is txtSG_Punkt_A OrElse DetailView1.SelectedItem Is txtSG_Punkt_E Then
-                ' In point-code mode the last argument is True. In both cases the handler exits
+                ' For Neubestimmung the last argument is True. In both cases the handler exits
                 ' here, so the Tab navigation below never runs for these four fields.
-                If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = cmbPunktCode_Modus.Punktcode Then
+                If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                     '''''''''''''''''''''''''''''''''''''''''''''
                     'Bei Auswahl des Punktcodes in der Punktnummer ist es unverständlich, wenn ein TAB oder Zeilenumbruch erfolgt
                     'Darum wird bei Eingabe des TAB-Tasters der Punktcode in die Bemerkung geschoben und nur der Fokus auf das Bemerkungsfeld geschoben (nicht optimal, aber besser als nur das Verschieben des Fokus auf das Bemerkungsfeld)

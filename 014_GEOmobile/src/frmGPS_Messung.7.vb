@@ -311,7 +311,7 @@ Partial Public Class frmGPS_Messung
         If e.KeyChar = ControlChars.Cr AndAlso DetailView1.Focused Then
             ' A closed combobox keeps its Enter, so leave without handling and skip all later key
             ' processing.
-            If Detailview_Combobox_selektiert(DetailView1) AndAlso DirectCast(DetailView1.SelectedItem, MideVo_Controls.ItemCombobox_MideVo).DroppedDown = False Then
+            If Detailview_Combobox_selektiert(DetailView1) AndAlso DirectCast(DetailView1.SelectedItem, ItemCombobox_MideVo).DroppedDown = False Then
                 Exit Sub
             ElseIf DetailView1.SelectedItem Is txtBemerkungZielpunkt OrElse DetailView1.SelectedItem Is txtABM OrElse DetailView1.SelectedItem Is txtDES _
                 OrElse DetailView1.SelectedItem Is txtGST OrElse DetailView1.SelectedItem Is txtKST OrElse DetailView1.SelectedItem Is txtSH _

@@ -1,3 +1,4 @@
+Imports GEO_mobile.Berechnungsschritt
 Imports NorbeTia.Basis
 Imports NorbeTia.Schnittstellen
 Imports NorbeTia.Formeln

@@ -180,7 +180,7 @@ Partial Public Class frmGPS_Messung
 
         ' Straight-line captures never carry an arc function.
         For Each Linienerfassung As Linienerfassung In _Linienerfassungen
-            If Linienerfassung.Linienfunktion = Geotab.TDTypen.modGeotab.DATLinienfunktionen.Aufnehmen_Gerade Then
+            If Linienerfassung.Linienfunktion = Linienerfassung.eLinienfunktion.Linienpunkt Then
                 Linienerfassung.Bogenfunktion = Linienerfassung.eBogenfunktion.ohne
             End If
         Next
@@ -311,7 +311,7 @@ Partial Public Class frmGPS_Messung
         End If
 
         Select Case Punktcode_in_Combobox
-            Case Berechnungsschritt.mögliche_Punktcodes.Kontrollmessung, Berechnungsschritt.mögliche_Punktcodes.Topografiepunkt, Berechnungsschritt.mögliche_Punktcodes.Topografiepunkt_senkrecht_auf_Achse
+            Case Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt, Berechnungsschritt.mögliche_Punktcodes.Abmarkungskontrolle, Berechnungsschritt.mögliche_Punktcodes.GNSS_Kontrolle
                 'Differenzen zwischen zu berechnenden Koordinaten und aktualisierten Koordinaten (aus Bearbeitungsmodus) in einer Messagebox anzeigen
                 'bei automatischer Bearbeitung könnte so auch manuell eine Abfrage hierzu erfolgen
                 If _Bearbeiten_Automatik_mit_Info = True OrElse _Bearbeiten_Modus = False Then 'Soll ausgeführt werden: Wenn kein Bearbeiten aktiviert ist, oder bei Bearbeiten aktiviert und Info-Ausgabeaktiviert sind
@@ -382,7 +382,7 @@ Partial Public Class frmGPS_Messung
         Dim ctrlBitteWarten_control As ctrlBitteWarten = Nothing
         If Not Automatik Then
             Dim Anzahl_Messungsschritte As Integer
-            Anzahl_Messungsschritte = SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung_zum_Bearbeiten.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
+            Anzahl_Messungsschritte = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung_zum_Bearbeiten.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
 
             ' The progress dialog appears only for manual editing with more than 100 steps.
             If Anzahl_Messungsschritte > 100 Then
@@ -395,7 +395,7 @@ Partial Public Class frmGPS_Messung
         'Einlesen
         Dim Anzahl_Punkte As Integer = 0
         Dim Berechnungschritt_Liste As List(Of Berechnungsschritt)
-        Berechnungschritt_Liste = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID) 'nur diese sind vorhanden
+        Berechnungschritt_Liste = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID) 'nur diese sind vorhanden
         ' Step order from the database defines the point order in _GPS_Punkte. Steps of other
         ' types are ignored.
         For i As Integer = 0 To Berechnungschritt_Liste.Count - 1 'alle Schritte durchlaufen, also Punkte mit Koordinatenbedeutung und GPS nur extrahieren!
@@ -487,7 +487,7 @@ Partial Public Class frmGPS_Messung
         Dim Position_ursprünglich As Integer = Position_aktuell 'aktuelle Position
         ' The commit runs after the Try, so points processed before an exception or an abort are
         ' still committed.
-        SQL_Datenbankzugriff.Transaction_Begin() 'Schnelleres Aktualisieren der Punkte!
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin() 'Schnelleres Aktualisieren der Punkte!
         Try
             For i As Integer = 0 To _GPS_Punkte.Count - 1
                 Position_aktuell = i
@@ -518,7 +518,7 @@ Partial Public Class frmGPS_Messung
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler bei der Neuberechnung der GPS-Punkte!")
         End Try
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
         ' The original position is restored and shown after the loop, including after an abort.
         Position_aktuell = Position_ursprünglich
         Aktuellen_GPS_Punkt_anzeigen(False)

@@ -244,7 +244,7 @@ Partial Public Class frmGPS_Messung
         ' check has still cleared the earlier measurement data.
         XYZ_Koordinatenbutton_aktualisieren()
 
-        If WirdGestartet AndAlso Globale_Objekte.Lizenz.Modul_GPS_Erfassung = enumLizenz_Modul_verfügbar.Nicht_verfügbar Then
+        If WirdGestartet AndAlso Globale_Objekte.Lizenz.Modul_GPS_Erfassung = Softlock.Lizenz.eModulstatus.keine_Lizenz Then
             Me.Messung_läuft = False
             Messagebox_mit_Standardbuttons_anzeigen("Für das Modul 'GPS-Erfassung' liegt keine Lizenz vor!" & Environment.NewLine & Environment.NewLine & _
                                                "Bitte wenden Sie sich an IXRITRA, um eine (Demo-) Lizenz zu erhalten.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
@@ -263,13 +263,13 @@ Partial Public Class frmGPS_Messung
         If WirdGestartet Then
             'Messung starten
             Funktionen.GPS.Messungsverzögerung(Me.cmdMessung_StartStop_SG)
-            Funktionen.Sound_abspielen(Funktionen.Geoint_Sound.Messung_läuft)
+            Funktionen.Sound_abspielen(Funktionen.Midevo_Sound.Messung_läuft)
             Me.cmdMessung_StartStop_SG.Text = "Stop (0)"
             Me.cmdMessung_StartStop_SG.Focus()
         Else
             'Messung beenden
             Nachmessung_prüfen()
-            Funktionen.Sound_abspielen(Funktionen.Geoint_Sound.Messung_beendet)
+            Funktionen.Sound_abspielen(Funktionen.Midevo_Sound.Messung_beendet)
             Me.cmdMessung_StartStop_SG.Text = "Messung starten"
             ' The evaluation at stop uses True and Double.MinValue. The transfer evaluates again
             ' with False and the real antenna height.
@@ -438,7 +438,7 @@ Partial Public Class frmGPS_Messung
         Me._Schrägmessung_durchgeführt = Me._Schrägmessung_Achsabsteckung_durchgeführt
 
         GPS_Messdaten_auswerten(Me._Messung_GGQ, Me._Messung_GGA, Me._Messung_GSA, Me._Messung_LLQ, Me._Messung_GST, False, txtAchsabsteckung_Antennenhöhe.Value)
-        Funktionen.Sound_abspielen(Funktionen.Geoint_Sound.Messung_gespeichert)
+        Funktionen.Sound_abspielen(Funktionen.Midevo_Sound.Messung_gespeichert)
 
         ' The point is saved to the list before a new point is created below.
         Angezeigten_GPS_Punkt_in_Liste_aktualisieren(True, True, False, True)
@@ -516,7 +516,7 @@ Partial Public Class frmGPS_Messung
 #Region "Absteckmodus konfigurieren"
 
 
-    Private Sub cmdAbsteckmodus_Rechtsklick(ByVal sender As GeoInt_Controls.ImageButton_GeoInt) Handles cmdAbsteckmodus.Rechtsklick
+    Private Sub cmdAbsteckmodus_Rechtsklick(ByVal sender As MideVo_Controls.ImageButton_MideVo) Handles cmdAbsteckmodus.Rechtsklick
         Funktionen.GPS.Absteckmodus_konfigurieren(Me.Absteckwerte_Bestimmungsart, Me._Absteckwerte_Bezugsrichtung, Me)
         Me.cmdMessung_StartStop_Absteckung.Focus()
     End Sub

@@ -22,22 +22,22 @@ Partial Public Class frmGPS_Messung
     Inherits MideVo_Controls.Form
 
 #Region "Controls"
-    Friend WithEvents cmbPunktcode_Dummy As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents txtAbsteckung_Antennenhöhe As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents txtAbsteckung_RH As MideVo_Controls.ItemNumeric_MideVo
+    Friend WithEvents cmbPunktcode_Dummy As ItemCombobox_MideVo
+    Friend WithEvents txtAbsteckung_Antennenhöhe As ItemNumeric_MideVo
+    Friend WithEvents txtAbsteckung_RH As ItemNumeric_MideVo
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item22 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item42 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item44 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtAbsteckung_SY As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtAbsteckung_Bemerkung As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents txtAbsteckung_SY As ItemTextBox_MideVo
+    Friend WithEvents txtAbsteckung_Bemerkung As ItemTextBox_MideVo
     Friend WithEvents HeaderAbstPkt_Y As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAbstPkt_X As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item48 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtAchsabsteckung_Antennenhöhe As MideVo_Controls.ItemNumeric_MideVo
+    Friend WithEvents txtAchsabsteckung_Antennenhöhe As ItemNumeric_MideVo
     Friend WithEvents Item45 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtAchsabsteckung_SY As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtAchsabsteckung_Bemerkung As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents txtAchsabsteckung_SY As ItemTextBox_MideVo
+    Friend WithEvents txtAchsabsteckung_Bemerkung As ItemTextBox_MideVo
     Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ImageList_Absteckmodi As System.Windows.Forms.ImageList
     Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
@@ -54,8 +54,8 @@ Partial Public Class frmGPS_Messung
     Friend WithEvents txtKQ_2D_3D_Achsabsteckung_Hochformat As Renvaren.Controls.DetailView.Item
     Friend WithEvents txtDOP_Achsabsteckung_Hochformat As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item49 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMivimextionssatz As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmdMivimextionssatz_Info As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmbMivimextionssatz As ItemCombobox_MideVo
+    Friend WithEvents cmdMivimextionssatz_Info As ItemLink_MideVo
     Friend WithEvents ImageList_FixStatus64 As System.Windows.Forms.ImageList
     Friend WithEvents ImageList_Verbindung32 As System.Windows.Forms.ImageList
     Friend WithEvents ImageList_Sat_S64 As System.Windows.Forms.ImageList
@@ -64,25 +64,25 @@ Partial Public Class frmGPS_Messung
     Friend WithEvents ItemAbsteckung_Ergebnis_dS_Hochformat As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemAbsteckung_Ergebnis_dZ_Hochformat As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdBogenschnitt As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmbAchse As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbAchse As ItemCombobox_MideVo
     Friend WithEvents Item51 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdAchse_Maße As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAchse_Löschen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAchse_Hinzu As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents ItemPageBreak_Antennentest As MideVo_Controls.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_Antennentest As ItemPageBreak_MideVo
     Friend WithEvents HeaderAntennentest As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAntennentest2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPic_Satelliten_Summe_Antennentest As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Antennenstatus_Antennentest As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Datenstatus_Antennentest As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPic_Fix_Antennentest As MideVo_Controls.ItemPicture_MideVo
+    Friend WithEvents ItemPic_Satelliten_Summe_Antennentest As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Antennenstatus_Antennentest As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Datenstatus_Antennentest As ItemPicture_MideVo
+    Friend WithEvents ItemPic_Fix_Antennentest As ItemPicture_MideVo
     Friend WithEvents txtKQ_2D_3D_Antennentest As Renvaren.Controls.DetailView.Item
     Friend WithEvents txtDOP_Antennentest As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item52 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item53 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdAntennentest As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdAntennentest As ItemLink_MideVo
     Friend WithEvents itmEpochen_Antennentest As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtEpochen_Antennentest As MideVo_Controls.ItemNumeric_MideVo
+    Friend WithEvents txtEpochen_Antennentest As ItemNumeric_MideVo
     Friend WithEvents itmDurchläufe_Antennentest As Renvaren.Controls.DetailView.Item
     Friend WithEvents ListBox_Antennentest As System.Windows.Forms.ListBox
     Friend WithEvents cmdPunktverschub As MideVo_Controls.ImageButton_MideVo
@@ -91,11 +91,11 @@ Partial Public Class frmGPS_Messung
     Friend WithEvents ItemAGLinienartOben As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemAGLinienartUnten As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdAGDialog As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents itmAGLinienart As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents itmAGLinienart As ItemTextBox_MideVo
     Friend WithEvents cmdAGLinienarten As frmGPS_Messung.AGLinienartenButton
     Friend WithEvents cmdAGLinienfunktion As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAGBogenfunktion As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents cmbTopografieModus As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbTopografieModus As ItemCombobox_MideVo
     Friend WithEvents itmAntennentyp As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdFoto As MideVo_Controls.ImageButton_MideVo
 #End Region
@@ -105,11 +105,7 @@ Partial Public Class frmGPS_Messung
     ' Variable zum Event-Handling bei berechtigten bzw. ungewollten Auslösungen durch CheckedChanged_Invokes oder Klicks
     Private _Verarbeite_Tastendruck As Boolean
     Private _Position_aktuell As Integer
-    ''' <summary>
-    ''' This field is Nothing until a list is assigned. Calling Add or Count before then throws
-    ''' NullReferenceException.
-    ''' </summary>
-    Private _GPS_Punkte As List(Of GPS_Punkt)
+    Private _GPS_Punkte As List(Of GPS_Punkt) = New List(Of GPS_Punkt)
 
 #Region "Berechnung bearbeiten"
     ''' <summary>
@@ -149,12 +145,11 @@ Partial Public Class frmGPS_Messung
 
 #Region "Variablen zur Prüfung der Achsabsteckung"
     ''' <summary>
-    ''' Arrays declared this way are Nothing until assigned. This array and the two below it are
-    ''' separate arrays, so their lengths are not tied together by the declaration.
+    ''' With an upper bound of 2, each of these arrays holds three entries, indices 0 to 2.
     ''' </summary>
-    Private _Achsabsteckung_Punkt As Punkt()
-    Private _Achsabsteckung_Punkt_Lagen As Lage()
-    Private _Achsabsteckung_Punkt_Höhen As Höhe()
+    Private _Achsabsteckung_Punkt(2) As Punkt
+    Private _Achsabsteckung_Punkt_Lagen(2) As Lage
+    Private _Achsabsteckung_Punkt_Höhen(2) As Höhe
 #End Region
 
     Private _Messung_läuft As Boolean
@@ -163,16 +158,9 @@ Partial Public Class frmGPS_Messung
     ''' <summary>
     ''' Dateinamen der evtl. per Foto erfaßten Punktbezeichnung oder -attribute
     ''' </summary>
-    Private _Foto_Dateinamen As List(Of String)
-    ''' <summary>
-    ''' This list is Nothing until assigned, just like the list for the survey step above. Each step
-    ''' keeps its own photo file names.
-    ''' </summary>
-    Private _Foto_Dateinamen_Absteckung As List(Of String)
-    ''' <summary>
-    ''' This list is Nothing until assigned, separate from the other two photo lists.
-    ''' </summary>
-    Private _Foto_Dateinamen_Achsabsteckung As List(Of String)
+    Private _Foto_Dateinamen As List(Of String) = New List(Of String)
+    Private _Foto_Dateinamen_Absteckung As List(Of String) = New List(Of String)
+    Private _Foto_Dateinamen_Achsabsteckung As List(Of String) = New List(Of String)
 #End Region
 
 #Region "Variablen zur Automatisierten Speicherung"
@@ -200,10 +188,7 @@ Partial Public Class frmGPS_Messung
     ''' </summary>
     Public Anzahl_Punkte_berechnet As Integer
 
-    ''' <summary>
-    ''' This starts at 0 until assigned.
-    ''' </summary>
-    Private _XY_Maximale_Anzahl_Zeichen As Integer
+    Private _XY_Maximale_Anzahl_Zeichen As Integer = 7
 
 
 #Region "Absteckungvariablen"
@@ -214,14 +199,10 @@ Partial Public Class frmGPS_Messung
     Private _Absteckpunkt_Lage As Lage
     Private _Absteckpunkt_Höhe As Höhe
     Private _Absteckwerte_Bezugsrichtung As Double
-    Private _Absteckwerte_Bestimmungsart As Absteckwerte_mögliche_Bestimmungsarten
-    ''' <summary>
-    ''' This list and the two below it are separate objects. Each must be created before anything is
-    ''' appended, and nothing here ties their lengths together.
-    ''' </summary>
-    Private _Absteckung_dQ_während_Messung As List(Of Double)
-    Private _Absteckung_dL_während_Messung As List(Of Double)
-    Private _Absteckung_dZ_während_Messung As List(Of Double)
+    Private _Absteckwerte_Bestimmungsart As Absteckwerte_mögliche_Bestimmungsarten = Absteckwerte_mögliche_Bestimmungsarten.Nord
+    Private _Absteckung_dQ_während_Messung As List(Of Double) = New List(Of Double)
+    Private _Absteckung_dL_während_Messung As List(Of Double) = New List(Of Double)
+    Private _Absteckung_dZ_während_Messung As List(Of Double) = New List(Of Double)
 
     Private _Absteckung_Reiter_Verlassen_Prüfung_läuft As Boolean
     Private _Achsabsteckung_Reiter_Verlassen_Prüfung_läuft As Boolean
@@ -235,23 +216,23 @@ Partial Public Class frmGPS_Messung
     ''' <summary>
     ''' enthält alle empfangenen GPS-positions-Datensätze zur Durchsicht (auch die zur Positionsbestimmung verwendeten)
     ''' </summary>
-    Private _Messung_GGQ As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _Messung_GGQ As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
     ''' <summary>
     ''' enthält alle empfangenen GPS-positions-Datensätze zur Durchsicht (auch die zur Positionsbestimmung verwendeten)
     ''' </summary>
-    Private _Messung_LLQ As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _Messung_LLQ As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
     ''' <summary>
     ''' Enthalten alle empfangenen Fix-Informationen zusätzlich zu GGQ- und LLQ-Sätzen
     ''' </summary>
-    Private _Messung_GGA As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _Messung_GGA As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
     ''' <summary>
     '''Enthält Satellitendaten
     ''' </summary>
-    Private _Messung_GSA As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _Messung_GSA As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
     ''' <summary>
     ''' Liste der empfangenen Sigma-Werte für Qualitätskontrolle und Undulation im Osterwert-Empänger
     ''' </summary>
-    Private _Messung_GST As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _Messung_GST As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
 
     ''' <summary>
     ''' Hält die letzte Messung verwendeten GGQ für die Auswertung fest
@@ -295,11 +276,7 @@ Partial Public Class frmGPS_Messung
 #End Region
 
 #Region "Speicher"
-    ''' <summary>
-    ''' A Stopwatch is a reference type, so this field is Nothing until an instance is created.
-    ''' Elapsed stays at zero until Start is called.
-    ''' </summary>
-    Private _Speicher_aufräumen As Stopwatch
+    Private _Speicher_aufräumen As Stopwatch = New Stopwatch
     ''' <summary>
     ''' A Const is fixed at compile time and cannot be set per device or per project at run time.
     ''' </summary>
@@ -338,7 +315,7 @@ Partial Public Class frmGPS_Messung
     ''' In diesem Feld werden die gesammelten Daten der GPS-Messung zwischengespeichert
     ''' </summary>
     ''' <remarks>Bearbeiten: gespeicherte Messungen als Kopie</remarks>
-    Private _GPS_Daten As List(Of NorbeTia.GNSS.GNSS_Datensatz)
+    Private _GPS_Daten As List(Of NorbeTia.GNSS.GNSS_Datensatz) = New List(Of NorbeTia.GNSS.GNSS_Datensatz)
     ''' <summary>
     ''' Hält fest, mit welcher PNR der aktuelle Punkt gemmessen wird - für das Abbrechen der Messung
     ''' </summary>
@@ -354,15 +331,15 @@ Partial Public Class frmGPS_Messung
 #Region "Satellitendaten"
 
     ''' <summary> Hält in der GPS-Messung die letzte Libellenstellung fest </summary>
-    Private _letzter_LibellenWinkel_X As Double
+    Private _letzter_LibellenWinkel_X As Double = Double.MaxValue
     ''' <summary> Hält in der GPS-Messung die letzte Libellenstellung fest </summary>
-    Private _letzter_LibellenWinkel_Y As Double
+    Private _letzter_LibellenWinkel_Y As Double = Double.MaxValue
 
 #End Region
 
 #Region "Statusvariablen für Wertübernahme bei Verbindungsfehler"
-    Private _letzte_Anzahl_Satelliten_Gesamt As Integer
-    Private _letzter_Fix_Status As Integer
+    Private _letzte_Anzahl_Satelliten_Gesamt As Integer = -1
+    Private _letzter_Fix_Status As Integer = -1
     Private _letzter_Antennen_Status As Boolean
     Private _letzter_Daten_Status As Boolean
 
@@ -391,17 +368,13 @@ Partial Public Class frmGPS_Messung
     ''' the indexer overwrites the existing entry. Reading a missing key through the indexer throws
     ''' KeyNotFoundException, whereas TryGetValue does not.
     ''' </summary>
-    Private _PNR_gemittelte_Koordinaten As Dictionary(Of String, PNR_gemittelte_Koordinaten)
+    Private _PNR_gemittelte_Koordinaten As Dictionary(Of String, PNR_gemittelte_Koordinaten) = New Dictionary(Of String, PNR_gemittelte_Koordinaten)
     ''' <summary>
     ''' Hält fest, mit welcher PNR der aktuelle Punkt gemessen wird - für das Abbrechen der Messung
     ''' </summary>
     Private _zuletzt_gemessene_PNR_Achsabsteckung As String
 
-    ''' <summary>
-    ''' This is Nothing until created, like the stopwatch above. A stopped Stopwatch keeps its
-    ''' accumulated Elapsed value until Reset or Restart is called.
-    ''' </summary>
-    Private _cmdMessung_StartStop_KlickDauer As System.Diagnostics.Stopwatch
+    Private _cmdMessung_StartStop_KlickDauer As System.Diagnostics.Stopwatch = New Stopwatch
 
 
 #Region "Einstellungsbereich dynamisch einblenden"
@@ -431,16 +404,10 @@ Partial Public Class frmGPS_Messung
     Private _Punktverschub_Richtung As Double
 #End Region
     Private _cmdAGLinienarten_MouseClick_Handled As Boolean
-    ''' <summary>
-    ''' This is Nothing until assigned, the same as the other list fields.
-    ''' </summary>
-    Private _Linienerfassungen As List(Of Linienerfassung)
+    Private _Linienerfassungen As List(Of Linienerfassung) = New List(Of Linienerfassung)
     Private _Fotos_vorhanden_Cache As Boolean
 
-    ''' <summary>
-    ''' This starts at underlying value 0 until assigned, the same as AchsabsteckungZModus below.
-    ''' </summary>
-    Private AbsteckungZModus As eAbsteckungZ
-    Private AchsabsteckungZModus As eAchsabsteckungZ
+    Private AbsteckungZModus As eAbsteckungZ = eAbsteckungZ.DeltaZ
+    Private AchsabsteckungZModus As eAchsabsteckungZ = eAchsabsteckungZ.DeltaZ
 
 End Class

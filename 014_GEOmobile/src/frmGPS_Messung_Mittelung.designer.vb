@@ -20,7 +20,7 @@ Partial Class frmGPS_Messung_Mittelung
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmGPS_Messung_Mittelung))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item
         Me.itmPNR = New Renvaren.Controls.DetailView.Item
         Me.Item4 = New Renvaren.Controls.DetailView.Item
@@ -630,7 +630,7 @@ Partial Class frmGPS_Messung_Mittelung
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents itmMittel_Y As Renvaren.Controls.DetailView.Item

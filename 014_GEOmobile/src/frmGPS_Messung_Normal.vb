@@ -93,7 +93,7 @@ Partial Public Class frmGPS_Messung
 
 #Region " Automatik-Tests "
    Private Sub TEST_Automatik_Messung()
-      SendKeys("{F2}")
+      Funktionen.SendKeys("{F2}")
       System.Threading.Thread.Sleep(500)
       Application.DoEvents()
       System.Threading.Thread.Sleep(500)
@@ -149,8 +149,8 @@ Partial Public Class frmGPS_Messung
 
             ' The test may change the connection state, so the status and battery display are
             ' refreshed afterwards.
-            Zeige_Verbindung_Antenne()
-            Zeige_Verbindung_Daten()
+            Zeige_Verbindung_Antenne(GPS_Antenne.Antenne_verbunden)
+            Zeige_Verbindung_Daten(GPS_Antenne.Echtzeitkorrekturen_verbunden)
 
             Antenne_prüfe_Batterieanzeige()
 
@@ -334,14 +334,14 @@ Abbruch:
                      Exit For
                   End If
                Next
-               Mivimextionssatz_Auswahl_anzeigen()
+               Mivimextionssatz_Auswahl_anzeigen(True)
             Else
                Mivimextionssatz_Auswahl_anzeigen(False)
             End If
 
             If _ctrlGNSS_allgemeine_Einstellungen.Dirty Then
                If Mivimextionssatz_geaendert OrElse Höhenoffset_geaendert Then
-                  Dim Berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen()
+                  Dim Berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen()
                   For i_Berechnung As Integer = 0 To Berechnungen.Count - 1
                      ' One GPS capture calculation is enough to show the notes, so the loop
                      ' ends after the first match and each message appears at most once.

@@ -20,7 +20,7 @@ Partial Class frmGPS_Messung_Punktverschub
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmGPS_Messung_Punktverschub))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.HeaderErgebnis = New Renvaren.Controls.DetailView.Item()
@@ -371,7 +371,7 @@ Partial Class frmGPS_Messung_Punktverschub
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo

@@ -20,7 +20,7 @@ Partial Class frmGPS_Messung_Referenzhöhen
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmGPS_Messung_Referenzhöhen))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item
         Me.Item1 = New Renvaren.Controls.DetailView.Item
         Me.itmGrößteAbweichung = New Renvaren.Controls.DetailView.Item

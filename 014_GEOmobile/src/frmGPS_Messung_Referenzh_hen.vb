@@ -21,7 +21,7 @@ Public Class frmGPS_Messung_Referenzhöhen
         ' kept so backward navigation still works.
         If (e.KeyCode <> Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB) Then
             e.Handled = True
-            SendKeys(If(e.Shift, "+", "") & "{TAB}")
+            Funktionen.SendKeys(If(e.Shift, "+", "") & "{TAB}")
         ElseIf Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_F6 Then
             e.Handled = True
             Zeige_TelemetrieTachymeter_Menü(Me, False, False)

@@ -259,7 +259,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
                 ' The new-point field gets the extra completion option only when the combobox is
                 ' set to new point.
                 If DetailView1.SelectedItem Is txtPNR_N AndAlso
-                       Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+                       Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                     PNR_Vervollständigen(True, False, True, True)
                 Else
                     PNR_Vervollständigen(True, False, True, False)

@@ -47,10 +47,10 @@ Handles Me.KeyPress
                 ' The same flag is raised and lowered around every change of focus or selection
                 ' that this form makes itself.
                 _Verarbeite_Tastendruck = True
-                If Not _Bearbeiten_Modus AndAlso Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen = Geräte_Bildschirmtastaturen.Keine Then
+                If Not _Bearbeiten_Modus AndAlso Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen = Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine Then
                     If DetailView1.Focused Then
                         If DetailView1.SelectedItem Is .txtPNR_1 OrElse
-Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen <> Geräte_Bildschirmtastaturen.Keine AndAlso
+Globale_Objekte.INI_Werte.Bildschirmtastatur_anzeigen <> Globale_Objekte.INI_Werte_Klasse.enum_Bildschirmtastatur_anzeigen.keine AndAlso
 DetailView1.SelectedItem Is Nothing Then
                             'geht nicht weiter zurück als PNR1 bzw. DetailView-Auswahl
                             .DialogResult = DialogResult.Cancel

@@ -802,7 +802,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
         Select Case _Neupunkte(Position_aktuell).Punktcode
 
             ' A control point is recomputed each time it is shown.
-            Case Berechnungsschritt.mögliche_Punktcodes.KP
+            Case Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt
                 Berechnen()
 
             Case Else

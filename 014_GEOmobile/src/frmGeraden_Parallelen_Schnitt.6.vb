@@ -216,7 +216,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
 
 
         'Prüfen, ob bei Punkt "alle" Werte vorhanden sind:
-        If akt_Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+        If akt_Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
             Dim warnung_senden As Boolean = False
             Dim noch_geschlossen As Boolean = False
 
@@ -229,7 +229,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
                 If wurde_geändert = True OrElse alle_Punkte_Prüfen = False Then
                     If akt_Neupunkt.PNR <> "" AndAlso akt_Neupunkt.PNR <> "0" Then
 
-                        If akt_Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+                        If akt_Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
 
                             If _Bearbeiten_Modus = False Then 'Vermessungsdifferenzprüfung nur bei Neuberechnung
 

@@ -40,9 +40,8 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
     Private _Lotfußpunkt_Modus As Boolean = False
     Private _PNR_N_zuletzt_in_Vervollständigung As String = ""
     Private _PNR_wird_vervollständigt As Boolean = False
-    Private Shadows Auswahlhilfe As New ctrlAuswahlhilfe
     Private Shadows _Auswahlhilfe_angezeigt As Boolean = False
-    Private Shadows _Auswahlhilfe_Item As DetailView.Item = Nothing
+    Private Shadows _Auswahlhilfe_Item As Renvaren.Controls.DetailView.Item = Nothing
     Private _txtPNR_LostFocus_läuft As Boolean = False
     Private _Neupunkt_Anzeige_wird_aufgebaut As Boolean = False
     Private _Berechnung_Läuft As Boolean = False
@@ -266,7 +265,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
 
         Select Case NP.Punktcode
             Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
-                Punkt_Global_aktualisieren(Neupunkt_zu_MideVoPunkt(NP), False, False, -1)
+                Punkt_Global_aktualisieren(Neupunkt_zu_GeoIntPunkt(NP), False, False, -1)
         End Select
     End Sub
 

@@ -18,30 +18,30 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_PNR As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_PNR As ItemTextBox_MideVo
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_DY As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DX As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DZ As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DY As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DX As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DZ As ItemTextBox_MideVo
     Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMittel_Auswahl As GEO_mobile.ItemCombobox_MideVo
-    Friend WithEvents cmbNeupunktArt As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbMittel_Auswahl As ItemCombobox_MideVo
+    Friend WithEvents cmbNeupunktArt As ItemCombobox_MideVo
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPicture_Speichern1 As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern2 As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern11 As GEO_mobile.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern12 As GEO_mobile.ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern1 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern2 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern11 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern12 As ItemPicture_MideVo
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_N As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents txtPNR_1 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_2 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_3 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_4 As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_N As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents cmdNeupunktposition As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmbNeupunktArt_Dummy As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmdPNR_N As ItemLink_MideVo
+    Friend WithEvents txtPNR_1 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_2 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_3 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_4 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_N As ItemTextBox_MideVo
+    Friend WithEvents cmdNeupunktposition As ItemLink_MideVo
+    Friend WithEvents cmbNeupunktArt_Dummy As ItemCombobox_MideVo
     Friend WithEvents Item1_XY As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item2_XY As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3_XY As Renvaren.Controls.DetailView.Item

@@ -25,7 +25,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
         If e.KeyCode <> Keys.Tab _
                 AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then
             e.Handled = True
-            SendKeys(If(e.Shift, "+", "") & "{TAB}")
+            Funktionen.SendKeys(If(e.Shift, "+", "") & "{TAB}")
             Exit Sub
         End If
 
@@ -373,7 +373,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
         ' Punkt wurde in Komma gewandelt
         If e.KeyChar = "." AndAlso System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator = "," Then
             e.Handled = True
-            SendKeys(",")
+            Funktionen.SendKeys(",")
             Exit Sub
         End If
 

@@ -1,8 +1,6 @@
 Partial Public Class frmKreis_Geraden_Schnitt
     Inherits MideVo_Controls.Form
 
-    Private Property Position_aktuell As Integer
-    Private Property Punktcode_in_Combobox As Berechnungsschritt.mögliche_Punktcodes
 
     Private Function Neue_Berechnung_beginnen_Abfrage() As Boolean
         '-------------------------------------------------------------------------------
@@ -180,7 +178,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
 
             ' Only new points and control points are recalculated on display.
             Select Case _Neupunkte(Position_aktuell).Punktcode
-                Case Berechnungsschritt.mögliche_Punktcodes.Neupunkt, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt
+                Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt
                     Berechnen()
             End Select
 
@@ -350,7 +348,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
 
         Dim Neupunkt_geändert As Boolean = wurde_aktueller_Punkt_geändert(Neupunkt_zuvor, Neupunkt, False)
 
-        If Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+        If Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
             'Ermittlung der Neupunkt-Differenzen:
             Dim PNR As String = Neupunkt.PNR
             Dim BerechnungsschrittID As Integer = Neupunkt.Berechnungsschritt_ID
@@ -419,13 +417,13 @@ Partial Public Class frmKreis_Geraden_Schnitt
                 If Neupunkt.PNR <> "" AndAlso Neupunkt.PNR <> "0" Then
                     'SQL-Transaction:
                     If alle_Punkte_Prüfen Then
-                        SQL_Datenbankzugriff.Transaction_Begin()
+                        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                     End If
                     'Punkt in Punktspeicher speichern:
                     Punkt_im_Punktspeicher_speichern(Neupunkt)
                     'SQL-Transaction:
                     If alle_Punkte_Prüfen Then
-                        SQL_Datenbankzugriff.Transaction_Commit()
+                        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                     End If
                 End If
             End If
@@ -466,7 +464,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
         End If
         Punkt.ALKIS_Objektart = NorbeTia.Basis.Funktionen.Objektart_OA_zu_ComboboxIndex(NP.OA_SelectedIndex)
 
-        Funktionen.Neupunkt_zu_MIDEVO_Punkt_Lagen_und_Höhen_Beibehalten(Funktionen.Ermittle_Punkt_zu_PNR(NP.PNR, -1), Punkt, Parameter.LST, Parameter.HST)
+        Funktionen.Neupunkt_zu_GEOINT_Punkt_Lagen_und_Höhen_Beibehalten(Funktionen.Ermittle_Punkt_zu_PNR(NP.PNR, -1), Punkt, Parameter.LST, Parameter.HST)
 
         ' Without an accuracy level, a default is derived from those reference positions that are
         ' present.

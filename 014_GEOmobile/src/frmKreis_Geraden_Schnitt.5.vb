@@ -21,7 +21,6 @@ Partial Public Class frmKreis_Geraden_Schnitt
     Private _Speichern_Status_initialisiert As Boolean = False
     Private _PNR_N_zuletzt_in_Vervollständigung As String = ""
     Private _PNR_wird_vervollständigt As Boolean = False
-    Private Auswahlhilfe As New ctrlAuswahlhilfe
     Private _Auswahlhilfe_angezeigt As Boolean = False
     Private _Auswahlhilfe_Item As Item = Nothing
     Private _txtPNR_LostFocus_läuft As Boolean = False
@@ -30,29 +29,6 @@ Partial Public Class frmKreis_Geraden_Schnitt
     Private _Wechsle_zu_Neupunkt_Button_geklickt As Boolean = False
     Private _Seite1_dirty As Boolean = False
 
-    ''' <summary>
-    ''' One computed new point as held in memory. Berechnungsschritt_ID links it to its saved step
-    ''' and stays 0 until the first save.
-    ''' </summary>
-    Private Class Neupunkt
-        Public PNR As String
-        Public Punktcode As Berechnungsschritt.mögliche_Punktcodes
-        Public Parallelpunkt1_PNR As String
-        Public Raute1 As Double
-        Public Radius As Double
-        Public X As Double
-        Public Y As Double
-        Public Z As Double
-
-        Public SY As String
-        Public OA As String
-        Public OA_SelectedIndex As Integer
-        Public KST As String
-        Public GST As String
-        Public DES As String
-        Public ABM As String
-        Public Berechnungsschritt_ID As Long
-    End Class
 
 #End Region
 
@@ -161,7 +137,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
         _Neupunkte.Clear()
 
         'Berechnungsschritte aus DB holen und durchlaufen
-        Dim alle_Berechnungen As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim alle_Berechnungen As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
 
         If alle_Berechnungen.Count > 0 Then
             For i = 0 To alle_Berechnungen.Count - 1

@@ -23,15 +23,15 @@ Partial Class frmKreis_Geraden_Schnitt
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_1 As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdPNR_1 As ItemLink_MideVo
     Friend WithEvents Header1Pkt_Y As Renvaren.Controls.DetailView.Item
     Friend WithEvents Header1Pkt_X As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_2 As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdPNR_2 As ItemLink_MideVo
     Friend WithEvents Header2Pkt_Y As Renvaren.Controls.DetailView.Item
     Friend WithEvents Header2Pkt_X As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_3 As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdPNR_3 As ItemLink_MideVo
     Friend WithEvents Header3Pkt_Y As Renvaren.Controls.DetailView.Item
     Friend WithEvents Header3Pkt_X As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
@@ -39,51 +39,51 @@ Partial Class frmKreis_Geraden_Schnitt
     Friend WithEvents lbDY As Renvaren.Controls.DetailView.Item
     Friend WithEvents lbDX As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item10 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdSeiteWechseln As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents ItemPageBreak1 As MideVo_Controls.ItemPageBreak_MideVo
+    Friend WithEvents cmdSeiteWechseln As ItemLink_MideVo
+    Friend WithEvents ItemPageBreak1 As ItemPageBreak_MideVo
     Friend WithEvents HeaderNeupunkte As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtRaute1 As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents txtRadius As MideVo_Controls.ItemNumeric_MideVo
+    Friend WithEvents txtRaute1 As ItemNumeric_MideVo
+    Friend WithEvents txtRadius As ItemNumeric_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
     Friend WithEvents lbYX As Renvaren.Controls.DetailView.Item
     Friend WithEvents lbZ As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item12 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbOA As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents txtSY As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtABM As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents txtGST As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents txtDES As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents txtKST As MideVo_Controls.ItemNumeric_MideVo
-    Friend WithEvents ItemPageBreak2 As MideVo_Controls.ItemPageBreak_MideVo
+    Friend WithEvents cmbOA As ItemCombobox_MideVo
+    Friend WithEvents txtSY As ItemTextBox_MideVo
+    Friend WithEvents txtABM As ItemNumeric_MideVo
+    Friend WithEvents txtGST As ItemNumeric_MideVo
+    Friend WithEvents txtDES As ItemNumeric_MideVo
+    Friend WithEvents txtKST As ItemNumeric_MideVo
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
     Friend WithEvents cmdLöschen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdHinzu As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdRechtsNeu As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdLinksNeu As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_PNR As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_PNR As ItemTextBox_MideVo
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_DY As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DX As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DZ As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DY As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DX As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DZ As ItemTextBox_MideVo
     Friend WithEvents Item13 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMittel_Auswahl As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmbNeupunktArt As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbMittel_Auswahl As ItemCombobox_MideVo
+    Friend WithEvents cmbNeupunktArt As ItemCombobox_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPicture_Speichern1 As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern2 As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern11 As MideVo_Controls.ItemPicture_MideVo
-    Friend WithEvents ItemPicture_Speichern12 As MideVo_Controls.ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern1 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern2 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern11 As ItemPicture_MideVo
+    Friend WithEvents ItemPicture_Speichern12 As ItemPicture_MideVo
     Friend WithEvents Item14 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item15 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item16 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPNR_N As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents txtPNR_1 As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_2 As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_3 As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents txtPNR_N As MideVo_Controls.ItemTextBox_MideVo
-    Friend WithEvents cmdNeupunktposition As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmbNeupunktArt_Dummy As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmdPNR_N As ItemLink_MideVo
+    Friend WithEvents txtPNR_1 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_2 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_3 As ItemTextBox_MideVo
+    Friend WithEvents txtPNR_N As ItemTextBox_MideVo
+    Friend WithEvents cmdNeupunktposition As ItemLink_MideVo
+    Friend WithEvents cmbNeupunktArt_Dummy As ItemCombobox_MideVo
     Friend WithEvents Item1_XY As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item2_XY As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3_XY As Renvaren.Controls.DetailView.Item

@@ -20,17 +20,17 @@ Partial Class frmLinienerfassung
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLinienerfassung))
-        Me.DetailView_MideVo1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView_MideVo1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.Item7 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNRAnschluss = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPNRAnschluss = New ItemTextBox_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNRAbschluss = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPNRAbschluss = New ItemTextBox_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
         Me.chkParallel = New Renvaren.Controls.DetailView.ItemCheckBox()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.txtParallel = New GEO_mobile.ItemNumeric_MideVo()
+        Me.txtParallel = New ItemNumeric_MideVo()
         Me.HeaderMeter = New Renvaren.Controls.DetailView.Item()
         Me.cmdAbbrechen = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdOK = New MideVo_Controls.ImageButton_MideVo()
@@ -556,7 +556,7 @@ Partial Class frmLinienerfassung
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView_MideVo1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView_MideVo1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo
@@ -571,12 +571,12 @@ Partial Class frmLinienerfassung
     Friend WithEvents cmdLinieLöschen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdPNRAnschluss As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdPNRAbschluss As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents txtPNRAnschluss As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtPNRAbschluss As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPNRAnschluss As ItemTextBox_MideVo
+    Friend WithEvents txtPNRAbschluss As ItemTextBox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents chkParallel As Renvaren.Controls.DetailView.ItemCheckBox
-    Friend WithEvents txtParallel As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtParallel As ItemNumeric_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderMeter As Renvaren.Controls.DetailView.Item

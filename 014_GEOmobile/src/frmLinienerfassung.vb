@@ -165,7 +165,7 @@ Public Class frmLinienerfassung
                                         Case Linienerfassung.eLinienfunktion.Linienpunkt
                                             idx = i
                                         Case Linienerfassung.eLinienfunktion.Linienende,
-                                              Linienerfassung.eLinienfunktion.Linie_schließen
+                                              Linienerfassung.eLinienfunktion.Linienschluss
                                             If idx >= 0 Then
                                                 Return idx
                                             Else
@@ -191,7 +191,7 @@ Public Class frmLinienerfassung
                                         Case Linienerfassung.eLinienfunktion.Linienpunkt
                                             idx = i
                                         Case Linienerfassung.eLinienfunktion.Linienende,
-                                              Linienerfassung.eLinienfunktion.Linie_schließen
+                                              Linienerfassung.eLinienfunktion.Linienschluss
                                             If idx >= 0 Then
                                                 Return idx
                                             Else
@@ -227,7 +227,7 @@ Public Class frmLinienerfassung
             'hier wird das komplette Verhalten von Tab gesteuert. Windows macht selbst rein nichts!
             If e.KeyCode <> Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then
                 e.Handled = True
-                SendKeys(If(e.Shift, "+", "") & "{TAB}")
+                Funktionen.SendKeys(If(e.Shift, "+", "") & "{TAB}")
             ElseIf Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_F6 Then
                 e.Handled = True
                 Zeige_TelemetrieTachymeter_Menü(Me, False, False)
@@ -423,7 +423,7 @@ Public Class frmLinienerfassung
 
                 ElseIf e.KeyChar = "." AndAlso System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator = "," Then
                     e.Handled = True
-                    SendKeys(",")
+                    Funktionen.SendKeys(",")
                 End If
             End If
         End If
@@ -598,13 +598,13 @@ Public Class frmLinienerfassung
             Cursor_Waitcursor()
 
             'Bestehende Linienerfassungen durchsuchen (StringCompare mit Linienart)
-            Dim Berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen("")
+            Dim Berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen("")
             For Each B As Berechnung In Berechnungen
                 Select Case B.Typ
-                    Case Berechnung.Typdefinitionen.GNSS_Objektdaten,
-                         Berechnung.Typdefinitionen.Polar_Objektdaten
+                    Case Berechnung.Typdefinitionen.GPS_erfassen,
+                         Berechnung.Typdefinitionen.Ziele_erfassen
 
-                        Dim BSchritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(B.ID)
+                        Dim BSchritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(B.ID)
                         For Each BS As Berechnungsschritt In BSchritte
                             'Den aktuellen Berechnungsschritt selber darf man löschen, da ja der ganze Dialog (mit ggf. neuen Linienerfassungen) nochmal neu geladen wird!
                             If BS.ID <> _BerechnungsschrittID Then

@@ -470,7 +470,7 @@ Partial Public Class frmMain
                 Globale_Objekte.SQL_Datenbank.Init_Datenbank(Datenbank_Temporär_Pfad, BitteWarten, Nothing, True)
 
                 'Datenbanken von DortaNor nicht öffnen
-                If Not String.IsNullOrEmpty(SQL_Datenbankzugriff.getParameter("DortaNor", "")) Then
+                If Not String.IsNullOrEmpty(Globale_Objekte.SQL_Datenbankzugriff.getParameter("DortaNor", "")) Then
                     Messagebox_mit_Standardbuttons_anzeigen("Bei dem Projekt handelt es sich um eine DortaNor-Datenbank:" & Environment.NewLine & Environment.NewLine & "Diese kann mit NorbeTia nicht geöffnet werden.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
                     ' The user has already been told, so the message "Version" tells the Catch
                     ' block not to show a second error dialog.
@@ -478,7 +478,7 @@ Partial Public Class frmMain
                 End If
 
                 'Projektversion prüfen
-                Projektversion = SQL_Datenbankzugriff.getParameter("Version_MIDEVO", "")
+                Projektversion = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Version_MIDEVO", "")
                 If Projektversion.Trim <> "" Then
                     ' New Version throws on a string that is not a valid version, and that lands
                     ' in the generic error dialog. An empty or blank stored version skips all
@@ -501,7 +501,7 @@ Partial Public Class frmMain
                 End If
                 ' The current program version is written even after the user agreed to open a
                 ' project from a newer version, so the stored version can go down.
-                SQL_Datenbankzugriff.setParameter("Version_MIDEVO", Assembly.GetExecutingAssembly().GetName().Version.ToString())
+                Globale_Objekte.SQL_Datenbankzugriff.setParameter("Version_MIDEVO", Assembly.GetExecutingAssembly().GetName().Version.ToString())
 
                 BitteWarten.itmInfotext.Text = "lade Punkte..."
                 BitteWarten.PerformStep(1)
@@ -517,19 +517,19 @@ Partial Public Class frmMain
                                        Select Case Index
                                            Case 0
                                                Using Verbindung As SQLiteConnection = Globale_Objekte.SQL_Datenbank.SQL_Connection_aufbauen()
-                                                   Punkte = SQL_Datenbankzugriff.getPunkte(Nothing, Verbindung)
+                                                   Punkte = Globale_Objekte.SQL_Datenbankzugriff.getPunkte(Nothing, Verbindung)
                                                End Using
                                            Case 1
                                                Using Verbindung As SQLiteConnection = Globale_Objekte.SQL_Datenbank.SQL_Connection_aufbauen()
-                                                   Linien_aus_DB = SQL_Datenbankzugriff.getLinien(Verbindung, False)
+                                                   Linien_aus_DB = Globale_Objekte.SQL_Datenbankzugriff.getLinien(Verbindung, False)
                                                End Using
                                            Case 2
                                                Using Verbindung As SQLiteConnection = Globale_Objekte.SQL_Datenbank.SQL_Connection_aufbauen()
-                                                   Beschriftungen_aus_DB = SQL_Datenbankzugriff.getBeschriftungen(Verbindung)
+                                                   Beschriftungen_aus_DB = Globale_Objekte.SQL_Datenbankzugriff.getBeschriftungen(Verbindung)
                                                End Using
                                            Case 3
                                                Using Verbindung As SQLiteConnection = Globale_Objekte.SQL_Datenbank.SQL_Connection_aufbauen()
-                                                   Flächen_aus_DB = SQL_Datenbankzugriff.getFlächen(Verbindung)
+                                                   Flächen_aus_DB = Globale_Objekte.SQL_Datenbankzugriff.getFlächen(Verbindung)
                                                End Using
                                                ' This needs Flächen_aus_DB, so it stays in the same
                                                ' branch, after the area load.

@@ -378,7 +378,7 @@ Partial Public Class frmMain
                 'Probiere zu sortieren:
                 Dim Sorter_DateiInfo_nach_Datum As New Sorter_FileInfo_Änderungsdatum
                 Sorter_DateiInfo_nach_Datum.Sortierrichtung = If(_Sortierung_aufsteigend = True, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierrichtungen.Aufsteigend, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierrichtungen.Absteigend)
-                Sorter_DateiInfo_nach_Datum.Sortierung_nach_Spalte = If(_Sortierung_nach_Spaltennr = 2, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierungen.Datum_letzte_Änderung, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierungen.Dateiname)
+                Sorter_DateiInfo_nach_Datum.Sortierung_nach_Spalte = If(_Sortierung_nach_Spaltennr = 2, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierungen.Änderungsdatum, Sorter_FileInfo_Änderungsdatum.mögliche_Sortierungen.Projektname)
                 System.Array.Sort(_Vorhandene_Dateien, Sorter_DateiInfo_nach_Datum)
             Catch ex As Exception
                 'Do nothing.

@@ -460,8 +460,8 @@ Partial Public Class frmMain
                     If Projektname.ToLower.Trim = Globale_Objekte.Projektname.ToLower.Trim Then
                         Projekt_ist_geöffnet = True
 
-                        Anzahl_Stapel = SQL_Datenbankzugriff.getBerechnungsdateiIndizes.Count
-                        Anzahl_TS_Berechnungen = SQL_Datenbankzugriff.getBerechnungenAnzahl("")
+                        Anzahl_Stapel = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiIndizes.Count
+                        Anzahl_TS_Berechnungen = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungenAnzahl("")
                         Anzahl_Punkte = Punkte.Count
                     Else
                         Using DB_Verbindung As New System.Data.SQLite.SQLiteConnection("Data Source=" & DateiName & ";Version=3;")

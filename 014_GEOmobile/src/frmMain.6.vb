@@ -145,7 +145,7 @@ Partial Public Class frmMain
 
                                     Löschen_Fotopfad_prüfen(Projektpfadname)
 
-                                    SQL_Datenbank.Temporärdatei_Löschen()
+                                    Globale_Objekte.SQL_Datenbank.Temporärdatei_Löschen()
                                     Globale_Objekte.Projektname = "" 'Temporäre Datei löschen, da sonst die derzeit geöffnete Datenbank unter Umständen erneut entstehen könnte
                                     Projekte_auflisten()
                                     GridProjekte.Focus()
@@ -236,7 +236,7 @@ Partial Public Class frmMain
                                         If iAntwort2 = MsgBoxResult.Yes Then
                                             BACKUP_Projekt_löschen(Path.GetFileNameWithoutExtension(Projektpfadname))
                                             File.Delete(Projektpfadname)
-                                            SQL_Datenbank.Temporärdatei_Löschen()
+                                            Globale_Objekte.SQL_Datenbank.Temporärdatei_Löschen()
                                             Globale_Objekte.Projektname = "" 'Temporäre Datei löschen, da sonst die derzeit geöffnete Datenbank erneut entsteht
                                             Projekte_auflisten()
                                             GridProjekte.Focus()
@@ -308,7 +308,7 @@ Partial Public Class frmMain
                     ' The current name is offered as the default text.
                     strProjektname_nachher = Inputbox("'" & Projektname & "' umbenennen in:", True, Projektname)
 
-                    If Not strProjektname_nachher.ist_gültiger_Dateiname() Then
+                    If Not NorbeTia.Basis.Funktionen.ist_gültiger_Dateiname(strProjektname_nachher) Then
                         Messagebox_mit_Standardbuttons_anzeigen("Der neue Projektname enthält unzulässige Zeichen!" & Environment.NewLine & Environment.NewLine & "Der Dateiname wird nicht geändert.",
                                                                 MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None)
                         GridProjekte.Focus()
@@ -350,7 +350,7 @@ Partial Public Class frmMain
                             ' before the copy. Otherwise the renamed file would lack the open
                             ' changes. If the write-back fails, nothing has been touched yet and
                             ' the rename stops.
-                            If SQL_Datenbank.Temporärdatei_zurückspielen() = False Then
+                            If Globale_Objekte.SQL_Datenbank.Temporärdatei_zurückspielen() = False Then
                                 Messagebox_mit_Standardbuttons_anzeigen("Die temporäre Arbeitsdatei konnte nicht zurückgespielt werden!" & Environment.NewLine & "Umbenennen wird abgebrochen.",
                                                                         MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None)
                                 Exit Sub
@@ -364,7 +364,7 @@ Partial Public Class frmMain
 
                             Umbenennen_Fotopfad_anpassen(strProjektname_vorher, strProjektname_nachher)
 
-                            SQL_Datenbank.Temporärdatei_Löschen()
+                            Globale_Objekte.SQL_Datenbank.Temporärdatei_Löschen()
                             Projekte_auflisten()
 
                             ' After the rename, every global reference to the open database is
@@ -379,7 +379,7 @@ Partial Public Class frmMain
                                 RemoveWriteProtection(strProjektname_nachher)
                                 File.Copy(strProjektname_nachher, Datenbank_Temporär_Pfad, True)
                             End If
-                            SQL_Datenbank.Init_Datenbank(Datenbank_Temporär_Pfad, Nothing, Nothing, True)
+                            Globale_Objekte.SQL_Datenbank.Init_Datenbank(Datenbank_Temporär_Pfad, Nothing, Nothing, True)
 
                             Dim DI_Temp As New IO.FileInfo(TempDateiname)
                             TempDateiname = DI_Temp.Name

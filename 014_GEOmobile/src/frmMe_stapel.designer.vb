@@ -20,7 +20,7 @@ Partial Class frmMeßstapel
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMeßstapel))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.HeaderTitel1 = New Renvaren.Controls.DetailView.Item
         Me.Item1 = New Renvaren.Controls.DetailView.Item
         Me.HeaderTitel2 = New Renvaren.Controls.DetailView.Item
@@ -350,7 +350,7 @@ Partial Class frmMeßstapel
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents cmdAuftragsnr_OK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAuftragsnr_Abbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents GridBerechnungsdateien As Renvaren.Controls.SmartGrid.SmartGrid

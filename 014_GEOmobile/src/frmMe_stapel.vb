@@ -226,13 +226,13 @@ Public Class frmMeßstapel
 
             GridBerechnungsdateien.Rows.Clear()
 
-            _Projektdialog_Vorhandene_Meßstapel_Indizes = SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
+            _Projektdialog_Vorhandene_Meßstapel_Indizes = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
             For i As Integer = 0 To _Projektdialog_Vorhandene_Meßstapel_Indizes.Count - 1
                 ' Four queries per batch.
-                _Projektdialog_Vorhandene_Meßstapel_Anzahl_Berechnungen.Add(SQL_Datenbankzugriff.getBerechnungenAnzahl(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
-                _Projektdialog_Vorhandene_Meßstapel_letzte_Bearbeitung.Add(SQL_Datenbankzugriff.getBerechnungsdatei_jüngstes_Datum(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
-                _Projektdialog_Vorhandene_Meßstapel_Namen.Add(SQL_Datenbankzugriff.getBerechnungsdateiname(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
-                _Projektdialog_Vorhandene_Meßstapel_Übertragungsdatum.Add(SQL_Datenbankzugriff.getBerechnungsdatei_Übertragungsdatum(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
+                _Projektdialog_Vorhandene_Meßstapel_Anzahl_Berechnungen.Add(Globale_Objekte.SQL_Datenbankzugriff.getBerechnungenAnzahl(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
+                _Projektdialog_Vorhandene_Meßstapel_letzte_Bearbeitung.Add(Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdatei_jüngstes_Datum(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
+                _Projektdialog_Vorhandene_Meßstapel_Namen.Add(Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiname(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
+                _Projektdialog_Vorhandene_Meßstapel_Übertragungsdatum.Add(Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdatei_Übertragungsdatum(_Projektdialog_Vorhandene_Meßstapel_Indizes(i)))
 
                 ' The label is ".M" plus the index padded to two digits, e.g. 7 → ".M07".
                 GridBerechnungsdateien_Zeile_hinzu(".M" & _Projektdialog_Vorhandene_Meßstapel_Indizes(i).ToString().PadLeft(2, "0"c),
@@ -503,7 +503,7 @@ Public Class frmMeßstapel
     ''' </summary>
     Private Sub cmdAuftragsnr_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAuftragsnr_OK.Click
         For Each Meßstapelindex As Integer In _Projektdialog_gelöschte_Meßstapel
-            SQL_Datenbankzugriff.deleteMeßstapelindex(Meßstapelindex)
+            Globale_Objekte.SQL_Datenbankzugriff.deleteMeßstapelindex(Meßstapelindex)
         Next
 
         For Each Meßstapelindex As Integer In _Projektdialog_Neue_Meßstapel
@@ -514,11 +514,11 @@ Public Class frmMeßstapel
         ' This runs after the new batches are saved in this handler. Names, including ones only
         ' renamed, are written for every batch.
         For i As Integer = 0 To _Projektdialog_Vorhandene_Meßstapel_Indizes.Count - 1
-            SQL_Datenbankzugriff.setBerechnungsdateiname(_Projektdialog_Vorhandene_Meßstapel_Indizes(i), _Projektdialog_Vorhandene_Meßstapel_Namen(i))
+            Globale_Objekte.SQL_Datenbankzugriff.setBerechnungsdateiname(_Projektdialog_Vorhandene_Meßstapel_Indizes(i), _Projektdialog_Vorhandene_Meßstapel_Namen(i))
         Next
 
         ' The query date is stored only when batches were added.
-        If _Projektdialog_Neue_Meßstapel.Count > 0 Then SQL_Datenbankzugriff.setParameter("Datum_Messstapelabfrage", Now.ToString("dd.MM.yyyy"))
+        If _Projektdialog_Neue_Meßstapel.Count > 0 Then Globale_Objekte.SQL_Datenbankzugriff.setParameter("Datum_Messstapelabfrage", Now.ToString("dd.MM.yyyy"))
 
         Try
             ' With no selected cell this throws, and the last batch becomes current instead.

@@ -4,7 +4,6 @@ Imports System.Threading.Thread
 Imports Microsoft.Win32
 Imports NorbeTia.Basis.modDarstellungswerte
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmMesswerte_Editieren
 	Inherits MideVo_Controls.Form
 

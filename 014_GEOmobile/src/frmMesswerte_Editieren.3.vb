@@ -163,7 +163,7 @@ Partial Public Class frmMesswerte_Editieren
     End Sub
 
     Private Sub Meßstapel_ermitteln()
-        Dim meßstapel As List(Of String) = SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
+        Dim meßstapel As List(Of String) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsdateiIndizes()
 
         cmbMessstapel.Items.Clear()
         For Each MessstapelString As String In meßstapel
@@ -209,7 +209,7 @@ Partial Public Class frmMesswerte_Editieren
         advancedList1.SuspendLayout()
         advancedList1.SuspendRedraw()
         ' The batch index is recovered from the displayed file name.
-        _Berechnungen = SQL_Datenbankzugriff.getBerechnungen(Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Text))
+        _Berechnungen = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Text))
         If EinzelUpdate_RowIndex < 0 Then advancedList1.DataRows.Clear()
         If _Berechnungen.Count > 0 Then
             ' The flag is raised only around this assignment, so this change of chkAusgabe can be
@@ -233,7 +233,7 @@ Partial Public Class frmMesswerte_Editieren
                 Dim tempMaximalPunktnummer As Decimal = New Decimal(-1, -1, -1, True, 0)
                 Dim lgf_Ausgangswertcheck As Boolean = False
 
-                Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritt_Ausgangswerte(_Berechnungen.Item(Index).ID)
+                Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritt_Ausgangswerte(_Berechnungen.Item(Index).ID)
                 If Berechnungsschritte.Count > 0 Then
                     For Indexschritt As Integer = 0 To Berechnungsschritte.Count - 1
                         Select Case Berechnungsschritte(Indexschritt).Typ
@@ -403,7 +403,7 @@ Partial Public Class frmMesswerte_Editieren
                     If S0 = MsgBoxResult.Ok Then
                         ' Step count and log text are taken before Löschen, while the record still
                         ' exists.
-                        Dim tempAnzahlPunkte As Integer = SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Selektierte_Berechnung().ID, Selektierte_Berechnung().Typ)
+                        Dim tempAnzahlPunkte As Integer = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Selektierte_Berechnung().ID, Selektierte_Berechnung().Typ)
                         Projekt_Logdatei_Eintrag("Berechnung vom Typ '" & Berechnungstyp_zu_String(Selektierte_Berechnung().Typ) & "' durch Benutzer gelöscht (" & Funktionen.Meßstapelindex_aktuellen_Dateinamen_ermitteln(CInt(Selektierte_Berechnung().Datei), True) & " / " & tempAnzahlPunkte & " enthaltene Punkte / Bearbeitungsdatum: " & Selektierte_Berechnung().Datum.ToString("dd.MM.yyyy HH:mm") & ")")
                         Selektierte_Berechnung().Löschen()
 

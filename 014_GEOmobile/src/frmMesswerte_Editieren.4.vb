@@ -304,7 +304,7 @@ Partial Public Class frmMesswerte_Editieren
             ' The output flag is written for every batch in the combo box, not only the current
             ' one. Each entry's text is resolved to a batch index through its file name.
             For i = 0 To cmbMessstapel.Items.Count - 1
-                SQL_Datenbankzugriff.setBerechnungen_InfoAusgeben(Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Items(i).ToString), _
+                Globale_Objekte.SQL_Datenbankzugriff.setBerechnungen_InfoAusgeben(Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Items(i).ToString), _
                                                                   chkAusgabe.Checked)
             Next
         End If
@@ -350,20 +350,20 @@ Partial Public Class frmMesswerte_Editieren
                     If Berechnung.Aktiv = True Then
                         Select Case Berechnung.Typ
                             Case Berechnung.Typdefinitionen.Bogenschnitt
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Bogenschnitt)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Bogenschnitt)
                             Case Berechnung.Typdefinitionen.Geraden_Parallelenschnitt
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Geraden_Parallelenschnitt)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Geraden_Parallelenschnitt)
                             Case Berechnung.Typdefinitionen.GPS_erfassen
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
                             Case Berechnung.Typdefinitionen.Kreis_Geradenschnitt
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Kreis_Geradenschnitt)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Kreis_Geradenschnitt)
                             Case Berechnung.Typdefinitionen.orthogonale_Kleinpunktberechnung
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Kleinpunktberechnung)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Kleinpunktberechnung)
                                 ' Orthogonal calculations count both their Kleinpunkt steps and
                                 ' their Absteckung steps.
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Absteckung)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Absteckung)
                             Case Berechnung.Typdefinitionen.Ziele_erfassen
-                                Anzahl_Zwischenpunkte += SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Ziele_erfassen)
+                                Anzahl_Zwischenpunkte += Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(Berechnung.ID, Berechnungsschritt.Typdefinitionen_BS.Ziele_erfassen)
                             Case Berechnung.Typdefinitionen.Kreisbogenberechnung
                                 Anzahl_Zwischenpunkte += Anzahl_zu_berechnende_Neupunkte_Kreisbogenberechnung(Berechnung.ID)
                             Case Berechnung.Typdefinitionen.Mivimextion
@@ -400,7 +400,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Punkte_Höhe() As Höhe = New Höhe(Punktcode_Index) {}
         Dim i_Bogenpunkte As Integer
 
-        Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(BerechnungID)
+        Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(BerechnungID)
         For i = 0 To Berechnungsschritte.Count - 1
             If Berechnungsschritte(i).Typ = Berechnungsschritt.Typdefinitionen_BS.Kreisbogenberechnung_Ausgangswerte Then
                 Ausgangspunkte_ermitteln(Punktcode_Index, Berechnungsschritte(i), Punkte_PNR, Punkte_Punkt, Punkte_Lage, Punkte_Höhe, Punkte_Name, False)
@@ -442,7 +442,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Einzelpunkt_oder_Punktgruppe As Integer
         Dim Klartextliste1 As List(Of String)
 
-        Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(BerechnungID)
+        Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(BerechnungID)
         For i = 0 To Berechnungsschritte.Count - 1
             If Berechnungsschritte(i).Typ = Berechnungsschritt.Typdefinitionen_BS.Mivimextion AndAlso _
                             CInt(Berechnungsschritte(i).hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Punktcode_Index)) <> 2 Then

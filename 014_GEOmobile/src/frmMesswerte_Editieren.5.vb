@@ -11,14 +11,14 @@ Partial Public Class frmMesswerte_Editieren
     'Zu berechnende Punktnummern auflisten
     Private Function Neu_zu_berechnende_Punkte_in_Berechnung(ByVal B As Berechnung) As List(Of String)
         Dim s_punktliste As New List(Of String)
-        Dim l_Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(B.ID)
+        Dim l_Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(B.ID)
 
 
         Dim berechneter_Punkt As Boolean
         Dim Punktcode As Berechnungsschritt.mögliche_Punktcodes
         Dim Punktnummer As String
         Select Case B.Typ
-            Case Berechnung.Typdefinitionen.orthogonale_Kleinpunktberechnung, Berechnung.Typdefinitionen.Geraden_Parallelenschnitt, Berechnung.Typdefinitionen.Kreis_Geradenschnitt, Berechnung.Typdefinitionen.Bogenschnitt, Berechnung.Typdefinitionen.moderne_Bogenschnittberechnung, Berechnung.Typdefinitionen.GPS_Messung
+            Case Berechnung.Typdefinitionen.orthogonale_Kleinpunktberechnung, Berechnung.Typdefinitionen.Geraden_Parallelenschnitt, Berechnung.Typdefinitionen.Kreis_Geradenschnitt, Berechnung.Typdefinitionen.Bogenschnitt, Berechnung.Typdefinitionen.GPS_erfassen
                 For i As Integer = 0 To l_Berechnungsschritte.Count - 1
                     berechneter_Punkt = False
                     Select Case l_Berechnungsschritte(i).Typ
@@ -144,7 +144,7 @@ Partial Public Class frmMesswerte_Editieren
             Dim l_Alle_Berechnungen(cmbMessstapel.Items.Count - 1) As List(Of Berechnung)
             For i As Integer = 0 To cmbMessstapel.Items.Count - 1
                 If cmbMessstapel.Text = cmbMessstapel.Items(i) Then
-                    Dim berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(GEO_mobile.Funktionen.Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Items(i)))
+                    Dim berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(GEO_mobile.Funktionen.Meßstapelindex_aus_Dateiname_ermitteln(cmbMessstapel.Items(i)))
                     l_Alle_Berechnungen(i) = berechnungen
                 End If
             Next
@@ -167,7 +167,7 @@ Partial Public Class frmMesswerte_Editieren
             _ctrlBitteWarten.Starten(Me, Neuberechnung_besteht_aus, "Bitte warten...", "bereinige Punktspeicher", False, False)
 
             'Ermittelte zu berechnende Punkte aus Punktspeicher entfernen.
-            SQL_Datenbankzugriff.Transaction_Begin()
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
             If Punkte.Count > 0 Then
                 ' Runs backwards because RemoveAt shifts the later indices. The same applies to
@@ -207,7 +207,7 @@ Partial Public Class frmMesswerte_Editieren
                     End If
                 Next
             End If
-            SQL_Datenbankzugriff.Transaction_Commit()
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
 
             'Ggf. position_gemittelt_freigeben:
             If myfrmGPSMessung IsNot Nothing Then
@@ -372,7 +372,7 @@ Partial Public Class frmMesswerte_Editieren
     Private Sub Orth_KP_Berechnung(ByVal Berechnung_zum_Bearbeiten As Berechnung)
 
         'Berechnungsschritte ermitteln:
-        Dim l_Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim l_Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
 
         Dim Anzahl_Ausgangspunkte As Integer = 1
         ' The arrays have an upper bound of Anzahl_Ausgangspunkte (1), so each holds two entries:
@@ -392,7 +392,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Genauigkeitsstufe As String = ""
 
         ' One transaction per computation, committed at the end even when the loop is left early.
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         'Sind Berechnungsschritte vorhanden? Es muss schon sein, aber man weiß ja nicht wie sich zukünftig Versionen entwickeln.
         If l_Berechnungsschritte.Count > 0 Then
@@ -523,7 +523,7 @@ Partial Public Class frmMesswerte_Editieren
 
         End If
 
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 #End Region
 

@@ -23,7 +23,7 @@ Partial Public Class frmMesswerte_Editieren
     ''' attributes.
     ''' </summary>
     Private Sub Bogen_Berechnung(ByVal Berechnung_zum_Bearbeiten As Berechnung)
-        Dim berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         Dim Radius1 As Double
         Dim Radius2 As Double
         Dim Anz_Zwischenpunkte As Integer
@@ -38,7 +38,7 @@ Partial Public Class frmMesswerte_Editieren
 
         ' All points of one calculation are written inside one transaction; every Exit For still
         ' reaches the commit.
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If berechnungsschritte.Count > 0 Then
             For i As Integer = 0 To berechnungsschritte.Count - 1
@@ -151,7 +151,7 @@ Partial Public Class frmMesswerte_Editieren
                             Punkt = Mittelung_und_Differenzen_prüfen(Punkt, berechnungsschritte(i))
                             ' Only Neupunkt points are passed to Punkt_Global_aktualisieren and
                             ' counted.
-                            If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neupunkt Then
+                            If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                                 Punkt_Global_aktualisieren(Punkt, False, False, -1)
                                 _Anzahl_Punkte_berechnet += 1
                                 ' Without the flag each new intermediate point counts on its own.
@@ -188,7 +188,7 @@ Partial Public Class frmMesswerte_Editieren
         If Anzahl_zu_berechnende_Neupunkte_Kreisbogenberechnung_als_1_zählen = True Then
             NeuAuswertung_Anzahl_Punkte_neu_berechnet += 1
         End If
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
     ''' <summary>
@@ -196,7 +196,7 @@ Partial Public Class frmMesswerte_Editieren
     ''' _Fehler_Log.
     ''' </summary>
     Private Sub Bogenschnitt_Berechnung(ByVal Berechnung_zum_Bearbeiten As Berechnung)
-        Dim berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         Dim Radius1 As Double = 0.0
         Dim Radius2 As Double = 0.0
         Dim hö_Rad As Integer = 0
@@ -209,7 +209,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim La(Anzahl) As Lage
         Dim Hö(Anzahl) As Höhe
 
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If berechnungsschritte.Count > 0 Then
             For i As Integer = 0 To berechnungsschritte.Count - 1
@@ -306,7 +306,7 @@ Partial Public Class frmMesswerte_Editieren
 
                         ' A Nothing from the averaging check means the point is not written. The
                         ' accuracy fallback to hö_Rad is applied only here, after averaging.
-                        If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neupunkt AndAlso Not Punkt Is Nothing Then
+                        If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso Not Punkt Is Nothing Then
                             If Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "" OrElse Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "0" Then Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = hö_Rad
                             Punkt_Global_aktualisieren(Punkt, False, False, -1)
                         End If
@@ -337,7 +337,7 @@ Partial Public Class frmMesswerte_Editieren
             Next
 
         End If
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
 
@@ -351,7 +351,7 @@ Partial Public Class frmMesswerte_Editieren
     ''' </summary>
     Private Sub Geraden_Parallelenschnitt_Berechnung(ByVal Berechnung_zum_Bearbeiten As Berechnung)
 
-        Dim berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         Dim Raute1 As Double = 0.0
         Dim Raute2 As Double = 0.0
         Dim Parallel_Punkt_1 As String = ""
@@ -366,7 +366,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim La(Anzahl) As Lage
         Dim Hö(Anzahl) As Höhe
 
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If berechnungsschritte.Count > 0 Then
             For i As Integer = 0 To berechnungsschritte.Count - 1
@@ -457,7 +457,7 @@ Partial Public Class frmMesswerte_Editieren
                         'Mittelung und Differenzen
                         Punkt = Mittelung_und_Differenzen_prüfen(Punkt, berechnungsschritte(i))
 
-                        If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neupunkt AndAlso Not Punkt Is Nothing Then
+                        If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso Not Punkt Is Nothing Then
                             If Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "" OrElse Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "0" Then Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = hö_Rad
                             Punkt_Global_aktualisieren(Punkt, False, False, -1)
                         End If
@@ -488,7 +488,7 @@ Partial Public Class frmMesswerte_Editieren
                 End If
             Next
         End If
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
 #End Region

@@ -19,7 +19,7 @@ Partial Public Class frmMesswerte_Editieren
     ''' </summary>
     Private Sub Kreis_Geradenschnitt_Berechnung(ByVal Berechnung_zum_Bearbeiten As Berechnung)
         'Ermittlung der für die Berechnung notwendigen Schritte
-        Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
 
         Dim Raute1 As Double = 0.0
         Dim Radius1 As Double = 0.0
@@ -34,7 +34,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Ausgangslagen(Anzahl_Ausgangspunkte) As Lage
         Dim Ausgangshöhen(Anzahl_Ausgangspunkte) As Höhe
 
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If Berechnungsschritte.Count > 0 Then
             For i = 0 To Berechnungsschritte.Count - 1
@@ -57,8 +57,8 @@ Partial Public Class frmMesswerte_Editieren
                             Dim S_1_M As Double = 0.0
                             Dim RW_1_M As Double = 0.0
                             'Richtungswinkel und Streckenabstände ermitteln
-                            Richtungswinkel(S_1_M, RW_1_M, _Kreis_Geradenschnitt.PA, _Kreis_Geradenschnitt.PM, False)
-                            Richtungswinkel(S_1_2, RW_1_2, _Kreis_Geradenschnitt.PA, _Kreis_Geradenschnitt.PE, False)
+                            Funktionen.Richtungswinkel(S_1_M, RW_1_M, _Kreis_Geradenschnitt.PA, _Kreis_Geradenschnitt.PM, False)
+                            Funktionen.Richtungswinkel(S_1_2, RW_1_2, _Kreis_Geradenschnitt.PA, _Kreis_Geradenschnitt.PE, False)
                             ' Splits PA→PM into a part across (ΔY) and a part along (ΔX) the line
                             ' PA→PE, using the angle between the two directions. If both
                             ' directions coincide, ΔY is 0 and ΔX is S_1_M / QStr.
@@ -138,7 +138,7 @@ Partial Public Class frmMesswerte_Editieren
 
                             ' When this returns Nothing, the point is not written.
                             neuer_Punkt = Mittelung_und_Differenzen_prüfen(neuer_Punkt, Berechnungsschritte(i))
-                            If Punktcode_ID = Berechnungsschritt.mögliche_Punktcodes.Global AndAlso neuer_Punkt IsNot Nothing Then 'NUR Globalpunkte berücksichtigen
+                            If Punktcode_ID = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso neuer_Punkt IsNot Nothing Then 'NUR Globalpunkte berücksichtigen
                                 ' An empty or "0" accuracy level falls back to Zählvariable. It
                                 ' starts at 0 and is passed to Ausgangspunkte_ermitteln for each
                                 ' Ausgangswerte step.
@@ -172,7 +172,7 @@ Partial Public Class frmMesswerte_Editieren
             Next
 
         End If
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
 #End Region
@@ -186,7 +186,7 @@ Partial Public Class frmMesswerte_Editieren
     ''' </summary>
     Private Sub Helmertmivimextion(ByVal Berechnung_zum_Bearbeiten As Berechnung)
         'Ermittlung der für die Berechnung notwendigen Schritte
-        Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
         Dim Punktcode_ID As Berechnungsschritt.mögliche_Punktcodes
         Dim Ursprungspunkte As New List(Of Punkt)
         Dim Ursprungslagen As New List(Of Lage)
@@ -201,7 +201,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Restklaffen_verteilen As Boolean = False
         Dim GST As Integer = 0
 
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         If Berechnungsschritte.Count > 0 Then
             For i = 0 To Berechnungsschritte.Count - 1
@@ -418,7 +418,7 @@ Partial Public Class frmMesswerte_Editieren
                                 End If
 
                                 neuer_Punkt = Mittelung_und_Differenzen_prüfen(neuer_Punkt, Berechnungsschritte(i))
-                                If Punktcode_ID = Berechnungsschritt.mögliche_Punktcodes.Global AndAlso neuer_Punkt IsNot Nothing Then 'NUR Globalpunkte berücksichtigen
+                                If Punktcode_ID = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso neuer_Punkt IsNot Nothing Then 'NUR Globalpunkte berücksichtigen
                                     ' An empty or "0" accuracy level falls back to the level
                                     ' determined from the control-point positions.
                                     If neuer_Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "" OrElse neuer_Punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "0" Then
@@ -436,7 +436,7 @@ Partial Public Class frmMesswerte_Editieren
 ' Every exit, including skip and abort, passes through here. Points already written by earlier
 ' steps therefore stay committed.
 Berechnung_beenden:
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
     End Sub
 
 #End Region

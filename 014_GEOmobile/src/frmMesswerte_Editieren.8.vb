@@ -358,7 +358,7 @@ Partial Public Class frmMesswerte_Editieren
             With aktueller_Berechnungsschritt
                 Dim Punktcode As Berechnungsschritt.mögliche_Punktcodes = .hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Punktcode_Index)
                 Select Case Punktcode
-                    Case Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt_nicht_zuordenbarer_Punkt, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt_zuordenbarer_Punkt
+                    Case Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt, Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt
                         ' keine Mittelung, SOFERN Das Kontrollkästchen angehakt ist
                         Dim PKt_hst = String.Empty
                         Dim PKt_cs As Double = 0

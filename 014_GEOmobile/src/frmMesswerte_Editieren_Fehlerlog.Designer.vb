@@ -27,7 +27,7 @@ Partial Class frmMesswerte_Editieren_Fehlerlog
         Me.Column2 = New Renvaren.Controls.SmartGrid.Column()
         Me.Column3 = New Renvaren.Controls.SmartGrid.Column()
         Me.Column4 = New Renvaren.Controls.SmartGrid.Column()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         CType(Me.cmdLogBearbeiten, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdLogSchließen, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -19,7 +19,7 @@ Partial Class frmMittelung
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.Item6 = New Renvaren.Controls.DetailView.Item()
         Me.itmPNR = New Renvaren.Controls.DetailView.Item()

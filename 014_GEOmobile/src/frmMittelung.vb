@@ -1,4 +1,5 @@
 Imports NorbeTia.Basis
+Imports NorbeTia.Basis.Fehlergrenzen
 Imports NorbeTia.GNSS
 Imports NorbeTia.Tachymeter
 Public Class frmMittelung
@@ -66,7 +67,7 @@ Public Class frmMittelung
         ' stops that sent TAB from entering this branch again.
         If e.KeyCode <> Keys.Tab AndAlso Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then          ' TAB-Taste, wenn diese zugewiesen wurde
             e.Handled = True
-            SendKeys((If(e.Shift = True, "+", "")) + "{TAB}")
+            Funktionen.SendKeys((If(e.Shift = True, "+", "")) + "{TAB}")
         ElseIf Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_F6 Then      ' F6 Telemetrie und Tachymeter anzeigen
             e.Handled = True
             Zeige_TelemetrieTachymeter_Menü(Me, False, False)
@@ -352,7 +353,7 @@ Public Class frmMittelung
                 Dim Differenz As New Differenzen
                 Differenz.dY = fns(_Mittelung_Lagen(i).Y - _Mittel_Y)
                 Differenz.dX = fns(_Mittelung_Lagen(i).X - _Mittel_X)
-                Richtungswinkel(Differenz.dS, 0, _Mittelung_Lagen(i).Y, _Mittelung_Lagen(i).X, _Mittel_Y, _Mittel_X, True, Double.MaxValue)
+                Funktionen.Richtungswinkel(Differenz.dS, 0, _Mittelung_Lagen(i).Y, _Mittelung_Lagen(i).X, _Mittel_Y, _Mittel_X, True, Double.MaxValue)
 
                 If Not _Mittelung_Höhen(i) Is Nothing Then
                     Differenz.dZ = fns(_Mittelung_Höhen(i).cs - _Mittel_Z)
@@ -418,7 +419,7 @@ Public Class frmMittelung
         Grid_Punkte.AutoResizeColumns()
 
         If Gewählte_Indizes.Count > 1 Then
-            Dim Fehlergrenze As Double = ermittle_Fehlergrenze(0, mögliche_Formelkennungen.Grenzabweichung_Messunsicherheit, Parameter.Lagestatus_aktuell.Fehlergrenze)
+            Dim Fehlergrenze As Double = ermittle_Fehlergrenze(0, mögliche_Formelkennungen.Grenzabweichung_Messunsicherheit, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
             HeaderGrößteAbweichung.Text = max_dS.ToString("0.000") & " (erl. " & Fehlergrenze.ToString("0.000") & ")"
             ' The text turns dark red when the largest deviation exceeds the allowed limit.
             If max_dS > Fehlergrenze Then
@@ -437,7 +438,7 @@ Public Class frmMittelung
                 ' Signs are old minus mean. Example: old X 200.000 and mean 200.010 give -0.010.
                 itmDelta_X.Text = (_ALT_Lage.X - _Mittel_X).ToString("0.000")
                 itmDelta_Y.Text = (_ALT_Lage.Y - _Mittel_Y).ToString("0.000")
-                Richtungswinkel(dS, 0, _Mittel_Y, _Mittel_X, _ALT_Lage.Y, _ALT_Lage.X, True, Double.MaxValue)
+                Funktionen.Richtungswinkel(dS, 0, _Mittel_Y, _Mittel_X, _ALT_Lage.Y, _ALT_Lage.X, True, Double.MaxValue)
                 itmDelta_S.Text = dS.ToString("0.000")
             Else
                 itmDelta_X.Text = "-"

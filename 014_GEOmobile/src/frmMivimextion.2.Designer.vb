@@ -1,16 +1,16 @@
 Partial Class frmMivimextion
     Inherits MideVo_Controls.Form
 
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderEingabePaßpunkte As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak1 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak1 As ItemPageBreak_MideVo
     Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak2 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak2 As ItemPageBreak_MideVo
     Friend WithEvents HeaderTitel3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak3 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak3 As ItemPageBreak_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbLST_alt As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbLST_alt As ItemCombobox_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmLST_neu As Renvaren.Controls.DetailView.Item
     Friend WithEvents Grid_Paßpunkte As Renvaren.Controls.SmartGrid.SmartGrid
@@ -25,10 +25,10 @@ Partial Class frmMivimextion
     Friend WithEvents StyleNr As Renvaren.Controls.SmartGrid.Style
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmAnzahlPP As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbMaßstab As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbMaßstab As ItemCombobox_MideVo
     Friend WithEvents itmMaxDH As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmVerdrehung As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbRestklaffenVerteilen As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbRestklaffenVerteilen As ItemCombobox_MideVo
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item6 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmFüller_Seite2 As Renvaren.Controls.DetailView.Item
@@ -49,5 +49,5 @@ Partial Class frmMivimextion
     Friend WithEvents itm_DS_Trenner_2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderTitelB As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderTitel2B As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbEinzel_oder_Gruppe As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbEinzel_oder_Gruppe As ItemCombobox_MideVo
 End Class

@@ -21,9 +21,6 @@ Partial Public Class frmMivimextion
     ''' Position_aktuell indexes into this list.
     ''' </summary>
     Private _Neupunkte As New List(Of Neupunkt)       ' Neupunktliste, in der für jeden Neupunkt ein Objekt abgelegt ist
-    Public Property Neuauswertung_wurde_abgebrochen As Boolean = False ' Boolean, der anzeigt, ob Neuauswertung abgebrochen wurde
-    Private Property Position_aktuell As Integer = 0
-    Private Property Speichern_aktiv As Boolean = True
     Private _Speichern_Status_initialisiert As Boolean = False
     Private _LST_Combobox_wird_per_Code_geändert As Boolean = False ' Boolean, der anzeigt, dass die Combobox für LST-Auswahl per Code beschrieben wird
     Private _Polarpunkt_Mivimextion_WaitCursor As Boolean = False

@@ -7,10 +7,6 @@ Imports Renvaren.Controls.SmartGrid
 Partial Public Class frmMivimextion
     Inherits MideVo_Controls.Form
 
-    ''' <summary>
-    ''' Wird auf TRUE gesetzt, falls das Fenster geschlossen wird, während die automatische Neuauswertung läuft
-    ''' </summary>
-    Public Property Neuauswertung_wurde_abgebrochen As Boolean
 
 
 #Region "Key-Event für das Formular"
@@ -330,7 +326,6 @@ Partial Public Class frmMivimextion
 
 #Region "Hilfroutinen für die Navigation"
 
-    Private Property Punktcode_in_Combobox As Berechnungsschritt.mögliche_Punktcodes
 
     ''' <summary>
     ''' Vervollständigt die PNR in der Combobox oder im Grid

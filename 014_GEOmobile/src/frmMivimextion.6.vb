@@ -148,7 +148,7 @@ Partial Public Class frmMivimextion
       ' opened here.
       If Neupunkte_geändert OrElse Not alle_Punkte_Prüfen Then
 
-        If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Begin()
+        If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         Dim alle_Neupunkte_zur_Speicherung_verwendet As Boolean
 
@@ -157,7 +157,7 @@ Partial Public Class frmMivimextion
           If PNR = "" OrElse PNR = "0" Then Continue For
 
           '------------------Punkt im Punktspeicher speichern-----
-          If Neuer_Punkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.keine_Punktcode_angegeben Then
+          If Neuer_Punkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
 
             Dim KO = Neuer_Punkt.Koordinatensatz(PNR)
 
@@ -169,7 +169,7 @@ Partial Public Class frmMivimextion
             'Der Neupunkt aus der Mivimextion wird, wenn er als ALT-Punkt in anderen Berechnungstypen verwendet wird für die anderen Berechnungstypen in der Mivimextion als neuer ALT-Punkt gehalten. Die Verbesserungen werden über das verplanen der PNR des Punktes als ALT-Punkt angewandt.
             If Not verwendet_in_Mittelungsberechnung Then
 
-              If Neuer_Punkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.keine_Punktcode_angegeben Then
+              If Neuer_Punkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
 
                 If Not _Bearbeiten_Modus Then
 
@@ -250,7 +250,7 @@ Partial Public Class frmMivimextion
 
         Next
 
-        If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Commit()
+        If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
 
       End If
 
@@ -407,7 +407,7 @@ Partial Public Class frmMivimextion
 
       ' Only IDs above 0 have a stored calculation step to delete.
       If _Neupunkte(Position_aktuell).Berechnungsschritt_ID > 0 Then
-        SQL_Datenbankzugriff.deleteBerechnungsschritt(_Neupunkte(Position_aktuell).Berechnungsschritt_ID)
+        Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritt(_Neupunkte(Position_aktuell).Berechnungsschritt_ID)
 
 
       End If
@@ -485,7 +485,7 @@ Partial Public Class frmMivimextion
     'Das erfolgt über den Neupunktwerte-in-die-Punkte-Speicherung.
     Select Case NP.Punktcode
 
-      Case Berechnungsschritt.mögliche_Punktcodes.keine_Punktcode_angegeben
+      Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
 
         Dim Punkt = Neupunkt_zu_GeoIntPunkt(NP, PNR)
         If Not Punkt Is Nothing Then Punkt_Global_aktualisieren(Punkt, False, False, -1)
@@ -663,7 +663,7 @@ Partial Public Class frmMivimextion
 
   End Sub
 
-  Private Shared Sub PNR_vorhanden_Markierung(ByRef cmd_Control As ItemLink_GeoInt, PNR As String)
+  Private Shared Sub PNR_vorhanden_Markierung(ByRef cmd_Control As ItemLink_MideVo, PNR As String)
 
 
     ' The number is shown in red when a point with it already exists in the store, and in black

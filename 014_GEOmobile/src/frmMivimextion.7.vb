@@ -383,7 +383,7 @@ Partial Public Class frmMivimextion
         End If
 
         ' Gespeicherte Schritte in Berechnung_zum_Bearbeiten holen
-        Dim BSs As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+        Dim BSs As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
 
         If BSs.Count > 0 Then
 
@@ -541,7 +541,7 @@ Partial Public Class frmMivimextion
             Select Case ptk
                 ' Only points of type Messung are recalculated. Afterwards Position_aktuell stays
                 ' on the last such point, not on the point shown before.
-                Case Berechnungsschritt.mögliche_Punktcodes.Messung
+                Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
 
                     Position_aktuell = i
                     Aktuellen_Neupunkt_anzeigen()

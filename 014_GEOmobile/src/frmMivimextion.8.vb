@@ -302,7 +302,7 @@ Partial Public Class frmMivimextion
         If Polarpunkte.Count > 0 Then
             For i As Integer = 0 To Polarpunkte.Count - 1
                 Select Case Polarpunkte(i).Punktcode_SelectedIndex
-                    Case Berechnungsschritt.mögliche_Punktcodes.Anschluss, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
+                    Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
                         ' An Anschluss_Z point whose remark contains "HP=" (any case) counts as a
                         ' height connection only and gets no grid row.
                         If Polarpunkte(i).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z Then

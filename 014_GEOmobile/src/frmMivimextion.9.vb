@@ -1,5 +1,5 @@
 Imports Renvaren.Controls.SmartGrid
-Imports GeoInt_Controls
+Imports MideVo_Controls
 
 
 Imports NorbeTia.Basis
@@ -99,8 +99,8 @@ Partial Public Class frmMivimextion
                 For k As Integer = 0 To _Polarpunkte.Count - 1
                     Select Case _Polarpunkte(k).Punktcode_SelectedIndex
 
-                        Case Berechnungsschritt.mögliche_Punktcodes.Bestimmung,
-                       Berechnungsschritt.mögliche_Punktcodes.Hauptpunkt,
+                        Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung,
+                       Berechnungsschritt.mögliche_Punktcodes.Neubestimmung,
                        Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
                             If PNR_ursprung = _Polarpunkte(k).PNR Then
 
@@ -249,7 +249,7 @@ Partial Public Class frmMivimextion
         ''' it returns a new object that is not stored, so changes to it are lost unless it is
         ''' assigned back through Set.
         ''' </summary>
-        Default Public Property Koordinaten_zu_PNR(PNR As String) As Koordinaten
+        Default Public Property Koordinatensatz(PNR As String) As Koordinaten
             Get
                 PNR = PNR.Trim
 

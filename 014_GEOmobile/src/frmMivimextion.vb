@@ -73,13 +73,13 @@ Partial Public Class frmMivimextion
     Private _GridPaßpunkte_Start_Location_Y As Integer
 
     ''' <summary>
-    ''' Unassigned Boolean fields start False, so every flag below is off until code sets it.
+    ''' Unassigned Boolean fields start False, so every flag below except _Speichern_aktiv is off until code sets it.
     ''' </summary>
     Private _Neuauswertung_wurde_abgebrochen As Boolean
 
     Private _Position_aktuell As Integer
 
-    Private _Speichern_aktiv As Boolean '-> Pictureboxen reagieren auf MouseUp-Ereignis
+    Private _Speichern_aktiv As Boolean = True '-> Pictureboxen reagieren auf MouseUp-Ereignis
 
     'Variablen zum Sichern der Positionen im Grid
 

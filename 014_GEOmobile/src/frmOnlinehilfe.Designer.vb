@@ -20,7 +20,7 @@ Partial Class frmOnlinehilfe
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
         Me.TreeView1 = New System.Windows.Forms.TreeView()
@@ -138,7 +138,7 @@ Partial Class frmOnlinehilfe
 
     End Sub
     Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents cmdAnzeigen As MideVo_Controls.ImageButton_MideVo

@@ -2,7 +2,7 @@ Imports NorbeTia.Basis.Berechnung
 Imports NorbeTia.Basis
 Imports Renvaren.Controls
 Imports Renvaren.Controls.OutlookControls
-Imports GeoInt_Controls
+Imports MideVo_Controls
 
 Partial Public Class frmOrthogonale_Kleinpunkte
     Inherits GeoInt_Controls.Form
@@ -442,7 +442,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
 
         Dim TheNP As Neupunkt = _Neupunkte(Position_aktuell)
 
-        Dim TheBBS As New Berechnungsschritt(_Berechnung_zum_Bearbeiten.ID, If(TheNP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Absteckung, Berechnungsschritt.Typdefinitionen_BS.Absteckung, Berechnungsschritt.Typdefinitionen_BS.Kleinpunkt))
+        Dim TheBBS As New Berechnungsschritt(_Berechnung_zum_Bearbeiten.ID, If(TheNP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Absteckung, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Absteckung, Berechnungsschritt.Typdefinitionen_BS.orthogonale_Kleinpunktberechnung))
         TheBBS.ID = TheNP.Berechnungsschritt_ID
         ' The date is refreshed on every save, not only when the step is first created.
         TheBBS.setze_Wert(Berechnungsschritt.mögliche_Eigenschaften.Datum, Now())

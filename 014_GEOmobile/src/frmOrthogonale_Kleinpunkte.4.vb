@@ -1,3 +1,4 @@
+Imports GEO_mobile.Berechnung
 Imports System.Drawing
 Imports NorbeTia.Formeln
 Imports System.Data.SQLite
@@ -114,7 +115,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
         Dim aktueller_Punkt_geändert As Boolean = wurde_aktueller_Punkt_geändert(NP_alt, NP, False)
 
         Select Case NP.Punktcode
-            Case Berechnungsschritt.mögliche_Punktcodes.Punkt
+            Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
                 'Bei Mehrfachmessungen hier abfangen
                 Dim einfache_Mittelung_aktiv As Boolean
                 Dim protokollierung_aktiv As Boolean
@@ -129,7 +130,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
                                         einfache_Mittelung_aktiv, protokollierung_aktiv) Then
 
                     'Orthogonale_Punkte_Differenzen / Altpunkte
-                    If (aktueller_Punkt_geändert OrElse Not alle_Punkte_Prüfen) AndAlso NP.PNR <> "" AndAlso NP.PNR <> "0" AndAlso NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Punkt AndAlso Not _Bearbeiten_Modus Then
+                    If (aktueller_Punkt_geändert OrElse Not alle_Punkte_Prüfen) AndAlso NP.PNR <> "" AndAlso NP.PNR <> "0" AndAlso NP.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso Not _Bearbeiten_Modus Then
                         ' All-zero coordinates are skipped, so a point with nothing computed is
                         ' never compared with old values.
                         If NP.X <> 0 OrElse NP.Y <> 0 OrElse NP.Z <> 0 Then
@@ -173,11 +174,11 @@ Partial Public Class frmOrthogonale_Kleinpunkte
         If Punktspeicher_updaten Then
             If aktueller_Punkt_geändert OrElse Not alle_Punkte_Prüfen Then
                 If NP.PNR <> "" AndAlso NP.PNR <> "0" Then
-                    If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Begin()
+                    If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
                     Punkt_im_Punktspeicher_speichern(NP)
 
-                    If alle_Punkte_Prüfen Then SQL_Datenbankzugriff.Transaction_Commit()
+                    If alle_Punkte_Prüfen Then Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                 End If
             End If
         End If
@@ -216,8 +217,8 @@ Partial Public Class frmOrthogonale_Kleinpunkte
         ' is saved in every case.
         If Not _Bearbeiten_Modus Then  'Sonst kommt es zum überschreibt eines anderen Punktes mit denselben Werten
             Select Case NP.Punktcode
-                Case Berechnungsschritt.mögliche_Punktcodes.Punkt
-                    Dim P As Punkt = Neupunkt_zu_MideVoPunkt(NP)
+                Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung
+                    Dim P As Punkt = Neupunkt_zu_GeoIntPunkt(NP)
 
                     'Punkt im Punktspeicher speichern
                     Punkt_Global_aktualisieren(P, False, False, -1)

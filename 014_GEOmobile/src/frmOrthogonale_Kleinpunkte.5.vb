@@ -35,7 +35,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
 
 
     Private _Auswahlhilfe_angezeigt As Boolean = False
-    Private _Auswahlhilfe_Item As Punkt = Nothing
+    Private _Auswahlhilfe_Item As Renvaren.Controls.DetailView.Item = Nothing
 
     ' sobald die Person die Punktsuchhilfe aus der Suche oder über die Suche aus der Punktnummerneingabe anzeigt,
     ' wird die Prüfung der Punktnummer in LostFocus deaktiviert

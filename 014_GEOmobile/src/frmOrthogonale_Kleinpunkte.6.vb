@@ -147,7 +147,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
 
     ' Ausgangswerte einlesen
     Dim Berechnungsliste As List(Of Berechnungsschritt)
-    Berechnungsliste = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
+    Berechnungsliste = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnung_zum_Bearbeiten.ID)
     If Berechnungsliste.Count > 0 Then
       For i = 0 To Berechnungsliste.Count - 1
         If Berechnungsliste(i).Typ = Berechnungsschritt.Typdefinitionen_BS.orthogonale_Ausgangswerte Then

@@ -119,7 +119,6 @@ Partial Public Class frmOrthogonale_Kleinpunkte
         Return True
     End Function
 
-    Private Property Position_aktuell As Integer
     ''' <summary>
     ''' When Kontrollpunkt is offered, it takes index 1 and shifts Absteckung and Ignorieren up by
     ''' one. The getter and setter must keep the same index order.

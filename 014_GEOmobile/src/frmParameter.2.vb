@@ -209,7 +209,7 @@ Partial Public Class frmParameter
         Dim Antennentypen As List(Of String) = GNSS_Antenne_Basis.GNSS_Antennentypen()
         Dim Bezeichnung_Roverantenne As String = GNSS_Antenne_Basis.Bezeichnung_zu_Antennentyp(GNSS_Antenne_Basis.mögliche_Antennentypen.Roverantenne)
         Dim Bezeichnung_Basisantenne As String = GNSS_Antenne_Basis.Bezeichnung_zu_Antennentyp(GNSS_Antenne_Basis.mögliche_Antennentypen.Basisantenne)
-        For Each str In Antennentypen
+        For Each str As String In Antennentypen
             Select Case str
                 Case Bezeichnung_Roverantenne
                     ' The rover antenna is listed only on devices with a supported GPS module.

@@ -55,7 +55,7 @@ Partial Public Class frmParameter
         If e.KeyCode <> Keys.Tab AndAlso
                 Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB Then
             e.Handled = True
-            SendKeys((If(e.Shift, "+", "")) & "{TAB}")
+            Funktionen.SendKeys((If(e.Shift, "+", "")) & "{TAB}")
             Exit Sub
         End If
 #End Region
@@ -327,7 +327,7 @@ Partial Public Class frmParameter
             If e.KeyChar = "." Then
                 If Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator = "," Then
                     e.Handled = True
-                    SendKeys(",")
+                    Funktionen.SendKeys(",")
                 Else
                 End If
             End If

@@ -48,7 +48,7 @@ Partial Public Class frmParameter
         ' Bluetooth needs a stored device name from a search. The first antenna entry, a disabled
         ' interface combobox and names containing "test" are exempt.
         If cmbGNSS_Antenne.SelectedIndex > 0 AndAlso cmbGNSS_Schnittstelle.SelectedItem = Text_Bluetooth AndAlso _
-           Parameter.Bluetooth_DeviceName_GPS = String.Empty AndAlso cmbGNSS_Schnittstelle.Enabled AndAlso _
+           Globale_Objekte.Parameter.Bluetooth_DeviceName_GPS = String.Empty AndAlso cmbGNSS_Schnittstelle.Enabled AndAlso _
            Not cmbGNSS_Antenne.SelectedItem.ToString.ToLower.Contains("test") Then
             Messagebox_mit_Standardbuttons_anzeigen("Um eine Bluetooth-Verbindung zur gewählten GPS-Antenne herzustellen, muss zunächst eine Suche nach dem Gerät durchgeführt werden." + Environment.NewLine + Environment.NewLine + _
                                                     "Bitte klicken Sie hierzu auf den Button 'konfigurieren', starten den Suchlauf und wählen die Antenne in der Liste aus.", _
@@ -61,7 +61,7 @@ Partial Public Class frmParameter
         ' Same rule for the total station: the first entry, a disabled interface combobox and
         ' "test" drivers need no stored Bluetooth device.
         If cmbTachymetertyp.SelectedIndex > 0 AndAlso cmbTachymeterSchnittstelle.SelectedItem = Text_Bluetooth AndAlso _
-           Parameter.Bluetooth_DeviceName_Tachymeter = String.Empty AndAlso cmbTachymeterSchnittstelle.Enabled AndAlso _
+           Globale_Objekte.Parameter.Bluetooth_DeviceName_Tachymeter = String.Empty AndAlso cmbTachymeterSchnittstelle.Enabled AndAlso _
            Not cmbTachymetertyp.SelectedItem.ToString.ToLower.Contains("test") Then
             Messagebox_mit_Standardbuttons_anzeigen("Um eine Bluetooth-Verbindung zum gewählten Tachymeter herzustellen, muss zunächst eine Suche nach dem Gerät durchgeführt werden." + Environment.NewLine + Environment.NewLine + _
                                                     "Bitte klicken Sie hierzu auf den Button 'Bluetooth konfigurieren', starten den Suchlauf und wählen das Gerät in der Liste aus.", _
@@ -138,11 +138,11 @@ Partial Public Class frmParameter
 
         'Vor dem Speichern der Einstellungen Sicherheitsabfrage einbauen, falls Art des linearen Exzentrums umgestellt wird
 
-        If Parameter.LinExzArt <> cmbLinExzArt.SelectedItem.ToString Then
+        If Globale_Objekte.Parameter.LinExzArt <> cmbLinExzArt.SelectedItem.ToString Then
             Dim bVorhanden_lin_Exz As Boolean = False
-            For Each Bstapel As Berechnung In SQL_Datenbankzugriff.getBerechnungen("")
+            For Each Bstapel As Berechnung In Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen("")
                 If Bstapel.Typ = Berechnung.Typdefinitionen.Ziele_erfassen Then
-                    Dim Bschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
+                    Dim Bschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
                     For Each Bschritt As Berechnungsschritt In Bschritte
                         If Bschritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.Linie) <> 0 Then
                             bVorhanden_lin_Exz = True
@@ -153,7 +153,7 @@ Partial Public Class frmParameter
                 ' The prompt appears once, at the first batch that contains one. OK accepts the
                 ' change for the whole project. Cancel returns to the field without saving.
                 If bVorhanden_lin_Exz Then
-                    Dim Eingabe_Ende As MsgBoxResult = Messagebox_mit_Standardbuttons_anzeigen("Art des linearen Exzentrums umgestellt:" + Environment.NewLine + Environment.NewLine + Parameter.LinExzArt + " => " + cmbLinExzArt.SelectedItem.ToString + Environment.NewLine + Environment.NewLine + _
+                    Dim Eingabe_Ende As MsgBoxResult = Messagebox_mit_Standardbuttons_anzeigen("Art des linearen Exzentrums umgestellt:" + Environment.NewLine + Environment.NewLine + Globale_Objekte.Parameter.LinExzArt + " => " + cmbLinExzArt.SelectedItem.ToString + Environment.NewLine + Environment.NewLine + _
                                                                                                "Bitte überprüfen Sie die bereits eingegebenen linearen Exzentren, da sich dieser Schalter auf das gesamte Projekt auswirkt.", _
                                                                                                MessageBoxButtons.OKCancel, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
                     If Eingabe_Ende = MsgBoxResult.Ok Then
@@ -185,14 +185,14 @@ Partial Public Class frmParameter
         ' Wenn der HST verändert wurde, soll der Benutzer zu einem Prüflauf aufgefordert werden, falls anschluss- und GPS-Höhen 
         ' benutzt werden
         'Abfragen, ob bei Anschlusshöhen bzw. GPS-Höhen soviel verwendet werden, daß ein zusätzlicher Hinweis sinnvoll ist
-        If Parameter.HST <> String.Empty AndAlso Parameter.HST <> cmbHST.SelectedItem.ToString Then
+        If Globale_Objekte.Parameter.HST <> String.Empty AndAlso Globale_Objekte.Parameter.HST <> cmbHST.SelectedItem.ToString Then
             Dim Bereits_GPS_oder_Anschlusshöhen_eingegeben_mit_Bedeutung As Boolean = False
             Dim Bereits_Anschlusshöhen_eingegeben_mit_Bedeutung As Boolean = False
-            For Each Bstapel As Berechnung In SQL_Datenbankzugriff.getBerechnungen("")
+            For Each Bstapel As Berechnung In Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen("")
                 Select Case Bstapel.Typ
                     Case Berechnung.Typdefinitionen.Ziele_erfassen
                         'Prüfen, ob Anschlußhöhen eingegeben wurden und eine Bedeutung haben (Nur TS-HP)
-                        For Each Bschritt As Berechnungsschritt In SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
+                        For Each Bschritt As Berechnungsschritt In Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
                             ' Double.MinValue from HP_aus_Bemerkung means the remark holds no
                             ' height.
                             If HP_aus_Bemerkung(Bschritt.hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Bemerkung)) <> Double.MinValue Then
@@ -204,7 +204,7 @@ Partial Public Class frmParameter
                     ' entered connection height.
                     Case Berechnung.Typdefinitionen.GPS_erfassen
                         Bereits_GPS_oder_Anschlusshöhen_eingegeben_mit_Bedeutung = True
-                        For Each Bschritt As Berechnungsschritt In SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
+                        For Each Bschritt As Berechnungsschritt In Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Bstapel.ID)
                             If Bschritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.GPS_Sollhöhe) <> 0 Then
                                 Bereits_Anschlusshöhen_eingegeben_mit_Bedeutung = True
                                 Exit For
@@ -269,13 +269,13 @@ Partial Public Class frmParameter
 
         'Bei Programmstart Vorbereitungen einstellen
 
-        If Parameter.Lagestati.Count > 0 Then
+        If Globale_Objekte.Parameter.Lagestati.Count > 0 Then
             ' Only the first Lagestatus whose LST matches is used. If none matches, projection,
             ' earth radius, MRW and MGH keep their previous values, but Land and the factors are
             ' still recomputed.
-            For zaehle As Integer = 0 To Parameter.Lagestati.Count - 1
-                If Parameter.Lagestati(zaehle).LST = Parameter.LST Then
-                    Select Case Parameter.Lagestati(zaehle).Abbildungsvorschrift
+            For zaehle As Integer = 0 To Globale_Objekte.Parameter.Lagestati.Count - 1
+                If Globale_Objekte.Parameter.Lagestati(zaehle).LST = Globale_Objekte.Parameter.LST Then
+                    Select Case Globale_Objekte.Parameter.Lagestati(zaehle).Abbildungsvorschrift
                         Case Lagestatus.Abbildungsvorschriften.GK
                             Rechenparameter.Abbildung = Formeln.Rechenparameter.Abbildungen.GK
                         Case Lagestatus.Abbildungsvorschriften.lokal
@@ -288,14 +288,14 @@ Partial Public Class frmParameter
                         Case Else
                             Rechenparameter.Abbildung = Formeln.Rechenparameter.Abbildungen.Kreis
                     End Select
-                    Rechenparameter.Erdradius = Parameter.Lagestati(zaehle).Erdradius
-                    Rechenparameter.MRW = Parameter.Lagestati(zaehle).mittlerer_Rechtswert
-                    Rechenparameter.MGH = Parameter.Lagestati(zaehle).mittlere_Gelände_Höhe
+                    Rechenparameter.Erdradius = Globale_Objekte.Parameter.Lagestati(zaehle).Erdradius
+                    Rechenparameter.MRW = Globale_Objekte.Parameter.Lagestati(zaehle).mittlerer_Rechtswert
+                    Rechenparameter.MGH = Globale_Objekte.Parameter.Lagestati(zaehle).mittlere_Gelände_Höhe
                     Exit For
                 End If
             Next zaehle
         End If
-        Rechenparameter.Land = Parameter.Bundesland
+        Rechenparameter.Land = Globale_Objekte.Parameter.Bundesland
         ' The mivimextion is loaded after the factors, as the last step of setting up the
         ' calculation parameters.
         Rechenparameter.MFaktorenBerechnen(False)

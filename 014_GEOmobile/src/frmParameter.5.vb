@@ -73,99 +73,99 @@ Partial Public Class frmParameter
         If MIDEVO_INI.INI_Wert_lesen(MIDEVO_INI.INIWert.PNR_OA_Automatik_verschiedene_Nummernbereiche) = "1" Then
             ' Nine point number ranges, indices 0 to 8. Speichern writes the same range back.
             For i As Integer = 0 To 8
-                Me._nächste_PNR_zu_Objektart(i) = Funktionen.PNR_Inkrement(Parameter(i), False, 0)
+                Me._nächste_PNR_zu_Objektart(i) = Funktionen.PNR_Inkrement(Globale_Objekte.Parameter(i), False, 0)
             Next
             ' Selecting 8 first makes the later switch to 0 a real change of index, whatever entry
             ' was selected before.
             cmbPNR_als_nächstes.SelectedIndex = 8
             Me.cmbPNR_als_nächstes.SelectedIndex = 0
         Else
-            Me.txtPNR_als_nächstes.Text = Funktionen.PNR_Inkrement(Parameter(0), False, 0)
+            Me.txtPNR_als_nächstes.Text = Funktionen.PNR_Inkrement(Globale_Objekte.Parameter(0), False, 0)
         End If
 
         'PN-Increment
-        If Parameter.PN_Inkrement = "0" Then Parameter.PN_Inkrement = "1"
-        Me.txtPNInkrement.Value = Parameter.PN_Inkrement
+        If Globale_Objekte.Parameter.PN_Inkrement = "0" Then Globale_Objekte.Parameter.PN_Inkrement = "1"
+        Me.txtPNInkrement.Value = Globale_Objekte.Parameter.PN_Inkrement
 
         'Nach Berechnung Speichern
-        Me.cmbSpeichernVorwahl.SelectedIndex = Parameter.Vorwahl_BerechnungSpeichern
+        Me.cmbSpeichernVorwahl.SelectedIndex = Globale_Objekte.Parameter.Vorwahl_BerechnungSpeichern
 
         'Bundesland
-        Funktionen.Combobox_FindeWert(Me.cmbBundesland, Parameter.Bundesland)
+        Funktionen.Combobox_FindeWert(Me.cmbBundesland, Globale_Objekte.Parameter.Bundesland)
 
-        Me.chkErsterStandpunktÖrtlich_Codierung_auswerten.Checked = Parameter.Auswertung_Codierung_erster_Standpunkt_örtlich_interpretiert
+        Me.chkErsterStandpunktÖrtlich_Codierung_auswerten.Checked = Globale_Objekte.Parameter.Auswertung_Codierung_erster_Standpunkt_örtlich_interpretiert
 
         '////// Feldkoordinaten und Lagestati //////
-        _KQ_Prüfen = Parameter.GPS_KQ_prüfen
-        _KQ_Grenzwert = Parameter.GPS_KQ_max
-        _DOP_Prüfen = Parameter.GPS_DOP_prüfen
-        _DOP_Grenzwert = Parameter.GPS_DOP_max
-        _Epochen_Grenzwert = Parameter.GPS_Abweichung_Epochen_max
-        _Elevationswinkel = Parameter.GPS_Elevationswinkel
-        _Höhenoffset = Parameter.GPS_Höhenoffset
-        _Messung_automatisch_beenden = Parameter.GPS_Messung_beenden
-        _Messung_automatisch_beenden_Epochen = Parameter.GPS_Messung_beenden_Epochen
-        _Mivimextionssatz = Parameter.GPS_Mivimextionssatz
+        _KQ_Prüfen = Globale_Objekte.Parameter.GPS_KQ_prüfen
+        _KQ_Grenzwert = Globale_Objekte.Parameter.GPS_KQ_max
+        _DOP_Prüfen = Globale_Objekte.Parameter.GPS_DOP_prüfen
+        _DOP_Grenzwert = Globale_Objekte.Parameter.GPS_DOP_max
+        _Epochen_Grenzwert = Globale_Objekte.Parameter.GPS_Abweichung_Epochen_max
+        _Elevationswinkel = Globale_Objekte.Parameter.GPS_Elevationswinkel
+        _Höhenoffset = Globale_Objekte.Parameter.GPS_Höhenoffset
+        _Messung_automatisch_beenden = Globale_Objekte.Parameter.GPS_Messung_beenden
+        _Messung_automatisch_beenden_Epochen = Globale_Objekte.Parameter.GPS_Messung_beenden_Epochen
+        _Mivimextionssatz = Globale_Objekte.Parameter.GPS_Mivimextionssatz
 
         '////// Koordinaten aus GPS und GNSS //////
-        Me.txtGNSS_Seriennummer.Text = Parameter.GPS_Seriennummer_Antenne
+        Me.txtGNSS_Seriennummer.Text = Globale_Objekte.Parameter.GPS_Seriennummer_Antenne
         Me.cmbGNSS_Antenne.SelectedIndex = 0 ' Keine beim Start setzen, sonst überschreibt das Change Ereignis Parameter.GPS_Antenne 
         'nach erstem öffnen mit einer leeren GPS_Antenne ab der wievielten Punktnummer die Antennenhöhe0 
         'nicht überschrieben wird.
-        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Antenne, Parameter.GPS_Antennentyp)
+        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Antenne, Globale_Objekte.Parameter.GPS_Antennentyp)
         ' Reset to the first interface before looking up the stored one, the same pattern as for
         ' the antenna.
         Me.cmbGNSS_Schnittstelle.SelectedIndex = 0
-        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Schnittstelle, Parameter.GPS_Schnittstelle)
+        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Schnittstelle, Globale_Objekte.Parameter.GPS_Schnittstelle)
 
         '////// Internetprofile //////
         _Internetprofile = Internetprofil.Internetprofile_aus_INI_laden()
         Me.Internetprofile_auflisten()
         'Auswahl soll bestehen bleiben, wenn Parameter wieder geöffnet werden
         If Me.cmbGNSS_Internetzugang.Items.Length > 0 Then Me.cmbGNSS_Internetzugang.SelectedIndex = 0
-        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Internetzugang, Parameter.GPS_Internetzugang)
+        Funktionen.Combobox_FindeWert(Me.cmbGNSS_Internetzugang, Globale_Objekte.Parameter.GPS_Internetzugang)
 
         '////// RTK_Profile //////
         _RTK_Profile = RTK_Profil.RTK_Profile_aus_INI_laden()
         Me.RTK_Profile_auflisten()
         'Auswahl soll bestehen bleiben, wenn Parameter wieder geöffnet werden
         If Me.cmbGNSS_RTK_Profil.Items.Length > 0 Then Me.cmbGNSS_RTK_Profil.SelectedIndex = 0
-        Funktionen.Combobox_FindeWert(Me.cmbGNSS_RTK_Profil, Parameter.GPS_RTK_Profil)
+        Funktionen.Combobox_FindeWert(Me.cmbGNSS_RTK_Profil, Globale_Objekte.Parameter.GPS_RTK_Profil)
 
         '////// Berechnung //////
-        Me.cmbVorschrift.SelectedItem = Parameter.Abb_Vorschrift
-        Me.txtmittlRechtswert.Value = Parameter.mittlerer_Rechtswert
-        Me.txtmittlGelHöhe.Value = Parameter.mittlere_Gel_Höhe
-        Me.txtErdradius.Value = Parameter.Erdradius
-        Me.txtKMQ.Value = Parameter.KMQ
-        Me.cmbLinExzArt.SelectedItem = Parameter.LinExzArt
-        Me.cmbSollwertabsteckung.SelectedIndex = Parameter.Sollwertabsteckung
+        Me.cmbVorschrift.SelectedItem = Globale_Objekte.Parameter.Abb_Vorschrift
+        Me.txtmittlRechtswert.Value = Globale_Objekte.Parameter.mittlerer_Rechtswert
+        Me.txtmittlGelHöhe.Value = Globale_Objekte.Parameter.mittlere_Gel_Höhe
+        Me.txtErdradius.Value = Globale_Objekte.Parameter.Erdradius
+        Me.txtKMQ.Value = Globale_Objekte.Parameter.KMQ
+        Me.cmbLinExzArt.SelectedItem = Globale_Objekte.Parameter.LinExzArt
+        Me.cmbSollwertabsteckung.SelectedIndex = Globale_Objekte.Parameter.Sollwertabsteckung
 
-        Me.txtoptionale_LST.Value = Parameter.optionale_LSTs
+        Me.txtoptionale_LST.Value = Globale_Objekte.Parameter.optionale_LSTs
 
         '////// Schnittstellen //////
 
         'Tachymeter
         Me.cmbTachymetertyp.SelectedIndex = 0 'Durch das setzen des Indizes wird das Change-Ereignis ausgelöst (cmbTachymetertyp_Changed)
-        Funktionen.Combobox_FindeWert(Me.cmbTachymetertyp, Parameter.Tachymetertyp) 'Eintrag des Typs
+        Funktionen.Combobox_FindeWert(Me.cmbTachymetertyp, Globale_Objekte.Parameter.Tachymetertyp) 'Eintrag des Typs
 
         'Distometer
         Me.cmbDistotyp.SelectedIndex = 0 'Durch das setzen des Indizes wird das Change-Ereignis ausgelöst (cmbDistotyp_Changed)
         'Eintrag des Typs
-        Funktionen.Combobox_FindeWert(Me.cmbDistotyp, Parameter.Distotyp)
+        Funktionen.Combobox_FindeWert(Me.cmbDistotyp, Globale_Objekte.Parameter.Distotyp)
 
         Dim TachymeterSchnittstelle As String
 
         ' Setting index 0 first leaves a valid selection before the stored interface is looked up.
         Me.cmbTachymeterSchnittstelle.SelectedIndex = 0
 
-        TachymeterSchnittstelle = Parameter.Tachymeterschnittstelle
+        TachymeterSchnittstelle = Globale_Objekte.Parameter.Tachymeterschnittstelle
 
         Funktionen.Combobox_FindeWert(Me.cmbTachymeterSchnittstelle, TachymeterSchnittstelle)
 
-        Me.cmbFunkLinknummer.SelectedItem = Parameter.TachymeterFunk_Linknummer
-        Me.cmbFunkKanal.SelectedItem = Parameter.TachymeterFunk_Kanal
-        Me.cmbFunkNetzwerkID.SelectedItem = Parameter.TachymeterFunk_NetzwerkID
+        Me.cmbFunkLinknummer.SelectedItem = Globale_Objekte.Parameter.TachymeterFunk_Linknummer
+        Me.cmbFunkKanal.SelectedItem = Globale_Objekte.Parameter.TachymeterFunk_Kanal
+        Me.cmbFunkNetzwerkID.SelectedItem = Globale_Objekte.Parameter.TachymeterFunk_NetzwerkID
 
         '////// Projekt- und SQL-Lagestati laden //////
 
@@ -173,11 +173,11 @@ Partial Public Class frmParameter
         Me.cmbHST.Clear()
 
         'Liste mit Lagestati, welche in dieser Datenbank vorkommen, ermitteln
-        Dim Lagestati_DB As List(Of String) = SQL_Datenbankzugriff.getPunkte_VorhandeneLagestati
-        Dim Höhenstati_DB As List(Of String) = SQL_Datenbankzugriff.getPunkte_VorhandeneHöhenstati
+        Dim Lagestati_DB As List(Of String) = Globale_Objekte.SQL_Datenbankzugriff.getPunkte_VorhandeneLagestati
+        Dim Höhenstati_DB As List(Of String) = Globale_Objekte.SQL_Datenbankzugriff.getPunkte_VorhandeneHöhenstati
 
         'Aus Datenbank laden
-        Parameter.Lagestati_Laden()
+        Globale_Objekte.Parameter.Lagestati_Laden()
 
         '////// Projekt-Lagestati, welche in XML-Dateien vorhanden sind laden //////
 
@@ -185,7 +185,7 @@ Partial Public Class frmParameter
 
         '////// Geoiddaten //////
 
-        Parameter.Höhenstati_Laden()
+        Globale_Objekte.Parameter.Höhenstati_Laden()
 
         Me._Höhenstaten_Projekt.Clear()
 
@@ -231,7 +231,7 @@ Partial Public Class frmParameter
         ' Index 0 is valid here because the lists were filled up to at least one entry above. If
         ' the stored status is not found, the first entry stays selected.
         Me.cmbLST.SelectedIndex = 0
-        Dim zu_suchende_LST As String = Parameter.LST
+        Dim zu_suchende_LST As String = Globale_Objekte.Parameter.LST
         ' An empty stored LST falls back to the first status found in the points of the database.
         If zu_suchende_LST = String.Empty Then
             If Lagestati_DB.Count > 0 Then
@@ -248,7 +248,7 @@ Partial Public Class frmParameter
         End If
 
         Me.cmbHST.SelectedIndex = 0
-        Dim zu_suchende_HST As String = Parameter.HST
+        Dim zu_suchende_HST As String = Globale_Objekte.Parameter.HST
         If zu_suchende_HST = String.Empty Then
             If Höhenstati_DB.Count > 0 Then
                 zu_suchende_HST = Höhenstati_DB(0)
@@ -280,13 +280,13 @@ Partial Public Class frmParameter
             ' The checks stop at the first difference. Any change to type, interface, radio link
             ' number or connection flags closes the current driver before the new values are
             ' written.
-            If Parameter.Tachymetertyp <> Me.cmbTachymetertyp.SelectedItem.ToString Then
+            If Globale_Objekte.Parameter.Tachymetertyp <> Me.cmbTachymetertyp.SelectedItem.ToString Then
                 'Tachymetertyp hat sich geändert
                 Konfiguration_hat_sich_geändert = True
             End If
 
             If Not Konfiguration_hat_sich_geändert Then
-                If Parameter.Tachymeterschnittstelle <> Me.cmbTachymeterSchnittstelle.SelectedItem.ToString Then
+                If Globale_Objekte.Parameter.Tachymeterschnittstelle <> Me.cmbTachymeterSchnittstelle.SelectedItem.ToString Then
                     'Name der Schnittstelle hat sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
@@ -296,35 +296,35 @@ Partial Public Class frmParameter
                 ' The connection flags are derived from the interface text. Choosing
                 ' Text_Bluetooth gives Bluetooth "1" and Funk, TCP/IP and USB "0". A stored flag
                 ' that differs counts as a change.
-                If Parameter.TachymeterBluetooth <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Bluetooth, "1", "0") Then
+                If Globale_Objekte.Parameter.TachymeterBluetooth <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Bluetooth, "1", "0") Then
                     'Bluetooth hat sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
             End If
 
             If Not Konfiguration_hat_sich_geändert Then
-                If Parameter.TachymeterFunk <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Funk, "1", "0") Then
+                If Globale_Objekte.Parameter.TachymeterFunk <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Funk, "1", "0") Then
                     'Funk hat sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
             End If
 
             If Not Konfiguration_hat_sich_geändert Then
-                If Parameter.TachymeterFunk_Linknummer <> Me.cmbFunkLinknummer.SelectedItem.ToString Then
+                If Globale_Objekte.Parameter.TachymeterFunk_Linknummer <> Me.cmbFunkLinknummer.SelectedItem.ToString Then
                     'Parameter der Funkübertragung haben sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
             End If
 
             If Not Konfiguration_hat_sich_geändert Then
-                If Parameter.TachymeterTCP_IP <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_TCP_IP, "1", "0") Then
+                If Globale_Objekte.Parameter.TachymeterTCP_IP <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_TCP_IP, "1", "0") Then
                     'TCP/IP hat sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
             End If
 
             If Not Konfiguration_hat_sich_geändert Then
-                If Parameter.TachymeterUSB <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_USB, "1", "0") Then
+                If Globale_Objekte.Parameter.TachymeterUSB <> If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_USB, "1", "0") Then
                     'USB hat sich geändert
                     Konfiguration_hat_sich_geändert = True
                 End If
@@ -341,26 +341,26 @@ Partial Public Class frmParameter
             End If
 
             '/////////////////// Speichern ///////////////////
-            SQL_Datenbankzugriff.Transaction_Begin()
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
             '----- Allgemeine Parameter-----
 
-            Parameter.Projekt_erstmalig_in_GEO_geöffnet = False
+            Globale_Objekte.Parameter.Projekt_erstmalig_in_GEO_geöffnet = False
 
             'Wenn eingestellt, dann alle Maximalnummern der Objektarten ermittell
             If MIDEVO_INI.INI_Wert_lesen(MIDEVO_INI.INIWert.PNR_OA_Automatik_verschiedene_Nummernbereiche) = "1" Then
                 ' The same nine ranges as in Laden, written back from _nächste_PNR_zu_Objektart.
                 For i As Integer = 0 To 8
-                    Parameter(i) = Funktionen.PNR_Inkrement(Me._nächste_PNR_zu_Objektart(i), True, 0)
+                    Globale_Objekte.Parameter(i) = Funktionen.PNR_Inkrement(Me._nächste_PNR_zu_Objektart(i), True, 0)
                 Next
             Else 'Nur die Punktnummer, welche in der Textbox steht verwenden
-                Parameter(0) = Funktionen.PNR_Inkrement(Me.txtPNR_als_nächstes.Value.ToString, True, 0)
+                Globale_Objekte.Parameter(0) = Funktionen.PNR_Inkrement(Me.txtPNR_als_nächstes.Value.ToString, True, 0)
             End If
 
-            Parameter.PN_Inkrement = Me.txtPNInkrement.Value.ToString
-            Parameter.Vorwahl_BerechnungSpeichern = Me.cmbSpeichernVorwahl.SelectedIndex().ToString
-            Parameter.Bundesland = Me.cmbBundesland.SelectedItem.ToString
-            Parameter.Auswertung_Codierung_erster_Standpunkt_örtlich = If(Me.chkErsterStandpunktÖrtlich_Codierung_auswerten.Checked, "1", "0")
+            Globale_Objekte.Parameter.PN_Inkrement = Me.txtPNInkrement.Value.ToString
+            Globale_Objekte.Parameter.Vorwahl_BerechnungSpeichern = Me.cmbSpeichernVorwahl.SelectedIndex().ToString
+            Globale_Objekte.Parameter.Bundesland = Me.cmbBundesland.SelectedItem.ToString
+            Globale_Objekte.Parameter.Auswertung_Codierung_erster_Standpunkt_örtlich = If(Me.chkErsterStandpunktÖrtlich_Codierung_auswerten.Checked, "1", "0")
 
             ' A transaction is already active here, so Speichern_GNSS writes into it and does not
             ' commit on its own.
@@ -368,69 +368,69 @@ Partial Public Class frmParameter
 
             '----- Berechnung -----
 
-            Parameter.Abb_Vorschrift = Me.cmbVorschrift.SelectedItem.ToString
-            Parameter.mittlerer_Rechtswert = Me.txtmittlRechtswert.Value.ToString
-            Parameter.mittlere_Gel_Höhe = Me.txtmittlGelHöhe.Value.ToString
-            Parameter.Erdradius = Me.txtErdradius.Value.ToString
-            Parameter.KMQ = Me.txtKMQ.Value.ToString
+            Globale_Objekte.Parameter.Abb_Vorschrift = Me.cmbVorschrift.SelectedItem.ToString
+            Globale_Objekte.Parameter.mittlerer_Rechtswert = Me.txtmittlRechtswert.Value.ToString
+            Globale_Objekte.Parameter.mittlere_Gel_Höhe = Me.txtmittlGelHöhe.Value.ToString
+            Globale_Objekte.Parameter.Erdradius = Me.txtErdradius.Value.ToString
+            Globale_Objekte.Parameter.KMQ = Me.txtKMQ.Value.ToString
 
-            Parameter.Tachymetertyp = Me.cmbTachymetertyp.SelectedItem.ToString
+            Globale_Objekte.Parameter.Tachymetertyp = Me.cmbTachymetertyp.SelectedItem.ToString
             ' Without a selected interface, all connection flags are reset and the radio channel
             ' and network ID fall back to "1". Tachymeterschnittstelle itself keeps its previous
             ' value.
             If Me.cmbTachymeterSchnittstelle.SelectedItem IsNot Nothing Then
-                Parameter.Tachymeterschnittstelle = Me.cmbTachymeterSchnittstelle.SelectedItem.ToString
-                Parameter.TachymeterBluetooth = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Bluetooth, "1", "0")
-                Parameter.TachymeterFunk = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Funk, "1", "0")
-                Parameter.TachymeterFunk_Linknummer = Me.cmbFunkLinknummer.SelectedItem.ToString
-                Parameter.TachymeterFunk_Kanal = Me.cmbFunkKanal.SelectedItem.ToString
-                Parameter.TachymeterFunk_NetzwerkID = Me.cmbFunkNetzwerkID.SelectedItem.ToString
-                Parameter.TachymeterUSB = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_USB, "1", "0")
-                Parameter.TachymeterTCP_IP = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_TCP_IP, "1", "0")
+                Globale_Objekte.Parameter.Tachymeterschnittstelle = Me.cmbTachymeterSchnittstelle.SelectedItem.ToString
+                Globale_Objekte.Parameter.TachymeterBluetooth = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Bluetooth, "1", "0")
+                Globale_Objekte.Parameter.TachymeterFunk = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_Funk, "1", "0")
+                Globale_Objekte.Parameter.TachymeterFunk_Linknummer = Me.cmbFunkLinknummer.SelectedItem.ToString
+                Globale_Objekte.Parameter.TachymeterFunk_Kanal = Me.cmbFunkKanal.SelectedItem.ToString
+                Globale_Objekte.Parameter.TachymeterFunk_NetzwerkID = Me.cmbFunkNetzwerkID.SelectedItem.ToString
+                Globale_Objekte.Parameter.TachymeterUSB = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_USB, "1", "0")
+                Globale_Objekte.Parameter.TachymeterTCP_IP = If(Me.cmbTachymeterSchnittstelle.SelectedItem.ToString = Text_TCP_IP, "1", "0")
             Else
-                Parameter.TachymeterBluetooth = "0"
-                Parameter.TachymeterFunk = "0"
-                Parameter.TachymeterFunk_Linknummer = "0"
-                Parameter.TachymeterFunk_Kanal = "1"
-                Parameter.TachymeterFunk_NetzwerkID = "1"
-                Parameter.TachymeterTCP_IP = "0"
-                Parameter.TachymeterUSB = "0"
+                Globale_Objekte.Parameter.TachymeterBluetooth = "0"
+                Globale_Objekte.Parameter.TachymeterFunk = "0"
+                Globale_Objekte.Parameter.TachymeterFunk_Linknummer = "0"
+                Globale_Objekte.Parameter.TachymeterFunk_Kanal = "1"
+                Globale_Objekte.Parameter.TachymeterFunk_NetzwerkID = "1"
+                Globale_Objekte.Parameter.TachymeterTCP_IP = "0"
+                Globale_Objekte.Parameter.TachymeterUSB = "0"
                 'Tachymetertreiber schliessen
                 Tachymetertreiber = Nothing
             End If
 
-            Parameter.LinExzArt = Me.cmbLinExzArt.SelectedItem.ToString
-            Parameter.Sollwertabsteckung = Me.cmbSollwertabsteckung.SelectedIndex.ToString
+            Globale_Objekte.Parameter.LinExzArt = Me.cmbLinExzArt.SelectedItem.ToString
+            Globale_Objekte.Parameter.Sollwertabsteckung = Me.cmbSollwertabsteckung.SelectedIndex.ToString
 
             ' An empty text box yields Nothing, which is stored as "".
             If Me.txtoptionale_LST.Value IsNot Nothing Then
-                Parameter.optionale_LSTs = Me.txtoptionale_LST.Value.ToString
+                Globale_Objekte.Parameter.optionale_LSTs = Me.txtoptionale_LST.Value.ToString
             Else
-                Parameter.optionale_LSTs = ""
+                Globale_Objekte.Parameter.optionale_LSTs = ""
             End If
 
-            Parameter.Distotyp = Me.cmbDistotyp.SelectedItem.ToString
+            Globale_Objekte.Parameter.Distotyp = Me.cmbDistotyp.SelectedItem.ToString
 
             '----- Verwaltung der Lagestati -----
             Me.Aktualisiere_Projekt_Lagestatus()
 
             'Projekt-LST
-            Parameter.Lagestati = Me._Lagestaten_Projekt
-            Parameter.Lagestati_Speichern()
+            Globale_Objekte.Parameter.Lagestati = Me._Lagestaten_Projekt
+            Globale_Objekte.Parameter.Lagestati_Speichern()
 
             'LST
-            Parameter.LST = Me.cmbLST.SelectedItem.ToString
+            Globale_Objekte.Parameter.LST = Me.cmbLST.SelectedItem.ToString
 
             '----- Verwaltung der Höhenstati -----
 
             Me.Aktualisiere_Projekt_Höhenstatus()
 
             ' Same order as for the positions: assign the list, then save it.
-            Parameter.Höhenstati = Me._Höhenstaten_Projekt
-            Parameter.Höhenstati_Speichern()
+            Globale_Objekte.Parameter.Höhenstati = Me._Höhenstaten_Projekt
+            Globale_Objekte.Parameter.Höhenstati_Speichern()
 
             'HST
-            Parameter.HST = Me.cmbHST.SelectedItem.ToString
+            Globale_Objekte.Parameter.HST = Me.cmbHST.SelectedItem.ToString
 
         Catch ex As Exception
             Funktionen.Fehlerdialog(ex, "Fehler beim Speichern der Parameter!")
@@ -439,12 +439,12 @@ Partial Public Class frmParameter
         ' exception to the caller.
         If System.Diagnostics.Debugger.IsAttached Then
             Try
-                SQL_Datenbankzugriff.Transaction_Commit()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
             Catch ex1 As Exception
                 System.Diagnostics.Debugger.Break()
             End Try
         Else
-            SQL_Datenbankzugriff.Transaction_Commit()
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
         End If
 
         Me.Enabled = True
@@ -458,51 +458,51 @@ Partial Public Class frmParameter
         ' everything.
         Dim TrInAktiv_begonnen As Boolean
 
-        If Not SQL_Datenbankzugriff.Transaction_Aktiv Then
-            SQL_Datenbankzugriff.Transaction_Begin()
+        If Not Globale_Objekte.SQL_Datenbankzugriff.Transaction_Aktiv Then
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
             TrInAktiv_begonnen = True
         End If
 
-        Parameter.GPS_Antennentyp = Me.cmbGNSS_Antenne.SelectedItem.ToString
-        Parameter.GPS_Schnittstelle = Me.cmbGNSS_Schnittstelle.SelectedItem.ToString
-        Parameter.GPS_Seriennummer_Antenne = Me.txtGNSS_Seriennummer.Text
+        Globale_Objekte.Parameter.GPS_Antennentyp = Me.cmbGNSS_Antenne.SelectedItem.ToString
+        Globale_Objekte.Parameter.GPS_Schnittstelle = Me.cmbGNSS_Schnittstelle.SelectedItem.ToString
+        Globale_Objekte.Parameter.GPS_Seriennummer_Antenne = Me.txtGNSS_Seriennummer.Text
 
         ' All profiles are written, whether or not one is selected.
         Internetprofil.Internetprofile_in_INI_speichern(Me._Internetprofile)
         'Nur verwenden, wenn auch was in der Combobox steht
         If Me.cmbGNSS_Internetzugang.SelectedItem IsNot Nothing AndAlso Me.cmbGNSS_Internetzugang.SelectedIndex >= 0 Then
-            Parameter.GPS_Internetzugang = Me.cmbGNSS_Internetzugang.SelectedItem.ToString
+            Globale_Objekte.Parameter.GPS_Internetzugang = Me.cmbGNSS_Internetzugang.SelectedItem.ToString
             'Gewähltes Internetprofil zum aktuell verwendeten Internetprofil machen
             GPS_Internetprofil = Me._Internetprofile(Me.cmbGNSS_Internetzugang.SelectedIndex)
         Else
-            Parameter.GPS_Internetzugang = ""
+            Globale_Objekte.Parameter.GPS_Internetzugang = ""
             GPS_Internetprofil = Nothing
         End If
 
         RTK_Profil.RTK_Profile_in_INI_speichern(Me._RTK_Profile)
         'Nur verwenden, wenn auch was in der Combobox steht
         If Me.cmbGNSS_RTK_Profil.SelectedItem IsNot Nothing AndAlso Me.cmbGNSS_RTK_Profil.SelectedIndex >= 0 Then
-            Parameter.GPS_RTK_Profil = Me.cmbGNSS_RTK_Profil.SelectedItem.ToString
+            Globale_Objekte.Parameter.GPS_RTK_Profil = Me.cmbGNSS_RTK_Profil.SelectedItem.ToString
             'Gewählten RTK-Profil zum aktuell verwendeten RTK-Profil machen
             GPS_RTK_Profil = Me._RTK_Profile(Me.cmbGNSS_RTK_Profil.SelectedIndex)
         Else
-            Parameter.GPS_RTK_Profil = ""
+            Globale_Objekte.Parameter.GPS_RTK_Profil = ""
             GPS_RTK_Profil = Nothing
         End If
 
-        Parameter.GPS_KQ_prüfen = Me._KQ_Prüfen
-        Parameter.GPS_KQ_max = Me._KQ_Grenzwert
-        Parameter.GPS_DOP_prüfen = Me._DOP_Prüfen
-        Parameter.GPS_DOP_max = Me._DOP_Grenzwert
-        Parameter.GPS_Abweichung_Epochen_max = Me._Epochen_Grenzwert
-        Parameter.GPS_Elevationswinkel = Me._Elevationswinkel
-        Parameter.GPS_Höhenoffset = Me._Höhenoffset
-        Parameter.GPS_Messung_beenden = Me._Messung_automatisch_beenden
-        Parameter.GPS_Messung_beenden_Epochen = Me._Messung_automatisch_beenden_Epochen
-        Parameter.GPS_Mivimextionssatz = Me._Mivimextionssatz
+        Globale_Objekte.Parameter.GPS_KQ_prüfen = Me._KQ_Prüfen
+        Globale_Objekte.Parameter.GPS_KQ_max = Me._KQ_Grenzwert
+        Globale_Objekte.Parameter.GPS_DOP_prüfen = Me._DOP_Prüfen
+        Globale_Objekte.Parameter.GPS_DOP_max = Me._DOP_Grenzwert
+        Globale_Objekte.Parameter.GPS_Abweichung_Epochen_max = Me._Epochen_Grenzwert
+        Globale_Objekte.Parameter.GPS_Elevationswinkel = Me._Elevationswinkel
+        Globale_Objekte.Parameter.GPS_Höhenoffset = Me._Höhenoffset
+        Globale_Objekte.Parameter.GPS_Messung_beenden = Me._Messung_automatisch_beenden
+        Globale_Objekte.Parameter.GPS_Messung_beenden_Epochen = Me._Messung_automatisch_beenden_Epochen
+        Globale_Objekte.Parameter.GPS_Mivimextionssatz = Me._Mivimextionssatz
 
         If TrInAktiv_begonnen Then
-            SQL_Datenbankzugriff.Transaction_Commit()
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
         End If
 
     End Sub

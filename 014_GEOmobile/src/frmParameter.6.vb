@@ -388,7 +388,7 @@ Partial Public Class frmParameter
 			If cmbGNSS_Schnittstelle.SelectedItem Is Nothing OrElse cmbGNSS_Schnittstelle.SelectedItem.ToString = Text_Bluetooth Then
 				If GPS_Antenne.Verbindungsart = GNSS_Antenne_Basis.mögliche_Verbindungsarten.Bluetooth Then
 					' On Bluetooth, a changed device address counts as a changed interface.
-					If ParameterGNSS.Verbindung.Bluetooth_DeviceAddress <> Parameter.Bluetooth_DeviceAddress_GPS Then
+					If ParameterGNSS.Verbindung.Bluetooth_DeviceAddress <> Globale_Objekte.Parameter.Bluetooth_DeviceAddress_GPS Then
 						SchnittstelleGeändert = True
 					End If
 				Else
@@ -424,15 +424,15 @@ Partial Public Class frmParameter
 			GPS_Antenne = GPS_Antenne_aktivieren(cmbGNSS_Antenne.SelectedItem.ToString, cmbGNSS_Schnittstelle.SelectedItem)
 		End If
 		Dim Erdradius As Integer = 6381		'entspricht dem Erdradius von GK
-		If Not Parameter.Lagestatus_aktuell Is Nothing Then
-			If Parameter.Lagestatus_aktuell.Abbildungsvorschrift = Lagestatus.Abbildungsvorschriften.UTM Then
+		If Not Globale_Objekte.Parameter.Lagestatus_aktuell Is Nothing Then
+			If Globale_Objekte.Parameter.Lagestatus_aktuell.Abbildungsvorschrift = Lagestatus.Abbildungsvorschriften.UTM Then
 				' Only UTM projects pass their own earth radius to the GNSS settings. All others
 				' keep 6381.
-				Erdradius = Parameter.Lagestatus_aktuell.Erdradius
+				Erdradius = Globale_Objekte.Parameter.Lagestatus_aktuell.Erdradius
 			End If
 		End If
-		ParameterGNSS.set_Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.Ellipsoid_GRS80_Erdradius, Erdradius.ToString)
-		ParameterGNSS.set_Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.Elevationswinkel, Parameter.GPS_Elevationswinkel)
+		ParameterGNSS.Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.Ellipsoid_GRS80_Erdradius) = Erdradius.ToString
+		ParameterGNSS.Spezielle_Einstellung(ParameterGNSS.eSpezielle_Einstellung.Elevationswinkel) = Globale_Objekte.Parameter.GPS_Elevationswinkel
 
 		Funktionen.Cursor_Default()
 	End Sub

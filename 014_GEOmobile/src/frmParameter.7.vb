@@ -33,8 +33,8 @@ Partial Public Class frmParameter
                 GNSS.ParameterGNSS.Spezielle_Einstellung(GNSS.ParameterGNSS.eSpezielle_Einstellung.TPSDK_ControllerInternet) = INI_Wert_lesen(INIWert.TPSDK_ControllerInternet)
                 GNSS.ParameterGNSS.Verbindung.Bluetooth_DeviceAddress = Parameter.Bluetooth_DeviceAddress_GPS
                 GNSS.ParameterGNSS.Verbindung.Bluetooth_DeviceName = Parameter.Bluetooth_DeviceName_GPS
-                GNSS.ParameterGNSS.Verbindung.Verbindungsart = GNSS.ParameterGNSS.Verbindung.eVerbindungsart.COMPort
-                ' A missing port is treated as Bluetooth. The default COMPort set above is
+                GNSS.ParameterGNSS.Verbindung.Verbindungsart = GNSS.ParameterGNSS.Verbindung.eVerbindungsart.seriell
+                ' A missing port is treated as Bluetooth. The default seriell set above is
                 ' overridden here.
                 If Schnittstelle Is Nothing OrElse Schnittstelle = Text_Bluetooth Then
                     GNSS.ParameterGNSS.Verbindung.Verbindungsart = GNSS.ParameterGNSS.Verbindung.eVerbindungsart.Bluetooth
@@ -224,7 +224,7 @@ Partial Public Class frmParameter
                 ' changed. It appears at most once per changed value, and only if at least one
                 ' GPS_erfassen calculation exists.
                 If _ctrlGNSS_allgemeine_Einstellungen.Dirty AndAlso (_MivimextionssatzGeändert OrElse _HöhenoffsetGeändert) Then
-                    Dim _Berechnungen As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen("")
+                    Dim _Berechnungen As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen("")
                     For _Index As Integer = 0 To _Berechnungen.Count - 1
                         If _Berechnungen(_Index).Typ = Berechnung.Typdefinitionen.GPS_erfassen Then
                             If _MivimextionssatzGeändert Then Call Messagebox_mit_Standardbuttons_anzeigen("Sie haben einen anderen Mivimextionssatz ausgewählt:" & Environment.NewLine & _

@@ -6,7 +6,7 @@ Imports System.IO
 Imports System.Xml.Linq
 Imports System.Threading
 Imports System.Linq
-Imports SO = Globale_Objekte
+Imports SO = GEO_mobile.Globale_Objekte
 Imports NorbeTia
 
 Partial Public Class frmParameter

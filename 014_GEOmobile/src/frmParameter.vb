@@ -17,18 +17,18 @@ Partial Public Class frmParameter
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents cmbUndulationstabelle As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbUndulationstabelle As ItemCombobox_MideVo
     Friend WithEvents Item34 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdHSTalsStandard As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmdLSTalsStandard As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdHSTalsStandard As ItemLink_MideVo
+    Friend WithEvents cmdLSTalsStandard As ItemLink_MideVo
     Friend WithEvents Item35 As Renvaren.Controls.DetailView.Item
     Friend WithEvents itmHSTBeschreibung As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak_Disto As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_Disto As ItemPageBreak_MideVo
     Friend WithEvents Item36 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbDistotyp As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbDistotyp As ItemCombobox_MideVo
     Friend WithEvents Item37 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdDisto_Bluetooth As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents cmdDisto_als_Standard As GEO_mobile.ItemLink_MideVo
+    Friend WithEvents cmdDisto_Bluetooth As ItemLink_MideVo
+    Friend WithEvents cmdDisto_als_Standard As ItemLink_MideVo
     Friend WithEvents Item38 As Renvaren.Controls.DetailView.Item
 
 #Region " Deklarationen "
@@ -43,7 +43,7 @@ Partial Public Class frmParameter
     Private _ctrlGNSS_Internetzugang As ctrlGNSS_Internetzugang
     Private _ctrlGNSS_RTK_Profil As ctrlGNSS_RTK_Profil
     Private _Lagestaten_Projekt As List(Of Lagestatus)
-    Private _Höhenstaten_aus_XML As List(Of Höhenstatus)
+    Private _Höhenstaten_aus_XML As New List(Of Höhenstatus)
     Private _Höhenstaten_Projekt As List(Of Höhenstatus)
 
     ''' <summary>

@@ -245,11 +245,11 @@ Partial Public Class frmPolarpunktberechnung
                         Dim Richtung_1_Seite, Richtung_2_Seite As Double
                         Richtung_1_Seite = 0.0
                         Richtung_2_Seite = 0.0
-                        Richtungswinkel(Richtung_1_Seite, Richtung_2_Seite, myGradenschnitt.PA2, myGradenschnitt.PE2, False)
+                        Funktionen.Richtungswinkel(Richtung_1_Seite, Richtung_2_Seite, myGradenschnitt.PA2, myGradenschnitt.PE2, False)
                         Dim Richtung_1_Richtung_zu_2_Seite, Richtung_1_Richtung_zu_Loten_1_Seite As Double
                         Richtung_1_Richtung_zu_2_Seite = 0.0
                         Richtung_1_Richtung_zu_Loten_1_Seite = 0.0
-                        Richtungswinkel(Richtung_1_Richtung_zu_2_Seite, Richtung_1_Richtung_zu_Loten_1_Seite, myGradenschnitt.PA2, P1, False)
+                        Funktionen.Richtungswinkel(Richtung_1_Richtung_zu_2_Seite, Richtung_1_Richtung_zu_Loten_1_Seite, myGradenschnitt.PA2, P1, False)
 
                         Dim Verbesserung As Double
                         ' The improvement is derived from the intersection of the axis PA-PE with
@@ -346,7 +346,7 @@ Partial Public Class frmPolarpunktberechnung
         If Anzeigen Then
             If Not _SRZ_Manuelle_Eingabe Then
                 ' In one-time tracking mode focus goes to O, otherwise to I.
-                If _Messmodus = Parameter.Messmodus.trackingmodus_einmalig Then
+                If _Messmodus = NorbeTia.Tachymeter.Parameter.Messmodus.trackingmodus_einmalig Then
                     Me.cmdAchsabsteckung_O.Focus()
                 Else
                     Me.cmdAchsabsteckung_I.Focus()

@@ -133,7 +133,7 @@ Partial Public Class frmPolarpunktberechnung
             ' Lines set to connect carry no arc function. This changes the entries of
             ' _Linienerfassungen in place, before they are attached to the point.
             For Each Linienerfassung In _Linienerfassungen
-                If Linienerfassung.Linienfunktion = Linienerfassung.eLinienfunktion.Verbinden Then
+                If Linienerfassung.Linienfunktion = Linienerfassung.eLinienfunktion.Linienpunkt Then
                     Linienerfassung.Bogenfunktion = Linienerfassung.eBogenfunktion.ohne
                 End If
             Next
@@ -171,7 +171,7 @@ Partial Public Class frmPolarpunktberechnung
             Dim Punkt_wurde_geändert As Boolean = wurde_aktueller_Punkt_geändert(Polarpunkt_davor, Polarpunkt, False)
 
             Select Case Polarpunkt.Punktcode_SelectedIndex
-                Case mögliche_Punktcodes.Polarpunkt, mögliche_Punktcodes.Kanalprisma
+                Case mögliche_Punktcodes.Neubestimmung, mögliche_Punktcodes.Kanalprisma
 
                     ' The checks run only when station values exist and the position is other than
                     ' 0/0. A point without calculated coordinates is not compared.
@@ -221,7 +221,7 @@ Partial Public Class frmPolarpunktberechnung
                                                 If _Polarpunkte(liIndex).PNR = Polarpunkt.PNR Then
 
                                                     Select Case _Polarpunkte(liIndex).Punktcode_SelectedIndex
-                                                        Case mögliche_Punktcodes.Polarpunkt, mögliche_Punktcodes.Kanalprisma
+                                                        Case mögliche_Punktcodes.Neubestimmung, mögliche_Punktcodes.Kanalprisma
 
                                                             _Polarpunkte(liIndex).Punktcode_SelectedIndex = mögliche_Punktcodes.Ignorieren
 
@@ -385,13 +385,13 @@ Partial Public Class frmPolarpunktberechnung
                 ' committed here only when alle_Punkte_Prüfen is True.
                 If Polarpunkt.PNR <> "" AndAlso Polarpunkt.PNR <> "0" Then
                     If alle_Punkte_Prüfen = True Then
-                        Call SQL_Datenbankzugriff.Transaction_Begin()
+                        Call Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                     End If
 
                     Call Punkt_im_Punktspeicher_speichern(Polarpunkt)
 
                     If alle_Punkte_Prüfen = True Then
-                        Call SQL_Datenbankzugriff.Transaction_Commit()
+                        Call Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                     End If
                 End If
             End If
@@ -613,7 +613,7 @@ Partial Public Class frmPolarpunktberechnung
             ' This applies only to the first point of a free stationing without continued
             ' measurement. Since there are no targets yet, local coordinates are offered.
             If (chkFreieStationierung.Checked = True AndAlso _Polarpunkte.Count = 1) AndAlso Position_aktuell = 0 AndAlso
-                chkFortgesetzteMessung.Checked = False AndAlso Punktcode_in_Combobox = mögliche_Punktcodes.Polarpunkt Then
+                chkFortgesetzteMessung.Checked = False AndAlso Punktcode_in_Combobox = mögliche_Punktcodes.Neubestimmung Then
 
                 Dim MsgTxt As String = "Keine Zielpunkte vorhanden, örtliche Koordinaten berechnen?"
                 If Parameter.LST <> _lokaler_LST_laut_INI AndAlso Parameter.Lagestatus_aktuell.Abbildungsvorschrift <> Lagestatus.Abbildungsvorschriften.lokal Then MsgTxt &= System.Environment.NewLine & System.Environment.NewLine & ">> LST wird auf '" & _lokaler_LST_laut_INI & "' (lokal) umgestellt"

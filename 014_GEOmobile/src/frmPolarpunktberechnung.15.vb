@@ -106,8 +106,8 @@ Partial Public Class frmPolarpunktberechnung
 
                     ' Control points (Anschlusspunkt_TPS, Hilfspunkt, Anschluss_Z) also go into
                     ' the control point list for free stationing.
-                    If neuer_Polarpunkt.Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschlusspunkt_TPS Or _
-                        neuer_Polarpunkt.Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Hilfspunkt Or _
+                    If neuer_Polarpunkt.Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ Or _
+                        neuer_Polarpunkt.Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX Or _
                         neuer_Polarpunkt.Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z Then
 
                         _letzte_Paßpunkte_freie_Stationierung.Add(neuer_Polarpunkt)
@@ -282,8 +282,8 @@ Partial Public Class frmPolarpunktberechnung
 
                     For X As Integer = 0 To _Polarpunkte.Count - 1
 
-                        If _Polarpunkte(X).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschlusspunkt_TPS Or
-                             _Polarpunkte(X).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Hilfspunkt Or
+                        If _Polarpunkte(X).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ Or
+                             _Polarpunkte(X).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX Or
                             _Polarpunkte(X).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z Then
 
                             ' Only control points with a real number (not "" or "0") and measured
@@ -507,7 +507,7 @@ Ende:
             Select Case Polarpunkt.Punktcode_SelectedIndex
                 ' Stored coordinates are read only for control point codes. Other targets keep the
                 ' defaults from the constructor.
-                Case Berechnungsschritt.mögliche_Punktcodes.Anschlusspunkt_TPS, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z, Berechnungsschritt.mögliche_Punktcodes.Hilfspunkt
+                Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX
 
                     Polarpunkt.X_Koordinate = Schritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.X_Koordinate)
                     Polarpunkt.Y_Koordinate = Schritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.Y_Koordinate)

@@ -265,8 +265,8 @@ Partial Public Class frmPolarpunktberechnung
 
                     ' Punktcodes der vorherigen Punkte auf Anschlusspunkte prüfen
                     Dim Punktcode As Berechnungsschritt.mögliche_Punktcodes = _Fortgesetzte_Messung_vorherige_Punkte(i).Punktcode_SelectedIndex
-                    If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschlußpunkt OrElse _
-                    Punktcode = Berechnungsschritt.mögliche_Punktcodes.AN_Anschlusspunkt Then
+                    If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ OrElse _
+                    Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ Then
                         Return True
                     End If
 
@@ -299,7 +299,7 @@ Partial Public Class frmPolarpunktberechnung
                 OrElse Parameter.Lagestatus_aktuell.Abbildungsvorschrift = Lagestatus.Abbildungsvorschriften.lokal Then
 
                     Dim Berechnungen As List(Of Berechnung)
-                    Berechnungen = SQL_Datenbankzugriff.getBerechnungen(CStr(MeßstapelIndex))
+                    Berechnungen = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(CStr(MeßstapelIndex))
 
                     For j As Integer = 0 To Berechnungen.Count - 1
                         Select Case Berechnungen(j).Typ
@@ -342,8 +342,8 @@ Partial Public Class frmPolarpunktberechnung
                     Dim Anzahl As Integer = 0
                     For i As Integer = 0 To _Polarpunkte.Count - 1
                         Dim Punktcode As Berechnungsschritt.mögliche_Punktcodes = _Polarpunkte(i).Punktcode_SelectedIndex
-                        If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschlußpunkt OrElse _
-                            Punktcode = Berechnungsschritt.mögliche_Punktcodes.AN_Anschlusspunkt Then
+                        If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ OrElse _
+                            Punktcode = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ Then
                             Anzahl += 1
                         End If
                     Next
@@ -360,7 +360,7 @@ Partial Public Class frmPolarpunktberechnung
                         ' question 2 is asked.
                         If _Berechnung_zum_Bearbeiten IsNot Nothing Then
                             Dim Berechnungen_des_Meßtagebuchs As List(Of Berechnung)
-                            Berechnungen_des_Meßtagebuchs = SQL_Datenbankzugriff.getBerechnungen(CStr(MeßstapelIndex))
+                            Berechnungen_des_Meßtagebuchs = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(CStr(MeßstapelIndex))
 
                             For j As Integer = 0 To Berechnungen_des_Meßtagebuchs.Count - 1
                                 If Berechnungen_des_Meßtagebuchs(j).Typ = Berechnung.Typdefinitionen.Ziele_erfassen AndAlso

@@ -42,7 +42,7 @@ Neuberechnung_starten:
             ' mivimextion runs.
             Dim örtlicher_Standpunkt As Boolean = als_örtlichen_Standpunkt_berechnen_Prüfung()
 
-            ' A target counts only if it is Paßziel_oben or Paßziel_unten, has SRZ data, its
+            ' A target counts only if it is Anschluss_YXZ or Anschluss_YX, has SRZ data, its
             ' number resolves to a stored point and that point yields a NEU or ALT position as
             ' flagged. Previous-setup points of a continued measurement count as well.
             If örtlicher_Standpunkt = False Then
@@ -50,14 +50,14 @@ Neuberechnung_starten:
                     For i = 0 To _Fortgesetzte_Messung_vorherige_Punkte.Count - 1
                         If _Fortgesetzte_Messung_vorherige_Punkte(i).PNR.Trim <> "" AndAlso _Fortgesetzte_Messung_vorherige_Punkte(i).PNR.Trim <> "0" Then
                             Select Case _Fortgesetzte_Messung_vorherige_Punkte(i).Punktcode_SelectedIndex
-                                Case Berechnungsschritt.mögliche_Punktcodes.Paßziel_oben, Berechnungsschritt.mögliche_Punktcodes.Paßziel_unten
+                                Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX
                                     If _Fortgesetzte_Messung_vorherige_Punkte(i).Messdaten_SRZ_vorhanden = True Then
-                                        Dim Punkt = NorbeTia.Basis.Funktionen.Ermittle_Punkt_zu_PNR(_Fortgesetzte_Messung_vorherige_Punkte(i).PNR, -1)
+                                        Dim Punkt = Funktionen.Ermittle_Punkt_zu_PNR(_Fortgesetzte_Messung_vorherige_Punkte(i).PNR, -1)
                                         If Punkt IsNot Nothing Then
                                             Dim tmpLage As Lage = Nothing
 
                                             'Prüung auf NEU- oder ALT-KNR
-                                            If _Fortgesetzte_Messung_vorherige_Punkte(i).Ziel_ALT_Koordinaten = False Then NorbeTia.Basis.Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_NEU(Punkt, tmpLage, Nothing, "", "", True, True, False) Else NorbeTia.Basis.Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(Punkt, tmpLage, Nothing, "", "", True, True, False)
+                                            If _Fortgesetzte_Messung_vorherige_Punkte(i).Ziel_ALT_Koordinaten = False Then Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_NEU(Punkt, tmpLage, Nothing, "", "", True, True, False) Else Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(Punkt, tmpLage, Nothing, "", "", True, True, False)
 
                                             If tmpLage IsNot Nothing Then
                                                 freie_Stationierung_gesetzt = True
@@ -74,14 +74,14 @@ Neuberechnung_starten:
                 For i = 0 To _Polarpunkte.Count - 1
                     If _Polarpunkte(i).PNR.Trim <> "" AndAlso _Polarpunkte(i).PNR.Trim <> "0" Then
                         Select Case _Polarpunkte(i).Punktcode_SelectedIndex
-                            Case Berechnungsschritt.mögliche_Punktcodes.Paßziel_oben, Berechnungsschritt.mögliche_Punktcodes.Paßziel_unten
+                            Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX
                                 If _Polarpunkte(i).Messdaten_SRZ_vorhanden = True Then
-                                    Dim Punkt = NorbeTia.Basis.Funktionen.Ermittle_Punkt_zu_PNR(_Polarpunkte(i).PNR, -1)
+                                    Dim Punkt = Funktionen.Ermittle_Punkt_zu_PNR(_Polarpunkte(i).PNR, -1)
                                     If Punkt IsNot Nothing Then
                                         Dim tmpLage As Lage = Nothing
 
                                         'Prüung auf NEU- oder ALT-KNR
-                                        If _Polarpunkte(i).Ziel_ALT_Koordinaten = False Then NorbeTia.Basis.Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_NEU(Punkt, tmpLage, Nothing, "", "", True, True, False) Else NorbeTia.Basis.Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(Punkt, tmpLage, Nothing, "", "", True, True, False)
+                                        If _Polarpunkte(i).Ziel_ALT_Koordinaten = False Then Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_NEU(Punkt, tmpLage, Nothing, "", "", True, True, False) Else Funktionen.Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(Punkt, tmpLage, Nothing, "", "", True, True, False)
 
                                         If tmpLage IsNot Nothing Then
                                             freie_Stationierung_gesetzt = True
@@ -124,13 +124,13 @@ Neuberechnung_starten:
                     Dim hp As Polarpunkt = _Polarpunkte(i)
 
                     Select Case hp.Punktcode_SelectedIndex
-                        Case Berechnungsschritt.mögliche_Punktcodes.Paßziel_oben, Berechnungsschritt.mögliche_Punktcodes.Paßziel_unten, Berechnungsschritt.mögliche_Punktcodes.Paßziel_mit_Höheninformation
+                        Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
 
                             If hp.PNR.Trim <> "" AndAlso hp.PNR.Trim <> "0" Then
-                                Dim Punkt As Punkt = NorbeTia.Basis.Funktionen.Ermittle_Punkt_zu_PNR(_Polarpunkte(i).PNR, -1)
+                                Dim Punkt As Punkt = Funktionen.Ermittle_Punkt_zu_PNR(_Polarpunkte(i).PNR, -1)
                                 If Punkt Is Nothing Then
                                     If hp.Bemerkung IsNot Nothing AndAlso hp.Bemerkung.ToUpper.Contains("HP=") Then ' Anschlusshöhe! (ohne Lage)
-                                        Dim tmpFESTE_H As Double = NorbeTia.Basis.Funktionen.HP_aus_Bemerkung(hp.Bemerkung)
+                                        Dim tmpFESTE_H As Double = Funktionen.HP_aus_Bemerkung(hp.Bemerkung)
                                         If tmpFESTE_H <> Double.MinValue Then
                                             Berechne_örtliche_Koordinaten(hp, Double.MinValue, Double.MinValue, Double.MinValue, True, 0, False) ' "True" für "Zweitberechnung bzw. Trafo wenn vorhanden"
                                             Paßpunkte_freie_Stationierung.Add(hp)
@@ -185,9 +185,9 @@ Neuberechnung_starten:
                     For i = 0 To _Fortgesetzte_Messung_vorherige_Punkte.Count - 1
                         If _Fortgesetzte_Messung_vorherige_Punkte(i).PNR.Trim <> "" AndAlso _Fortgesetzte_Messung_vorherige_Punkte(i).PNR.Trim <> "0" Then
                             Select Case _Fortgesetzte_Messung_vorherige_Punkte(i).Punktcode_SelectedIndex
-                                Case Berechnungsschritt.mögliche_Punktcodes.Paßziel_oben, Berechnungsschritt.mögliche_Punktcodes.Paßziel_unten, Berechnungsschritt.mögliche_Punktcodes.Paßziel_mit_Höheninformation
+                                Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
 
-                                    If NorbeTia.Basis.Funktionen.Ermittle_Punkt_zu_PNR(_Fortgesetzte_Messung_vorherige_Punkte(i).PNR, -1) IsNot Nothing Then
+                                    If Funktionen.Ermittle_Punkt_zu_PNR(_Fortgesetzte_Messung_vorherige_Punkte(i).PNR, -1) IsNot Nothing Then
                                         If _Standpunkt_Höhe IsNot Nothing AndAlso Freie_Standpunkthöhe_gesetzt = False Then
                                             Berechne_örtliche_Koordinaten(_Fortgesetzte_Messung_vorherige_Punkte(i), Double.MinValue, Double.MinValue, _Standpunkt_Höhe.cs, True, 0, False) ' "True" für "Zweitberechnung bzw. Trafo wenn vorhanden"
                                         Else
@@ -199,7 +199,7 @@ Neuberechnung_starten:
                                     Else
                                         If Freie_Standpunkthöhe_gesetzt = True AndAlso _Fortgesetzte_Messung_vorherige_Punkte(i).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z Then
                                             If _Fortgesetzte_Messung_vorherige_Punkte(i).Messdaten_SRZ_vorhanden AndAlso _Fortgesetzte_Messung_vorherige_Punkte(i).Bemerkung IsNot Nothing AndAlso _Fortgesetzte_Messung_vorherige_Punkte(i).Bemerkung.ToUpper.Contains("HP=") Then ' Anschlusshöhe! (ohne Lage)
-                                                Dim tmpFESTE_H As Double = NorbeTia.Basis.Funktionen.HP_aus_Bemerkung(_Fortgesetzte_Messung_vorherige_Punkte(i).Bemerkung)
+                                                Dim tmpFESTE_H As Double = Funktionen.HP_aus_Bemerkung(_Fortgesetzte_Messung_vorherige_Punkte(i).Bemerkung)
                                                 If tmpFESTE_H <> Double.MinValue Then
                                                     Berechne_örtliche_Koordinaten(_Fortgesetzte_Messung_vorherige_Punkte(i), Double.MinValue, Double.MinValue, Double.MinValue, True, 0, False) ' "True" für "Zweitberechnung bzw. Trafo wenn vorhanden"
                                                     Paßpunkte_freie_Stationierung.Add(_Fortgesetzte_Messung_vorherige_Punkte(i))
@@ -326,7 +326,7 @@ Neuberechnung_starten:
                 ' The station is saved only with a number other than "" or "0" and when
                 ' Nicht_Speichern is False.
                 If txtPNR_1.Text <> "" AndAlso txtPNR_1.Text <> "0" AndAlso Nicht_Speichern = False Then
-                    Dim AKTUELLER_Punkt As Punkt = NorbeTia.Basis.Funktionen.Ermittle_Punkt_zu_PNR(txtPNR_1.Text, -1)
+                    Dim AKTUELLER_Punkt As Punkt = Funktionen.Ermittle_Punkt_zu_PNR(txtPNR_1.Text, -1)
                     Dim AKTUELLE_Lage As Lage = Nothing
                     Dim AKTUELLE_Höhe As Höhe = Nothing
 
@@ -357,7 +357,7 @@ Neuberechnung_starten:
                             AKTUELLER_Punkt.Höhen.Add(AKTUELLE_Höhe)
                         End If
 
-                        NorbeTia.Basis.Funktionen.Punkt_Global_aktualisieren(AKTUELLER_Punkt, False, False, -1)
+                        Funktionen.Punkt_Global_aktualisieren(AKTUELLER_Punkt, False, False, -1)
 
                     Else
                         ' For an existing point, the first non-ALT LST position and HST height are
@@ -417,7 +417,7 @@ Neuberechnung_starten:
                             AKTUELLER_Punkt.Höhen.Add(AKTUELLE_Höhe)
                         End If
 
-                        NorbeTia.Basis.Funktionen.Punkt_Global_aktualisieren(AKTUELLER_Punkt, False, False, -1)
+                        Funktionen.Punkt_Global_aktualisieren(AKTUELLER_Punkt, False, False, -1)
                     End If
                 End If
                 ' Kept so later runs and the repeat pass reuse this mivimextion.
@@ -483,9 +483,9 @@ Neuberechnung_starten:
             For i = 0 To _Polarpunkte.Count - 1
                 If i = Position_aktuell Then
                     Select Case _Polarpunkte(i).Punktcode_SelectedIndex
-                        ' The range Paßziel_oben To Sonstiger_Punkt follows the enum order, so
+                        ' The range Anschluss_YXZ To GNSS_Kontrolle follows the enum order, so
                         ' inserting a code between them changes which points are computed here.
-                        Case Berechnungsschritt.mögliche_Punktcodes.Neupunkt, Berechnungsschritt.mögliche_Punktcodes.Paßziel_oben To Berechnungsschritt.mögliche_Punktcodes.Sonstiger_Punkt
+                        Case Berechnungsschritt.mögliche_Punktcodes.Neubestimmung, Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ To Berechnungsschritt.mögliche_Punktcodes.GNSS_Kontrolle
                             If chkMitHöhenberechnung.Checked = True AndAlso Höhe_Standpunkt <> 0 Then
                                 ' An ALT height is never overwritten. The first non-ALT HST height
                                 ' is updated, or a new one is added and becomes the station
@@ -511,7 +511,7 @@ Neuberechnung_starten:
 
                                     If Höhe_vorhanden = False Then _Standpunkt.Höhen.Add(neue_Höhe)
 
-                                    NorbeTia.Basis.Funktionen.Punkt_Global_aktualisieren(_Standpunkt, False, False, -1)
+                                    Funktionen.Punkt_Global_aktualisieren(_Standpunkt, False, False, -1)
                                     _Standpunkt_Höhe = neue_Höhe
 
                                 ElseIf _Standpunkt_Höhe.cs <> Höhe_Standpunkt Then
@@ -522,7 +522,7 @@ Neuberechnung_starten:
                                             Exit For
                                         End If
                                     Next
-                                    NorbeTia.Basis.Funktionen.Punkt_Global_aktualisieren(_Standpunkt, False, False, -1)
+                                    Funktionen.Punkt_Global_aktualisieren(_Standpunkt, False, False, -1)
                                 End If
                             End If
 

@@ -301,7 +301,7 @@ Punkt_überspringen:
                                             If Lage IsNot Nothing Then
                                                 Dim Pol1 As New Ortho(_Standpunkt_Lage.Y, _Standpunkt_Lage.X, 0D)
                                                 Dim Pol2 As New Ortho(Lage.Y, Lage.X, 0D)
-                                                Call Richtungswinkel(Ziele.Strecke_aus_Koordinaten, Ziele.Richtungswinkel_aus_Koordinaten, Pol1, Pol2, False)
+                                                Call Funktionen.Richtungswinkel(Ziele.Strecke_aus_Koordinaten, Ziele.Richtungswinkel_aus_Koordinaten, Pol1, Pol2, False)
                                                 Ziele.Strecke_aus_Koordinaten = fns(Ziele.Strecke_aus_Koordinaten)
 
                                                 dY = fns(Lage.Y - _Standpunkt_Lage.Y)
@@ -574,7 +574,7 @@ Punkt_überspringen:
             P.ALKIS_Objektart = Objektart_OA_zu_ComboboxIndex(NP.OA_SelectedIndex)
 
             'zu NP-PNR aus Punktliste Ziel_Punkt_der_PNR_zugeordnet
-            Call Neupunkt_zu_MIDEVO_Punkt_Lagen_und_Höhen_Beibehalten(Ermittle_Punkt_zu_PNR(NP.PNR, -1), P, NP.LST, NP.HST)
+            Call Neupunkt_zu_GEOINT_Punkt_Lagen_und_Höhen_Beibehalten(Ermittle_Punkt_zu_PNR(NP.PNR, -1), P, NP.LST, NP.HST)
 
             'Prüfe, ob eine Genauigkeitsstufe beim Standpunkt oder bei den Anschlusspunkten vorhanden ist
             Try

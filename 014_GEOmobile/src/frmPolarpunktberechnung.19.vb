@@ -248,7 +248,7 @@ Partial Public Class frmPolarpunktberechnung
             ' The transaction is opened only when the local-system query allows the run to
             ' continue.
             If Abfrage_örtliches_System_wenn_keine_Ziele_vorhanden() Then
-                SQL_Datenbankzugriff.Transaction_Begin()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
                 For X As Integer = 0 To _Polarpunkte.Count - 1
                     ' _Neuberechnung_läuft can be cleared while a point is being shown. The loop
@@ -262,7 +262,7 @@ Partial Public Class frmPolarpunktberechnung
                     Angezeigten_Polarpunkt_in_Liste_aktualisieren(False, True, True)
                 Next
 
-                SQL_Datenbankzugriff.Transaction_Commit()
+                Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
             End If
 
 Abbruch:

@@ -35,7 +35,7 @@ Partial Public Class frmPolarpunktberechnung
     End Property
 
 
-    Public Property Neuauswertung_wurde_abgebrochen As Boolean
+    Public Property Neuauswertung_wurde_abgebrochen As Boolean ' wenn der User vor dem Ende einer Neuberechnung bzw. Update der SRZ (in Einstellungen) einen abgebrochen hat, wird dieser Wert auf True gesetzt. Damit wird danach flächendeckend verhindert, dass (z.B. in cmdPolarpunkt_Click) eine neue Messung oder Berechnung erfolgt.
 
     Private Property Position_aktuell As Integer
         Get

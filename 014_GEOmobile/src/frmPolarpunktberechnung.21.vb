@@ -264,7 +264,7 @@ Partial Public Class frmPolarpunktberechnung
         End If
 
         '## Absteckwerte berechnen
-        Richtungswinkel(_Polar_S, _Polar_R, Stp_Lage, Puwe_Lage, False)
+        Funktionen.Richtungswinkel(_Polar_S, _Polar_R, Stp_Lage, Puwe_Lage, False)
         _Absteckung_Strecke = _Polar_S
         _Absteckung_Absteckrichtung = _Polar_R
         If chkFreieStationierung.Checked = False Then
@@ -307,7 +307,7 @@ Partial Public Class frmPolarpunktberechnung
 
             ' Eccentricity corrections run before the horizontal distance is formed from S and z.
             If txtAbsteckung_LEH.Value <> 0 Then
-                ExzAusLin(txtAbsteckung_LEH.Value, S, z, Parameter.LinExzArt_ist_schräg)
+                ExzAusLin(txtAbsteckung_LEH.Value, S, z, Globale_Objekte.Parameter.LinExzArt_ist_schräg)
             End If
 
             If txtAbsteckung_SE.Value <> 0 Then
@@ -325,7 +325,7 @@ Partial Public Class frmPolarpunktberechnung
                 ' height of 100.5 then gives dZ = 0.3 in difference mode. The other mode shows the
                 ' absolute height.
                 Abst_Instrument_Puwe = _Standpunkt_Höhe.cs + txtInstrumentenhöhe.Value + Math.Cos(z) * S - txtAbsteckung_RH.Value
-                If AbsteckungZModus = eAbsteckung_ZModus.nurSolldifferenzberechnen Then
+                If AbsteckungZModus = eAbsteckungZ.DeltaZ Then
                     dZ = _Absteckpunkt_Höhe.cs - Abst_Instrument_Puwe
                 Else
                     dZ = Abst_Instrument_Puwe
@@ -434,7 +434,7 @@ Partial Public Class frmPolarpunktberechnung
             End If
 
         Else
-            If AbsteckungZModus = eAbsteckung_ZModus.nurSolldifferenzberechnen Then 'Differenz wird angezeigt
+            If AbsteckungZModus = eAbsteckungZ.DeltaZ Then 'Differenz wird angezeigt
                 If HeaderAbsteckungDZPic.Visible OrElse Wert <> 0 Then
                     HeaderAbsteckungDZ.Value = Math.Abs(Wert).ToString("0.000")
                 Else

@@ -9,14 +9,8 @@ Partial Public Class frmPolarpunktberechnung
 #Region "SUBS und FUNKTIONEN"
 
 #Region "Eigenschaften"
-    ''' <summary>
-    ''' Index into _Polarpunkte of the point shown in the form.
-    ''' </summary>
-    Private Property Position_aktuell As Integer
 
-    Private Property Messung_läuft As Boolean
 
-    Private Property Punktcode_in_Combobox As Berechnungsschritt.mögliche_Punktcodes
 #End Region
 
 
@@ -159,9 +153,9 @@ Partial Public Class frmPolarpunktberechnung
     Private Sub cmbPunktcode_LostFocus(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmbPunktcode.LostFocus
         If chkFortgesetzteMessung.Checked Then
             Select Case Punktcode_in_Combobox
-                Case Berechnungsschritt.mögliche_Punktcodes.Station_bleibt,
-                     Berechnungsschritt.mögliche_Punktcodes.Orientierung,
-                     Berechnungsschritt.mögliche_Punktcodes.Standpunktorientierung
+                Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z,
+                     Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX,
+                     Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ
                     Messagebox_mit_Standardbuttons_anzeigen("Bei einer fortgesetzten Messung können keine weiteren Anschlußziele angegeben werden!" & Environment.NewLine & Environment.NewLine &
                                  "Der Punktcode wird auf 'Ignorieren' gesetzt.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                     Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Ignorieren
@@ -173,9 +167,9 @@ Partial Public Class frmPolarpunktberechnung
                 If _cmbPunktcode_Auswahl_bei_Fokus <> Punktcode_in_Combobox Then
                     If Not txtPNR_N.Tag = True Then
                         Select Case Punktcode_in_Combobox
-                            Case Berechnungsschritt.mögliche_Punktcodes.Station_bleibt,
-                                 Berechnungsschritt.mögliche_Punktcodes.Orientierung,
-                                 Berechnungsschritt.mögliche_Punktcodes.Standpunktorientierung
+                            Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z,
+                                 Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX,
+                                 Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ
                                 Dim PNR_tmp As String = txtPNR_N.Text.Trim
                                 If PNR_tmp <> "" AndAlso PNR_tmp <> "0" Then
                                     Dim PNR As String = PNR_tmp
@@ -221,7 +215,7 @@ Partial Public Class frmPolarpunktberechnung
         _Fortgesetzte_Messung_BerechnungID = -1
         _Fortgesetzte_Messung_vorherige_Punkte.Clear()
         _Fortgesetzte_Messung_vorherige_Punkte.TrimExcess()
-        Dim Berechnungsliste As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+        Dim Berechnungsliste As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
         For i As Integer = 0 To Berechnungsliste.Count - 1
             If Berechnungsliste(i).Typ = Berechnung.Typdefinitionen.Ziele_erfassen Then
                 ' And binds tighter than OrElse, so this reads: no calculation is being edited, or
@@ -248,11 +242,11 @@ Partial Public Class frmPolarpunktberechnung
         Try
             If Not _Bearbeiten_Modus Then
                 Dim RH As Double
-                Dim Berechnungsliste As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+                Dim Berechnungsliste As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
                 If Berechnungsliste.Count > 0 Then
                     For i As Integer = Berechnungsliste.Count - 1 To 0 Step -1
                         If Berechnungsliste(i).Typ = Berechnung.Typdefinitionen.Ziele_erfassen Then
-                            Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Berechnungsliste(i).ID)
+                            Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Berechnungsliste(i).ID)
                             If Berechnungsschritte.Count > 0 Then
                                 Dim PP As Polarpunkt = Lese_Berechnungsschritt_Polarpunkt(Berechnungsschritte(Berechnungsschritte.Count - 1))
                                 RH = PP.Reflektorhöhe
@@ -275,13 +269,13 @@ Partial Public Class frmPolarpunktberechnung
     ''' targets are appended in the order the steps are listed.
     ''' </summary>
     Private Sub Fortgesetzte_Messung_hole_vorherige_Punktdaten_rekursiv(ByVal Fortgesetzte_Messung_BerechnungID As Integer)
-        Dim Berechnungsschritte As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(Fortgesetzte_Messung_BerechnungID)
+        Dim Berechnungsschritte As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(Fortgesetzte_Messung_BerechnungID)
         For i As Integer = 0 To Berechnungsschritte.Count - 1
             If Berechnungsschritte(i).Typ = Berechnungsschritt.Typdefinitionen_BS.Ziele_erfassen_Ausgangswerte Then
                 If Not Berechnungsschritte(i).hole_Wert_Boolean(Berechnungsschritt.mögliche_Eigenschaften.Fortgesetzte_Messung) Then
                     Lese_Berechnungsschritt_Ausgangswerte(Berechnungsschritte(i))
                 Else
-                    Dim Berechnungsliste As List(Of Berechnung) = SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
+                    Dim Berechnungsliste As List(Of Berechnung) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungen(MeßstapelIndex)
                     If Berechnungsliste.Count > 0 Then
                         For ii As Integer = Berechnungsliste.Count - 1 To 0 Step -1
                             If Berechnungsliste(ii).ID < Fortgesetzte_Messung_BerechnungID AndAlso Berechnungsliste(ii).Typ = Berechnung.Typdefinitionen.Ziele_erfassen AndAlso Berechnungsliste(ii).Aktiv Then
@@ -308,9 +302,9 @@ Partial Public Class frmPolarpunktberechnung
                 ' Only tie-in codes with a real point number count as entered tie-in targets.
                 For i As Integer = 0 To _Polarpunkte.Count - 1
                     Select Case _Polarpunkte(i).Punktcode_SelectedIndex
-                        Case Berechnungsschritt.mögliche_Punktcodes.Station_bleibt,
-                             Berechnungsschritt.mögliche_Punktcodes.Orientierung,
-                             Berechnungsschritt.mögliche_Punktcodes.Standpunktorientierung
+                        Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z,
+                             Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX,
+                             Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ
                             If _Polarpunkte(i).PNR <> "" AndAlso _Polarpunkte(i).PNR <> "0" Then PunkteListe.Add(i)
                     End Select
                 Next
@@ -319,9 +313,9 @@ Partial Public Class frmPolarpunktberechnung
                                  "Wenn Sie die 'fortgesetzte Messung' aktivieren, werden diese auf 'Ignorieren' gesetzt und die Ziele aus der letzten Messung berücksichtigt." & Environment.NewLine & Environment.NewLine & "Wirklich fortfahren?", vbYesNo, vbDefaultButton2, vbQuestion, CType(-1, MessageBoxDefaultButton)) = MsgBoxResult.Yes Then
                         For i As Integer = 0 To _Polarpunkte.Count - 1
                             Select Case _Polarpunkte(i).Punktcode_SelectedIndex
-                                Case Berechnungsschritt.mögliche_Punktcodes.Station_bleibt,
-                                     Berechnungsschritt.mögliche_Punktcodes.Orientierung,
-                                     Berechnungsschritt.mögliche_Punktcodes.Standpunktorientierung
+                                Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z,
+                                     Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX,
+                                     Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ
                                     If _Polarpunkte(i).PNR <> "" AndAlso _Polarpunkte(i).PNR <> "0" Then
                                         _Polarpunkte(i).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Ignorieren
                                     End If

@@ -241,7 +241,7 @@ Partial Public Class frmPolarpunktberechnung
                             If Not Anfangspunkt_der_Linie Is Nothing Then
                                 Me._Polarpunkte(i).Linienerfassungen = Anfangspunkt_der_Linie.Linienerfassungen
                                 'und in die Datenbank übertragen:
-                                Dim aktueller_Berechnungsschritt = SQL_Datenbankzugriff.getBerechnungsschritt_einzeln(Me._Polarpunkte(i).BerechnungsschrittID)
+                                Dim aktueller_Berechnungsschritt = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritt_einzeln(Me._Polarpunkte(i).BerechnungsschrittID)
                                 ' The line captures are stored as an XML string in the point's
                                 ' calculation step, and that step is saved right away, not when
                                 ' the form is saved.

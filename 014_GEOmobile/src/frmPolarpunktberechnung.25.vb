@@ -8,6 +8,7 @@ Imports NorbeTia.Formeln
 Imports NorbeTia.Formeln.Funktionen
 Imports NorbeTia.Formeln.Formeln
 Imports NorbeTia.Basis
+Imports NorbeTia.Basis.Fehlergrenzen
 Imports NorbeTia.Tachymeter
 
 #End Region
@@ -163,12 +164,12 @@ Partial Public Class frmPolarpunktberechnung
 
     Private Sub GW_Werte_aktualisieren()
         'Rundungsparameter
-        Dim QStr_old = QStr
+        Dim QStr_old = Rechenparameter.QStr
 
         Try
             ' QStr is forced to 1 only for this calculation. The Finally block puts the old value
             ' back even when an error occurs, so other screens keep their own rounding setting.
-            QStr = 1
+            Rechenparameter.QStr = 1
 
             ' The old result is cleared first, so the OK button (enabled only when _GW_Ergebnis is
             ' set) cannot accept a stale value when a required measurement is missing or the
@@ -216,7 +217,7 @@ Partial Public Class frmPolarpunktberechnung
             'HP1
             Dim Polarpunkt_HP1 As Polarpunkt = Nothing
             If Not _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.HP1) Is Nothing Then
-                Polarpunkt_HP1 = New Polarpunkt(_Default_LST, _Default_HST)
+                Polarpunkt_HP1 = New Polarpunkt(_Default_LST, _Default_HST, 0)
                 Polarpunkt_HP1.Messdaten = _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.HP1)
                 Berechne_örtliche_Koordinaten(Polarpunkt_HP1, X_Koordinate_Orientierungspunkt, Y_Koordinate_Orientierungspunkt, Z_Koordinate_Orientierungspunkt)
             End If
@@ -224,7 +225,7 @@ Partial Public Class frmPolarpunktberechnung
             'HP2
             Dim Polarpunkt_HP2 As Polarpunkt = Nothing
             If Not _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.HP2) Is Nothing Then
-                Polarpunkt_HP2 = New Polarpunkt(_Default_LST, _Default_HST)
+                Polarpunkt_HP2 = New Polarpunkt(_Default_LST, _Default_HST, 0)
                 Polarpunkt_HP2.Messdaten = _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.HP2)
                 Berechne_örtliche_Koordinaten(Polarpunkt_HP2, X_Koordinate_Orientierungspunkt, Y_Koordinate_Orientierungspunkt, Z_Koordinate_Orientierungspunkt)
             End If
@@ -232,7 +233,7 @@ Partial Public Class frmPolarpunktberechnung
             ' P
             Dim Polarpunkt_P As Polarpunkt = Nothing
             If Not _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.P) Is Nothing Then
-                Polarpunkt_P = New Polarpunkt(_Default_LST, _Default_HST)
+                Polarpunkt_P = New Polarpunkt(_Default_LST, _Default_HST, 0)
                 Polarpunkt_P.Messdaten = _GW_Messdaten(Polarpunkt.clsMessdaten.GW_PunkteReihenfolge.P)
 
                 'Der Orientierungspunkt wird nicht (100 m) weit blickend angemessen sondern ca. mit der Strecke des P!
@@ -267,8 +268,8 @@ Partial Public Class frmPolarpunktberechnung
                 ' The first output argument receives the distance, not the angle (compare the call
                 ' below with b_Strecke). Both variables therefore hold distances from HP1 and from
                 ' HP2 to the intersection.
-                Call Richtungswinkel(Winkel_Gerade1_Schnittpunkt, 0, Geradenschnitt.PA1, Schnittpunkt)
-                Call Richtungswinkel(Winkel_Gerade2_Schnittpunkt, 0, Geradenschnitt.PE1, Schnittpunkt)
+                Call Funktionen.Richtungswinkel(Winkel_Gerade1_Schnittpunkt, 0, Geradenschnitt.PA1, Schnittpunkt)
+                Call Funktionen.Richtungswinkel(Winkel_Gerade2_Schnittpunkt, 0, Geradenschnitt.PE1, Schnittpunkt)
 
                 ' The distance from whichever help point lies closer to the intersection is shown.
                 ' When the status is StatusCodes.S, that distance is shown as negative.
@@ -384,7 +385,7 @@ Partial Public Class frmPolarpunktberechnung
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler bei der Berechnung bzw. Aktualisierung des Dialogs!")
         Finally
-            QStr = QStr_old
+            Rechenparameter.QStr = QStr_old
         End Try
 
         ' These statements lie outside the Try block, so the buttons are re-enabled even after a

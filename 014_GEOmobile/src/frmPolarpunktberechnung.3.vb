@@ -47,7 +47,7 @@ Partial Public Class frmPolarpunktberechnung
                         Funktionen.Cursor_Waitcursor()
                         Dim Fehler As Boolean = False
                         Try
-                            SQL_Datenbankzugriff.Transaction_Begin()
+                            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                             For psIndex As Integer = 0 To _Polarpunkte.Count - 1
                                 ' Resetting the ID to -1 forces each point to be written again as
                                 ' a new step. If it is still -1 afterwards, writing failed and the
@@ -68,16 +68,16 @@ Partial Public Class frmPolarpunktberechnung
                                 ' successfully. Everything runs in one transaction, so any error
                                 ' or exception rolls it back and the old steps stay untouched.
                                 For BerechnungsschrittID_Liste_Index As Integer = 0 To BerechnungsschrittID_Liste.Count - 1
-                                    SQL_Datenbankzugriff.deleteBerechnungsschritt(BerechnungsschrittID_Liste(BerechnungsschrittID_Liste_Index))
+                                    Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritt(BerechnungsschrittID_Liste(BerechnungsschrittID_Liste_Index))
                                 Next
                             End If
                         Catch ex As Exception
                             Fehler = True
                         End Try
                         If Not Fehler Then
-                            SQL_Datenbankzugriff.Transaction_Commit()
+                            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
                         Else
-                            SQL_Datenbankzugriff.Transaction_Rollback()
+                            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Rollback()
                         End If
                         Funktionen.Cursor_Default()
                     End If
@@ -90,7 +90,7 @@ Partial Public Class frmPolarpunktberechnung
                 If _Polarpunkte(_Polarpunkte.Count - 1).BerechnungsschrittID > -1 Then
                     If Not _Polarpunkte(_Polarpunkte.Count - 1).Messdaten_SRZ_vorhanden Then
                         'nicht verwendeten Bs löschen
-                        SQL_Datenbankzugriff.deleteBerechnungsschritt(_Polarpunkte(_Polarpunkte.Count - 1).BerechnungsschrittID)
+                        Globale_Objekte.SQL_Datenbankzugriff.deleteBerechnungsschritt(_Polarpunkte(_Polarpunkte.Count - 1).BerechnungsschrittID)
                     End If
                 End If
             End If
@@ -111,7 +111,7 @@ Partial Public Class frmPolarpunktberechnung
                         Leer = True
                     End If
                     If Leer Then
-                        Dim BS_Liste As List(Of Berechnungsschritt) = SQL_Datenbankzugriff.getBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
+                        Dim BS_Liste As List(Of Berechnungsschritt) = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte(_Berechnung_zum_Bearbeiten.ID)
                         Dim BS_Index As Integer
                         Dim Nummer As Integer = 0
                         ' More than one Ziele_erfassen step in the database means earlier
@@ -142,7 +142,7 @@ Partial Public Class frmPolarpunktberechnung
         Funktionen.RegWrite_MIDEVO("Polar", "mit_Hoehenberechnung", If(chkMitHöhenberechnung.Checked, "1", "0"))
         Funktionen.RegWrite_MIDEVO("Polar", "letzte_Achse", cmbAchse.Text)
 
-        SQL_Datenbankzugriff.setAchsen_für_Achsabsteckung(_Achsabsteckung_Achsen, MeßstapelIndex)
+        Globale_Objekte.SQL_Datenbankzugriff.setAchsen_für_Achsabsteckung(_Achsabsteckung_Achsen, MeßstapelIndex)
 
         'Ersatz eines Konstruktors
         _Achsabsteckung_Achsen = Nothing

@@ -343,7 +343,7 @@ Partial Public Class frmPolarpunktberechnung
             ' For point codes not listed here, the stored coordinates are searched as they are.
             Select Case Punktcode_in_Combobox
                 Case Berechnungsschritt.mögliche_Punktcodes.Bestehender_Punkt,
-                         Berechnungsschritt.mögliche_Punktcodes.Neupunkt,
+                         Berechnungsschritt.mögliche_Punktcodes.Neubestimmung,
                          Berechnungsschritt.mögliche_Punktcodes.Festpunkt
                     If chkFreieStationierung.Checked = True Then
                         ' Free stationing computes local coordinates without station coordinates

@@ -17,18 +17,18 @@ Partial Class frmPolarpunktberechnung
     Friend WithEvents cmdRechtsNeu As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdLinksNeu As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_PNR As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_PNR As ItemTextBox_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtMittelung_DY As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DX As GEO_mobile.ItemTextBox_MideVo
-    Friend WithEvents txtMittelung_DZ As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DY As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DX As ItemTextBox_MideVo
+    Friend WithEvents txtMittelung_DZ As ItemTextBox_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmbMittel_Auswahl As ItemCombobox_MideVo
     Friend WithEvents chkFreieStationierung As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents Item5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item8 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderMessung As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak3 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak3 As ItemPageBreak_MideVo
     Friend WithEvents HeaderAchsabsteckung As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAchsabsteckung2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item9 As Renvaren.Controls.DetailView.Item

@@ -1,10 +1,10 @@
 Partial Class frmPolarpunktberechnung
     Inherits MideVo_Controls.Form
 
-    Friend WithEvents cmdSG_Punkt_E As GEO_mobile.ItemLink_MideVo
-    Friend WithEvents txtSG_Sollwert_Y As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents txtSG_Sollwert_X As GEO_mobile.ItemNumeric_MideVo
-    Friend WithEvents ItemPageBreak4 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents cmdSG_Punkt_E As ItemLink_MideVo
+    Friend WithEvents txtSG_Sollwert_Y As ItemNumeric_MideVo
+    Friend WithEvents txtSG_Sollwert_X As ItemNumeric_MideVo
+    Friend WithEvents ItemPageBreak4 As ItemPageBreak_MideVo
     Friend WithEvents HeaderAbstPkt_Y As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAbstPkt_X As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderAbsteckung As Renvaren.Controls.DetailView.Item
@@ -48,6 +48,6 @@ Partial Class frmPolarpunktberechnung
     Friend WithEvents cmdAchsabsteckung_Meßwerte_Abbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdAchsabsteckung_Meßwerte_OK As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Header_pnl_SG_Y_Pic As ItemPicture_MideVo
-    Friend WithEvents txtSY As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtSY As ItemTextBox_MideVo
     Friend WithEvents cmdAbsteckung_I As MideVo_Controls.ImageButton_MideVo
 End Class

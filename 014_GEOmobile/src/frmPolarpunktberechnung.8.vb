@@ -178,9 +178,9 @@ Partial Public Class frmPolarpunktberechnung
 									_Polarpunkte.Add(BS_Zielpunkt)
 
 									Select Case BS_Zielpunkt.Punktcode_SelectedIndex
-										Case Berechnungsschritt.mögliche_Punktcodes.Stand_Item,
-											Berechnungsschritt.mögliche_Punktcodes.Orientierung_Item,
-											Berechnungsschritt.mögliche_Punktcodes.Paß_Item
+										Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ,
+											Berechnungsschritt.mögliche_Punktcodes.Anschluss_YX,
+											Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
 											' Station, orientation and control points are also
 											' collected for the free-station calculation. They
 											' stay in _Polarpunkte as well.

@@ -12,12 +12,6 @@ Partial Public Class frmPolarpunktberechnung
 
 #Region "Declarations"
 
-    Private Enum eAbsteckungZ
-        DeltaZ = 0
-        AbsoluteZ_StandNorm = 1
-        AbsoluteZ_StandInSRZFunk = 2
-    End Enum
-
     ''' <summary>
     ''' Every new form instance starts in DeltaZ mode.
     ''' </summary>
@@ -46,7 +40,6 @@ Partial Public Class frmPolarpunktberechnung
     Private _Achsabsteckung_Punkt_Lagen(2) As Lage
     Private _Achsabsteckung_Punkt_Höhen(2) As Höhe
 
-    Private _Neuauswertung_wurde_abgebrochen As Boolean = False ' wenn der User vor dem Ende einer Neuberechnung bzw. Update der SRZ (in Einstellungen) einen abgebrochen hat, wird dieser Wert auf True gesetzt. Damit wird danach flächendeckend verhindert, dass (z.B. in cmdPolarpunkt_Click) eine neue Messung oder Berechnung erfolgt.
 
     ' Für Bearbeiten
     Private _Bearbeiten_Modus As Boolean = False '  Zeigt an, dass der User einen Punkt aus der Liste gewählt hat, um diesen zu bearbeiten.
@@ -113,7 +106,7 @@ Partial Public Class frmPolarpunktberechnung
     'Alt
     Private _Nicht_Speichern As Boolean = False 'Im Messinfo / EinzelnEintrag
 
-    Private Anzahl_Punkte_berechnet As Integer = 0 'Mitschreiben bei Neuberechunung
+    Public Anzahl_Punkte_berechnet As Integer = 0 'Mitschreiben bei Neuberechunung
 
     'Freie Stationierungen
     Private _letzte_mittlere_Orientierung As Double = 0

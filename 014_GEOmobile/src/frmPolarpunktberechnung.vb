@@ -159,10 +159,5 @@ Partial Public Class frmPolarpunktberechnung
 
     Private _GW_Ergebnis As Polarpunkt.clsMessdaten
 
-    ''' <summary>
-    ''' Starts at the enum value 0 until assigned. That is the member with value 0, if the enum
-    ''' defines one.
-    ''' </summary>
-    Private AbsteckungZModus As frmPolarpunktberechnung.eAbsteckungZ
 
 End Class

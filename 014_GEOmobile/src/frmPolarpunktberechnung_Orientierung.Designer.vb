@@ -20,7 +20,7 @@ Partial Class frmPolarpunktberechnung_Orientierung
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPolarpunktberechnung_Orientierung))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item
         Me.Item2 = New Renvaren.Controls.DetailView.Item
         Me.itmOrientierung = New Renvaren.Controls.DetailView.Item
@@ -437,7 +437,7 @@ Partial Class frmPolarpunktberechnung_Orientierung
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdAbbrechen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdOK As MideVo_Controls.ImageButton_MideVo

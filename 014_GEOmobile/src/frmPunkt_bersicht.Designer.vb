@@ -33,11 +33,11 @@ Partial Class frmPunktübersicht
         Me.Style_Neupunkt = New Renvaren.Controls.SmartGrid.Style()
         Me.cmdFilter = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo()
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item()
         Me.HeaderTitel2 = New Renvaren.Controls.DetailView.Item()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.txtPNR_Suche = New GEO_mobile.ItemTextBox_MideVo()
+        Me.txtPNR_Suche = New ItemTextBox_MideVo()
         Me.cmdLöschen = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdHinzu = New MideVo_Controls.ImageButton_MideVo()
         Me.cmdSuchrichtung = New MideVo_Controls.ImageButton_MideVo()
@@ -383,7 +383,7 @@ Partial Class frmPunktübersicht
         Me.ResumeLayout(false)
 
 End Sub
-    Friend WithEvents DetailView1 As GEO_mobile.DetailView_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents HeaderTitel As Renvaren.Controls.DetailView.Item
     Friend WithEvents GridPunkte As Renvaren.Controls.SmartGrid.SmartGrid
     Friend WithEvents Column0 As Renvaren.Controls.SmartGrid.Column
@@ -395,7 +395,7 @@ End Sub
     Friend WithEvents cmdFilter As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents txtPNR_Suche As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPNR_Suche As ItemTextBox_MideVo
     Friend WithEvents HeaderTitel2 As Renvaren.Controls.DetailView.Item
     Friend WithEvents cmdLöschen As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdHinzu As MideVo_Controls.ImageButton_MideVo

@@ -730,7 +730,7 @@ Public Class frmPunktübersicht
                 ' The filter is run again against the database so edited values appear in the
                 ' filtered list. The narrowing below still sees the _Punkte_für_Grid_Filter built
                 ' before this query, which is rebuilt only afterwards.
-                Filter_Punkte = SQL_Datenbankzugriff.getPunkte(Letzter_Ausgeführter_Filter, Nothing)
+                Filter_Punkte = Globale_Objekte.SQL_Datenbankzugriff.getPunkte(Letzter_Ausgeführter_Filter, Nothing)
                 Punkteliste = New List(Of Punkt)
                 Punkteliste.AddRange(Filter_Punkte)
                 Punkteliste = Punktliste_filtern_nach_ALT_NEU(Punkteliste, Letzter_Ausgeführter_Filter.PunktArt)

@@ -1,5 +1,5 @@
 Imports MideVo_Controls
-Imports NorbeTia.Basis.ItemCombobox_MideVo
+Imports ItemCombobox_MideVo
 
 Partial Public Class frmPunktbearbeitung
     Inherits MideVo_Controls.Form
@@ -259,7 +259,7 @@ Partial Public Class frmPunktbearbeitung
     Private Sub Aktuellen_Punkt_speichern()
         'Speichern des Punkters
 
-        SQL_Datenbankzugriff.Transaction_Begin()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
 
         Dim P As Punkt = Punkt_aktuell
         ' The number is compared here, before P.Punktnummer is overwritten further down. Compared
@@ -319,7 +319,7 @@ Partial Public Class frmPunktbearbeitung
             P.Speichern(True, True, Nothing, True, True)
         End If
 
-        SQL_Datenbankzugriff.Transaction_Commit()
+        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
 
         'In ggf. in Filterliste kopieren
         If Filter_Modus = True Then

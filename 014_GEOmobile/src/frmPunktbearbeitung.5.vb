@@ -416,7 +416,7 @@ Partial Public Class frmPunktbearbeitung
 				NumberFormatInfo.CurrentInfo.NumberDecimalSeparator = "," Then
 
 				e.Handled = True
-				SendKeys(",")
+				Funktionen.SendKeys(",")
 
 			End If
 
@@ -439,7 +439,7 @@ Partial Public Class frmPunktbearbeitung
 		If (Not e.KeyCode = Keys.Tab) AndAlso (Tastaturbelegung.Bereinige_Keycode(e.KeyCode) = Tastaturbelegung.Taste_TAB) Then
 
 			e.Handled = True
-			SendKeys(If(e.Shift = True, "+", "") & "{TAB}")
+			Funktionen.SendKeys(If(e.Shift = True, "+", "") & "{TAB}")
 			Exit Sub
 
 		End If

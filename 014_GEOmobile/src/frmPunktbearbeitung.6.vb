@@ -17,12 +17,6 @@ Partial Public Class frmPunktbearbeitung
     ''' <remarks></remarks>
     Public Punkte As New List(Of Punkt)
     ''' <summary>
-    ''' Es wird der Punkt aufgerufen, der in der Liste der Punkte ganz oben steht. Und diese Zahl beschreibt, 
-    ''' welcher Punkte in der Liste momentan als aktueller Punkt angezeigt wird.
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private Position_Punkt As Integer
-    ''' <summary>
     ''' Diese Booleanwerte sollen einen reinen Bearbeitungsmodus des Formlulars bei Doppelklicken auf die Punktpositionen 
     ''' verhindern. Es soll nur bei Antippen der Edit-Button verwendet wrerden können.
     ''' </summary>
@@ -531,7 +525,7 @@ Partial Public Class frmPunktbearbeitung
             Using g As Graphics = Graphics.FromImage(_Toolbar_Background_Image)
                 If Funktionen.ist_Hochformat_Bildschirm Then
                     'Hochformat Forms
-                    GraphicsEx.DrawGradient(g, New GradientColor(Color.Gainsboro, Color.DarkGray, FillDirection.Vertical), New Rectangle(0, 0, _Toolbar_Background_Image.Width, _Toolbar_Background_Image.Height))
+                    GraphicsEx.DrawGradient(g, New Renvaren.Drawing.GradientColor(Color.Gainsboro, Color.DarkGray, Renvaren.Drawing.FillDirection.Vertical), New Rectangle(0, 0, _Toolbar_Background_Image.Width, _Toolbar_Background_Image.Height))
                 Else
                     'Querformat Forms
 

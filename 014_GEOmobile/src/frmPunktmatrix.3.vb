@@ -16,6 +16,15 @@ Partial Public Class frmPunktmatrix
     'Variablen:
 #Region "Variablen"
 
+    ''' <summary>
+    ''' A point the user picked in point selection mode: the graphic's point and whether its old
+    ''' (ALT) position was taken.
+    ''' </summary>
+    Public Class Gewählter_Punkt
+        Public eg As Punktmatrix.Punkt
+        Public ist_Altpunkt As Boolean
+    End Class
+
     Private _Punktwahl_Gewählte_Punkte As New List(Of Gewählter_Punkt)
 
     Public ReadOnly Property Punktwahl_Aktuelle_Position As Integer
@@ -102,7 +111,7 @@ Partial Public Class frmPunktmatrix
     'Sub New:
     '========
 #Region "sub New"
-    Public Sub New(Optional Punkte As List(Of GEO_mobile.Punktmatrix.Punkt) = Nothing, Optional Punktwahl_Anzahl As Integer = 0)
+    Public Sub New(Optional Punkte As List(Of GEO_mobile.Punkt) = Nothing, Optional Punktwahl_Anzahl As Integer = 0)
         MyBase.New()
 
         InitializeComponent()
@@ -221,7 +230,7 @@ Partial Public Class frmPunktmatrix
     '================================================================
 #Region "ReInit"
 
-    Public Sub ReInit(Punkte As List(Of GEO_mobile.Punktmatrix.Punkt), Optional Punktwahl_Anzahl As Integer = 0,
+    Public Sub ReInit(Punkte As List(Of GEO_mobile.Punkt), Optional Punktwahl_Anzahl As Integer = 0,
                       Optional Letzte_Zoomstufe_beibehalten As Boolean = False, Optional Punktwahl_Linien_ziehen As Boolean = False,
                       Optional beliebige_Anzahl_bis_zum_Maximum As Boolean = False, Optional Hinzu_Button_Beschriftungen() As String = Nothing,
                       Optional Punktwahl_aktuelle_Position As Integer = 0, Optional Punktwahl_Berechnungsart As Berechnung.Typdefinitionen = Berechnung.Typdefinitionen.Dateibeginn)
@@ -432,13 +441,13 @@ Partial Public Class frmPunktmatrix
         ' AutoScrollPosition gives zero or negative coordinates, and they are stored that way.
         _Letzte_Scrollposition = picGrafik.Panel1.AutoScrollPosition
 
-        SQL_Datenbankzugriff.setParameter("Grafik_Position_X", CStr(_Letzte_Scrollposition.X))
-        SQL_Datenbankzugriff.setParameter("Grafik_Position_Y", CStr(_Letzte_Scrollposition.Y))
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Grafik_Position_X", CStr(_Letzte_Scrollposition.X))
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Grafik_Position_Y", CStr(_Letzte_Scrollposition.Y))
         ' CStr formats with the current culture, so under German settings a zoom of 1.5 is written
         ' as "1,5".
-        SQL_Datenbankzugriff.setParameter("Grafik_Zoom", CStr(picGrafik.CtrlPunktmatrix1.Zoom_Faktor))
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Grafik_Zoom", CStr(picGrafik.CtrlPunktmatrix1.Zoom_Faktor))
 
-        SQL_Datenbankzugriff.setParameter("Grafik_Breite", CStr(Bildschirm_width()))
+        Globale_Objekte.SQL_Datenbankzugriff.setParameter("Grafik_Breite", CStr(Bildschirm_width()))
 
         ' Line changes are saved before the calculation zoom data below is cleared.
         picGrafik.CtrlPunktmatrix1.Linien_Änderungen_speichern()

@@ -16,7 +16,7 @@ Partial Class frmPunktmatrix
     Friend WithEvents chkPNR_Anzeigen As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents chkPNR_Kürzen As Renvaren.Controls.DetailView.ItemCheckBox
-    Friend WithEvents txtPNR_Anzahl_Stellen As GEO_mobile.ItemNumeric_MideVo
+    Friend WithEvents txtPNR_Anzahl_Stellen As ItemNumeric_MideVo
     Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents cmdZoomAusgang As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
@@ -26,10 +26,10 @@ Partial Class frmPunktmatrix
     Friend WithEvents lvPNR_Suche As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents txtPNR_Suche As GEO_mobile.ItemTextBox_MideVo
+    Friend WithEvents txtPNR_Suche As ItemTextBox_MideVo
     Friend WithEvents cmdBerechnungszoom As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbAltNeu_Vorwahl As GEO_mobile.ItemCombobox_MideVo
+    Friend WithEvents cmbAltNeu_Vorwahl As ItemCombobox_MideVo
     Friend WithEvents cmdLinie_PLUS As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents cmdLinie_MINUS As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents chkAnzeigen_Alt As Renvaren.Controls.DetailView.ItemCheckBox
@@ -43,6 +43,6 @@ Partial Class frmPunktmatrix
     Friend WithEvents chkBeschriftungen_Anzeigen As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents chkFlächen_Anzeigen As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents ItemPageBreak_MideVo1 As GEO_mobile.ItemPageBreak_MideVo
-    Friend WithEvents ItemPageBreak_MideVo2 As GEO_mobile.ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_MideVo2 As ItemPageBreak_MideVo
 End Class

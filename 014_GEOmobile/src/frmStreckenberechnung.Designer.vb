@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmStreckenberechnung
-    Inherits GEO_mobile.MideVo_Controls.Form
+    Inherits MideVo_Controls.Form
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -20,25 +20,25 @@ Partial Class frmStreckenberechnung
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmStreckenberechnung))
-        Me.DetailView1 = New GEO_mobile.DetailView_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.HeaderTitel = New Renvaren.Controls.DetailView.Item
-        Me.ItemPicture_Speichern1 = New GEO_mobile.ItemPicture_MideVo
-        Me.ItemPicture_Speichern2 = New GEO_mobile.ItemPicture_MideVo
+        Me.ItemPicture_Speichern1 = New ItemPicture_MideVo
+        Me.ItemPicture_Speichern2 = New ItemPicture_MideVo
         Me.Item4 = New Renvaren.Controls.DetailView.Item
-        Me.cmdPNR_1 = New GEO_mobile.ItemLink_MideVo
-        Me.txtPNR_1 = New GEO_mobile.ItemTextBox_MideVo
+        Me.cmdPNR_1 = New ItemLink_MideVo
+        Me.txtPNR_1 = New ItemTextBox_MideVo
         Me.Item1_XY = New Renvaren.Controls.DetailView.Item
         Me.Header1Pkt_Y = New Renvaren.Controls.DetailView.Item
         Me.Header1Pkt_X = New Renvaren.Controls.DetailView.Item
         Me.Item1 = New Renvaren.Controls.DetailView.Item
-        Me.cmdPNR_2 = New GEO_mobile.ItemLink_MideVo
-        Me.txtPNR_2 = New GEO_mobile.ItemTextBox_MideVo
+        Me.cmdPNR_2 = New ItemLink_MideVo
+        Me.txtPNR_2 = New ItemTextBox_MideVo
         Me.Item2_XY = New Renvaren.Controls.DetailView.Item
         Me.Header2Pkt_Y = New Renvaren.Controls.DetailView.Item
         Me.Header2Pkt_X = New Renvaren.Controls.DetailView.Item
         Me.Item3 = New Renvaren.Controls.DetailView.Item
         Me.lbStrecke = New Renvaren.Controls.DetailView.Item
-        Me.txtStreckeGemessen = New GEO_mobile.ItemNumeric_MideVo
+        Me.txtStreckeGemessen = New ItemNumeric_MideVo
         Me.Item2 = New Renvaren.Controls.DetailView.Item
         Me.lbRichtung = New Renvaren.Controls.DetailView.Item
         Me.Item5 = New Renvaren.Controls.DetailView.Item
@@ -47,7 +47,7 @@ Partial Class frmStreckenberechnung
         Me.Item6 = New Renvaren.Controls.DetailView.Item
         Me.lbdH21 = New Renvaren.Controls.DetailView.Item
         Me.Item10 = New Renvaren.Controls.DetailView.Item
-        Me.cmdOK = New GEO_mobile.ItemLink_MideVo
+        Me.cmdOK = New ItemLink_MideVo
         Me.ImageListBT = New System.Windows.Forms.ImageList
         Me.SuspendLayout()
         '

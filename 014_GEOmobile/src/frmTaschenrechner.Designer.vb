@@ -20,37 +20,37 @@ Partial Class frmTaschenrechner
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmTaschenrechner))
-        Me.zeroButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.clearButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.plusButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.equalsButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.nineButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.eightButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.sevenButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.sixButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.fiveButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.fourButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.threeButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.twoButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.oneButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.decimalButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.minusButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.divisionButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.multiplicationButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.clearentryButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.rootButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.exponentButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.backspaceButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.signButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.reciprocalButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.memoryaddButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.memoryclearButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.memoryrecallButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.memorystoreButton = New GeoInt_Controls.ImageButton_GeoInt
-        Me.DetailView1 = New DetailView_GeoInt
+        Me.zeroButton = New MideVo_Controls.ImageButton_MideVo
+        Me.clearButton = New MideVo_Controls.ImageButton_MideVo
+        Me.plusButton = New MideVo_Controls.ImageButton_MideVo
+        Me.equalsButton = New MideVo_Controls.ImageButton_MideVo
+        Me.nineButton = New MideVo_Controls.ImageButton_MideVo
+        Me.eightButton = New MideVo_Controls.ImageButton_MideVo
+        Me.sevenButton = New MideVo_Controls.ImageButton_MideVo
+        Me.sixButton = New MideVo_Controls.ImageButton_MideVo
+        Me.fiveButton = New MideVo_Controls.ImageButton_MideVo
+        Me.fourButton = New MideVo_Controls.ImageButton_MideVo
+        Me.threeButton = New MideVo_Controls.ImageButton_MideVo
+        Me.twoButton = New MideVo_Controls.ImageButton_MideVo
+        Me.oneButton = New MideVo_Controls.ImageButton_MideVo
+        Me.decimalButton = New MideVo_Controls.ImageButton_MideVo
+        Me.minusButton = New MideVo_Controls.ImageButton_MideVo
+        Me.divisionButton = New MideVo_Controls.ImageButton_MideVo
+        Me.multiplicationButton = New MideVo_Controls.ImageButton_MideVo
+        Me.clearentryButton = New MideVo_Controls.ImageButton_MideVo
+        Me.rootButton = New MideVo_Controls.ImageButton_MideVo
+        Me.exponentButton = New MideVo_Controls.ImageButton_MideVo
+        Me.backspaceButton = New MideVo_Controls.ImageButton_MideVo
+        Me.signButton = New MideVo_Controls.ImageButton_MideVo
+        Me.reciprocalButton = New MideVo_Controls.ImageButton_MideVo
+        Me.memoryaddButton = New MideVo_Controls.ImageButton_MideVo
+        Me.memoryclearButton = New MideVo_Controls.ImageButton_MideVo
+        Me.memoryrecallButton = New MideVo_Controls.ImageButton_MideVo
+        Me.memorystoreButton = New MideVo_Controls.ImageButton_MideVo
+        Me.DetailView1 = New DetailView_MideVo
         Me.Item1 = New Renvaren.Controls.DetailView.Item
         Me.displayLabel = New Renvaren.Controls.DetailView.Item
-        Me.MemoryLabel = New GeoInt_Controls.ImageButton_GeoInt
+        Me.MemoryLabel = New MideVo_Controls.ImageButton_MideVo
         CType(Me.zeroButton, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.clearButton, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.plusButton, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -644,35 +644,35 @@ Partial Class frmTaschenrechner
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents zeroButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents clearButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents plusButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents equalsButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents nineButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents eightButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents sevenButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents sixButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents fiveButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents fourButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents threeButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents twoButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents oneButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents decimalButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents minusButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents divisionButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents multiplicationButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents clearentryButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents rootButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents exponentButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents backspaceButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents signButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents reciprocalButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents memoryaddButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents memoryclearButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents memoryrecallButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents memorystoreButton As GeoInt_Controls.ImageButton_GeoInt
-    Friend WithEvents DetailView1 As DetailView_GeoInt
+    Friend WithEvents zeroButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents clearButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents plusButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents equalsButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents nineButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents eightButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents sevenButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents sixButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents fiveButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents fourButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents threeButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents twoButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents oneButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents decimalButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents minusButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents divisionButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents multiplicationButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents clearentryButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents rootButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents exponentButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents backspaceButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents signButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents reciprocalButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents memoryaddButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents memoryclearButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents memoryrecallButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents memorystoreButton As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents displayLabel As Renvaren.Controls.DetailView.Item
-    Friend MemoryLabel As GeoInt_Controls.ImageButton_GeoInt
+    Friend MemoryLabel As MideVo_Controls.ImageButton_MideVo
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
 End Class

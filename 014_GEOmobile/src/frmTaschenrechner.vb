@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports GeoInt_Controls
+Imports MideVo_Controls
 Imports Renvaren.Controls.DetailView
 Imports Renvaren.Controls.OutlookControls
 
@@ -269,7 +269,7 @@ Public Class frmTaschenrechner
             ' 34.
             displayLabel.Height += 15
             For Each Control_Element As Control In Controls
-                If TypeOf Control_Element Is ImageButton_GeoInt Then
+                If TypeOf Control_Element Is ImageButton_MideVo Then
                     ' The button at Top 0 labelled x keeps its place and size.
                     If Control_Element.Top <> 0 OrElse Control_Element.Text <> "x" Then
                         Control_Element.Width = 34

@@ -3,39 +3,39 @@ Partial Class frmParameter
 
     Friend WithEvents Item17 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item22 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbSpeichernVorwahl As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmbFunkLinknummer As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents ItemPageBreak_MideVo1 As MideVo_Controls.ItemPageBreak_MideVo
+    Friend WithEvents cmbSpeichernVorwahl As ItemCombobox_MideVo
+    Friend WithEvents cmbFunkLinknummer As ItemCombobox_MideVo
+    Friend WithEvents ItemPageBreak_MideVo1 As ItemPageBreak_MideVo
     Friend WithEvents Item28 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbGNSS_Antenne As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmbGNSS_Schnittstelle As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmdGNSS_Schnittstelle_Konfigurieren As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmbGNSS_Antenne As ItemCombobox_MideVo
+    Friend WithEvents cmbGNSS_Schnittstelle As ItemCombobox_MideVo
+    Friend WithEvents cmdGNSS_Schnittstelle_Konfigurieren As ItemLink_MideVo
     Friend WithEvents ItemGNSS_Trenner_1 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbGNSS_Internetzugang As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbGNSS_Internetzugang As ItemCombobox_MideVo
     Friend WithEvents ItemGNSS_Trenner_2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdGNSS_INET_neu As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmdGNSS_INET_bearbeiten As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmdGNSS_INET_löschen As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdGNSS_INET_neu As ItemLink_MideVo
+    Friend WithEvents cmdGNSS_INET_bearbeiten As ItemLink_MideVo
+    Friend WithEvents cmdGNSS_INET_löschen As ItemLink_MideVo
     Friend WithEvents ItemGNSS_Trenner_3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemGNSS_Trenner_4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbGNSS_RTK_Profil As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbGNSS_RTK_Profil As ItemCombobox_MideVo
     Friend WithEvents ItemGNSS_Trenner_5 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemGNSS_Trenner_6 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdGNSS_RTK_neu As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmdGNSS_RTK_bearbeiten As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmdGNSS_RTK_löschen As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdGNSS_RTK_neu As ItemLink_MideVo
+    Friend WithEvents cmdGNSS_RTK_bearbeiten As ItemLink_MideVo
+    Friend WithEvents cmdGNSS_RTK_löschen As ItemLink_MideVo
     Friend WithEvents ItemGNSS_Trenner_7 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdGNSS_Einstellungen As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents cmdGNSS_Verbindung As MideVo_Controls.ItemLink_MideVo
+    Friend WithEvents cmdGNSS_Einstellungen As ItemLink_MideVo
+    Friend WithEvents cmdGNSS_Verbindung As ItemLink_MideVo
     Friend WithEvents Item20 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdGNSS_als_Standard As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents txtGNSS_Seriennummer As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents cmdGNSS_als_Standard As ItemLink_MideVo
+    Friend WithEvents txtGNSS_Seriennummer As ItemTextBox_MideVo
     Friend WithEvents Item24 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item25 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item26 As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item27 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdGrund_als_Standard As MideVo_Controls.ItemLink_MideVo
-    Friend WithEvents txtPNR_als_nächstes As MideVo_Controls.ItemTextBox_MideVo
+    Friend WithEvents cmdGrund_als_Standard As ItemLink_MideVo
+    Friend WithEvents txtPNR_als_nächstes As ItemTextBox_MideVo
     Friend WithEvents Item29 As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemGNSS_SchnittstelleTrenner As Renvaren.Controls.DetailView.Item
     Friend WithEvents ItemTrenner_Erdradius As Renvaren.Controls.DetailView.Item
@@ -43,11 +43,11 @@ Partial Class frmParameter
     Friend WithEvents Item30 As Renvaren.Controls.DetailView.Item
     Friend WithEvents chkErsterStandpunktÖrtlich_Codierung_auswerten As Renvaren.Controls.DetailView.ItemCheckBox
     Friend WithEvents Item31 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbPNR_als_nächstes As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbPNR_als_nächstes As ItemCombobox_MideVo
     Friend WithEvents Item32 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmbBundesland As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmbFunkKanal As MideVo_Controls.ItemCombobox_MideVo
-    Friend WithEvents cmbFunkNetzwerkID As MideVo_Controls.ItemCombobox_MideVo
+    Friend WithEvents cmbBundesland As ItemCombobox_MideVo
+    Friend WithEvents cmbFunkKanal As ItemCombobox_MideVo
+    Friend WithEvents cmbFunkNetzwerkID As ItemCombobox_MideVo
     Friend WithEvents ItemGNSS_Platzhalter As Renvaren.Controls.DetailView.Item
     Friend WithEvents Item33 As Renvaren.Controls.DetailView.Item
 End Class

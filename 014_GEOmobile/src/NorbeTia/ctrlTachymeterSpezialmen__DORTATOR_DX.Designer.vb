@@ -1,5 +1,4 @@
 Imports GEO_mobile
-Namespace Global.NorbeTia
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ctrlTachymeterSpezialmenü_DORTATOR_DX
     Inherits System.Windows.Forms.UserControl
@@ -22,27 +21,27 @@ Partial Class ctrlTachymeterSpezialmenü_DORTATOR_DX
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctrlTachymeterSpezialmenü_DORTATOR_DX))
-        Me.DetailView1 = New NorbeTia.DetailView_NorrarixInt()
+        Me.DetailView1 = New DetailView_MideVo()
         Me.Item1 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderATR1 = New NorbeTia.ItemTextBox_NorrarixInt()
+        Me.HeaderATR1 = New ItemTextBox_MideVo()
         Me.HeaderATR2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdATR = New NorbeTia.ItemLink_NorrarixInt()
+        Me.cmdATR = New ItemLink_MideVo()
         Me.Item3 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderTracklight1 = New NorbeTia.ItemTextBox_NorrarixInt()
+        Me.HeaderTracklight1 = New ItemTextBox_MideVo()
         Me.HeaderTracklight2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdTracklight = New NorbeTia.ItemLink_NorrarixInt()
+        Me.cmdTracklight = New ItemLink_MideVo()
         Me.Item2 = New Renvaren.Controls.DetailView.Item()
-        Me.HeaderLaserpointer1 = New NorbeTia.ItemTextBox_NorrarixInt()
+        Me.HeaderLaserpointer1 = New ItemTextBox_MideVo()
         Me.HeaderLaserpointer2 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdLaserpointer = New NorbeTia.ItemLink_NorrarixInt()
+        Me.cmdLaserpointer = New ItemLink_MideVo()
         Me.Item4 = New Renvaren.Controls.DetailView.Item()
-        Me.cmdPrismaAlsStandard = New NorbeTia.ItemLink_NorrarixInt()
-        Me.ItemPageBreak_NorrarixInt1 = New NorbeTia.ItemPageBreak_NorrarixInt()
-        Me.ItemPageBreak_NorrarixInt2 = New NorbeTia.ItemPageBreak_NorrarixInt()
+        Me.cmdPrismaAlsStandard = New ItemLink_MideVo()
+        Me.ItemPageBreak_NorrarixInt1 = New ItemPageBreak_MideVo()
+        Me.ItemPageBreak_NorrarixInt2 = New ItemPageBreak_MideVo()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.cmdSchließen = New NorrarixInt_Controls.ImageButton_NorrarixInt()
+        Me.cmdSchließen = New MideVo_Controls.ImageButton_MideVo()
         Me.lbStatus = New System.Windows.Forms.Label()
-        Me.CtrlLibelle1 = New NorbeTia.ctrlLibelle_mit_Werten()
+        Me.CtrlLibelle1 = New ctrlLibelle_mit_Werten()
         CType(Me.cmdSchließen, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -333,7 +332,7 @@ Partial Class ctrlTachymeterSpezialmenü_DORTATOR_DX
         Me.cmdSchließen.GradientColors = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.WhiteSmoke, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.DimGray, 50.0!, 50.0!, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
         Me.cmdSchließen.GradientColorsFocused = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, 50.0!, 50.0!, Renvaren.Controls.OutlookControls.FillDirection.Horizontal)
         Me.cmdSchließen.GradientColorsPressed = New Renvaren.Controls.OutlookControls.GradientColor(System.Drawing.Color.Gainsboro, System.Drawing.Color.Transparent, System.Drawing.Color.Transparent, System.Drawing.Color.Black, 50.0!, 50.0!, Renvaren.Controls.OutlookControls.FillDirection.Vertical)
-        Me.cmdSchließen.Image_aus_Enum = NorrarixInt_Controls.ImageButton_NorrarixInt.Image_Enum.Schließen
+        Me.cmdSchließen.Image_aus_Enum = MideVo_Controls.ImageButton_MideVo.Image_Enum.Schließen
         Me.cmdSchließen.ImageDefault = CType(resources.GetObject("cmdSchließen.ImageDefault"), System.Drawing.Image)
         Me.cmdSchließen.ImageVgaDefault = CType(resources.GetObject("cmdSchließen.ImageVgaDefault"), System.Drawing.Image)
         Me.cmdSchließen.Location = New System.Drawing.Point(265, 0)
@@ -378,26 +377,25 @@ Partial Class ctrlTachymeterSpezialmenü_DORTATOR_DX
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DetailView1 As DetailView_NorrarixInt
+    Friend WithEvents DetailView1 As DetailView_MideVo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Item1 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderATR2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdSchließen As NorrarixInt_Controls.ImageButton_NorrarixInt
-    Friend WithEvents cmdATR As ItemLink_NorrarixInt
+    Friend WithEvents cmdSchließen As MideVo_Controls.ImageButton_MideVo
+    Friend WithEvents cmdATR As ItemLink_MideVo
     Friend WithEvents Item2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents HeaderLaserpointer1 As ItemTextBox_NorrarixInt
-    Friend WithEvents HeaderATR1 As ItemTextBox_NorrarixInt
-    Friend WithEvents HeaderTracklight1 As ItemTextBox_NorrarixInt
+    Friend WithEvents HeaderLaserpointer1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderATR1 As ItemTextBox_MideVo
+    Friend WithEvents HeaderTracklight1 As ItemTextBox_MideVo
     Friend WithEvents HeaderTracklight2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdTracklight As ItemLink_NorrarixInt
+    Friend WithEvents cmdTracklight As ItemLink_MideVo
     Friend WithEvents Item3 As Renvaren.Controls.DetailView.Item
     Friend WithEvents HeaderLaserpointer2 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdLaserpointer As ItemLink_NorrarixInt
+    Friend WithEvents cmdLaserpointer As ItemLink_MideVo
     Friend WithEvents lbStatus As System.Windows.Forms.Label
-    Friend WithEvents ItemPageBreak_NorrarixInt1 As NorbeTia.ItemPageBreak_NorrarixInt
-    Friend WithEvents ItemPageBreak_NorrarixInt2 As NorbeTia.ItemPageBreak_NorrarixInt
-    Friend WithEvents CtrlLibelle1 As NorbeTia.ctrlLibelle_mit_Werten
+    Friend WithEvents ItemPageBreak_NorrarixInt1 As ItemPageBreak_MideVo
+    Friend WithEvents ItemPageBreak_NorrarixInt2 As ItemPageBreak_MideVo
+    Friend WithEvents CtrlLibelle1 As ctrlLibelle_mit_Werten
     Friend WithEvents Item4 As Renvaren.Controls.DetailView.Item
-    Friend WithEvents cmdPrismaAlsStandard As ItemLink_NorrarixInt
+    Friend WithEvents cmdPrismaAlsStandard As ItemLink_MideVo
 End Class
-End Namespace

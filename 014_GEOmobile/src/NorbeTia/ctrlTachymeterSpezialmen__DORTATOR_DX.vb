@@ -1,9 +1,8 @@
 Imports GEO_mobile
 Imports Renvaren.Controls.DetailView
 Imports InTheHand.Net.Bluetooth
-Imports NorrarixInt_Controls
+Imports MideVo_Controls
 Imports Renvaren.Controls.OutlookControls
-Namespace Global.NorbeTia
 Public Class ctrlTachymeterSpezialmenü_DORTATOR_DX
 
 
@@ -492,4 +491,3 @@ Public Class ctrlTachymeterSpezialmenü_DORTATOR_DX
 
     End Sub
 End Class
-End Namespace

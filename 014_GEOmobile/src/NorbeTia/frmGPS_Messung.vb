@@ -9,139 +9,59 @@ Imports Renvaren.Controls
 Imports Renvaren.Controls.OutlookControls
 Imports NorbeTia.GNSS
 
-Namespace Global.NorbeTia
 Partial Public Class frmGPS_Messung
     Inherits GeoInt_Controls.Form
 
 #Region " Globale Deklarationen "
 #Region "Allgemeine Definitionen"
 
-    Friend _GPS_Punkte As List(Of GPS_Punkt) = New List(Of GPS_Punkt)
-    Friend _Berechnung_zum_Bearbeiten As Punkt_Berechnung = Nothing
-    Friend _Berechnung_Ausgangswerte As Punkt_Berechnung = Nothing
 
-    ''' <summary>
-    ''' With an upper bound of 2, each of these arrays holds three entries, indices 0 to 2.
-    ''' </summary>
-    Friend _Achsabsteckung_Punkt(2) As Punkt
-    Friend _Achsabsteckung_Punkt_Lagen(2) As Lage
-    Friend _Achsabsteckung_Punkt_Höhen(2) As Höhe
 
-    Friend _Neuauswertung_wurde_abgebrochen As Boolean = False
 
-    Friend _Messung_läuft As Boolean = False
-    Friend _Foto_Dateinamen As List(Of String) = New List(Of String)
-    Friend _Foto_Dateinamen_Absteckung As List(Of String) = New List(Of String)
-    Friend _Foto_Dateinamen_Achsabsteckung As List(Of String) = New List(Of String)
-    Friend _Schrägmessung_durchgeführt As Boolean = False
-    Friend _Schrägmessung_Absteckung_durchgeführt As Boolean = False
-    Friend _Schrägmessung_Achsabsteckung_durchgeführt As Boolean = False
 
-    Friend _Auswahlhilfe_angezeigt As Boolean = False
-    Friend _Auswahlhilfe_Item As System.Windows.Forms.ListViewItem = Nothing
 
 #End Region
 
-    Friend _PNR_N_zuletzt_in_Vervollständigung As String = ""
-    Friend _PNR_wird_vervollständigt As Boolean = False
 
-    Friend _PNR_Suchmessung_durchgeführt As Boolean = False
 
-    Friend _Nicht_Speichern As Boolean = False
-    Friend Anzahl_Punkte_berechnet As Integer = 0
-    Friend _XY_Maximale_Anzahl_Zeichen As Integer = 7
 
 #End Region
 
 #Region "Linien- und Bogenschnitt "
-    Friend _Absteckpunkt As Punkt = Nothing
-    Friend _Absteckpunkt_Lage As Lage = Nothing
-    Friend _Absteckpunkt_Höhe As Höhe = Nothing
 #End Region
 
-    Friend _Absteckwerte_Bestimmungsart As Absteckwerte_mögliche_Bestimmungsarten = Absteckwerte_mögliche_Bestimmungsarten.Nord
 
 #Region " Absteckungen, die während des Messvorgangs laufend (mit)berechnet werden "
-    Friend _Absteckung_dQ_während_Messung As List(Of Double) = New List(Of Double)
-    Friend _Absteckung_dL_während_Messung As List(Of Double) = New List(Of Double)
-    Friend _Absteckung_dZ_während_Messung As List(Of Double) = New List(Of Double)
 #End Region
 
-    Friend _Messung_GGQ As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
-    Friend _Messung_LLQ As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
-    Friend _Messung_GGA As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
-    Friend _Messung_GSA As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
-    Friend _Messung_GST As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
 
-    Friend _Messung_letzter_GGQ_Satz As GNSS_Datensatz = Nothing
 
-    Friend _Messung_letzter_LLQ_Satz As GNSS_Datensatz = Nothing
 
-    Friend _Messung_letzter_GGA_Satz As GNSS_Datensatz = Nothing
 
-    Friend _Messung_letzter_GSA_Satz As GNSS_Datensatz = Nothing
 
-    Friend _Messung_letzter_GST_Satz As GNSS_Datensatz = Nothing
 
-    Friend _Messung_letzte_BasisStation As String = ""
 
-    Friend _Speicher_aufräumen As Stopwatch = New Stopwatch
 
-    ''' <summary>
-    ''' Being nullable lets Nothing stand for "not decided yet", separate from True and False.
-    ''' </summary>
-    Friend _GPS_Dummymodus As Boolean? = Nothing
-    Friend _VRS_für_Prüfung As Integer = 0
 
-    Friend _Messung_im_Absteckungmodus As Boolean = False
-    Friend _Messung_im_Achsabsteckungmodus As Boolean = False
 
-    Friend _GPS_Daten_Übertragung_aktiv As Boolean = False
-    Friend _GPS_Daten As List(Of GNSS_Datensatz) = New List(Of GNSS_Datensatz)
 
-    Friend _zuletzt_gemessene_PNR As String = ""
 
-    Friend _Nachmessung_läuft As Boolean = False
-    Friend _Nachmessung_Buttontext As String = String.Empty
 
-    Friend _letzter_LibellenWinkel_X As Double = Double.MaxValue
-    Friend _letzter_LibellenWinkel_Y As Double = Double.MaxValue
-    Friend _ImgLibelle As Image = Nothing
-    Friend _letzte_Anzahl_Satelliten_Gesamt As Integer = -1
-    Friend _letzter_Fix_Status As Integer = -1
 
-    Friend _zuletzt_gemessene_PNR_Absteckung As String = ""
-    Friend _letzte_Höhendifferenz As Double = 0
-    Friend _PNR_gemittelte_Koordinaten As Dictionary(Of String, PNR_gemittelte_Koordinaten) = New Dictionary(Of String, PNR_gemittelte_Koordinaten)
-    Friend _zuletzt_gemessene_PNR_Achsabsteckung As String = ""
-    Friend _cmdMessung_StartStop_KlickDauer As Stopwatch = New Stopwatch
 
 #Region " Achsabsteckung "
-    Friend _Achsabsteckung_Achsen As Achse() = Nothing
-    Friend _Achsabsteckung_Achse_wird_gewechselt As Boolean = False
-    Friend _Achsabsteckung_Achse_Maß_A As Double = 0
-    Friend _Achsabsteckung_Achse_Maß_E As Double = 0
 #End Region
 
 #Region " Antennen_Test"
-    Friend _Antennentest_abbrechen As Boolean = False
 #End Region
 
 #Region "Punkt_Verschub"
-    Friend _Punktverschub_dX As Double = 0
-    Friend _Punktverschub_dY As Double = 0
-    Friend _Punktverschub_Strecke As Double = 0
-    Friend _Punktverschub_Richtung As Double = 0
 #End Region
 
 #Region " Linienerfassung "
-    Friend _cmdAGLinienarten_MouseClick_Handled As Boolean = False
 
-    Friend _Linienerfassungen As List(Of Linienerfassung) = New List(Of Linienerfassung)
 #End Region
 
-    Private AbsteckungZModus As eAbsteckungZ = eAbsteckungZ.DeltaZ
-    Private AchsabsteckungZModus As eAchsabsteckungZ = eAchsabsteckungZ.DeltaZ
 
 #Region "Windows Form Designer generated code "
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Usage", "CA2214:DoNotCallOverridableMethodsInConstructors")> _
@@ -562,4 +482,3 @@ Partial Public Class frmGPS_Messung
 #End Region
 
 End Class
-End Namespace
