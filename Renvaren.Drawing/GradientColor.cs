@@ -18,6 +18,12 @@ namespace Renvaren.Drawing
 		private float m_middleColor2Offset;
 		private FillDirection m_fillDirection;
 
+		/// <summary>An empty gradient: transparent, so CanDraw is false.</summary>
+		public GradientColor()
+			: this(Color.Transparent, Color.Transparent, FillDirection.Horizontal)
+		{
+		}
+
 		public GradientColor(Color startColor, Color endColor, FillDirection fillDirection)
 			: this(startColor, Color.Transparent, Color.Transparent, endColor, 50f, 50f, fillDirection)
 		{

@@ -35,7 +35,7 @@ Partial Public NotInheritable Class Funktionen
             Dim GPS_Satz_GGQ As GNSS_Datensatz = Nothing
             Dim GPS_Satz_LLQ As GNSS_Datensatz = Nothing
             Dim GPS_Satz_GGA As GNSS_Datensatz = Global.NorbeTia.GNSS.Funktionen.Hole_aktuellsten_Satz_aus_Cache(GPS_Daten, GNSS_Datensatz.mögliche_Arten.GGA)
-            If Antennentest_läuft OrElse (GPS_Antenne IsNot Nothing AndAlso GPS_Antenne.Antennentyp = GNSS_Antenne_Basis.mögliche_Antennentypen.Rover) Then
+            If Antennentest_läuft OrElse (GPS_Antenne IsNot Nothing AndAlso GPS_Antenne.Antennentyp = GNSS_Antenne_Basis.mögliche_Antennentypen.INTERNES_GPS_MODUL) Then
                 'Wenn Antenne getestet wird, dann Zeitvergleich zwischen letztem Messsatz und aktuellstem GGA-Satz des Caches nicht durchführen
                 'Auch bei diesem Antennentyp darf der Zeitvergleich nicht durchgeführt werden
                 Daten_Alter_prüfen = False

@@ -45,15 +45,15 @@ Partial Public NotInheritable Class Funktionen
 				'Hat der Tachymetertreiber trotzdem noch die Möglichkeit, ein Spezialmenü anzuzeigen? Dann soll das Tachymeter-Spezialmenü angezeigt werden.
 				Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_SX
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX
 
 
 						' TelemetrieMenü_anzeigen stays False, so after the special menu only the
 						' driver reload and focus restore below still run.
 						Zeige_Tachymeter_Spezialmenü(FormCaller, Globale_Objekte.Tachymetertreiber.Tachymetertyp)
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Telemetrie
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_TS_extFunk
 						TelemetrieMenü_anzeigen = True
 
 					Case Else
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class Funktionen
 
 				Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Telemetrie,
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_TS_extFunk,
 						 Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1000,
 						 Tachymeter_Basis.eTachymetertypen.Alrinor_TS_1100_2
 						myTelemetrieTachymeter_Menü_UserControl = New ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
@@ -96,8 +96,8 @@ Partial Public NotInheritable Class Funktionen
 
 						myTelemetrieTachymeter_Menü_UserControl = New ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC
 
-					Case Tachymeter_Basis.eTachymetertypen.Dortator_CX,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_DX
+					Case Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik_mit_RC
 
 						myTelemetrieTachymeter_Menü_UserControl = New ctrlTelemetrieTachymeterMenü_DORTATOR()
 
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class Funktionen
 
 					Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
 
-						Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Telemetrie,
+						Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_TS_extFunk,
 							Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1000,
 							Tachymeter_Basis.eTachymetertypen.Alrinor_TS_1100_2
 							' The control is set up on the first pass only, after Show, so it is
@@ -203,8 +203,8 @@ Partial Public NotInheritable Class Funktionen
 							If DirectCast(myTelemetrieTachymeter_Menü_UserControl, ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC).ist_Abgebrochen = True Then FensterAbgebrochen = True
 
 
-						Case Tachymeter_Basis.eTachymetertypen.Dortator_CX,
-							 Tachymeter_Basis.eTachymetertypen.Dortator_DX
+						Case Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik,
+							 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik_mit_RC
 
 							If FensterInitialisiert = False Then
 
@@ -264,7 +264,7 @@ Partial Public NotInheritable Class Funktionen
 
 			Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
 
-				Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Telemetrie,
+				Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_TS_extFunk,
 					Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1000,
 					Tachymeter_Basis.eTachymetertypen.Alrinor_TS_1100_2
 					' Only the Alrinor controls hand their automatic-ATR choice back to the driver.
@@ -342,15 +342,15 @@ Partial Public NotInheritable Class Funktionen
 
 		Select Case Tachymetertyp
 
-			Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200
+			Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie
 				myTachymeter_Spezialmenü_UserControl = New ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200
 				' If the control already reports cancelled right after construction, no overlay is
 				' shown. The control is still disposed and the driver reloaded.
 				FensterAbgebrochen = DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200).ist_Abgebrochen
 
-			Case Tachymeter_Basis.eTachymetertypen.Dortator_SX,
-				 Tachymeter_Basis.eTachymetertypen.Dortator_CX,
-				 Tachymeter_Basis.eTachymetertypen.Dortator_DX
+			Case Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX,
+				 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik,
+				 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik_mit_RC
 
 				myTachymeter_Spezialmenü_UserControl = New ctrlTachymeterSpezialmenü_DORTATOR_DX
 				FensterAbgebrochen = DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_DORTATOR_DX).ist_Abgebrochen
@@ -390,7 +390,7 @@ Partial Public NotInheritable Class Funktionen
 
 				Select Case Tachymetertyp
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie
 						If FensterInitialisiert = False Then
 							DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200).Ermittle_Tachymeterstatus()
 							Aktiviere_MDI_Hauptfenster_x86()
@@ -400,9 +400,9 @@ Partial Public NotInheritable Class Funktionen
 						If DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200).ist_Abgebrochen = True Then FensterAbgebrochen = True
 
 
-					Case Tachymeter_Basis.eTachymetertypen.Dortator_SX,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_CX,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_DX
+					Case Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik_mit_RC
 
 						If FensterInitialisiert = False Then
 							DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_DORTATOR_DX).Ermittle_Tachymeterstatus()
@@ -430,13 +430,13 @@ Partial Public NotInheritable Class Funktionen
 
 				Select Case Tachymetertyp
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie
 						Globale_Objekte.Tachymetertreiber.ATR_automatisch_einschalten = DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_ALRINOR_TPS_1200).ATR_automatisch_Status
 
 
-					Case Tachymeter_Basis.eTachymetertypen.Dortator_SX,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_CX,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_DX
+					Case Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik_mit_RC
 
 						Globale_Objekte.Tachymetertreiber.ATR_automatisch_einschalten = DirectCast(myTachymeter_Spezialmenü_UserControl, ctrlTachymeterSpezialmenü_DORTATOR_DX).ATR_automatisch_Status
 
@@ -494,9 +494,9 @@ Partial Public NotInheritable Class Funktionen
 
 				Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
 
-					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200,
-						 Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Telemetrie,
-						 Tachymeter_Basis.eTachymetertypen.Dortator_SX
+					Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie,
+						 Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_TS_extFunk,
+						 Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX
 
 						Return True
 

@@ -545,7 +545,7 @@ Partial Public NotInheritable Class Funktionen
                 If Not LST_Daten_aus_Parameter_entnommen Then
                     Lagestatus.LST = LST
                     Lagestatus.Abbildungsvorschrift = Lagestatus.Abbildungsvorschriften.lokal
-                    Lagestatus.Fehlergrenze = Fehlergrenzen.Bezeichnung_zu_Fehlergrenze(Fehlergrenzen.mögliche_Fehlergrenzen.ohne_Angabe)
+                    Lagestatus.Fehlergrenze = Fehlergrenzen.Bezeichnung_zu_Fehlergrenze(Fehlergrenzen.mögliche_Fehlergrenzen.nicht_definiert)
                     Lagestatus.Wert = LST
                 End If
 

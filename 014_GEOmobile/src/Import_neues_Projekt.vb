@@ -705,7 +705,7 @@ Fehler:
                 V.Abbildungsvorschrift = Lagestatus.Abbildungsvorschriften.lokal
                 ' A status unknown to the XML gets the local mapping, normal position accuracy and
                 ' its own code as value.
-                V.Fehlergrenze = Global.NorbeTia.Basis.Fehlergrenzen.Bezeichnung_zu_Fehlergrenze(Global.NorbeTia.Basis.Fehlergrenzen.mögliche_Fehlergrenzen.Lagegenauigkeit_normal)
+                V.Fehlergrenze = Global.NorbeTia.Basis.Fehlergrenzen.Bezeichnung_zu_Fehlergrenze(Global.NorbeTia.Basis.Fehlergrenzen.mögliche_Fehlergrenzen.NorbeTia)
                 V.Wert = LST
             End If
 

@@ -254,7 +254,7 @@ Public Class ctrlAchsabsteckung_Maße
     itmMaß_E_gerechnet.Text = gerechnetes_Endmaß.ToString("0.000")
     ' "0.###" drops trailing zeros, so a limit of 0.020 shows as "0.02".
     ItemdSerl.Text = Global.NorbeTia.Basis.Fehlergrenzen.ermittle_Fehlergrenze(_Strecke_gerechnet,
-                                              Global.NorbeTia.Basis.Fehlergrenzen.mögliche_Formelkennungen.achsabsteckung_Strecke_zw_Anlage_und_Endmaß,
+                                              Global.NorbeTia.Basis.Fehlergrenzen.mögliche_Formelkennungen.Streckenvergleich,
                                               Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze).ToString("0.###")
     ' An empty or unparseable Endmaß reads as 0 and shows a deviation of 0.000.
     If Endmaß <> 0 Then

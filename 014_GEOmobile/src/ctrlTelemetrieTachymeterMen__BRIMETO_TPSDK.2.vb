@@ -252,7 +252,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
         If Tachymetertreiber.unterstützt_Trackingmodus Then
             cmbMessmodus.Add("Tracking")
         End If
-        If Tachymetertreiber.Tachymetertyp = Tachymeter.Tachymeter_Basis.eTachymetertypen.Brimeto_M1_Core Then
+        If Tachymetertreiber.Tachymetertyp = Tachymeter.Tachymeter_Basis.eTachymetertypen.BRIMETO_Mock Then
             ItemMessungTesten.Visible = True
             ' The height is set before the item bounds are read, so the buttons sit 20 scaled
             ' units below the item's top.

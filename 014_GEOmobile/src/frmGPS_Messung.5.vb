@@ -239,7 +239,7 @@ Partial Public Class frmGPS_Messung
         Mivimextionssatz_prüfen_und_ggf_laden()
         cmbMivimextionssatz.Clear()
         ' Only the SmartRover is disconnected on closing. Other antennas keep their connection.
-        If Not GPS_Antenne Is Nothing AndAlso GPS_Antenne.Antennentyp = GNSS_Antenne_Basis.mögliche_Antennentypen.Alrinor_GPS_SmartRover Then
+        If Not GPS_Antenne Is Nothing AndAlso GPS_Antenne.Antennentyp = GNSS_Antenne_Basis.mögliche_Antennentypen.ALRINOR_GS12 Then
             If GPS_Antenne.Antenne_verbunden Then GPS_Antenne.Antenne_trennen(False)
         End If
         CtrlGpsSkyPlot1.GSV_zurücksetzen()

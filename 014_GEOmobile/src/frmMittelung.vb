@@ -419,7 +419,7 @@ Public Class frmMittelung
         Grid_Punkte.AutoResizeColumns()
 
         If Gewählte_Indizes.Count > 1 Then
-            Dim Fehlergrenze As Double = ermittle_Fehlergrenze(0, mögliche_Formelkennungen.Grenzabweichung_Messunsicherheit, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
+            Dim Fehlergrenze As Double = ermittle_Fehlergrenze(0, mögliche_Formelkennungen.Mittelungsschranke, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
             HeaderGrößteAbweichung.Text = max_dS.ToString("0.000") & " (erl. " & Fehlergrenze.ToString("0.000") & ")"
             ' The text turns dark red when the largest deviation exceeds the allowed limit.
             If max_dS > Fehlergrenze Then

@@ -506,7 +506,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
         End Try
         ' The tolerance is derived from the computed distance, using the error limit of the
         ' current position status.
-        HeaderdSErl.Value = Fehlergrenzen.ermittle_Fehlergrenze(_KP_Berechnung.StreckeGer.Strecke, Fehlergrenzen.mögliche_Formelkennungen.Orthogonale_Kleinpunkte, Parameter.Lagestatus_aktuell.Fehlergrenze).ToString("0.###")
+        HeaderdSErl.Value = Fehlergrenzen.ermittle_Fehlergrenze(_KP_Berechnung.StreckeGer.Strecke, Fehlergrenzen.mögliche_Formelkennungen.Streckenvergleich, Parameter.Lagestatus_aktuell.Fehlergrenze).ToString("0.###")
         HeaderdSIst.Value = "0"
 
         Dim NeuX As Double

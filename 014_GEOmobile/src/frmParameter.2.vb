@@ -207,7 +207,7 @@ Partial Public Class frmParameter
         _Abbrechen_Erlaubt = Abbrechen_Erlaubt
 
         Dim Antennentypen As List(Of String) = GNSS_Antenne_Basis.GNSS_Antennentypen()
-        Dim Bezeichnung_Roverantenne As String = GNSS_Antenne_Basis.Bezeichnung_zu_Antennentyp(GNSS_Antenne_Basis.mögliche_Antennentypen.Roverantenne)
+        Dim Bezeichnung_Roverantenne As String = GNSS_Antenne_Basis.Bezeichnung_zu_Antennentyp(GNSS_Antenne_Basis.mögliche_Antennentypen.INTERNES_GPS_MODUL)
         Dim Bezeichnung_Basisantenne As String = GNSS_Antenne_Basis.Bezeichnung_zu_Antennentyp(GNSS_Antenne_Basis.mögliche_Antennentypen.Basisantenne)
         For Each str As String In Antennentypen
             Select Case str

@@ -72,9 +72,9 @@ Partial Public Class frmParameter
         Else
             Select Case _GPS_Antenne.Antennentyp
                 ' This range relies on the declared order of mögliche_Antennentypen. Any member
-                ' added between Brimeto_R10_Receiver and DORTATOR_GRIL_Referenzantennensensor also
+                ' added between BRIMETO_R10 and DORTATOR_GRIL_Referenzantennensensor also
                 ' takes its internet setting from TPSDK_ControllerInternet.
-                Case GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.Brimeto_R10_Receiver To GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.DORTATOR_GRIL_Referenzantennensensor
+                Case GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.BRIMETO_R10 To GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.DORTATOR_GRIL_Referenzantennensensor
                     _lokaler_Internetzugang = (INI_Wert_lesen(INIWert.TPSDK_ControllerInternet) = "1")
                 Case Else
                     _lokaler_Internetzugang = Not _Antenne_stellt_RTK_Profil_zur_Verfügung
@@ -152,7 +152,7 @@ Partial Public Class frmParameter
                 ' one in the antenna list is selected.
                 cmdGNSS_Schnittstelle_Konfigurieren.Enabled = cmbGNSS_Antenne.SelectedIndex > 0
             ElseIf cmbGNSS_Antenne.SelectedItem IsNot Nothing AndAlso
-            GNSS.GNSS_Antenne_Basis.GNSS_Index_zu_gewähltem_Antennentyp(cmbGNSS_Antenne.SelectedItem.ToString) = GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.Generic_NMEA_COM_Port Then
+            GNSS.GNSS_Antenne_Basis.GNSS_Index_zu_gewähltem_Antennentyp(cmbGNSS_Antenne.SelectedItem.ToString) = GNSS.GNSS_Antenne_Basis.mögliche_Antennentypen.EXTERNE_NMEA_DATEN Then
                 ' On a non-Bluetooth port, only the generic NMEA COM port antenna can be
                 ' configured from here.
                 cmdGNSS_Schnittstelle_Konfigurieren.Enabled = True

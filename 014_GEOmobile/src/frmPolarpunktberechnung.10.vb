@@ -463,7 +463,7 @@ Partial Public Class frmPolarpunktberechnung
                     Funktionen.Zeige_TelemetrieTachymeter_Menü(Me, False, False)
 
                 Case Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1000,
-                     Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_,
+                     Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie,
                      Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Byte_Ordering
                     Funktionen.Zeige_TelemetrieTachymeter_Menü(Me, False, False)
 

@@ -135,13 +135,13 @@ Partial Public Class frmPolarpunktberechnung
             Get
                 ' Ho is used for the cross deviation limit and Lo for the distance limit below,
                 ' both with the current position status limit.
-                Return ermittle_Fehlergrenze(Strecke_aus_Koordinaten, mögliche_Formelkennungen.Lage_Mittelwerte_Anschlusspunktberechnung_Ho, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
+                Return ermittle_Fehlergrenze(Strecke_aus_Koordinaten, mögliche_Formelkennungen.Querabweichung_Abriß, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
             End Get
         End Property
 
         Public ReadOnly Property dSx_erlaubt() As Double
             Get
-                Return ermittle_Fehlergrenze(Strecke_aus_Koordinaten, mögliche_Formelkennungen.Lage_Mittelwerte_Anschlusspunktberechnung_Lo, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
+                Return ermittle_Fehlergrenze(Strecke_aus_Koordinaten, mögliche_Formelkennungen.Streckenvergleich_Abriß, Globale_Objekte.Parameter.Lagestatus_aktuell.Fehlergrenze)
             End Get
         End Property
 

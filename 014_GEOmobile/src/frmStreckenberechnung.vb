@@ -429,7 +429,7 @@ Partial Public Class frmStreckenberechnung
             lbRichtung.Value = Bogenmaß_zu_Gradmaß(Richtungswinkel).ToString("0.0000")
 
             ' The allowed tolerance depends on the computed distance, not the measured one.
-            Dim Fehlergrenze As Double = Fehlergrenzen.ermittle_Fehlergrenze(Strecke, Fehlergrenzen.mögliche_Formelkennungen.Strecken, Parameter.Lagestatus_aktuell.Fehlergrenze)
+            Dim Fehlergrenze As Double = Fehlergrenzen.ermittle_Fehlergrenze(Strecke, Fehlergrenzen.mögliche_Formelkennungen.Streckenvergleich, Parameter.Lagestatus_aktuell.Fehlergrenze)
             lbdSErl.Value = Fehlergrenze.ToString("0.000")
             HeaderdSIst.TextForeColor = Color.Black
             ' A measured value of 0 counts as "not entered", so no ΔSIst is shown. Example:

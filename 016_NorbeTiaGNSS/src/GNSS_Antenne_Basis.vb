@@ -48,6 +48,8 @@ Public MustInherit Class GNSS_Antenne_Basis
         BRIMETO_R12
         BRIMETO_R12_mit_Schrägmessung
         BRIMETO_MOCK
+        DORTATOR_GRIL_Referenzantennensensor
+        Basisantenne
         ' Empfänger, die die Aufrufer nennen, ohne Bezeichnung (nicht in der Auswahlliste): sie
         ' stehen am Ende, damit die Listenindizes der Typen davor gleich bleiben.
         ALRINOR_GS12

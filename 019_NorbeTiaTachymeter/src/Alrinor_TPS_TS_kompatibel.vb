@@ -159,6 +159,67 @@ Public MustInherit Class Alrinor_TPS_TS_kompatibel
         Return GeoCOM_Anfrage("2028:" & LTrim(Str(Werte(0))) & "," & LTrim(Str(Luftdruck)) & "," & LTrim(Str(Temperatur)) & "," & LTrim(Str(Werte(3))), Antwort) = 0
     End Function
 
+    ''' <summary>Auflösung, Kompression und JPEG-Qualität der Übersichtskamera (GeoCOM CAM_*-Werte).</summary>
+    Public Enum eCamResolution
+        VGA320 = 5
+    End Enum
+    Public Enum eCamCompression
+        NoCompression = 1
+    End Enum
+    Public Enum eJPEGQuality
+        Standard = 0
+    End Enum
+
+    ''' <summary>
+    ''' Nimmt mit der Übersichtskamera ein Bild auf, das das Instrument unter dem Namen Dateiname im
+    ''' internen Speicher ablegt (CAM_SetCameraProperties, CAM_SetActualImageName, CAM_TakeImage);
+    ''' Warten_bis_bereit fragt vorher CAM_IsCameraReady ab. True, wenn alles mit 0 beantwortet wurde.
+    ''' </summary>
+    Public Function Foto_erstellen(Dateiname As String, Auflösung As eCamResolution, Kompression As eCamCompression, Qualität As eJPEGQuality, Warten_bis_bereit As Boolean) As Boolean
+        Dim Antwort As String = String.Empty
+        If Warten_bis_bereit AndAlso GeoCOM_Anfrage("23627:0", Antwort) <> 0 Then Return False
+        If GeoCOM_Anfrage("23633:0," & CInt(Auflösung) & "," & CInt(Kompression) & "," & CInt(Qualität), Antwort) <> 0 Then Return False
+        If GeoCOM_Anfrage("23622:0,""" & Dateiname & """", Antwort) <> 0 Then Return False
+        Return GeoCOM_Anfrage("23623:0", Antwort, 60000) = 0
+    End Function
+
+    ''' <summary>
+    ''' Lädt die Kamerabilder des internen Speichers, deren Name mit Dateiname beginnt, blockweise
+    ''' (FTR_SetupList / FTR_List, FTR_SetupDownload / FTR_Download) in den Ordner Zielpfad.
+    ''' </summary>
+    Public Sub Fotos_übertragen(Zielpfad As String, Dateiname As String)
+        Dim Antwort As String = String.Empty
+        Dim Dateien As New List(Of String)
+        If GeoCOM_Anfrage("23313:0,170,""""", Antwort) <> 0 Then Exit Sub
+        Dim Weiter As String = "0"
+        Do While GeoCOM_Anfrage("23314:" & Weiter, Antwort) = 0
+            Dim Teile() As String = GeoCOM_Teile(Antwort)
+            If Teile.Length > 2 AndAlso Teile(2).Trim(""""c).StartsWith(Dateiname, StringComparison.OrdinalIgnoreCase) Then Dateien.Add(Teile(2).Trim(""""c))
+            If Teile.Length < 2 OrElse Teile(1) = "1" Then Exit Do
+            Weiter = "1"
+        Loop
+        GeoCOM_Anfrage("23315:", Antwort)
+        For Each Datei As String In Dateien
+            If GeoCOM_Anfrage("23303:0,170,""" & Datei & """,450", Antwort) <> 0 Then Continue For
+            Dim Blöcke As Integer = CInt(Val(GeoCOM_Teile(Antwort).Last))
+            Using Ziel As New IO.FileStream(IO.Path.Combine(Zielpfad, IO.Path.GetFileName(Datei)), IO.FileMode.Create)
+                For Block As Integer = 1 To Blöcke
+                    If GeoCOM_Anfrage("23304:" & Block, Antwort) <> 0 Then Exit For
+                    Dim Hex As String = GeoCOM_Teile(Antwort)(1).Trim("'"c, """"c)
+                    For i As Integer = 0 To Hex.Length - 2 Step 2
+                        Ziel.WriteByte(Convert.ToByte(Hex.Substring(i, 2), 16))
+                    Next
+                Next
+            End Using
+            GeoCOM_Anfrage("23305:", Antwort)
+        Next
+    End Sub
+
+    ''' <summary>Die Felder der Antwort nach dem Doppelpunkt als Text; Feld 0 ist der Returncode.</summary>
+    Private Shared Function GeoCOM_Teile(Antwort As String) As String()
+        Return Antwort.Substring(Antwort.IndexOf(":"c) + 1).Trim.Split(","c)
+    End Function
+
 End Class
 
 ''' <summary>

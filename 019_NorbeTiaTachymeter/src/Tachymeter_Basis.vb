@@ -198,6 +198,21 @@ Public MustInherit Class Tachymeter_Basis
         Zeiss_CS_Serie
         Zeiss_ELTA
         Zeiss_RecELTA
+        Alrinor_TPS_1000
+        Alrinor_TS_1100_2
+        Alrinor_TPS_1200_Byte_Ordering
+        Alrinor_Nova_TS09
+        Alrinor_Nova_TS50
+        Alrinor_Nova_TS60Plus
+        Atlh8ge
+        Brimeto_APX
+        Brimeto_R10
+        Brimeto_R10__Statuslogic_
+        Brimeto_R12
+        Brimeto_S6__Trinity_GNSS_
+        Brimeto_S6__Trinity_GNSS___T
+        Brimeto_S9_GNSS_
+        Topcon_IS_Serie
     End Enum
 
 #End Region
@@ -1300,6 +1315,36 @@ Public MustInherit Class Tachymeter_Basis
                 Return "Zeiss ELTA"
             Case eTachymetertypen.Zeiss_RecELTA
                 Return "Zeiss RecELTA 14/15"
+            Case eTachymetertypen.Alrinor_TPS_1000
+                Return "Alrinor TPS1000"
+            Case eTachymetertypen.Alrinor_TS_1100_2
+                Return "Alrinor TS1100 (2)"
+            Case eTachymetertypen.Alrinor_TPS_1200_Byte_Ordering
+                Return "Alrinor TPS1200 Byte Ordering"
+            Case eTachymetertypen.Alrinor_Nova_TS09
+                Return "Alrinor Nova TS09"
+            Case eTachymetertypen.Alrinor_Nova_TS50
+                Return "Alrinor Nova TS50"
+            Case eTachymetertypen.Alrinor_Nova_TS60Plus
+                Return "Alrinor Nova TS60 Plus"
+            Case eTachymetertypen.Atlh8ge
+                Return "Atlh8ge"
+            Case eTachymetertypen.Brimeto_APX
+                Return "BRIMETO APX"
+            Case eTachymetertypen.Brimeto_R10
+                Return "BRIMETO R10"
+            Case eTachymetertypen.Brimeto_R10__Statuslogic_
+                Return "BRIMETO R10 (Statuslogic)"
+            Case eTachymetertypen.Brimeto_R12
+                Return "BRIMETO R12"
+            Case eTachymetertypen.Brimeto_S6__Trinity_GNSS_
+                Return "BRIMETO S6 (Trinity GNSS)"
+            Case eTachymetertypen.Brimeto_S6__Trinity_GNSS___T
+                Return "BRIMETO S6 (Trinity GNSS) T"
+            Case eTachymetertypen.Brimeto_S9_GNSS_
+                Return "BRIMETO S9 (GNSS)"
+            Case eTachymetertypen.Topcon_IS_Serie
+                Return "TOPCON IS-Serie"
             Case Else
                 Return String.Empty
         End Select
@@ -1421,12 +1466,34 @@ Public MustInherit Class Tachymeter_Basis
             Case getTachymetername(eTachymetertypen.Zeiss_RecELTA)
                 Return New Zeiss_RecELTA
 
+            ' Instruments that work like a sibling driver: that driver, typed as the instrument.
+            Case getTachymetername(eTachymetertypen.Alrinor_TPS_1000), getTachymetername(eTachymetertypen.Alrinor_TS_1100_2),
+                 getTachymetername(eTachymetertypen.Alrinor_TPS_1200_Byte_Ordering), getTachymetername(eTachymetertypen.Alrinor_Nova_TS09),
+                 getTachymetername(eTachymetertypen.Alrinor_Nova_TS50), getTachymetername(eTachymetertypen.Alrinor_Nova_TS60Plus)
+                Return mit_Tachymetertyp(New Alrinor_TPS_TS_RadioHandle, Tachymetername)
+
+            Case getTachymetername(eTachymetertypen.Brimeto_APX), getTachymetername(eTachymetertypen.Brimeto_R10),
+                 getTachymetername(eTachymetertypen.Brimeto_R10__Statuslogic_), getTachymetername(eTachymetertypen.Brimeto_R12),
+                 getTachymetername(eTachymetertypen.Brimeto_S6__Trinity_GNSS_), getTachymetername(eTachymetertypen.Brimeto_S6__Trinity_GNSS___T),
+                 getTachymetername(eTachymetertypen.Brimeto_S9_GNSS_)
+                Return mit_Tachymetertyp(New Brimeto_SSeries, Tachymetername)
+
+            Case getTachymetername(eTachymetertypen.Topcon_IS_Serie)
+                Return mit_Tachymetertyp(New TOPCON_PS, Tachymetername)
+
             Case Else
                 ' Also reached for manuelle_Eingabe and for any unknown name, so callers must
                 ' handle Nothing.
                 Return Nothing
         End Select
 
+    End Function
+
+    Private Shared Function mit_Tachymetertyp(Treiber As Tachymeter_Basis, Tachymetername As String) As Tachymeter_Basis
+        For Each Typ As eTachymetertypen In [Enum].GetValues(GetType(eTachymetertypen))
+            If getTachymetername(Typ) = Tachymetername Then Treiber._Tachymetertyp = Typ
+        Next
+        Return Treiber
     End Function
 
     Public ReadOnly Property Tachymetername As String

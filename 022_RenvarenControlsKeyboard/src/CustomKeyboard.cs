@@ -457,8 +457,9 @@ namespace Renvaren.Controls.Keyboard
         private void ResizeRequired()
         {
             // An empty keyboard or an out-of-range index leaves the size unchanged. This happens
-            // when it is called from the constructor before any layouts are loaded.
-            if (this.ActiveLayoutIndex >= this.m_Keyboard.Count || this.ActiveLayoutIndex < 0)
+            // when it is called from the constructor before any layouts are loaded, and after
+            // Dispose, which releases the layouts (m_Keyboard is null then).
+            if (this.m_Keyboard == null || this.ActiveLayoutIndex >= this.m_Keyboard.Count || this.ActiveLayoutIndex < 0)
                 return;
             Layout lay = this.m_Keyboard[this.ActiveLayoutIndex];
             this.SuspendLayout();

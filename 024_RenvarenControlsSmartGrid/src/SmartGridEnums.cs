@@ -115,6 +115,7 @@ namespace Renvaren.Controls.SmartGrid
 		Text = TextBox,
 		Always = TextBox,
 		ReadOnlyCheckBox = CheckBox,
+		Select = CheckBox,
 		Image = None
 	}
 
@@ -159,6 +160,7 @@ namespace Renvaren.Controls.SmartGrid
 		Always = Auto,
 		FirstClick = Auto,
 		OnSelect = Auto,
+		Single = Auto,
 		DropDown = Auto,
 		Batch = OnEnter,
 		Custom = ManualAll,

@@ -21,6 +21,8 @@ namespace InTheHand.Net
         /// <summary>Twelve upper-case hex digits without separators, e.g. 0011223344AA.</summary>
         public override string ToString() => _address.ToString("X12");
 
+        public ulong ToUInt64() => _address;
+
         public override bool Equals(object obj) => obj is BluetoothAddress other && other._address == _address;
 
         public override int GetHashCode() => _address.GetHashCode();
@@ -126,6 +128,19 @@ namespace InTheHand.Net.Bluetooth
 
 namespace InTheHand.Net.Sockets
 {
+    /// <summary>A device found by an inquiry: its address and name.</summary>
+    public sealed class BluetoothDeviceInfo
+    {
+        internal BluetoothDeviceInfo(BluetoothAddress address, string name)
+        {
+            DeviceAddress = address;
+            DeviceName = name;
+        }
+
+        public BluetoothAddress DeviceAddress { get; }
+        public string DeviceName { get; }
+    }
+
     /// <summary>RFCOMM client. This stand-in offers no Bluetooth socket stack, so construction fails.</summary>
     public sealed class BluetoothClient : IDisposable
     {
@@ -139,6 +154,9 @@ namespace InTheHand.Net.Sockets
         public Socket Client => _client;
 
         public bool Connected => _client != null && _client.Connected;
+
+        /// <summary>Devices in range; without a Bluetooth socket stack an inquiry finds none.</summary>
+        public BluetoothDeviceInfo[] DiscoverDevices() => new BluetoothDeviceInfo[0];
 
         public IAsyncResult BeginConnect(BluetoothEndPoint remoteEP, AsyncCallback requestCallback, object state)
         {
