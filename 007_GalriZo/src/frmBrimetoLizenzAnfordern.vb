@@ -1,3 +1,4 @@
+Imports Brimeto.Licensing
 Imports Brimeto.Licensing.V1
 
 ''' <summary>

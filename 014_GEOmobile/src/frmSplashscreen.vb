@@ -35,8 +35,9 @@ Public Class frmSplashscreen
         ' height, and x = form width / 2 - logo width / 2.
         ItemPicture_MideVo1.XY_Position_auf_Detailview = New Rectangle(CInt(Me.Width / 2 - Width / 2), ItemPicture_MideVo1.XY_Position_auf_Detailview.Y, Width, ItemPicture_MideVo1.XY_Position_auf_Detailview.Height)
         Me.StartPosition = FormStartPosition.Manual
-        ' Needs myMDIParentform to exist already, so Skalierung_initialisieren must run first.
-        Me.Location = Globale_Objekte.myMDIParentform.Location
+        ' Needs myMDIParentform to exist already, so Skalierung_initialisieren must run first. GalriZo
+        ' shows this splash without GEO mobile's main window.
+        If Globale_Objekte.myMDIParentform IsNot Nothing Then Me.Location = Globale_Objekte.myMDIParentform.Location
     End Sub
 
     Public Sub PerformStep(Text As String, value As Integer, Optional DoEvents As Boolean = True)

@@ -10,6 +10,12 @@ namespace Brimeto.Licensing
 {
     public static class LicensingFactory
     {
+        /// <summary>The licensing of the device's own licence file (version 1); here one that refuses.</summary>
+        public static V1.ILicensing CreateV1Licensing()
+        {
+            return new V1.RefusingLicensing();
+        }
+
         /// <summary>The online licensing service; here one that refuses every login.</summary>
         public static ILicensing CreateV2Licensing()
         {

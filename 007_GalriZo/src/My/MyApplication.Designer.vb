@@ -22,9 +22,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateSplashScreen()
-            ' The splash is 014's GEO_mobile.frmSplashscreen; it needs GEO mobile's main window and
-            ' functions and is joined here once it can be referenced.
-            'Me.SplashScreen = Global.GalriZo.frmSplashscreen
+            Me.SplashScreen = New Global.GEO_mobile.frmSplashscreen
         End Sub
     End Class
 End Namespace

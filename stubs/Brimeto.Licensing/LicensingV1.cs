@@ -1,4 +1,5 @@
-// Stand-in for the vendor licensing service, version 1 (Brimeto.Licensing.V1): the licence server and
+// Stand-in for the vendor licensing library Brimeto.Licensing, version 1 part (Brimeto.Licensing.V1,
+// LicensingFactory.CreateV1Licensing): the licence server and
 // the vendor's product activation on the device are not here. This stand-in always refuses: no serial
 // number is known on this host, no licence is downloaded and the default licence holds no application
 // licence.
@@ -47,14 +48,6 @@ namespace Brimeto.Licensing.V1
         public bool DownloadLicense()
         {
             return false;
-        }
-    }
-
-    public static class LicensingFactory
-    {
-        public static ILicensing CreateV1Licensing()
-        {
-            return new RefusingLicensing();
         }
     }
 }
