@@ -42,9 +42,9 @@ Partial Public Class frmParameter
     Private _ctrlGNSS_allgemeine_Einstellungen As ctrlGNSS_allgemeine_Einstellungen
     Private _ctrlGNSS_Internetzugang As ctrlGNSS_Internetzugang
     Private _ctrlGNSS_RTK_Profil As ctrlGNSS_RTK_Profil
-    Private _Lagestaten_Projekt As List(Of Lagestatus)
+    Private _Lagestaten_Projekt As New List(Of Lagestatus)
     Private _Höhenstaten_aus_XML As New List(Of Höhenstatus)
-    Private _Höhenstaten_Projekt As List(Of Höhenstatus)
+    Private _Höhenstaten_Projekt As New List(Of Höhenstatus)
 
     ''' <summary>
     ''' Nothing until an array is assigned, so reading it earlier needs a check for Nothing.
