@@ -104,8 +104,8 @@ Partial Public Class frmMain
                         If DeviceAreaCode.HasChildNodes Then
                             For Each Code As XmlNode In DeviceAreaCode.ChildNodes
                                 Dim Symbolcode As New Symbolcode
-                                Symbolcode.Wert = Code.Attributes.Item("Wert").Value.Trim
-                                Symbolcode.Bezeichner = Code.Attributes.Item("Beschreibung").Value.Trim
+                                Symbolcode.Wert = Code.Attributes("Wert").Value.Trim
+                                Symbolcode.Bezeichner = Code.Attributes("Beschreibung").Value.Trim
                                 If Not Symbolcode.Wert = String.Empty Then
                                     _Symbolcodes.Add(Symbolcode)
                                 End If

@@ -678,10 +678,10 @@ Partial Public NotInheritable Class Funktionen
                                 ' Abbildung and Fehlergrenze, and Abbildung must be an integer.
                                 ' The first child that fails stops the reading, and the entries
                                 ' read so far are returned.
-                                LST.LST = doc.ChildNodes(i).ChildNodes(j).Attributes.Item("LST").Value
-                                LST.Wert = doc.ChildNodes(i).ChildNodes(j).Attributes.Item("Wert").Value
-                                LST.Abbildungsvorschrift = CType(CInt(doc.ChildNodes(i).ChildNodes(j).Attributes.Item("Abbildung").Value), Lagestatus.Abbildungsvorschriften)
-                                LST.Fehlergrenze = doc.ChildNodes(i).ChildNodes(j).Attributes.Item("Fehlergrenze").Value
+                                LST.LST = doc.ChildNodes(i).ChildNodes(j).Attributes("LST").Value
+                                LST.Wert = doc.ChildNodes(i).ChildNodes(j).Attributes("Wert").Value
+                                LST.Abbildungsvorschrift = CType(CInt(doc.ChildNodes(i).ChildNodes(j).Attributes("Abbildung").Value), Lagestatus.Abbildungsvorschriften)
+                                LST.Fehlergrenze = doc.ChildNodes(i).ChildNodes(j).Attributes("Fehlergrenze").Value
 
                                 ' Entries with an empty LST are dropped.
                                 If Not LST.LST = String.Empty Then Liste.Add(LST)

@@ -758,10 +758,10 @@ Fehler:
                             If Doc.ChildNodes(i).HasChildNodes Then
                                 For n = 0 To Doc.ChildNodes(i).ChildNodes.Count - 1
                                     Dim V As New Lagestatus
-                                    V.LST = Doc.ChildNodes(i).ChildNodes(n).Attributes.Item("LST").Value
-                                    V.Wert = Doc.ChildNodes(i).ChildNodes(n).Attributes.Item("Wert").Value
-                                    V.Abbildungsvorschrift = CInt(Doc.ChildNodes(i).ChildNodes(n).Attributes.Item("Abbildung").Value)
-                                    V.Fehlergrenze = Doc.ChildNodes(i).ChildNodes(n).Attributes.Item("Fehlergrenze").Value
+                                    V.LST = Doc.ChildNodes(i).ChildNodes(n).Attributes("LST").Value
+                                    V.Wert = Doc.ChildNodes(i).ChildNodes(n).Attributes("Wert").Value
+                                    V.Abbildungsvorschrift = CInt(Doc.ChildNodes(i).ChildNodes(n).Attributes("Abbildung").Value)
+                                    V.Fehlergrenze = Doc.ChildNodes(i).ChildNodes(n).Attributes("Fehlergrenze").Value
                                     _Lagestaten_aus_XML.Add(V)
                                     V = Nothing
                                 Next
