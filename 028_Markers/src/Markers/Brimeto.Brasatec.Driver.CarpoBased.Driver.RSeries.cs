@@ -4,7 +4,6 @@ namespace Markers
     using Brimeto.Brasatec.DriverProxy.Gnss.Windows;
     using Brimeto.Brasatec.DriverProxy.Gnss.Windows.Bridge;
     using Brimeto.Brasatec.Interfaces.Gnss.Rtk;
-    using MivimextionFactory;
 
     /// <summary>
     /// Driver information providing metadata of the implemented driver (name, author, version, etc)

@@ -66,6 +66,16 @@ namespace TotalStationCalibration
 
         public ISearchParameterProxy ProxyObject { get; private set; }
 
+        /// <summary>
+        /// Reads the three current angles from the driver into the base without writing back.
+        /// </summary>
+        public void UpdateFromProxy()
+        {
+            base.HorizontalStartAngle = GetAbsoluteAngles(this.ProxyObject).getHorizontalStartAngle();
+            base.HorizontalStopAngle = GetAbsoluteAngles(this.ProxyObject).getHorizontalStopAngle();
+            base.VerticalAngle = GetAbsoluteAngles(this.ProxyObject).getVerticalAngle();
+        }
+
         #endregion
     }
 }

@@ -44,6 +44,13 @@ internal class AutoFocusCalibrationAdapter : AutoFocusCalibration
     /// </summary>
     readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> listenerContainer;
 
+    public AutoFocusCalibrationAdapter(ProxySensor proxySensor, IAutoFocusCalibrationProxy proxy)
+    {
+        proxy = proxy;
+        stepMapper = new CalibrationStepMapper(proxySensor);
+        listenerContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+    }
+
     public sealed override IEnumerable<ICalibrationStep> Steps
     {
         get

@@ -24,6 +24,13 @@ namespace TotalStationCalibration
 
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedListenerBridgeContainer;
 
+        public AutolockCalibration2(ProxySensor proxySensor, IAutolockAutomaticCalibrationProxy proxy)
+        {
+            _autolockAutomaticCalibrationProxy = proxy;
+            _stepMapper = new CalibrationStepMapper(proxySensor);
+            _calibrationStepChangedListenerBridgeContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
+
         public sealed override IEnumerable<ICalibrationStep> Steps
         {
             get

@@ -22,6 +22,13 @@ namespace TotalStationCalibration
 		private readonly CalibrationStepMapper _stepMapper;
 		private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedListener;
 
+		public AutolockCalibrationAdapter(ProxySensor proxySensor, IAutolockCalibrationProxy proxy)
+		{
+		    _autolockCalibration = proxy;
+		    _stepMapper = new CalibrationStepMapper(proxySensor);
+		    _calibrationStepChangedListener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+		}
+
 		/// <summary>
 		///  Notifies that the device has switched from one calibration step to another.
 		/// </summary>

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Brimeto.Brasatec.Core.Portable;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
@@ -8,7 +7,6 @@ using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper;
 using Brimeto.Brasatec.Interfaces.Calibration;
 using Brimeto.Brasatec.Interfaces.TotalStation.Calibration;
-using Brimeto.Brasatec.Interfaces.TotalStation.WarningsAndErrors;
 
 namespace TotalStationCalibration
 {
@@ -20,6 +18,13 @@ namespace TotalStationCalibration
     private List<ICalibrationStep> _steps;
     private ICalibrationStepVector _calibrationStepVector;
     private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _listenerBridgeContainer;
+
+    public AutolockCalibrationResetBridge(ProxySensor proxySensor, IAutolockCalibrationResetProxy proxy)
+    {
+        _autolockCalibrationResetProxy = proxy;
+        _stepMapper = new CalibrationStepMapper(proxySensor);
+        _listenerBridgeContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+    }
 
     public sealed override IEnumerable<ICalibrationStep> Steps
     {
@@ -127,7 +132,7 @@ namespace TotalStationCalibration
     {
       // Parameters are converted to their proxy form before the call, and the calling thread waits
       // until the calibration returns.
-      this._autolockCalibrationResetProxy.runCalibrationBlocking(((MappingTable<CalibrationParameterMap, CalibrationParameterType, CalibrationParameterTypeProxy>) CalibrationParameterMap.Map).MapCalibrationParameters(parameters));
+      this._autolockCalibrationResetProxy.runCalibrationBlocking(CalibrationParameterMap.Map.MapCalibrationParameters(parameters));
     }
 
     public override void EndRunCalibration(IAsyncResult asyncResult)

@@ -20,6 +20,13 @@ namespace TotalStationCalibration
         private ICalibrationStepVector m_proxySteps;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> m_calibrationStepChanged;
 
+        public CalibrationAdapter(ProxySensor proxySensor, ILaserFocusCalibrationProxy proxy)
+        {
+            m_map = proxy;
+            m_stepMapper = new CalibrationStepMapper(proxySensor);
+            m_calibrationStepChanged = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
+
         public sealed override IEnumerable<ICalibrationStep> Steps
         {
             get

@@ -1,6 +1,5 @@
 namespace TotalStationCalibration
 {
-	using Brimeto.Brasatec.Core;
 	using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 	using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
 	using Brimeto.Brasatec.DriverProxy.Common.Wrapper;

@@ -14,6 +14,13 @@ namespace TotalStationCalibration {
     List<ICalibrationStep> steps;
     ICalibrationStepVector stepVector;
     readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, WIT.CalibrationStepChangedListener> stepChangedListeners;
+
+    public CameraCalibrationAutomaticBridge(ProxySensor proxySensor, ICameraCalibrationAutomaticProxy proxy)
+    {
+        proxy = proxy;
+        stepMapper = new CalibrationStepMapper(proxySensor);
+        stepChangedListeners = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, WIT.CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+    }
     public sealed override System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationStep> Steps {
       get {
         // The steps are fetched from the driver once, on first read, and the same list is returned

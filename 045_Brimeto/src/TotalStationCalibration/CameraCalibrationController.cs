@@ -1,8 +1,6 @@
 using System;
 using System.Collections.Generic;
 using Brimeto.Brasatec.DriverCommon;
-using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Windows;
-using Brimeto.Brasatec.DriverCommon.Interfaces.Windows;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
@@ -28,6 +26,13 @@ namespace TotalStationCalibration
 		private Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationStepVector stepVector;
 
 		private readonly Brimeto.Brasatec.DriverProxy.Common.Bridge.ListenerBridgeContainer<Brimeto.Brasatec.Interfaces.Calibration.CalibrationStepChangedEventArgs, Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration.CalibrationStepChangedListener> stepChangedListeners;
+
+		public CameraCalibrationController(ProxySensor proxySensor, Brimeto.Brasatec.DriverProxy.Vision.Wrapper.ICameraCalibrationResetProxy proxy)
+		{
+		    calibrationProxy = proxy;
+		    stepMapper = new CalibrationStepMapper(proxySensor);
+		    stepChangedListeners = new Brimeto.Brasatec.DriverProxy.Common.Bridge.ListenerBridgeContainer<Brimeto.Brasatec.Interfaces.Calibration.CalibrationStepChangedEventArgs, Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration.CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+		}
 
 		/// <summary>
 		/// The step list is built on first read and cached, so later reads return the same list and

@@ -20,6 +20,13 @@ namespace TotalStationCalibration
         private readonly ICollimationErrorCalibrationProxy _enhancedCast; 
         private readonly CalibrationStepMapper _stepMapper;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedListener;
+
+        public CollimationErrorCalibrationAdapter(ProxySensor proxySensor, ICollimationErrorCalibrationProxy proxy)
+        {
+            _enhancedCast = proxy;
+            _stepMapper = new CalibrationStepMapper(proxySensor);
+            _calibrationStepChangedListener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
         private List<ICalibrationStep> _cachedSteps;
         private ICalibrationStepVector _steps;
 

@@ -17,6 +17,13 @@ namespace TotalStationCalibration
         private readonly CalibrationStepMapper _stepMapper;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedListener;
 
+        public CollimationTrunnionAxisCalibration(ProxySensor proxySensor, ICollimationAndTrunnionAxisErrorCalibrationProxy proxy)
+        {
+            _collimationAndTrunnionAxisErrorCalibration = proxy;
+            _stepMapper = new CalibrationStepMapper(proxySensor);
+            _calibrationStepChangedListener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
+
         private List<ICalibrationStep> _steps;
         /// <summary>
         /// Held alongside the mapped list so the native vector the mapped steps came from stays

@@ -6,8 +6,6 @@ using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Vision;
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Scanner;
 using Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper;
 
 
@@ -21,12 +19,11 @@ namespace TotalStationCalibration
 /// </summary>
 class FieldCalibrationAutomaticAdapter : FieldCalibrationAutomatic
 {
-    public FieldCalibrationAutomaticAdapter(IFieldCalibrationAutomaticProxy proxy,
-        CalibrationStepMapper stepMapper)
+    public FieldCalibrationAutomaticAdapter(ProxySensor proxySensor, IFieldCalibrationAutomaticProxy proxy)
     {
-        _Listener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>();
+        _Listener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
         _Proxy = proxy;
-        _StepMapper = stepMapper;
+        _StepMapper = new CalibrationStepMapper(proxySensor);
     }
 
     public sealed override IEnumerable<ICalibrationStep> Steps

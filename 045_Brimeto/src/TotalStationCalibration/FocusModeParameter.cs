@@ -15,6 +15,13 @@ namespace TotalStationCalibration
     {
         private IServoFocusAdvancedParameterProxy proxy;
 
+        public FocusModeParameter(IServoFocusAdvancedParameterProxy proxyObject)
+            : base(System.Linq.Enumerable.Select(GetFocusModeProxy(proxyObject).listSupportedFocusModes(), mode => MappingTable<FocusModeMapping, FocusMode, FocusModeProxy>.Map.MapValueToKey(mode)),
+                   MappingTable<FocusModeMapping, FocusMode, FocusModeProxy>.Map.MapValueToKey(GetFocusModeProxy(proxyObject).getMode()))
+        {
+            ProxyObject = proxyObject;
+        }
+
         public override FocusMode Mode
         {
             get { return base.Mode; }
@@ -52,6 +59,17 @@ namespace TotalStationCalibration
         /// </summary>
         private class FocusModeMapping : MappingTable<FocusModeMapping, FocusMode, FocusModeProxy>
         {
+            protected override void Fill()
+            {
+                Add(FocusMode.Auto, FocusModeProxy.FM_Auto);
+                Add(FocusMode.AutoSensitivityHigh, FocusModeProxy.AUTO_SENSITIVITY_HIGH);
+                Add(FocusMode.AutoSensitivityLow, FocusModeProxy.AUTO_SENSITIVITY_LOW);
+                Add(FocusMode.AutoSensitivityMedium, FocusModeProxy.AUTO_SENSITIVITY_MEDIUM);
+                Add(FocusMode.AutoSensitivitySuperHigh, FocusModeProxy.AUTO_SENSITIVITY_SUPER_HIGH);
+                Add(FocusMode.Manual, FocusModeProxy.FM_Manual);
+                Add(FocusMode.Off, FocusModeProxy.FM_Off);
+                Add(FocusMode.OneShot, FocusModeProxy.FM_OneShot);
+            }
         }
     }
 }

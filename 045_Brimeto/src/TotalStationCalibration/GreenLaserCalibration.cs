@@ -20,6 +20,13 @@ namespace TotalStationCalibration
 		private ICalibrationStepVector stepVector;
 		private readonly CalibrationStepMapper stepMapper;
 		private ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> stepChangedListeners;
+
+		public GreenLaserCalibration(ProxySensor proxySensor, IGreenHighPowerLaserCalibrationProxy proxy)
+		{
+		    proxy = proxy;
+		    stepMapper = new CalibrationStepMapper(proxySensor);
+		    stepChangedListeners = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+		}
 		public override event System.EventHandler<CalibrationStepChangedEventArgs> CalibrationStepChanged
 		{
 			add

@@ -18,9 +18,14 @@ namespace TotalStationCalibration
         private List<ICalibrationStep> steps = null;
         private ICalibrationStepVector vector = null;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs,
-            CalibrationStepChangedListener> calibrationStepChangedContainer =
-            new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(
-            eventArgs => new CalibrationStepChangedListener(eventArgs));
+            CalibrationStepChangedListener> calibrationStepChangedContainer;
+
+        public LaserCalibrationBridge(ProxySensor proxySensor, ILaserCalibrationProxy proxy)
+        {
+            this.proxy = proxy;
+            stepMap = new CalibrationStepMapper(proxySensor);
+            calibrationStepChangedContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
 
         public sealed override IEnumerable<ICalibrationStep> Steps
         {

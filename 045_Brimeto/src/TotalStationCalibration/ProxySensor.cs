@@ -21,7 +21,6 @@ using Brimeto.Brasatec.Interfaces.TotalStation.TargetAiming;
 using Brimeto.Brasatec.Interfaces.TotalStation.RadioConfigurationTS;
 
 using Brimeto.Brasatec.DriverCommon.Interfaces;
-using Brimeto.Brasatec.DriverCommon.Wrapper.TotalStation;
 
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;

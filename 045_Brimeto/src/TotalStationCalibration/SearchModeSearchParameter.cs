@@ -41,7 +41,8 @@ namespace TotalStationCalibration
         #endregion properties
         #region c'tor
         public SearchModeSearchParameter(ISearchParameterProxy proxyObject)
-            : base(SearchModeMapping.Map.MapValueToKey(GetSearchModeProxy(proxyObject).getSearchMode())
+            : base(System.Linq.Enumerable.Select(GetSearchModeProxy(proxyObject).listSupportedSearchModes(), mode => SearchModeMapping.Map.MapValueToKey(mode)),
+                SearchModeMapping.Map.MapValueToKey(GetSearchModeProxy(proxyObject).getSearchMode())
                 )
         {
             this.ProxyObject = proxyObject;

@@ -7,6 +7,7 @@ using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper;
+using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.Interfaces.TotalStation.ServoFocusAdvanced;
 using Brimeto.Brasatec.Connection;
 namespace TotalStationCalibration

@@ -6,14 +6,12 @@ using global::System.Text;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Connection;
 using Brimeto.Brasatec.DriverCommon;
-using Brimeto.Brasatec.PropertyNotifications;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Connection;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.Interfaces.Subscriptions;
 using Brimeto.Brasatec.Interfaces.TotalStation.Subscriptions;
 using Subscriptions = Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Subscriptions;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
-using Brimeto.Brasatec.Interfaces.TotalStation.MeasurementModes;
 using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper;
 

@@ -23,7 +23,7 @@ namespace TotalStationCalibration
 
         private DisplayElementVector _displayElementVector;
 
-        private DisplayButtonListener _buttonListener;
+        private ButtonListenerProxy _buttonListener;
 
         /// <summary>
         /// The base is built from the native default listener so it can be restored later; the
@@ -76,7 +76,7 @@ namespace TotalStationCalibration
             }
             // Kept in a field so the wrapper stays referenced for as long as the native side may
             // call it.
-            _buttonListener = new DisplayButtonListener(listener);
+            _buttonListener = new ButtonListenerProxy(listener);
             _brasatecDisplayBeta.setButtonListener(_buttonListener);
         }
 
@@ -96,11 +96,11 @@ namespace TotalStationCalibration
             // returns null.
             switch (type)
             {
-                case DisplayElementType.Text:
-                    displayElement = new Text(result);
+                case DisplayElementType<IDisplayElementText> _:
+                    displayElement = new TextDisplayElement(result);
                     break;
-                case DisplayElementType.Bitmap:
-                    displayElement = new Bitmap(result);
+                case DisplayElementType<IDisplayElementBitmap> _:
+                    displayElement = new BitmapDisplayElement(result);
                     break;
             }
             return displayElement;

@@ -26,7 +26,7 @@ namespace TotalStationCalibration
             sensor = proxySensor;
             // The service info proxy is obtained only once, here, so a sensor that is not
             // connected at construction can never yield a usable instance.
-            if (sensor.ConnectionState == Brimeto.Brasatec.Connection.ConnectionState.CONNECTION_STATE_CONNECTED)
+            if (sensor.ConnectionState == Brimeto.Brasatec.Connection.ConnectionState.Connected)
             {
                 serviceInfoProxy = IBrasatecServiceInfoProxy.getBrasatecServiceInfo(interfaceProxy);
             }
@@ -44,7 +44,7 @@ namespace TotalStationCalibration
         {
             get
             {
-                if (sensor.ConnectionState == Brimeto.Brasatec.Connection.ConnectionState.CONNECTION_STATE_CONNECTED) {
+                if (sensor.ConnectionState == Brimeto.Brasatec.Connection.ConnectionState.Connected) {
                     IServiceRequiredInfoProxy serviceRequiredInfoProxy = IServiceInfoProxy.getServiceRequiredInfo(serviceInfoProxy.getInfo(ServiceInfoTypeProxy.SIT_ServiceRequiredInfo));
                     // Each info is optional; when the driver returns null for a type, that entry
                     // is skipped rather than reported empty.

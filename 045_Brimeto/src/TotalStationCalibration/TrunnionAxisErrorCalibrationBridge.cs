@@ -30,6 +30,13 @@ namespace TotalStationCalibration
         /// </summary>
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChanged;
 
+        public TrunnionAxisErrorCalibrationBridge(ProxySensor proxySensor, ITrunnionAxisErrorCalibrationProxy proxy)
+        {
+            _trunnionAxisErrorCalibration = proxy;
+            _stepMapper = new CalibrationStepMapper(proxySensor);
+            _calibrationStepChanged = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
+
         /// <summary>
         /// Cached list of CalibrationSteps returned by the "Steps" getter.
         /// </summary>

@@ -80,7 +80,7 @@ namespace CameraFeatures
         {
             // Reads fresh information from the proxy on every access and maps it to the public
             // type; nothing is cached.
-            get { return Brimeto.ContractsProxy.Bridge.MappingTable<BrasatecVision.CameraInformationMap, CameraInformation, CameraInformationProxy>.Map.MapValueToKey(ProxyObject.getCameraInfo()); }
+            get { return Brimeto.Brasatec.DriverCommon.MappingTable<BrasatecVision.CameraInformationMap, CameraInformation, CameraInformationProxy>.Map.MapValueToKey(ProxyObject.getCameraInfo()); }
         }
 
         /// <summary>
@@ -236,7 +236,7 @@ namespace CameraFeatures
         /// Covers the four feature types GetFeature knows how to build; HasFeature and GetFeature
         /// call MapKeyToValue without checking HasValueForKey first.
         /// </summary>
-        private class CameraFeatureTypeMap : Brimeto.ContractsProxy.Bridge.MappingTable<CameraFeatureTypeMap, CameraFeatureType, CameraFeatureTypeProxy>
+        private class CameraFeatureTypeMap : Brimeto.Brasatec.DriverCommon.MappingTable<CameraFeatureTypeMap, CameraFeatureType, CameraFeatureTypeProxy>
         {
             protected override void Fill()
             {

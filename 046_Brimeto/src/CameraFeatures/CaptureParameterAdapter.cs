@@ -6,7 +6,7 @@ using Brimeto.Brasatec.DriverProxy.Vision.Wrapper;
 using Brimeto.Brasatec.Interfaces.Vision.CaptureParameter;
 using Brimeto.Brasatec.Interfaces.Vision.Image;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
-using Brimeto.ContractsProxy.Bridge;
+using Brimeto.Brasatec.DriverCommon;
 
 
 namespace CameraFeatures

@@ -5,7 +5,7 @@ using Brimeto.Brasatec.Interfaces.Vision.CaptureParameter;
 using Brimeto.Brasatec.Interfaces.Vision.Image;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using System.Collections;
-using Brimeto.ContractsProxy.Bridge;
+using Brimeto.Brasatec.DriverCommon;
 
 namespace CameraFeatures
 {

@@ -1,7 +1,7 @@
 namespace CameraFeatures
 {
     using System.Collections.Generic;
-    using Brimeto.ContractsProxy.Bridge;
+    using Brimeto.Brasatec.DriverCommon;
     using Brimeto.Brasatec.DriverProxy.Vision.Wrapper;
     using Brimeto.Brasatec.Interfaces.Vision.CaptureParameter;
     using Brimeto.Brasatec.Interfaces.Vision.Image;

@@ -51,7 +51,7 @@ namespace App.BrasatecDriver
     {
       // Starting an update needs a connected sensor; the native call returns while the work
       // continues in the background.
-      if (m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if (m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       m_BrasatecFirmwareUpdateProxy.firmwareUpdate(firmwareFile);
@@ -64,7 +64,7 @@ namespace App.BrasatecDriver
     {
       // Cancelling also needs a connection, so a cancel after a disconnect throws instead of being
       // ignored.
-      if (m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if (m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       m_BrasatecFirmwareUpdateProxy.cancelFirmwareUpdate();

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.Interfaces.Calibration;
-using Brimeto.Brasatec.Interfaces.Sensor;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;

@@ -28,7 +28,7 @@ namespace App.BrasatecDriver
       // Unlike the name and firmware wrappers, this one refuses construction when the sensor is
       // not connected, because it resolves the native proxy and wires the listener bridge
       // immediately.
-      if(m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if(m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       m_BrasatecPowerProxy = IBrasatecPowerProxy.getBrasatecPower(interfaceProxy);
@@ -44,7 +44,7 @@ namespace App.BrasatecDriver
     {
       get
       {
-        if (m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+        if (m_ProxySensor.ConnectionState != ConnectionState.Connected)
           throw new NotConnectedException();
 
         // Each read queries the device again and stores the result in the base property, so the
@@ -96,7 +96,7 @@ namespace App.BrasatecDriver
 
     public override IEnumerable<TPowerSource> GetPowerSources<TPowerSource>()
     {
-      if(m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if(m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       // ToList converts every source up front, so an unknown type throws here rather than during

@@ -25,7 +25,7 @@ namespace App.BrasatecDriver
 
     public override string GetSensorName()
     {
-      if(m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if(m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       return m_BrasatecSensorNameProxy.getName();
@@ -33,7 +33,7 @@ namespace App.BrasatecDriver
 
     public override void SetSensorName(string sensorName)
     {
-      if (m_ProxySensor.ConnectionState != ConnectionState.csConnected)
+      if (m_ProxySensor.ConnectionState != ConnectionState.Connected)
         throw new NotConnectedException();
 
       m_BrasatecSensorNameProxy.setName(sensorName);

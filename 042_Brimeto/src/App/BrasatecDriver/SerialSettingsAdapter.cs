@@ -93,7 +93,7 @@ namespace App.BrasatecDriver
 
         private static IConnectionParameterSerialSettingsProxy getSerialSettingsProxy(IConnectionParameterProxy proxyObject)
         {
-            return proxyObject.getSerialSettings();
+            return IConnectionParameterProxy.getSerialSettings(proxyObject);
         }
 
         public void UpdateFromProxy()

@@ -36,7 +36,7 @@ namespace App.BrasatecDriver
                 // Every assignment builds a new wrapper, so listeners added to an earlier wrapper
                 // stay with that one.
                 _communicatorProxy = new CommunicatorProxy(_communicator);
-                ProxyObject.getUSBSettings().setCommunicator(_communicatorProxy);
+                IConnectionParameterProxy.getUSBSettings(ProxyObject).setCommunicator(_communicatorProxy);
             }
         }
 
@@ -54,7 +54,7 @@ namespace App.BrasatecDriver
                 // side is skipped.
                 if (ProxyObject != null)
                 {
-                    ProxyObject.getUSBSettings().setProductId(value);
+                    IConnectionParameterProxy.getUSBSettings(ProxyObject).setProductId(value);
                 }
             }
         }
@@ -71,7 +71,7 @@ namespace App.BrasatecDriver
 
                 if (ProxyObject != null)
                 {
-                    ProxyObject.getUSBSettings().setVendorId(value);
+                    IConnectionParameterProxy.getUSBSettings(ProxyObject).setVendorId(value);
                 }
             }
         }
@@ -92,8 +92,8 @@ namespace App.BrasatecDriver
         {
             // Uses the base setters so loading from the proxy does not write the same values back
             // to it.
-            base.ProductId = ProxyObject.getUSBSettings().getProductId();
-            base.VendorId = ProxyObject.getUSBSettings().getVendorId();
+            base.ProductId = IConnectionParameterProxy.getUSBSettings(ProxyObject).getProductId();
+            base.VendorId = IConnectionParameterProxy.getUSBSettings(ProxyObject).getVendorId();
         }
     }
 }

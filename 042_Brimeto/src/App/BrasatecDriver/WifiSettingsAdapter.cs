@@ -82,7 +82,7 @@ namespace App.BrasatecDriver
 
         private static IConnectionParameterWifiSettingsProxy getWifiSettingsProxy(IConnectionParameterProxy proxyObject)
         {
-            return proxyObject.getWifiSettings();
+            return IConnectionParameterProxy.getWifiSettings(proxyObject);
         }
 
         public void UpdateFromProxy()

@@ -18,6 +18,11 @@ namespace App.Gnss
     /// </summary>
     class BiasCalibrationAdapter : BiasCalibration
     {
+        public override Brimeto.Brasatec.Interfaces.Calibration.CalibrationType Type
+        {
+            get { return Brimeto.Brasatec.Interfaces.Gnss.Calibration.CalibrationTypeGNSS.BiasCalibration; }
+        }
+
         private readonly IBiasCalibrationProxy _proxy;
         private List<ICalibrationStep> _steps;
         /// <summary>
@@ -27,6 +32,13 @@ namespace App.Gnss
         private ICalibrationStepVector _stepVector;
         private readonly StepMapper _stepMapper;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedContainer;
+
+        public BiasCalibrationAdapter(Brimeto.Brasatec.DriverProxy.Common.Bridge.ProxySensor proxySensor, IBiasCalibrationProxy proxy)
+        {
+            _proxy = proxy;
+            _stepMapper = new StepMapper(proxySensor);
+            _calibrationStepChangedContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
 
         public sealed override IEnumerable<ICalibrationStep> Steps
         {

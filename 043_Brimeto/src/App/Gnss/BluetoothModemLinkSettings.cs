@@ -17,6 +17,12 @@ namespace App.Gnss
             get { return ILinkParameterProxy.getLinkParameterBluetoothModemSettings(ProxyObject); }
         }
 
+        public BluetoothModemLinkSettings(ILinkParameterProxy proxyObject)
+            : base(new BluetoothDeviceLister { linkParameterProxy = proxyObject }.LoadBluetoothDevices)
+        {
+            ProxyObject = proxyObject;
+        }
+
         public ILinkParameterProxy ProxyObject { get; private set; }
 
         public void UpdateFromProxy()

@@ -15,6 +15,14 @@ namespace App.Gnss
     {
         private ICorrectionDataSourceProxy proxyObject;
 
+        public BluetoothRoverCorrectionDataSourceSettings(ICorrectionDataSourceProxy proxyObject, System.Action reconnect)
+            : base(CorrectionFormatTable.EnumerateSupportedFormats(ICorrectionDataSourceProxy.getCorrectionDataSourceAdvanced(proxyObject)),
+                   new DeviceListLoader { sourceProxy = proxyObject }.LoadDevices, reconnect)
+        {
+            this.proxyObject = proxyObject;
+            UpdateFromProxy();
+        }
+
         public override short BaseStationIndex
         {
             get
@@ -103,6 +111,12 @@ namespace App.Gnss
                 }
                 return new BluetoothDeviceListContainer( devices );
             }
+        }
+    public void UpdateFromProxy()
+        {
+            base.BaseStationIndex = this.BluetoothRoverSettings.getBaseStationIndex();
+            base.DataFormat = CorrectionFormatTable.Map.MapValueToKey(this.BluetoothRoverSettings.getDataFormat());
+            base.BluetoothAddress = this.BluetoothRoverSettings.getBluetoothAddress();
         }
     }
 }

@@ -46,7 +46,7 @@ namespace App.Gnss
 		/// </summary>
 		public IEnumerable<RadioSensitivityMode> ListSupportedSensitivityModes()
 		{
-			var sensitivityProxy = ProxyObject.getSensitivity();
+			var sensitivityProxy = IRadioConfigurationGnssProxy.getSensitivity(ProxyObject);
 			if (sensitivityProxy == null)
 				return Enumerable.Empty<RadioSensitivityMode>();
 
@@ -71,7 +71,7 @@ namespace App.Gnss
 		{
 			get
 			{
-				var sensitivityMode = ProxyObject.getSensitivity();
+				var sensitivityMode = IRadioConfigurationGnssProxy.getSensitivity(ProxyObject);
 				if (sensitivityMode == null)
 					throw new NotSupportedException();
 
@@ -79,7 +79,7 @@ namespace App.Gnss
 			}
 			set
 			{
-				var sensitivityMode = ProxyObject.getSensitivity();
+				var sensitivityMode = IRadioConfigurationGnssProxy.getSensitivity(ProxyObject);
 				if (sensitivityMode == null)
 					throw new NotSupportedException();
 
@@ -90,15 +90,15 @@ namespace App.Gnss
 		public bool ScramblerOn
 		{
 			// Calls through getScrambler without a null check, unlike Sensitivity.
-			get { return ProxyObject.getScrambler().getScramblerOn(); }
-			set { ProxyObject.getScrambler().setScramblerOn(value); }
+			get { return IRadioConfigurationGnssProxy.getScrambler(ProxyObject).getScramblerOn(); }
+			set { IRadioConfigurationGnssProxy.getScrambler(ProxyObject).setScramblerOn(value); }
 		}
 
 		public bool ErrorCorrectionOn
 		{
 			// Calls through getForwardErrorCorrection without a null check, unlike Sensitivity.
-			get { return ProxyObject.getForwardErrorCorrection().getErrorCorrectionOn(); }
-			set { ProxyObject.getForwardErrorCorrection().setErrorCorrectionOn(value); }
+			get { return IRadioConfigurationGnssProxy.getForwardErrorCorrection(ProxyObject).getErrorCorrectionOn(); }
+			set { IRadioConfigurationGnssProxy.getForwardErrorCorrection(ProxyObject).setErrorCorrectionOn(value); }
 		}
 
 

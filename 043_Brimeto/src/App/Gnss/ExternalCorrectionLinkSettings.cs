@@ -10,6 +10,12 @@ namespace App.Gnss
     /// </summary>
     class ExternalCorrectionLinkSettings : Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk.LinkParameterExternalCorrectionDataSettings, IProxyObjectHolder<ILinkParameterProxy>
     {
+        public ExternalCorrectionLinkSettings(ILinkParameterProxy proxyObject)
+            : base(new ExternalCorrectionDataHelper { proxy = proxyObject }.InputCorrectionData, new ExternalCorrectionDataHelper { proxy = proxyObject }.ResetCorrectionData)
+        {
+            ProxyObject = proxyObject;
+        }
+
         public ILinkParameterProxy ProxyObject { get; private set; }
 
         public void UpdateFromProxy()

@@ -1,7 +1,6 @@
 using App.Gnss;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Connection;
-using Brimeto.Brasatec.Core;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverProxy.Gnss.Bridge;

@@ -283,47 +283,47 @@ namespace App.Gnss
             }
 
             // Matching compares runtime types of the parameter-type objects. Each branch asks the
-            // receiver for the matching driver parameter and wraps it; the as cast yields null
+            // receiver for the matching driver parameter and wraps it; the type test yields null
             // when the wrapper does not implement TLogParameter.
             if (logParameterType.GetType() == LogParameterType.LogFile.GetType())
             {
-                return new LogFileParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogFile)) as TLogParameter;
+                return new LogFileParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogFile)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogAntennaHeight.GetType())
             {
-                return new AntennaHeightParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogAntennaHeight)) as TLogParameter;
+                return new AntennaHeightParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogAntennaHeight)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogDuration.GetType())
             {
-                return new LogDurationParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogDuration)) as TLogParameter;
+                return new LogDurationParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogDuration)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogPointCode.GetType())
             {
-                return new LogPointCodeParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogPointCode)) as TLogParameter;
+                return new LogPointCodeParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogPointCode)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogPointName.GetType())
             {
-                return new LogPointNameAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogPointName)) as TLogParameter;
+                return new LogPointNameAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogPointName)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogInterval.GetType())
             {
-                return new LogIntervalParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogInterval)) as TLogParameter;
+                return new LogIntervalParameterAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogInterval)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogStartTime.GetType())
             {
-                return new LogStartTimeAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogStartTime)) as TLogParameter;
+                return new LogStartTimeAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogStartTime)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogFastStaticTime.GetType())
             {
-                return new LogFastStaticTimeParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogFastStaticTime)) as TLogParameter;
+                return new LogFastStaticTimeParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogFastStaticTime)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogDiagnostic.GetType())
             {
-                return new LogDiagnosticParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogDiagnostic)) as TLogParameter;
+                return new LogDiagnosticParameterProxy(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_LogDiagnostic)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
             else if (logParameterType.GetType() == LogParameterType.LogPPA.GetType())
             {
-                return new LogPostProcessingAssessmentAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_PostProcessingAssessment)) as TLogParameter;
+                return new LogPostProcessingAssessmentAdapter(this.brasatecDataLogSurvey.createLogParameter(LogParameterTypeProxy.LogParameterType_PostProcessingAssessment)) is TLogParameter parameter ? parameter : default(TLogParameter);
             }
 
             // Parameter types not matched by any branch above are handed to the base class.

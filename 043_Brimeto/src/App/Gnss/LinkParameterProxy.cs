@@ -21,6 +21,31 @@ namespace App.Gnss
         LinkParameterExternalRadioSettings, IProxyObjectHolder<ILinkParameterProxy>
     {
         private ILinkParameterProxy m_proxyObject;
+
+        public ExternalRadioLinkParameters(ILinkParameterProxy proxyObject)
+            : base(new RadioScanner { proxy = proxyObject }.Scan)
+        {
+            m_proxyObject = proxyObject;
+            UpdateFromProxy();
+        }
+
+        /// <summary>
+        /// Scans the radio channels with the given serial settings of the external radio.
+        /// </summary>
+        private sealed class RadioScanner
+        {
+            public ILinkParameterProxy proxy;
+
+            internal IEnumerable<IRadioChannel> Scan(int port, int baudRate, int dataBits, int stopBits, Parity parity)
+            {
+                var channels = new List<IRadioChannel>();
+                foreach (IRadioChannelProxy channel in ILinkParameterProxy.getLinkParameterExternalRadioSettings(proxy).scanForChannels(port, baudRate, dataBits, stopBits, MappingTable<ParityMap, Parity, ParityProxy>.Map.MapKeyToValue(parity)))
+                {
+                    channels.Add(new RadioChannel(channel.getId(), channel.getFrequency(), channel.getInUse()));
+                }
+                return channels;
+            }
+        }
         public override int BaudRate
         {
             get
@@ -114,7 +139,7 @@ namespace App.Gnss
         {
             get
             {
-                return this.ProxyObject.getLinkParameterExternalRadioSettings();
+                return ILinkParameterProxy.getLinkParameterExternalRadioSettings(this.ProxyObject);
             }
         }
 
@@ -129,6 +154,14 @@ namespace App.Gnss
             {
                 this.m_proxyObject = value;
             }
+        }
+    public void UpdateFromProxy()
+        {
+            base.BaudRate = this.LinkParameterExternalRadioSettings.getBaudRate();
+            base.DataBits = this.LinkParameterExternalRadioSettings.getDataBits();
+            base.Parity = MappingTable<ParityMap, Parity, ParityProxy>.Map.MapValueToKey(this.LinkParameterExternalRadioSettings.getParity());
+            base.Port = this.LinkParameterExternalRadioSettings.getPort();
+            base.StopBits = this.LinkParameterExternalRadioSettings.getStopBits();
         }
     }
 
@@ -150,7 +183,7 @@ namespace App.Gnss
             // The bridge registers with the driver's link error listener through these add and
             // remove delegates, so driver callbacks reach subscribers through the sensor's event
             // queue.
-            this.m_linkErrorListenerBridge = new ListenerBridgeContainer<EventArgs, ConnectionLostListener>(proxySensor, this.ProxyObject.getLinkParameterControllerInternetSettings().addLinkErrorListener, this.ProxyObject.getLinkParameterControllerInternetSettings().removeLinkErrorListener);
+            this.m_linkErrorListenerBridge = new ListenerBridgeContainer<EventArgs, ConnectionLostListener>(proxySensor, ILinkParameterProxy.getLinkParameterControllerInternetSettings(this.ProxyObject).addLinkErrorListener, ILinkParameterProxy.getLinkParameterControllerInternetSettings(this.ProxyObject).removeLinkErrorListener);
         }
         public override ITCPCommunicator Communicator
         {
@@ -167,13 +200,13 @@ namespace App.Gnss
                 // A new proxy wrapper is built for each assignment and kept in a field, which
                 // holds the wrapper the driver now uses for as long as this object lives.
                 this.m_communicatorProxy = new TCPCommunicatorProxy(value);
-                this.ProxyObject.getLinkParameterControllerInternetSettings().setCommunicator(this.m_communicatorProxy);
+                ILinkParameterProxy.getLinkParameterControllerInternetSettings(this.ProxyObject).setCommunicator(this.m_communicatorProxy);
             }
         }
 
         public override void ReconnectLink()
         {
-            this.ProxyObject.getLinkParameterControllerInternetSettings().reconnectLink();
+            ILinkParameterProxy.getLinkParameterControllerInternetSettings(this.ProxyObject).reconnectLink();
         }
 
         public override event EventHandler<EventArgs> ConnectionLost
@@ -254,7 +287,7 @@ namespace App.Gnss
                 base.Pin = value;
                 // The driver is given an empty string for a null PIN, while the base property
                 // keeps null.
-                this.ProxyObject.getLinkParameterInternalModemSettings().setPin(value ?? string.Empty);
+                ILinkParameterProxy.getLinkParameterInternalModemSettings(this.ProxyObject).setPin(value ?? string.Empty);
             }
         }
 
@@ -275,7 +308,7 @@ namespace App.Gnss
         {
             // Assigns base.Pin directly so that loading from the driver does not send the value
             // back to it.
-            base.Pin = this.ProxyObject.getLinkParameterInternalModemSettings().getPin();
+            base.Pin = ILinkParameterProxy.getLinkParameterInternalModemSettings(this.ProxyObject).getPin();
         }
     }
 
@@ -354,7 +387,7 @@ namespace App.Gnss
         {
             get
             {
-                return this.ProxyObject.getLinkParameterInternalInternetSettings();
+                return ILinkParameterProxy.getLinkParameterInternalInternetSettings(this.ProxyObject);
             }
         }
 
@@ -390,6 +423,31 @@ namespace App.Gnss
     class InternalRadioLinkParameters :
         LinkParameterInternalRadioSettings, IProxyObjectHolder<ILinkParameterProxy>
     {
+        public InternalRadioLinkParameters(ILinkParameterProxy proxyObject)
+            : base(new RadioScanner { proxy = proxyObject }.Scan)
+        {
+            this.ProxyObject = proxyObject;
+            UpdateFromProxy();
+        }
+
+        /// <summary>
+        /// Scans the channels of the internal radio.
+        /// </summary>
+        private sealed class RadioScanner
+        {
+            public ILinkParameterProxy proxy;
+
+            internal IEnumerable<IRadioChannel> Scan()
+            {
+                var channels = new List<IRadioChannel>();
+                foreach (IRadioChannelProxy channel in ILinkParameterProxy.getLinkParameterInternalRadioSettings(proxy).scanForChannels())
+                {
+                    channels.Add(new RadioChannel(channel.getId(), channel.getFrequency(), channel.getInUse()));
+                }
+                return channels;
+            }
+        }
+
         public override int ChannelId
         {
             get
@@ -400,7 +458,7 @@ namespace App.Gnss
             set
             {
                 base.ChannelId = value;
-                this.ProxyObject.getLinkParameterInternalRadioSettings().setChannelID(value);
+                ILinkParameterProxy.getLinkParameterInternalRadioSettings(this.ProxyObject).setChannelID(value);
             }
         }
 
@@ -409,7 +467,7 @@ namespace App.Gnss
         public void UpdateFromProxy()
         {
             // Uses base.ChannelId to avoid sending the loaded value back to the driver.
-            base.ChannelId = this.ProxyObject.getLinkParameterInternalRadioSettings().getChannelID();
+            base.ChannelId = ILinkParameterProxy.getLinkParameterInternalRadioSettings(this.ProxyObject).getChannelID();
         }
     }
 

@@ -17,6 +17,11 @@ namespace App.Gnss
     /// </summary>
     class MechanicalMisalignmentCalibrationAdapter : MechanicalMisalignmentCalibration
     {
+        public override Brimeto.Brasatec.Interfaces.Calibration.CalibrationType Type
+        {
+            get { return Brimeto.Brasatec.Interfaces.Gnss.Calibration.CalibrationTypeGNSS.MechanicalMisalignmentCalibration; }
+        }
+
         private readonly IMechanicalMisalignmentCalibrationProxy _proxy;
         private List<ICalibrationStep> _steps;
         /// <summary>
@@ -26,6 +31,13 @@ namespace App.Gnss
         private ICalibrationStepVector _stepVector;
         private readonly StepMapper _stepMapper;
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedContainer;
+
+        public MechanicalMisalignmentCalibrationAdapter(Brimeto.Brasatec.DriverProxy.Common.Bridge.ProxySensor proxySensor, IMechanicalMisalignmentCalibrationProxy proxy)
+        {
+            _proxy = proxy;
+            _stepMapper = new StepMapper(proxySensor);
+            _calibrationStepChangedContainer = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor, proxy.addCalibrationStepChangedListener, proxy.removeCalibrationStepChangedListener);
+        }
 
         public sealed override IEnumerable<ICalibrationStep> Steps
         {

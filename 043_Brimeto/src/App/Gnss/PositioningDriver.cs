@@ -63,6 +63,16 @@ namespace App.Gnss
         /// </summary>
         private readonly object positioningLock;
 
+        public PositioningDriver(ProxyGnssSensor proxySensor, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy interfaceProxy)
+            : base(proxySensor)
+        {
+            this.proxySensor = proxySensor;
+            this.proxyPositioning = IBrasatecPositioningProxy.getBrasatecPositioning(interfaceProxy);
+            this.positioningLock = new object();
+            this.newPositioningObservationsContainer = new ListenerBridgeContainer<PositioningObservationEventArgs, PositionListener>(proxySensor, this.proxyPositioning.addPositionListener, this.proxyPositioning.removePositionListener);
+            this.streamingStateChangedContainer = new ListenerBridgeContainer<StreamingStateChangedEventArgs, StreamingStateListener>(proxySensor, this.proxyPositioning.addStreamingStateChangedListener, this.proxyPositioning.removeStreamingStateChangedListener);
+        }
+
         /// <summary>
         /// An iterator: the connection check and the proxy call run only when enumeration begins,
         /// not when this method is called.

@@ -50,7 +50,7 @@ namespace App.Gnss
         /// from the argument rather than the property.
         /// </summary>
         public PositioningMotionState(IPositioningParameterProxy proxyObject)
-            : base(getProxyValues(proxyObject.getPositioningParameterMotionState()).ToArray())
+            : base(getProxyValues(IPositioningParameterProxy.getPositioningParameterMotionState(proxyObject)).ToArray())
         {
             ProxyObject = proxyObject;
             // Loads the current device state; InternalProxy needs ProxyObject set first.
@@ -88,7 +88,7 @@ namespace App.Gnss
         #endregion
 
         #region private
-        private IPositioningParameterMotionStateProxy InternalProxy => ProxyObject.getPositioningParameterMotionState();
+        private IPositioningParameterMotionStateProxy InternalProxy => IPositioningParameterProxy.getPositioningParameterMotionState(ProxyObject);
         #endregion
     }
 }

@@ -29,7 +29,7 @@ namespace App.Gnss
         /// base constructor runs.
         /// </summary>
         public PositioningRate(IPositioningParameterProxy proxyObject)
-            : base(getProxyValues(proxyObject.getPositioningParameterRate()).ToArray())
+            : base(getProxyValues(IPositioningParameterProxy.getPositioningParameterRate(proxyObject)).ToArray())
         {
             ProxyObject = proxyObject;
             // Must follow the ProxyObject assignment, since InternalProxy reads it.
@@ -66,7 +66,7 @@ namespace App.Gnss
 
         #region private
 
-        private IPositioningParameterRateProxy InternalProxy => ProxyObject.getPositioningParameterRate();
+        private IPositioningParameterRateProxy InternalProxy => IPositioningParameterProxy.getPositioningParameterRate(ProxyObject);
 
         #endregion
     }

@@ -36,7 +36,7 @@ namespace App.Gnss {
       get
       {
         // The feature proxy is fetched anew on every access rather than cached.
-        return this.ProxyObject.getRTKFeaturePPP();
+        return IRTKFeatureProxy.getRTKFeaturePPP(this.ProxyObject);
       }
     }
 

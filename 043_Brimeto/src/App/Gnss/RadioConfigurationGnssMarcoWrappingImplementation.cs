@@ -41,7 +41,7 @@ namespace App.Gnss
         {
             // A null output-power object means this radio has no power control. Listing returns
             // empty here, while the property throws.
-            var myOutputPower = (ProxyObject.getOutputPower());
+            var myOutputPower = (IRadioConfigurationGnssProxy.getOutputPower(ProxyObject));
             if (myOutputPower == null)
             {
                 return Enumerable.Empty<double>();
@@ -66,7 +66,7 @@ namespace App.Gnss
         {
             get
             {
-                var myOutputPower = (ProxyObject.getOutputPower());
+                var myOutputPower = (IRadioConfigurationGnssProxy.getOutputPower(ProxyObject));
                 if (myOutputPower == null)
                 {
                     // Without power control, reading or writing power throws NotSupportedException
@@ -79,7 +79,7 @@ namespace App.Gnss
 
             set
             {
-                var myOutputPower = (ProxyObject.getOutputPower());
+                var myOutputPower = (IRadioConfigurationGnssProxy.getOutputPower(ProxyObject));
                 if (myOutputPower == null)
                 {
                     throw new System.NotSupportedException();
@@ -95,7 +95,7 @@ namespace App.Gnss
         {
             // A null air-link-speed object means the radio has no speed control. The list is then
             // empty, and the Speed property throws.
-            var mySpeed = (ProxyObject.getAirLinkSpeed());
+            var mySpeed = (IRadioConfigurationGnssProxy.getAirLinkSpeed(ProxyObject));
             if (mySpeed == null)
             {
                 return Enumerable.Empty<int>();
@@ -116,7 +116,7 @@ namespace App.Gnss
         {
             get
             {
-                var mySpeed = (ProxyObject.getAirLinkSpeed());
+                var mySpeed = (IRadioConfigurationGnssProxy.getAirLinkSpeed(ProxyObject));
                 if (mySpeed == null)
                 {
                     throw new System.NotSupportedException();
@@ -127,7 +127,7 @@ namespace App.Gnss
 
             set
             {
-                var mySpeed = (ProxyObject.getAirLinkSpeed());
+                var mySpeed = (IRadioConfigurationGnssProxy.getAirLinkSpeed(ProxyObject));
                 if (mySpeed == null)
                 {
                     throw new System.NotSupportedException();

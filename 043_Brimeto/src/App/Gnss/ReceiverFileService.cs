@@ -145,7 +145,7 @@ namespace App.Gnss {
 
                 // The available memory is read from the same proxy result as the file list, so the
                 // two values describe the same read.
-                return new ReceiverFileListContainer( fileList, fileListContainerProxy.getAvailableMemory());
+                return new ReceiverFileListContainer( fileList, (ulong)fileListContainerProxy.getAvailableMemory());
             }
         }
         /// <summary>

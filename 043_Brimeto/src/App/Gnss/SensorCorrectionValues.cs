@@ -62,7 +62,7 @@ namespace App.Gnss
 
                 // The double cast through object is needed because the compiler cannot prove the
                 // adapter converts to the generic parameter.
-                return (TInstrumentError) (object) new ImuCenteringAlignmentError(instrErr);
+                return (TInstrumentError) (object) new Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.CorrectionValues.ImuCenteringAlignmentError(instrErr);
             }
             // Unlike IsSupported, asking for an unrecognised type throws here.
             throw new System.NotSupportedException();

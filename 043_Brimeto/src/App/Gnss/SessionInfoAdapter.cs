@@ -61,7 +61,7 @@ namespace App.Gnss
 						switch (logInfoProxy.getLoggingInfoType())
 						{
 							case LoggingInfoTypeProxy.LogInfo_LogStartTime:
-								ulong startTime = ILogInfoProxy.getLogStartTime(logInfoProxy).getStartTime();
+								ulong startTime = (ulong)ILogInfoProxy.getLogStartTime(logInfoProxy).getStartTime();
 								// The start time is seconds since the Unix epoch; for example
 								// 86400 becomes 2 January 1970, 00:00. The DateTime has Kind
 								// Unspecified.
@@ -70,7 +70,7 @@ namespace App.Gnss
 								break;
 							case LoggingInfoTypeProxy.LogInfo_LoggingTime:
 								double loggingTime = ILogInfoProxy.getLogTime(logInfoProxy).getTime();
-								logInfosList.Add(new LogTime(loggingTime));
+								logInfosList.Add(new LogTime((uint)loggingTime));
 								break;
 							case LoggingInfoTypeProxy.LogInfo_SessionName:
 								// The driver object is cloned so the stored session name can still

@@ -54,6 +54,16 @@ namespace App.Gnss
         /// </summary>
         private readonly object positioningLock;
 
+        public TiltedMeasurementDriver(ProxyGnssSensor proxySensor, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy interfaceProxy)
+            : base(proxySensor)
+        {
+            this.proxySensor = proxySensor;
+            this.proxyTiltedMeasurement = IBrasatecTiltedMeasurementProxy.getBrasatecTiltedMeasurement(interfaceProxy);
+            this.positioningLock = new object();
+            this.newPositioningObservationsContainer = new ListenerBridgeContainer<PositioningObservationEventArgs, PositionListener>(proxySensor, this.proxyTiltedMeasurement.addPositionListener, this.proxyTiltedMeasurement.removePositionListener);
+            this.streamingStateChangedContainer = new ListenerBridgeContainer<StreamingStateChangedEventArgs, StreamingStateListener>(proxySensor, this.proxyTiltedMeasurement.addStreamingStateChangedListener, this.proxyTiltedMeasurement.removeStreamingStateChangedListener);
+        }
+
         public override TiltSensorCalibrationState GetTiltSensorCalibrationState()
         {
             if (proxySensor.ConnectionState != ConnectionState.Connected)

@@ -35,7 +35,7 @@ namespace App.Gnss {
     {
       get
       {
-        return this.ProxyObject.getRTKFeatureUserIdentification();
+        return IRTKFeatureProxy.getRTKFeatureUserIdentification(this.ProxyObject);
       }
     }
 

@@ -6,7 +6,6 @@ using System.Reflection;
 using System.Threading;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
-using Brimeto.Brasatec.DriverProxy.Common.Wrapper.Event;
 
 
 namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
@@ -232,6 +231,18 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         _CreateListener();
         listener = _EventNotifierCollection[0];
         listener.EventHandler += eventHandler;
+      }
+    }
+
+    public void Remove(System.EventHandler<TEventArgs> eventHandler)
+    {
+      lock (this._EventNotifierCollection)
+      {
+        if (_EventNotifierCollection.Count > 0)
+        {
+          _EventNotifierCollection[0].EventHandler -= eventHandler;
+          _DestroyLastListener();
+        }
       }
     }
     #endregion

@@ -251,6 +251,30 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             }
         }
 
+        public void Remove(EventHandler<TEventArgs1> eventHandler)
+        {
+            lock (m_listeners)
+            {
+                if (m_listeners.Count > 0)
+                {
+                    m_listeners[0].EventHandler1 -= eventHandler;
+                    RemoveAndInvokeAction();
+                }
+            }
+        }
+
+        public void Remove(EventHandler<TEventArgs2> eventHandler)
+        {
+            lock (m_listeners)
+            {
+                if (m_listeners.Count > 0)
+                {
+                    m_listeners[0].EventHandler2 -= eventHandler;
+                    RemoveAndInvokeAction();
+                }
+            }
+        }
+
         public void Dispose()
         {
             if (m_disposed)

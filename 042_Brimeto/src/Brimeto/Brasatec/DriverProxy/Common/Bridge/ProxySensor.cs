@@ -33,7 +33,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     private readonly object _connectLock;
     private readonly Logger _logger;
     private string _brimetoId;
-    private class ConnectionTypeMap
+    private partial class ConnectionTypeMap
       : MappingTable<ProxySensor.ConnectionTypeMap, ConnectionType, ConnectionTypeProxy>
     {
     }
@@ -236,61 +236,61 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         {
           if (typeof (T) == typeof (IBrasatecSensorProperties))
           {
-            BrasatecSensorProperties brasatecSensorProperties = new BrasatecSensorProperties((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorProperties));
+            BrasatecSensorProperties brasatecSensorProperties = new BrasatecSensorProperties(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorProperties));
             this._interfaceDictionary.Add(typeof (IBrasatecSensorProperties), (IBrasatecInterface) brasatecSensorProperties);
             return (T) (object) brasatecSensorProperties;
           }
           if (typeof (T) == typeof (IBrasatecSensorName))
           {
-            SensorNameAccessor sensor = new SensorNameAccessor((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorName));
+            SensorNameAccessor sensor = new SensorNameAccessor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorName));
             this._interfaceDictionary.Add(typeof (IBrasatecSensorName), (IBrasatecInterface) sensor);
             return (T) (object) sensor;
           }
           if (typeof (T) == typeof (IBrasatecPower))
           {
-            PowerSourceAccessor power = new PowerSourceAccessor((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecPower));
+            PowerSourceAccessor power = new PowerSourceAccessor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecPower));
             this._interfaceDictionary.Add(typeof (IBrasatecPower), (IBrasatecInterface) power);
             return (T) (object) power;
           }
           if (typeof (T) == typeof (IBrasatecCalibration))
           {
-            BrasatecCalibration brasatecCalibration = new BrasatecCalibration((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecCalibration));
+            BrasatecCalibration brasatecCalibration = new BrasatecCalibration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecCalibration));
             this._interfaceDictionary.Add(typeof (IBrasatecCalibration), (IBrasatecInterface) brasatecCalibration);
             return (T) (object) brasatecCalibration;
           }
           if (typeof (T) == typeof (IBrasatecSubscriptions))
           {
-            BrasatecSubscriptions brasatecSubscriptions = new BrasatecSubscriptions((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSubscriptions));
+            BrasatecSubscriptions brasatecSubscriptions = new BrasatecSubscriptions(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSubscriptions));
             this._interfaceDictionary.Add(typeof (IBrasatecSubscriptions), (IBrasatecInterface) brasatecSubscriptions);
             return (T) (object) brasatecSubscriptions;
           }
           if (typeof (T) == typeof (IBrasatecDiagnostics))
           {
-            App.BrasatecDriver.BrasatecDiagnostics brasatecDiagnosticsImplementation = new App.BrasatecDriver.BrasatecDiagnostics((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecDiagnostics));
+            App.BrasatecDriver.BrasatecDiagnostics brasatecDiagnosticsImplementation = new App.BrasatecDriver.BrasatecDiagnostics(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecDiagnostics));
             this._interfaceDictionary.Add(typeof (IBrasatecDiagnostics), (IBrasatecInterface) brasatecDiagnosticsImplementation);
             return (T) (object) brasatecDiagnosticsImplementation;
           }
           if (typeof (T) == typeof (IBrasatecFirmwareUpdateBeta))
           {
-            FirmwareUpdater firmwareUpdateImplementation = new FirmwareUpdater((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecFirmwareUpdate));
+            FirmwareUpdater firmwareUpdateImplementation = new FirmwareUpdater(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecFirmwareUpdate));
             this._interfaceDictionary.Add(typeof (IBrasatecFirmwareUpdateBeta), (IBrasatecInterface) firmwareUpdateImplementation);
             return (T) (object) firmwareUpdateImplementation;
           }
           if (typeof (T) == typeof (IBrasatecAuthentication))
           {
-            BrasatecAuthenticationAdapter brasatecAuthentication = new BrasatecAuthenticationAdapter((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecAuthentication));
+            BrasatecAuthenticationAdapter brasatecAuthentication = new BrasatecAuthenticationAdapter(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecAuthentication));
             this._interfaceDictionary.Add(typeof (IBrasatecAuthentication), (IBrasatecInterface) brasatecAuthentication);
             return (T) (object) brasatecAuthentication;
           }
           if (typeof (T) == typeof (IBrasatecStartupConfiguration))
           {
-            StartupConfiguration2 brasatecStartupConfigurationImpl = new StartupConfiguration2((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecStartupConfiguration));
+            StartupConfiguration2 brasatecStartupConfigurationImpl = new StartupConfiguration2(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecStartupConfiguration));
             this._interfaceDictionary.Add(typeof (IBrasatecStartupConfiguration), (IBrasatecInterface) brasatecStartupConfigurationImpl);
             return (T) (object) brasatecStartupConfigurationImpl;
           }
           if (typeof (T) == typeof (IBrasatecWifiConfiguration))
           {
-            SensorWifiConfiguration wifiConfigurationImpl = new SensorWifiConfiguration((ISensor) this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecWifiConfiguration));
+            SensorWifiConfiguration wifiConfigurationImpl = new SensorWifiConfiguration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecWifiConfiguration));
             this._interfaceDictionary.Add(typeof (IBrasatecWifiConfiguration), (IBrasatecInterface) wifiConfigurationImpl);
             return (T) (object) wifiConfigurationImpl;
           }

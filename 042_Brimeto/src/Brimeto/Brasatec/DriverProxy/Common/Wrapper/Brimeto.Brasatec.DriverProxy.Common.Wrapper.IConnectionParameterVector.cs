@@ -337,6 +337,14 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         return moveOkay;
       }
 
+      public void Reset() {
+        currentIndex = -1;
+        currentObject = null;
+        if (collectionRef.Count != currentSize) {
+          throw new InvalidOperationException("Collection modified.");
+        }
+      }
+
       /// <summary>
       /// Disposes this instance.
       /// </summary>

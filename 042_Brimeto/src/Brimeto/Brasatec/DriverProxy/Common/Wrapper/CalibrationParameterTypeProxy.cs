@@ -6,6 +6,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// Explicit values are the ones exchanged with the native side.
         /// </summary>
         CPT_IgnoreWarning = 0,
-        CPT_CameraInformation = 1
+        CPT_CameraInformation = 1,
+        CPCV_CameraInformation = CPT_CameraInformation
     }
 }

@@ -14,7 +14,11 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// The calibration requirement for slope distance.
         /// </summary>
-        CalibrationRequirement_SlopeDistance = 1
+        CalibrationRequirement_SlopeDistance = 1,
+
+        // Further spellings the bridge code uses.
+        SlopeDistance = CalibrationRequirement_SlopeDistance,
+        VerticalAngle = CalibrationRequirement_VertialAngle
     }
 
     /// <summary>
@@ -46,6 +50,11 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// Auto focus offset value.
         /// </summary>
         CRT_AutoFocusOffset = 4,
+
+        // Further spellings the bridge code uses.
+        TotalstationCollimationError = CRT_CollimationError,
+        TotalstationGHPLCollimationError = CRT_GreenHighPowerLaserCollimationError,
+        TotalstationTrunnionAxisError = CRT_TrunnionAxisError
     }
 
     /// <summary>
@@ -102,7 +111,10 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// The step is a result. The returned string contains the result as specified vor each calibration type.
         /// </summary>
-        CST_Result = 2
+        CST_Result = 2,
+
+        // Further spellings the bridge code uses.
+        tsGreenLaserCalibrationStep = 3
     }
 
     /// <summary>
@@ -213,7 +225,26 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// No calibration.
         /// </summary>
-        CT_None = 20
+        CT_None = 20,
+
+        // Further spellings the bridge code uses.
+        BiasCalibration = CT_BiasCalibration,
+        MechanicalMisalignmentCalibration = CT_MechanicalMisalignmentCalibration,
+        MechanicalMisalignmentCalibrationReset = CT_MechanicalMisalignmentCalibrationReset,
+        totalStationAutoFocusCalibration = CT_AutoFocusCalibration,
+        totalStationAutolockAutomaticCalibration = CT_AutolockAutomaticCalibration,
+        totalStationAutolockCalibration = CT_AutolockCalibration,
+        totalStationAutolockCalibrationReset = CT_AutolockAutomaticCalibrationReset,
+        totalStationCollimationAndTrunnionAxisErrorCalibration = CT_CollimationAndTrunnionAxisErrorCalibration,
+        totalStationCollimationErrorCalibration = CT_CollimationErrorCalibration,
+        totalStationFieldCalibrationAutomatic = CT_FieldCalibrationAutomatic,
+        totalStationGreenHighPowerLaserCalibration = CT_GreenHighPowerLaserCalibration,
+        totalStationLaserCalibration = CT_LaserCalibration,
+        totalStationLaserFocusCalibration = CT_LaserFocusCalibration,
+        totalStationTiltCompensatorCalibration = CT_CompensatorCalibration,
+        totalStationTrunnionAxisErrorCalibration = CT_TrunnionAxisErrorCalibration,
+        visionCameraCalibrationAutomatic = CT_CameraCalibrationAutomatic,
+        visionCameraCalibrationReset = CT_CameraCalibrationAutomaticReset
     }
 
     /// <summary>
@@ -502,7 +533,12 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// No active link. Communication failed. Reconnect attemps are made until a reconnect is succesful.
         /// </summary>
-        CS_LINKTEMPDOWN = 5
+        CS_LINKTEMPDOWN = 5,
+
+        /// <summary>
+        /// The connection was lost; reported to the application as link down.
+        /// </summary>
+        CS_CONNECTIONLOST = 6
     }
 
     /// <summary>
@@ -650,6 +686,14 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// The IMU Rotation Alignment Centering value.
         /// </summary>
         IT_ImuCenteringAlignmentError = 5,
+
+        // Further spellings the bridge code uses.
+        CVP_GreenHighPowerLaser = IT_GreenHighPowerLaserCollimationError,
+        CVP_Optical = IT_OpticalCollimation,
+        CVP_TiltOffset = IT_TiltOffset,
+        CVP_Tracker = IT_TrackerCollimation,
+        CVP_TrunnionAxisError = IT_TrunnionAxisError,
+        ImuCenteringAlignmentError = IT_ImuCenteringAlignmentError
     }
 
     /// <summary>
@@ -1015,7 +1059,21 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// Forced near focus mode: This mode simlates the focus behaviour of the universe instruments. The focus is forced near and the distance measurements might not be accurate.
         /// </summary>
-        FM_Detail
+        FM_Detail,
+
+        FM_Auto = FM_Automatic,
+
+        FM_OneShot = 4,
+
+        FM_Off = 5,
+
+        AUTO_SENSITIVITY_LOW = 6,
+
+        AUTO_SENSITIVITY_MEDIUM = 7,
+
+        AUTO_SENSITIVITY_HIGH = 8,
+
+        AUTO_SENSITIVITY_SUPER_HIGH = 9
     }
 
     /// <summary>
@@ -1191,7 +1249,12 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// Boolean property specifying if the GNSS receiver is a Catalyst receiver.
         /// </summary>
-        SPT_IsCatalystReceiver
+        SPT_IsCatalystReceiver,
+
+        // Further spellings the bridge code uses.
+        isCatalystReceiverProperty = SPT_IsCatalystReceiver,
+        sensorNumberOfChannelsProperty = SPT_NumberOfChannels,
+        sensorReceiverIdProperty = SPT_ReceiverId
     }
 
     /// <summary>
@@ -1530,7 +1593,80 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// <summary>
         /// Inertail navigation (estimation of antenna positions using tilt, API only).
         /// </summary>
-        IT_BrasatecInertialNavigation
+        IT_BrasatecInertialNavigation,
+
+        // The total station wrapper's spellings of the same interfaces.
+        Face = IT_BrasatecFace,
+        Calibration = IT_BrasatecCalibration,
+        CorrectionValues = IT_BrasatecCorrectionValues,
+        HorizontalAngleAdjustment = IT_BrasatecHorizontalAngleAdjustment,
+        IdleAngles = IT_BrasatecIdleAngles,
+        IdleData = IT_BrasatecIdleData,
+        InstrumentAccuracies = IT_BrasatecInstrumentAccuracies,
+        InstrumentEdmRange = IT_BrasatecInstrumentEdmRange,
+        Joystick = IT_BrasatecJoystick,
+        LaserPlummet = IT_BrasatecLaserPlummet,
+        MeasurePoints = IT_BrasatecMeasurePoints,
+        Measurement = IT_BrasatecMeasurement,
+        MultiTargetSearch = IT_BrasatecMultiTargetSearch,
+        PpmCorrectionParameter = IT_BrasatecPpmCorrectionParameter,
+        Pressure = IT_BrasatecPressure,
+        RadioConfigurationTS = IT_BrasatecRadioConfigurationTS,
+        Reticle = IT_BrasatecReticle,
+        Search = IT_BrasatecSearch,
+        SearchAndMeasure = IT_BrasatecSearchAndMeasure,
+        ServiceInfo = IT_BrasatecServiceInfo,
+        Servo = IT_BrasatecServo,
+        ServoFocus = IT_BrasatecServoFocus,
+        ServoFocusAdvanced = IT_BrasatecServoFocusAdvanced,
+        StatusLight = IT_BrasatecStatusLight,
+        Subscriptions = IT_BrasatecSubscriptions,
+        TargetIdScanning = IT_BrasatecTargetIdScanning,
+        Targets = IT_BrasatecTargets,
+        Tilt = IT_BrasatecTilt,
+        TiltCompensator = IT_BrasatecTiltCompensator,
+        TrackLight = IT_BrasatecTrackLight,
+        Tracking = IT_BrasatecTracking,
+        Vision = IT_BrasatecVision,
+        DisplayBeta = IT_BrasatecDisplay,
+        Scanner = IT_BrasatecScan,
+        TargetAimingBeta = IT_BrasatecTargetAiming,
+
+        // Further spellings the bridge code uses.
+        SI_ANTENNA = IT_BrasatecAntenna,
+        SI_DATA_LOG_SURVEY = IT_BrasatecDataLogSurvey,
+        SI_ELECTRONIC_BUBBLE = IT_BrasatecElectronicBubble,
+        SI_INERTIAL_NAVIGATION = IT_BrasatecInertialNavigation,
+        SI_NMEA_OUTPUT = IT_BrasatecNmeaOutput,
+        SI_OPTION_CODE = IT_BrasatecOptionCode,
+        SI_POSITIONING = IT_BrasatecPositioning,
+        SI_RADIO_CONFIGURATION = IT_BrasatecRadioConfigurationGnss,
+        SI_RECEIVER_FILES = IT_BrasatecReceiverFiles,
+        SI_RTK_INITIALIZATION = IT_BrasatecRTKInitialization,
+        SI_RTK_SURVEY = IT_BrasatecRTKSurvey,
+        SI_RTX_QUICK_START = IT_BrasatecRTXQuickStart,
+        SI_SATELLITES = IT_BrasatecSatellites,
+        SI_SESSION_INFO = IT_BrasatecSessionInfo,
+        SI_TILTED_MEASUREMENT = IT_BrasatecTiltedMeasurement,
+        sp_InterfaceType_Antenna = IT_BrasatecAntenna,
+        sp_InterfaceType_Calibration = IT_BrasatecCalibration,
+        sp_InterfaceType_Corrections = IT_BrasatecCorrectionValues,
+        sp_InterfaceType_DataLog = IT_BrasatecDataLogSurvey,
+        sp_InterfaceType_ElectronicBubble = IT_BrasatecElectronicBubble,
+        sp_InterfaceType_InertialNavigation = IT_BrasatecInertialNavigation,
+        sp_InterfaceType_NMEAOutput = IT_BrasatecNmeaOutput,
+        sp_InterfaceType_OptionCodes = IT_BrasatecOptionCode,
+        sp_InterfaceType_Positioning = IT_BrasatecPositioning,
+        sp_InterfaceType_RadioConfigurationGnss = IT_BrasatecRadioConfigurationGnss,
+        sp_InterfaceType_ReceiverFiles = IT_BrasatecReceiverFiles,
+        sp_InterfaceType_RtkInitialization = IT_BrasatecRTKInitialization,
+        sp_InterfaceType_RtkSurvey = IT_BrasatecRTKSurvey,
+        sp_InterfaceType_RtxQuickStart = IT_BrasatecRTXQuickStart,
+        sp_InterfaceType_Satellites = IT_BrasatecSatellites,
+        sp_InterfaceType_SensorProperties = IT_BrasatecSensorProperties,
+        sp_InterfaceType_SessionInfo = IT_BrasatecSessionInfo,
+        sp_InterfaceType_Subscriptions = IT_BrasatecSubscriptions,
+        sp_InterfaceType_TiltedMeasurement = IT_BrasatecTiltedMeasurement
     }
 
     /// <summary>
@@ -1632,6 +1768,9 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper
         /// Indicates a instrument subscription.
         /// </summary>
         SubscriptionType_Instrument,
+
+        // Further spellings the bridge code uses.
+        ST_Instrument = SubscriptionType_Instrument
     }
 
     /// <summary>

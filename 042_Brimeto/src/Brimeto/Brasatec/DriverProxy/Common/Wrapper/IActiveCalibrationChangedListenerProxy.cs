@@ -73,6 +73,12 @@ public partial class IActiveCalibrationChangedListenerProxy : IDisposable {
   /// by locking the dictionary itself.
   /// </summary>
   private static Dictionary<IntPtr, GCHandle> IActiveCalibrationChangedListenerProxyHandles = new Dictionary<IntPtr, GCHandle>();  
+  private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
+    System.Reflection.MethodInfo methodInfo = this.GetType().GetMethod(methodName, System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null, methodTypes, null);
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IActiveCalibrationChangedListenerProxy));
+    return hasDerivedMethod;
+  }
+
   private void SwigDirectorConnect() {
     GCHandle gCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     this.gCHandle = gCHandle;

@@ -72,5 +72,17 @@ public class IBrasatecDiagnosticsProxy : IBrasatecInterfaceProxy {
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
+
+  public virtual void sendSetCommand(uint id, byte[] command, uint responseId) {
+    BrimetoBrasatecCommonPINVOKE.IBrasatecDiagnosticsProxy_sendSetCommand(swigCPtr, id, command, (uint)command.Length, responseId);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
+  public virtual uint sendGetCommand(uint id, byte[] command, uint responseId, byte[] buffer) {
+    uint ret = BrimetoBrasatecCommonPINVOKE.IBrasatecDiagnosticsProxy_sendGetCommand(swigCPtr, id, command, (uint)command.Length, responseId, buffer, (uint)buffer.Length);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+    return ret;
+  }
+
 }
 }

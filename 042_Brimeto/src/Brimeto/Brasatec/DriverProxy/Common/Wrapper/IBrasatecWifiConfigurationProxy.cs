@@ -1,6 +1,5 @@
 using System;
 using System.Runtime.InteropServices;
-using Brimeto.Brasatec.Services;
 
 namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper {
 

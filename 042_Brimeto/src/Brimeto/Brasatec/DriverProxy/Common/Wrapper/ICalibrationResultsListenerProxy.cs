@@ -64,6 +64,12 @@ public partial class ICalibrationResultsListenerProxy : IDisposable {
     SwigDirectorConnect();
   }
 
+  private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
+    System.Reflection.MethodInfo methodInfo = this.GetType().GetMethod(methodName, System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null, methodTypes, null);
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(ICalibrationResultsListenerProxy));
+    return hasDerivedMethod;
+  }
+
   private void SwigDirectorConnect() {
     // A weak handle keeps the lookup table from holding this object alive; the registration is
     // skipped unless a derived class overrides calibrationResults.

@@ -75,6 +75,12 @@ public partial class ICalibrationStepChangedListenerProxy : global::System.IDisp
     SwigDirectorConnect();
   }
 
+  private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
+    System.Reflection.MethodInfo methodInfo = this.GetType().GetMethod(methodName, System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null, methodTypes, null);
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(ICalibrationStepChangedListenerProxy));
+    return hasDerivedMethod;
+  }
+
   private void SwigDirectorConnect() {
     ICalibrationStepChangedListenerProxy self = this;
     swigGCHandle = GCHandle.Alloc(self, GCHandleType.Weak);

@@ -128,6 +128,16 @@ public partial class ICommunicatorProxy : IDisposable {
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
+  public virtual void onNewMessageReceived(byte[] receivedMessage) {
+    BrimetoBrasatecCommonPINVOKE.ICommunicatorProxy_onNewMessageReceived(swigCPtr, receivedMessage, receivedMessage.Length);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
+  public virtual void pushMessage(byte[] message) {
+    BrimetoBrasatecCommonPINVOKE.ICommunicatorProxy_pushMessage(swigCPtr, message, message.Length);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
   /// <summary>
   /// This constructor creates and owns a new native object, then links it to any overrides.
   /// Wrappers built from an existing pointer skip the linking.
@@ -178,7 +188,7 @@ public partial class ICommunicatorProxy : IDisposable {
       lock(swigInstances8) { swigInstances8.Remove(swigCPtr.Handle); }
   }
 
-  private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
+  protected bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
     System.Reflection.MethodInfo[] methods = this.GetType().GetMethods(System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
     System.Reflection.MethodInfo methodInfo = null;
     foreach (System.Reflection.MethodInfo method in methods) {

@@ -1,4 +1,3 @@
-using Brimeto.Brasatec.DriverCommon.Windows;
 using System;
 using System.Runtime.InteropServices;
 

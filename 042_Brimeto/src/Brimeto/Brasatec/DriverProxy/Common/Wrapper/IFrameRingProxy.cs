@@ -92,6 +92,40 @@ public class IFrameRingProxy : IFrameProxy {
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
+
+  public virtual HaVaAnglesProxy getLowerHaVaAngle() {
+    HaVaAnglesProxy ret = new HaVaAnglesProxy(BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_getLowerHaVaAngle(swigCPtr), true);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+    return ret;
+  }
+
+  public virtual void setLowerHaVaAngle(HaVaAnglesProxy lowerHaVaAngle) {
+    BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_setLowerHaVaAngle(swigCPtr, HaVaAnglesProxy.getCPtr(lowerHaVaAngle));
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
+  public virtual HaVaAnglesProxy getUpperHaVaAngle() {
+    HaVaAnglesProxy ret = new HaVaAnglesProxy(BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_getUpperHaVaAngle(swigCPtr), true);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+    return ret;
+  }
+
+  public virtual void setUpperHaVaAngle(HaVaAnglesProxy upperHaVaAngle) {
+    BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_setUpperHaVaAngle(swigCPtr, HaVaAnglesProxy.getCPtr(upperHaVaAngle));
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
+  public virtual HaVaAnglesVector getInnerVertexList() {
+    HaVaAnglesVector ret = new HaVaAnglesVector(BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_getInnerVertexList(swigCPtr), true);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+    return ret;
+  }
+
+  public virtual void setInnerVertexList(HaVaAnglesVector innerVertexList) {
+    BrimetoBrasatecCommonPINVOKE.IFrameRingProxy_setInnerVertexList(swigCPtr, HaVaAnglesVector.getCPtr(innerVertexList));
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
 }
 
 }

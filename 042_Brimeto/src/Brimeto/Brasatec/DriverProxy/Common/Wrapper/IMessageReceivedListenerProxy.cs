@@ -57,6 +57,11 @@ public class IMessageReceivedListenerProxy : IDisposable {
     return (int)swigCPtr.Handle.ToInt64();
   }
 
+  public virtual void onMessageReceived(byte[] message, uint length) {
+    BrimetoBrasatecCommonPINVOKE.IMessageReceivedListenerProxy_onMessageReceived(swigCPtr, message, length);
+    if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
+  }
+
 }
 
 }

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.InteropServices;
 using System.Collections.Generic;
-using Brimeto.Brasatec.Services;
 
 namespace Brimeto.Brasatec.DriverProxy.Common.Wrapper {
 
@@ -76,6 +75,12 @@ public partial class IStreamingStateChangedListenerProxy : IDisposable {
   public IStreamingStateChangedListenerProxy() : this(BrimetoBrasatecCommonPINVOKE.new_IStreamingStateChangedListenerProxy(), true) {
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     SwigDirectorConnect();
+  }
+
+  private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
+    System.Reflection.MethodInfo methodInfo = this.GetType().GetMethod(methodName, System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null, methodTypes, null);
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IStreamingStateChangedListenerProxy));
+    return hasDerivedMethod;
   }
 
   private void SwigDirectorConnect() {

@@ -118,6 +118,12 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
       if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
     }
 
+
+    public virtual IRadioChannelVector scanForChannels(int port, int baudrate, int databits, int stopbits, ParityProxy parity) {
+      IRadioChannelVector ret = new IRadioChannelVector(global::App.Gnss.NativeBindings.ILinkParameterExternalRadioSettingsProxy_scanForChannels(bio, port, baudrate, databits, stopbits, (int)parity), true);
+      if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+      return ret;
+    }
   }
 
 }

@@ -116,6 +116,14 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         Nmea_BluetoothTwo = 3,
         Nmea_BluetoothThree = 4,
         Nmea_Controller = 5,
+
+        // Further spellings the bridge code uses.
+        COM1 = 6,
+        COM2 = 7,
+        COM2_BluetoothA2DP = 8,
+        COM2_BluetoothAVRCP = 9,
+        COM2_BluetoothHFP = 10,
+        COM2_BluetoothSPP = 11
     }
 
     /// <summary>
@@ -269,6 +277,10 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         CorrectionDataFormat_ATOM_COMPACT = 12,
         CorrectionDataFormat_ATOM_SCOMPACT = 13,
         CorrectionDataFormat_CMRXVRS = 14,
+
+        // Further spellings the bridge code uses.
+        CorrectionDataFormat_Ascii = 15,
+        CorrectionDataFormat_Binary = 16
     }
 
     public enum CorrectionDataSourceTypeProxy
@@ -325,7 +337,10 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         OT_IMUAlignmentStatus = 24,
         OT_MotionState = 25,
 		OT_ReferenceSource = 26,
-        OT_RTKProgressStatus = 27
+        OT_RTKProgressStatus = 27,
+
+        // Further spellings the bridge code uses.
+        OT_Coordinates = OT_Coordinate
     }
 
     public enum IMUAlignmentStatusProxy

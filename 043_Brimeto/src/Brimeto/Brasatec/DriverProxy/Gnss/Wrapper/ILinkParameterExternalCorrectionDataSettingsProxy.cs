@@ -60,6 +60,11 @@ public class ILinkParameterExternalCorrectionDataSettingsProxy : ILinkParameterP
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
+
+  public virtual void inputCorrectionData(byte[] data, uint length) {
+    global::App.Gnss.NativeBindings.ILinkParameterExternalCorrectionDataSettingsProxy_inputCorrectionData(swigCPtr, data, length);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
 }
 
 }

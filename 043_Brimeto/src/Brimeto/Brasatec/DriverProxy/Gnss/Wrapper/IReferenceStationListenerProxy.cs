@@ -7,7 +7,6 @@ using System.Collections.Generic;
 
 
 using Brimeto.Brasatec.DriverProxy.Common.Windows;
-using Brimeto.Brasatec.DriverProxy.Common.Windows.Wrapper;
 using App.Gnss;
 using System;
 using System.Runtime.InteropServices;

@@ -5,7 +5,6 @@ using System.Windows;
 
 
 using Brimeto.Brasatec.DriverProxy.Common.Windows;
-using Brimeto.Brasatec.DriverProxy.Common.Windows.Wrapper;
 using App.Gnss;
 using System;
 using System.Runtime.InteropServices;

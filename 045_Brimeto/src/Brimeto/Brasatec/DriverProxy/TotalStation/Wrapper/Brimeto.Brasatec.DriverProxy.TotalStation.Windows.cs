@@ -217,6 +217,14 @@ public class I3DPointVectorTS : IDisposable, System.Collections.IEnumerable
     /// <summary>
     /// Resets the enumerator to its not-started state. The collection itself is not touched.
     /// </summary>
+    public void Reset() {
+      currentIndex = -1;
+      currentObject = null;
+      if (collectionRef.Count != currentSize) {
+        throw new InvalidOperationException("Collection modified.");
+      }
+    }
+
     public void Dispose() {
         currentIndex = -1;
         currentObject = null;

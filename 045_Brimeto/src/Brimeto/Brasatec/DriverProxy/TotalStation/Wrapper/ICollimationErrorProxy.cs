@@ -3,7 +3,7 @@ using System;
 using System.Runtime.InteropServices;
 
 public class ICollimationErrorProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy {
-  private HandleRef swigCPtr;
+  protected HandleRef swigCPtr;
 
   /// <summary>
   /// Exposes the horizontal and vertical collimation angles of a native instrument error; the base

@@ -7,6 +7,8 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// Managed view of a native tracking failure; the four flags report which tracking checks failed.
 /// </summary>
 public class InvalidTrackingObservationsExceptionProxy : global::Brimeto.Brasatec.DriverProxy.Common.Wrapper.BrasatecExceptionProxy {
+  private HandleRef swigCPtr;
+
   /// <summary>
   /// The base class receives an upcast pointer to the native base type, while this class keeps the
   /// original pointer for its own calls.

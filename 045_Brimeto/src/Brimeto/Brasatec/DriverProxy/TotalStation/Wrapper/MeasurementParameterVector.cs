@@ -225,6 +225,21 @@ public class MeasurementParameterVector : IDisposable, IEnumerable, IEnumerable<
         return moveOkay;
       }
 
+      public void Reset() {
+
+        currentIndex = -1;
+
+        currentObject = null;
+
+        if (collectionRef.Count != currentSize) {
+
+          throw new InvalidOperationException("Collection modified.");
+
+        }
+
+      }
+
+
       public void Dispose() {
           currentIndex = -1;
           currentObject = null;

@@ -210,6 +210,21 @@ public class StatusLightConfigurationVector : global::System.IDisposable, global
       return moveOkay;
     }
 
+    public void Reset() {
+
+      currentIndex = -1;
+
+      currentObject = null;
+
+      if (collectionRef.Count != currentSize) {
+
+        throw new global::System.InvalidOperationException("Collection modified.");
+
+      }
+
+    }
+
+
     public void Dispose() {
         currentIndex = -1;
         currentObject = null;

@@ -1,4 +1,4 @@
-using Brimeto.ContractsProxy.Bridge.Core;
+using Brimeto.Brasatec.DriverCommon;
 
 namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 {
@@ -10,6 +10,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
         /// <summary>
         /// Specifies that the capture has image.        
         /// </summary>
-        CT_Image
+        CT_Image,
+        VISUAL_CAPTURE = CT_Image
     }
 }

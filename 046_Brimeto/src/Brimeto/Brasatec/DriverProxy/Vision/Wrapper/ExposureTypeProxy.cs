@@ -1,5 +1,5 @@
 using System;
-using Brimeto.ContractsProxy.Bridge.Core;
+using Brimeto.Brasatec.DriverCommon;
 
 namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 {

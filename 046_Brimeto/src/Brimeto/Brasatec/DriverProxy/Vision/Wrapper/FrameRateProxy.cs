@@ -1,4 +1,4 @@
-using Brimeto.ContractsProxy.Bridge.Core;
+using Brimeto.Brasatec.DriverCommon;
 
 namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 {

@@ -1,4 +1,4 @@
-using Brimeto.ContractsProxy.Bridge.Core;
+using Brimeto.Brasatec.DriverCommon;
 
 namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 {
@@ -30,6 +30,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
         /// <summary>
         /// Specifies that the image format is H264. This is a video image.
         /// </summary>
-        IFT_H264
+        IFT_H264,
+        JPEG = IFT_Jpeg
     }
 }

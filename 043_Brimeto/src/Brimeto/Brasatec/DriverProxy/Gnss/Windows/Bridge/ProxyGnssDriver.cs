@@ -1,4 +1,3 @@
-using Brimeto.Brasatec.DriverCommon.Gnss;
 
 namespace Brimeto.Brasatec.DriverProxy.Gnss.Windows.Bridge
 {

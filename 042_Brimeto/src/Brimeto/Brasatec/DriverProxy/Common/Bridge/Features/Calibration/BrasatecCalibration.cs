@@ -1,3 +1,4 @@
+using App.BrasatecDriver;
 using System;
 using System.Collections.Generic;
 using Brimeto.Brasatec.Connection;
@@ -135,6 +136,23 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration
         /// </summary>
         /// <param name="calibrationTypeProxy">The calibration type proxy</param>
         /// <returns>A <see cref="CalibrationType"/> that matches the given calibrationTypeProxy</returns>
+        protected virtual CalibrationContainer MapCalibration(ICalibrationContainerProxy calibrationContainerProxy)
+        {
+            // The sensor-specific layers (GNSS, total station) map their own calibrations and hand
+            // the rest to this one; a calibration no layer knows is left out (null).
+            switch (calibrationContainerProxy.getType())
+            {
+                case CalibrationTypeProxy.CT_TiltSensorCalibration:
+                    return new TiltSensorCalibrationAdapter(this._proxySensor, ITiltCalibrationProxy.getTiltCalibration(calibrationContainerProxy));
+                case CalibrationTypeProxy.CT_MagnetometerCalibration:
+                    return new MagnetometerCalibrationAdapter(this._proxySensor, IMagnetometerCalibrationProxy.getMagnetometerCalibration(calibrationContainerProxy));
+                case CalibrationTypeProxy.CT_MagnetometerAllignment:
+                    return new MagnetometerAlignmentImpl(this._proxySensor, IMagnetometerAlignmentProxy.getMagnetometerAlignment(calibrationContainerProxy));
+                default:
+                    return null;
+            }
+        }
+
         protected virtual CalibrationType MapCalibrationType(CalibrationTypeProxy calibrationTypeProxy)
         {
             // CT_None and any unrecognised driver value both map to None, so an unknown type is

@@ -1,7 +1,5 @@
 using System;
 
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.Base;
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.IoC;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.Interfaces.Calibration;
 
@@ -49,7 +47,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration
         {
             // Read from the proxy each time it is called, so the value is never cached and always
             // matches the proxy's current action.
-            get { return ManualActionMapping.Map.MapValueToKey(ProxyObject.getCalibrationStepManual().getManualAction()); }
+            get { return ManualActionMapping.Map.MapValueToKey(ICalibrationStepProxy.getCalibrationStepManual(ProxyObject).getManualAction()); }
         }
 
     }

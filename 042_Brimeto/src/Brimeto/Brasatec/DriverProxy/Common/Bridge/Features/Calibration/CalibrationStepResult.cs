@@ -2,8 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using Brimeto.Brasatec.DriverCommon.Interfaces.Corrections;
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.Base;
-using Brimeto.Brasatec.DriverProxy.Common.Bridge.IoC;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.Interfaces;
 using Brimeto.Brasatec.Interfaces.Calibration;
@@ -26,7 +24,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration
             : base(proxySensor, proxyObject)
         {
             //Initializing proxy
-            _proxyStep = proxyObject.getCalibrationStepResult();
+            _proxyStep = ICalibrationStepProxy.getCalibrationStepResult(proxyObject);
         }
 
         /// <summary>
@@ -50,7 +48,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration
                 // results.
                 if (proxy.getCalibrationResultType() == CalibrationResultTypeProxy.CRT_ImuCenteringAlignmentError)
                 {
-                    IImuCenteringAlignmentErrorProxy result = proxy.getImuCenteringAlignmentError();
+                    IImuCenteringAlignmentErrorProxy result = IImuCenteringAlignmentErrorProxy.getImuCenteringAlignmentError(proxy);
                     yield return new ImuCenteringAlignmentError(result.getYaw(), result.getPitch(), result.getRoll());
                 }
             }

@@ -8,17 +8,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Utilities.Frame
     /// Class representing a ring of circular measurements.
     /// Rings cover a complete circumference (360 degree) about the vertical axis.
     /// </summary>
-    public class FrameRing : Frame, IFrameRing
+    public partial class FrameRing : Frame, IFrameRing
     {
-        /// <summary>
-        /// Constructor.
-        /// </summary>
-        /// <param name="proxyObject">Proxy object.</param>
-        public FrameRing(IFrameProxy proxyObject) :
-            base(FrameTypeMap.Map.MapValueToKey(proxyObject.getFrameType()), proxyObject)
-        {
-        }
-
         /// <summary>
         /// Proxy object of IFrameBounds.
         /// </summary>
@@ -80,39 +71,5 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Utilities.Frame
 
         #endregion
 
-        #region IFrameVerticalLimits implementation
-
-        public double VerticalLimitMin
-        {
-            get { return this.frameVerticalLimitsProxy.getVerticalLimitMin(); }
-        }
-
-        public double VerticalLimitMax
-        {
-            get { return this.frameVerticalLimitsProxy.getVerticalLimitMax(); }
-        }
-
-        #endregion
-
-        #region IFrameBounds implementation
-
-        public IFrameRectangular BoundingFrame
-        {
-            // Unlike FrameRectangular, a ring has a separate bounding rectangle, so each read
-            // wraps a new FrameRectangular around the proxy's bounding frame.
-            get { return new FrameRectangular(this.frameBoundsProxy.getBoundingFrame()); }
-        }
-
-        public double HorizontalSpan
-        {
-            get { return this.frameBoundsProxy.getHorizontalSpan(); }
-        }
-
-        public double VerticalSpan
-        {
-            get { return this.frameBoundsProxy.getVerticalSpan(); }
-        }
-
-        #endregion
     }
 }

@@ -8,7 +8,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Utilities.Frame
     /// Wraps a ring driver frame, given by lower and upper Ha/Va angles plus a list of inner
     /// vertices.
     /// </summary>
-    public class FrameRing : Frame, IFrameRing
+    public partial class FrameRing : Frame, IFrameRing
     {
 
         public FrameRing(IFrameProxy proxyObject)

@@ -198,25 +198,25 @@ namespace Brimeto.Brasatec.DriverProxy.Scanner.Bridge.Features.Scan
                         switch (pointFormatType)
                         {
                             case PointFormatTypeProxy.PointFormat_CartesianCoordinatesAndLuminance:
-                                Cartesian3DPointProxy cartesianPoint = point.getCartesian3DPoint();
+                                Cartesian3DPointProxy cartesianPoint = I3DPointProxy.getCartesian3DPoint(point);
                                 // Luminance and colour are read through I2DPointProxy, so every
                                 // point in these formats must implement it, or the cast throws
                                 // during enumeration.
-                                ILuminanceProxy luminance = ((I2DPointProxy) point).getLuminance();
+                                ILuminanceProxy luminance = I2DPointProxy.getLuminance((I2DPointProxy) point);
                                 yield return
                                     new Cartesian3DPointAndLuminance(cartesianPoint.getX(), cartesianPoint.getY(),
                                                                      cartesianPoint.getZ(),
-                                                                     luminance.getOneByteLuminance().getLuminance());
+                                                                     ILuminanceProxy.getOneByteLuminance(luminance).getLuminance());
                                 // This break only leaves the switch; the loop continues with the
                                 // next point.
                                 break;
                             case PointFormatTypeProxy.PointFormat_CartesianCoordinatesLuminanceRGB:
-                                Cartesian3DPointProxy cartesianPoint2 = point.getCartesian3DPoint();
-                                ILuminanceProxy luminance2 = ((I2DPointProxy) point).getLuminance();
-                                IRGBColorModelProxy color = ((I2DPointProxy) point).getColor().getRGBColorModel();
+                                Cartesian3DPointProxy cartesianPoint2 = I3DPointProxy.getCartesian3DPoint(point);
+                                ILuminanceProxy luminance2 = I2DPointProxy.getLuminance((I2DPointProxy) point);
+                                IRGBColorModelProxy color = IColorProxy.getRGBColorModel(I2DPointProxy.getColor((I2DPointProxy) point));
                                 // The luminance is taken in its one-byte form here as well; colour
                                 // comes from the RGB model of the point's colour.
-                                yield return new Cartesian3DPointLuminanceRgb(cartesianPoint2.getX(), cartesianPoint2.getY(), cartesianPoint2.getZ(), luminance2.getOneByteLuminance().getLuminance(), color.getRed(), color.getGreen(), color.getBlue());
+                                yield return new Cartesian3DPointLuminanceRgb(cartesianPoint2.getX(), cartesianPoint2.getY(), cartesianPoint2.getZ(), ILuminanceProxy.getOneByteLuminance(luminance2).getLuminance(), color.getRed(), color.getGreen(), color.getBlue());
                                 break;
                             default:
                                 break;

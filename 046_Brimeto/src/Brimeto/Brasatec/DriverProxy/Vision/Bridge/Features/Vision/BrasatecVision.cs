@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using CameraFeatures;
-using Brimeto.ContractsProxy.Bridge;
+using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.DriverProxy.Vision.Bridge;
@@ -134,7 +134,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
         {
             if (this.frameDecoder == null)
             {
-                throw new Contracts.Exceptions.OperationNotSupportedException("DecodeH264Frame is not supported");
+                throw new OperationNotSupportedException("DecodeH264Frame is not supported");
             }
 
             // The lock serialises use of the decoder and also of the shared output buffer, which

@@ -1,0 +1,140 @@
+namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
+
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Runtime.InteropServices;
+using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
+using App.Gnss;
+
+public class ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy : ICorrectionDataSourceProxy {
+  private HandleRef swigCPtr;
+
+  public ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_SWIGUpcast(cPtr), cMemoryOwn) {
+    swigCPtr = new HandleRef(this, cPtr);
+  }
+
+  public static HandleRef getCPtr(ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy obj) {
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
+  }
+
+  internal static HandleRef GetCPtr(ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy obj) {
+    return getCPtr(obj);
+  }
+
+  internal static HandleRef GetHandle(ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy obj) {
+    return getCPtr(obj);
+  }
+
+  internal static HandleRef GetHandleRef(ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy obj) {
+    return getCPtr(obj);
+  }
+
+  ~ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy() {
+    Dispose();
+  }
+
+  public override void Dispose() {
+    lock(this) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
+        if (swigCMemOwn) {
+          swigCMemOwn = false;
+          global::App.Gnss.NativeBindings.delete_ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy(swigCPtr);
+        }
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
+      }
+      GC.SuppressFinalize(this);
+      base.Dispose();
+    }
+  }
+
+  public virtual CoordinatesProxy getCoordinates() {
+    IntPtr cPtr = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getCoordinates(swigCPtr);
+    CoordinatesProxy ret = (cPtr == IntPtr.Zero) ? null : new CoordinatesProxy(cPtr, false);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual string getMountPoint() {
+    string ret = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getMountPoint(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual string getPassword() {
+    string ret = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getPassword(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual string getServerAddress() {
+    string ret = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getServerAddress(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual int getServerPort() {
+    int ret = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getServerPort(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual string getUser() {
+    string ret = global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_getUser(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+    return ret;
+  }
+
+  public virtual void removeMountPointRequestCallback() {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_removeMountPointRequestCallback(swigCPtr);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setCoordinates(CoordinatesProxy p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setCoordinates(swigCPtr, CoordinatesProxy.getCPtr(p0));
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setMountPoint(string p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setMountPoint(swigCPtr, p0);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setMountPointRequestCallback(IMountPointRequestCallbackProxy p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setMountPointRequestCallback(swigCPtr, IMountPointRequestCallbackProxy.GetCPtr(p0));
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setPassword(string p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setPassword(swigCPtr, p0);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setServerAddress(string p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setServerAddress(swigCPtr, p0);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setServerPort(int p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setServerPort(swigCPtr, p0);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void setUser(string p0) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_setUser(swigCPtr, p0);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void addConnectionStateListener(IRTKConnectionStatusListenerProxy listener) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_addConnectionStateListener(swigCPtr, listener);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+  public virtual void removeConnectionStateListener(IRTKConnectionStatusListenerProxy listener) {
+    global::App.Gnss.NativeBindings.ICorrectionDataSourceNTRIPWithVRSPositionSettingsProxy_removeConnectionStateListener(swigCPtr, listener);
+    if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
+  }
+
+}
+
+}
