@@ -1,0 +1,24 @@
+Imports GEO_mobile
+
+Namespace GEOmobile
+    <Collection("GEO mobile")>
+    Public Class AuswahllistenTests
+        ''' <summary>Every pick list shipped in Parameter\ loads through Funktionen_Auswahlhilfe,
+        ''' e.g. the height status 100 and the prism "Rundprisma" with addition constant 0.</summary>
+        <Fact>
+        Public Sub Auswahllisten_werden_geladen()
+            Dim Listen As New Dictionary(Of Funktionen_Auswahlhilfe.Typ, List(Of Globale_Objekte.Auswahlhilfe.XML_Objekt))
+            Geo.UI(Sub()
+                       Funktionen_Auswahlhilfe.Lade_XMLs()
+                       For Each Typ As Funktionen_Auswahlhilfe.Typ In [Enum].GetValues(GetType(Funktionen_Auswahlhilfe.Typ))
+                           Listen(Typ) = Funktionen_Auswahlhilfe.Lade_Auswahltyp(Typ)
+                       Next
+                   End Sub)
+            Assert.Empty(Geo.Meldungen)
+            Assert.DoesNotContain(Listen, Function(l) l.Value.Count = 0)
+            Assert.Equal("100", Listen(Funktionen_Auswahlhilfe.Typ.Höhenstatus)(0).Kennung)
+            Dim Prisma = Listen(Funktionen_Auswahlhilfe.Typ.Prismen)(0)
+            Assert.Equal({"Rundprisma", "0"}, {Prisma.Kennung, Prisma.Bezeichnung})
+        End Sub
+    End Class
+End Namespace
