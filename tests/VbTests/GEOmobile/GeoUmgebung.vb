@@ -9,6 +9,16 @@ Namespace GEOmobile
     ''' <summary>All GEO mobile tests share one program instance and its window thread.</summary>
     <CollectionDefinition("GEO mobile")>
     Public Class GeoSammlung
+        Implements ICollectionFixture(Of GeoEnde)
+    End Class
+
+    ''' <summary>After the last GEO mobile test the program's handlers leave NorbeTia.Basis, so that
+    ''' other tests' messages do not open its boxes on their thread.</summary>
+    Public Class GeoEnde
+        Implements IDisposable
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Geo.Handler_entfernen()
+        End Sub
     End Class
 
     ''' <summary>
@@ -142,6 +152,17 @@ Namespace GEOmobile
             Application.DoEvents()
         End Sub
 
+        Friend Sub Handler_entfernen()
+            If _Pumpe Is Nothing Then Exit Sub
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventFehlerdialog, AddressOf Funktionen.Fehlerdialog
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventFehlerlogDateiSchreiben, AddressOf Funktionen.Fehler_Log_Datei_schreiben
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventMessagebox, AddressOf Funktionen.Messagebox_mit_Standardbuttons_anzeigen_mit_ByRef_Rückgabe
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventMessagebox_mit_Auswahlliste_anzeigen, AddressOf Funktionen.Messagebox_mit_Auswahlliste_anzeigen_mit_ByRef_Rückgabe
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventCursor_Default, AddressOf Funktionen.Cursor_Default
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventCursor_Waitcursor, AddressOf Funktionen.Cursor_Waitcursor
+            RemoveHandler Global.NorbeTia.Basis.Funktionen.EventGetVersionsnummer, AddressOf Funktionen.GetVersionsnummer
+        End Sub
+
         ''' <summary>The Parameter folder shipped beside the program; as other tests share and remove the
         ''' one in the test output, else 014's own source folder above it.</summary>
         Private Function Ausgelieferte_Parameter() As String
@@ -201,6 +222,8 @@ Namespace GEOmobile
                                                     End Sub))
                     Continue For
                 End If
+                ' Windows of other tests (GalriZo, the Today screen) belong to their own threads.
+                If f.InvokeRequired Then Continue For
                 Dim i = _Skripte.FindIndex(Function(s) s.Key Is f.GetType OrElse (s.Key Is GetType(Form) AndAlso Not (f Is _Pumpe OrElse TypeOf f Is frmMain OrElse TypeOf f Is MDIParentform OrElse f.GetType.Name = "NorbeTia_OverlayForm")))
                 If i < 0 Then
                     ' A screen no script waits for is closed after some 5 s, so that a test ends.

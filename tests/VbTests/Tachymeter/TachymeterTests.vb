@@ -91,6 +91,8 @@ Namespace TachymeterTests
             Parameter.Verbindung.Verbindungsart = Parameter.Verbindung.eVerbindungsart.TCP_IP
             ' ATR on for prism measurements, without asking the instrument.
             Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.ALRINOR_ATR_Modus) = "1"
+            ' No prism search before a measurement (a GEO mobile project switches it on).
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.automatisch_Einloggen) = "0"
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
