@@ -34,10 +34,6 @@ Namespace GEOmobile
         Friend ReadOnly Meldungen As New List(Of String)
         ''' <summary>Which item (0-based) a message box whose text holds the key gets; else its default.</summary>
         Friend ReadOnly Regeln As New List(Of KeyValuePair(Of String, Integer))
-        ''' <summary>The prompt on the version stamp of a project this build wrote (its assembly
-        ''' version is 0.0.0.0): opened anyway.</summary>
-        Private ReadOnly Ständige_Regeln As New List(Of KeyValuePair(Of String, Integer)) From {
-            New KeyValuePair(Of String, Integer)("sehr alten NorbeTia-Version", 0)}
 
         Private _Pumpe As Form
         Private _Uhr As Windows.Forms.Timer
@@ -209,9 +205,9 @@ Namespace GEOmobile
                     _Gesehen.Add(f)
                     Dim Items = DirectCast(f.GetType.GetField("_items", BF).GetValue(f), Array)
                     Dim Text = CStr(f.GetType.GetField("_text", BF).GetValue(f))
-                    If Not Ständige_Regeln.Any(Function(r) Text.Contains(r.Key)) Then Meldungen.Add(Text)
+                    Meldungen.Add(Text)
                     Dim Nr As Integer = -1
-                    For Each r In Regeln.Concat(Ständige_Regeln)
+                    For Each r In Regeln
                         If Text.Contains(r.Key) Then Nr = r.Value : Exit For
                     Next
                     If Nr < 0 Then Nr = CInt(f.GetType.GetField("_selected", BF).GetValue(f))
