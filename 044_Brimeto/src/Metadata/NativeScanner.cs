@@ -10,64 +10,17 @@ namespace Metadata
     /// </summary>
     internal class NativeScanner
     {
-        protected class ExceptionCallbacks
+        /// <summary>
+        /// Registers the exception callbacks of the common wrapper's WrapperModuleExceptions with this
+        /// module's native library.
+        /// </summary>
+        protected class ExceptionCallbacks : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeScanner>
         {
-            public delegate void ExceptionHandler(string message);
-
-            public delegate void ArgumentExceptionHandler(string message, string paramName);
-
             [DllImport("Brimeto.Brasatec.CSWrapped.Scanner.dll", EntryPoint = "SWIGRegisterExceptionCallbacks_BrimetoBrasatecScanner")]
             public static extern void SWIGRegisterExceptionCallbacks_BrimetoBrasatecScanner(ExceptionHandler applicationDelegate, ExceptionHandler invalidOperationDelegate, ExceptionHandler ioDelegate, ExceptionHandler systemExceptionDelegate);
 
             [DllImport("Brimeto.Brasatec.CSWrapped.Scanner.dll", EntryPoint = "SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecScanner")]
             public static extern void SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecScanner(ArgumentExceptionHandler argumentDelegate, ArgumentExceptionHandler argumentNullDelegate, ArgumentExceptionHandler argumentOutOfRangeDelegate);
-
-            private static ExceptionHandler applicationDelegate = new ExceptionHandler(SetPendingApplicationException);
-            private static ExceptionHandler invalidOperationDelegate = new ExceptionHandler(SetPendingInvalidOperationException);
-            private static ExceptionHandler ioDelegate = new ExceptionHandler(SetPendingIOException);
-            private static ExceptionHandler systemDelegate = new ExceptionHandler(SetPendingSystemException);
-            private static ArgumentExceptionHandler argumentDelegate = new ArgumentExceptionHandler(SetPendingArgumentException);
-            private static ArgumentExceptionHandler argumentNullDelegate = new ArgumentExceptionHandler(SetPendingArgumentNullException);
-            private static ArgumentExceptionHandler argumentOutOfRangeDelegate = new ArgumentExceptionHandler(SetPendingArgumentOutOfRangeException);
-
-            private static void SetPendingApplicationException(string message)
-            {
-                PendingExceptionState.SetPendingException(new ApplicationException(message, PendingExceptionState.TakePendingException()));
-            }
-
-            private static void SetPendingInvalidOperationException(string message)
-            {
-                PendingExceptionState.SetPendingException(new InvalidOperationException(message, PendingExceptionState.TakePendingException()));
-            }
-
-            private static void SetPendingIOException(string message)
-            {
-                PendingExceptionState.SetPendingException(new System.IO.IOException(message, PendingExceptionState.TakePendingException()));
-            }
-
-            private static void SetPendingSystemException(string message)
-            {
-                PendingExceptionState.SetPendingException(new SystemException(message, PendingExceptionState.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentException(string message, string paramName)
-            {
-                PendingExceptionState.SetPendingException(new ArgumentException(message, paramName, PendingExceptionState.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentNullException(string message, string paramName)
-            {
-                Exception ex = PendingExceptionState.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                PendingExceptionState.SetPendingException(new ArgumentNullException(paramName, message));
-            }
-
-            private static void SetPendingArgumentOutOfRangeException(string message, string paramName)
-            {
-                Exception ex = PendingExceptionState.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                PendingExceptionState.SetPendingException(new ArgumentOutOfRangeException(paramName, message));
-            }
 
             static ExceptionCallbacks()
             {
@@ -80,52 +33,10 @@ namespace Metadata
 
         /// <summary>
         /// Holds one exception per thread, raised by a native callback and thrown by the wrapper
-        /// once the native call returns.
+        /// once the native call returns (this module's slot in the common wrapper's WrapperModuleExceptions).
         /// </summary>
-        public class PendingExceptionState
+        public class PendingExceptionState : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeScanner>
         {
-            [ThreadStatic]
-            private static Exception pendingException;
-
-            private static int numExceptionsPending;
-
-            public static bool HasPendingException
-            {
-                get
-                {
-                    return numExceptionsPending > 0 && pendingException != null;
-                }
-            }
-
-            public static void SetPendingException(Exception e)
-            {
-                if (pendingException != null)
-                {
-                    throw new ApplicationException("FATAL: An earlier pending exception from unmanaged code was missed and thus not thrown (" + pendingException.ToString() + ")", e);
-                }
-
-                lock (typeof(NativeScanner))
-                {
-                    pendingException = e;
-                    ++numExceptionsPending;
-                }
-            }
-
-            public static Exception TakePendingException()
-            {
-                Exception ret = null;
-                if (numExceptionsPending > 0 && pendingException != null)
-                {
-                    ret = pendingException;
-                    pendingException = null;
-                    lock (typeof(NativeScanner))
-                    {
-                        --numExceptionsPending;
-                    }
-                }
-
-                return ret;
-            }
         }
 
         /// <summary>

@@ -10,64 +10,17 @@ namespace TotalStationCalibration
     /// </summary>
     internal partial class NativeBindings
     {
-        protected class ExceptionCallbacks
+        /// <summary>
+        /// Registers the exception callbacks of the common wrapper's WrapperModuleExceptions with this
+        /// module's native library.
+        /// </summary>
+        protected class ExceptionCallbacks : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeBindings>
         {
-            public delegate void ExceptionHandler(string message);
-
-            public delegate void ArgumentExceptionHandler(string message, string paramName);
-
             [DllImport("Brimeto.Brasatec.CSWrapped.TotalStation.dll", EntryPoint = "SWIGRegisterExceptionCallbacks_BrimetoBrasatecTotalStation")]
             public static extern void SWIGRegisterExceptionCallbacks_BrimetoBrasatecTotalStation(ExceptionHandler applicationDelegate, ExceptionHandler invalidOperationDelegate, ExceptionHandler ioDelegate, ExceptionHandler systemExceptionDelegate);
 
             [DllImport("Brimeto.Brasatec.CSWrapped.TotalStation.dll", EntryPoint = "SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecTotalStation")]
             public static extern void SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecTotalStation(ArgumentExceptionHandler argumentDelegate, ArgumentExceptionHandler argumentNullDelegate, ArgumentExceptionHandler argumentOutOfRangeDelegate);
-
-            private static ExceptionHandler applicationDelegate = new ExceptionHandler(SetPendingApplicationException);
-            private static ExceptionHandler invalidOperationDelegate = new ExceptionHandler(SetPendingInvalidOperationException);
-            private static ExceptionHandler ioDelegate = new ExceptionHandler(SetPendingIOException);
-            private static ExceptionHandler systemDelegate = new ExceptionHandler(SetPendingSystemException);
-            private static ArgumentExceptionHandler argumentDelegate = new ArgumentExceptionHandler(SetPendingArgumentException);
-            private static ArgumentExceptionHandler argumentNullDelegate = new ArgumentExceptionHandler(SetPendingArgumentNullException);
-            private static ArgumentExceptionHandler argumentOutOfRangeDelegate = new ArgumentExceptionHandler(SetPendingArgumentOutOfRangeException);
-
-            private static void SetPendingApplicationException(string message)
-            {
-                PendingException.SetPendingException(new ApplicationException(message, PendingException.TakePendingException()));
-            }
-
-            private static void SetPendingInvalidOperationException(string message)
-            {
-                PendingException.SetPendingException(new InvalidOperationException(message, PendingException.TakePendingException()));
-            }
-
-            private static void SetPendingIOException(string message)
-            {
-                PendingException.SetPendingException(new System.IO.IOException(message, PendingException.TakePendingException()));
-            }
-
-            private static void SetPendingSystemException(string message)
-            {
-                PendingException.SetPendingException(new SystemException(message, PendingException.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentException(string message, string paramName)
-            {
-                PendingException.SetPendingException(new ArgumentException(message, paramName, PendingException.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentNullException(string message, string paramName)
-            {
-                Exception ex = PendingException.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                PendingException.SetPendingException(new ArgumentNullException(paramName, message));
-            }
-
-            private static void SetPendingArgumentOutOfRangeException(string message, string paramName)
-            {
-                Exception ex = PendingException.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                PendingException.SetPendingException(new ArgumentOutOfRangeException(paramName, message));
-            }
 
             static ExceptionCallbacks()
             {
@@ -80,59 +33,16 @@ namespace TotalStationCalibration
 
         /// <summary>
         /// Holds one exception per thread, raised by a native callback and thrown by the wrapper
-        /// once the native call returns.
+        /// once the native call returns (this module's slot in the common wrapper's WrapperModuleExceptions).
         /// </summary>
-        public class PendingException
+        public class PendingException : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeBindings>
         {
-            [ThreadStatic]
-            private static Exception pendingException;
-
-            private static int numExceptionsPending;
-
-            public static bool HasPendingException
-            {
-                get
-                {
-                    return numExceptionsPending > 0 && pendingException != null;
-                }
-            }
-
             public static bool Succeeded
             {
                 get
                 {
                     return HasPendingException;
                 }
-            }
-
-            public static void SetPendingException(Exception e)
-            {
-                if (pendingException != null)
-                {
-                    throw new ApplicationException("FATAL: An earlier pending exception from unmanaged code was missed and thus not thrown (" + pendingException.ToString() + ")", e);
-                }
-
-                lock (typeof(NativeBindings))
-                {
-                    pendingException = e;
-                    ++numExceptionsPending;
-                }
-            }
-
-            public static Exception TakePendingException()
-            {
-                Exception ret = null;
-                if (numExceptionsPending > 0 && pendingException != null)
-                {
-                    ret = pendingException;
-                    pendingException = null;
-                    lock (typeof(NativeBindings))
-                    {
-                        --numExceptionsPending;
-                    }
-                }
-
-                return ret;
             }
         }
 

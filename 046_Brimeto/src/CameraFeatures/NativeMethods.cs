@@ -10,64 +10,17 @@ namespace CameraFeatures
     /// </summary>
     internal class NativeMethods
     {
-        protected class ExceptionCallbacks
+        /// <summary>
+        /// Registers the exception callbacks of the common wrapper's WrapperModuleExceptions with this
+        /// module's native library.
+        /// </summary>
+        protected class ExceptionCallbacks : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeMethods>
         {
-            public delegate void ExceptionHandler(string message);
-
-            public delegate void ArgumentExceptionHandler(string message, string paramName);
-
             [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint = "SWIGRegisterExceptionCallbacks_BrimetoBrasatecVision")]
             public static extern void SWIGRegisterExceptionCallbacks_BrimetoBrasatecVision(ExceptionHandler applicationDelegate, ExceptionHandler invalidOperationDelegate, ExceptionHandler ioDelegate, ExceptionHandler systemExceptionDelegate);
 
             [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint = "SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecVision")]
             public static extern void SWIGRegisterExceptionArgumentCallbacks_BrimetoBrasatecVision(ArgumentExceptionHandler argumentDelegate, ArgumentExceptionHandler argumentNullDelegate, ArgumentExceptionHandler argumentOutOfRangeDelegate);
-
-            private static ExceptionHandler applicationDelegate = new ExceptionHandler(SetPendingApplicationException);
-            private static ExceptionHandler invalidOperationDelegate = new ExceptionHandler(SetPendingInvalidOperationException);
-            private static ExceptionHandler ioDelegate = new ExceptionHandler(SetPendingIOException);
-            private static ExceptionHandler systemDelegate = new ExceptionHandler(SetPendingSystemException);
-            private static ArgumentExceptionHandler argumentDelegate = new ArgumentExceptionHandler(SetPendingArgumentException);
-            private static ArgumentExceptionHandler argumentNullDelegate = new ArgumentExceptionHandler(SetPendingArgumentNullException);
-            private static ArgumentExceptionHandler argumentOutOfRangeDelegate = new ArgumentExceptionHandler(SetPendingArgumentOutOfRangeException);
-
-            private static void SetPendingApplicationException(string message)
-            {
-                ErrorState.SetPendingException(new ApplicationException(message, ErrorState.TakePendingException()));
-            }
-
-            private static void SetPendingInvalidOperationException(string message)
-            {
-                ErrorState.SetPendingException(new InvalidOperationException(message, ErrorState.TakePendingException()));
-            }
-
-            private static void SetPendingIOException(string message)
-            {
-                ErrorState.SetPendingException(new System.IO.IOException(message, ErrorState.TakePendingException()));
-            }
-
-            private static void SetPendingSystemException(string message)
-            {
-                ErrorState.SetPendingException(new SystemException(message, ErrorState.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentException(string message, string paramName)
-            {
-                ErrorState.SetPendingException(new ArgumentException(message, paramName, ErrorState.TakePendingException()));
-            }
-
-            private static void SetPendingArgumentNullException(string message, string paramName)
-            {
-                Exception ex = ErrorState.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                ErrorState.SetPendingException(new ArgumentNullException(paramName, message));
-            }
-
-            private static void SetPendingArgumentOutOfRangeException(string message, string paramName)
-            {
-                Exception ex = ErrorState.TakePendingException();
-                if (ex != null) message = message + " Inner Exception: " + ex.Message;
-                ErrorState.SetPendingException(new ArgumentOutOfRangeException(paramName, message));
-            }
 
             static ExceptionCallbacks()
             {
@@ -80,20 +33,15 @@ namespace CameraFeatures
 
         /// <summary>
         /// Holds one exception per thread, raised by a native callback and thrown by the wrapper
-        /// once the native call returns.
+        /// once the native call returns (this module's slot in the common wrapper's WrapperModuleExceptions).
         /// </summary>
-        public class ErrorState
+        public class ErrorState : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeMethods>
         {
-            [ThreadStatic]
-            private static Exception pendingException;
-
-            private static int numExceptionsPending;
-
             public static bool Pending
             {
                 get
                 {
-                    return numExceptionsPending > 0 && pendingException != null;
+                    return HasPendingException;
                 }
             }
 
@@ -113,36 +61,6 @@ namespace CameraFeatures
             public static Exception Retrieve()
             {
                 return TakePendingException();
-            }
-
-            public static void SetPendingException(Exception e)
-            {
-                if (pendingException != null)
-                {
-                    throw new ApplicationException("FATAL: An earlier pending exception from unmanaged code was missed and thus not thrown (" + pendingException.ToString() + ")", e);
-                }
-
-                lock (typeof(NativeMethods))
-                {
-                    pendingException = e;
-                    ++numExceptionsPending;
-                }
-            }
-
-            public static Exception TakePendingException()
-            {
-                Exception ret = null;
-                if (numExceptionsPending > 0 && pendingException != null)
-                {
-                    ret = pendingException;
-                    pendingException = null;
-                    lock (typeof(NativeMethods))
-                    {
-                        --numExceptionsPending;
-                    }
-                }
-
-                return ret;
             }
         }
 
