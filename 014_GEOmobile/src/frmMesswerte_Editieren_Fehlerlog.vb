@@ -94,10 +94,8 @@ Public Class frmMesswerte_Editieren_Fehlerlog
                 myListe.Add(Fehler_Log(i).PNR)
                 myListe.Add(Fehler_Log(i).FehlerInfo)
                 myListe.Add(Fehler_Log(i).Berechnung_Index_in_Meßstapel & " - " & Funktionen.Berechnungstyp_zu_String(Fehler_Log(i).zugehörige_Berechnung.Typ))
-                ' The batch column shows the last two characters of Meßstapel as a number, e.g. a
-                ' batch name ending in "07" shows 7. Names shorter than two characters or not
-                ' ending in two digits throw here.
-                myListe.Add(Convert.ToInt32(Fehler_Log(i).Meßstapel.Substring(Fehler_Log(i).Meßstapel.Length - 2)))
+                ' The batch column shows the batch number of the name, e.g. 7 for '.M07 "Netz"'.
+                myListe.Add(Funktionen.Meßstapelindex_aus_Dateiname_ermitteln(Fehler_Log(i).Meßstapel))
                 Dim my_row As New Renvaren.Controls.SmartGrid.Row(myListe)
                 SmartGrid1.Rows.Add(my_row)
             Next
