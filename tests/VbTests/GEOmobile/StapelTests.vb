@@ -31,12 +31,10 @@ Namespace GEOmobile
                    End Sub)
         End Sub
 
-        ''' <summary>G3: after a calculation in batch .M01, "Stapel verwalten" adds .M02, renames it
-        ''' and OK makes it the current batch; choosing .M01 again makes that current; the empty
-        ''' .M02 is deleted again.</summary>
-        <Fact>
-        Public Sub Stapel_hinzufügen_umbenennen_wählen_löschen()
-            Geo.Projekt_anlegen("G3", "1,100.000,200.000,50.000", "2,103.000,204.000,51.000")
+        ''' <summary>A new project with the points 1 and 2 and one calculation (direction and
+        ''' distance 1-2) in its batch .M01.</summary>
+        Private Shared Sub Projekt_mit_Berechnung(Name As String)
+            Geo.Projekt_anlegen(Name, "1,100.000,200.000,50.000", "2,103.000,204.000,51.000")
             Geo.UI(Sub()
                        Geo.Bei(Of frmStreckenberechnung)(Sub(f)
                                                              Geo.Eingabe(f, "txtPNR_1", "1")
@@ -45,6 +43,14 @@ Namespace GEOmobile
                                                          End Sub)
                        Geo.Menü(0, 10)
                    End Sub)
+        End Sub
+
+        ''' <summary>G3: after a calculation in batch .M01, "Stapel verwalten" adds .M02, renames it
+        ''' and OK makes it the current batch; choosing .M01 again makes that current; the empty
+        ''' .M02 is deleted again.</summary>
+        <Fact>
+        Public Sub Stapel_hinzufügen_umbenennen_wählen_löschen()
+            Projekt_mit_Berechnung("G3")
             Stapel_verwalten(Sub(f)
                                  Geo.Rufe(f, "cmdStapelHinzu_Click", Nothing, EventArgs.Empty)
                                  Eingabe_in_Inputbox("Nordseite")
@@ -70,6 +76,37 @@ Namespace GEOmobile
             Assert.Equal(1, Globale_Objekte.MeßstapelIndex)
             Assert.Empty(Geo.Meldungen)
         End Sub
+        ''' <summary>G3: opening a project with two batches shows the batch screen; its choice (.M01)
+        ''' becomes the current batch.</summary>
+        <Fact>
+        Public Sub Stapel_beim_Öffnen_wählen()
+            Projekt_mit_Berechnung("G3Öffnen")
+            Stapel_verwalten(Sub(f)
+                                 Geo.Rufe(f, "cmdStapelHinzu_Click", Nothing, EventArgs.Empty)
+                                 Geo.Rufe(f, "cmdAuftragsnr_OK_Click", Nothing, EventArgs.Empty)
+                             End Sub)
+            Geo.Projekt_anlegen("G3Anders")
+            Dim Zeilen As Integer = -1
+            Geo.UI(Sub()
+                       Geo.Menü(1, 0)
+                       Dim Grid = Geo.Element(Of Object)(Globale_Objekte.myfrmMain, "GridProjekte")
+                       For i = 0 To Grid.Rows.Count - 1
+                           If CStr(Grid.Rows(i)(1)) = "G3Öffnen" Then Grid.ActivateCell(i, 0)
+                       Next
+                       Geo.Bei(Of frmMeßstapel)(Sub(f)
+                                                   Dim Stapel = Geo.Element(Of Object)(f, "GridBerechnungsdateien")
+                                                   Zeilen = Stapel.Rows.Count
+                                                   Stapel.ActivateCell(0, 0)
+                                                   Geo.Rufe(f, "cmdAuftragsnr_OK_Click", Nothing, EventArgs.Empty)
+                                               End Sub)
+                       Geo.Bei(Of frmParameter)(Sub(f) Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty))
+                       Geo.Rufe(Globale_Objekte.myfrmMain, "cmdProjekt_öffnen_Click", Nothing, EventArgs.Empty)
+                   End Sub)
+            Assert.True("G3Öffnen" = Globale_Objekte.Projektname, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal(2, Zeilen)
+            Assert.Equal(1, Globale_Objekte.MeßstapelIndex)
+        End Sub
+
         ''' <summary>The point's position as "Y/X".</summary>
         Private Shared Function Lage(PNR As String) As String
             Dim P = Funktionen.Ermittle_Punkt_zu_PNR(PNR, -1)
