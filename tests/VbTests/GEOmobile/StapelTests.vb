@@ -76,6 +76,7 @@ Namespace GEOmobile
             Assert.Equal(1, Globale_Objekte.MeßstapelIndex)
             Assert.Empty(Geo.Meldungen)
         End Sub
+
         ''' <summary>G3: opening a project with two batches shows the batch screen; its choice (.M01)
         ''' becomes the current batch.</summary>
         <Fact>
