@@ -1,0 +1,185 @@
+Imports System.Net.Sockets
+Imports System.Text
+Imports System.Xml
+Imports System.Windows.Forms
+Imports GEO_mobile
+
+Namespace GEOmobile
+    <Collection("GEO mobile")>
+    Public Class AustauschTests
+        Private Shared Function Lage(PNR As String) As String
+            Dim P = Funktionen.Ermittle_Punkt_zu_PNR(PNR, -1)
+            If P Is Nothing Then Return Nothing
+            Dim H = If(P.Höhen.Count > 0, "/" & P.Höhen(0).cs.ToString("0.000"), "")
+            Return P.Lagen(0).Y.ToString("0.000") & "/" & P.Lagen(0).X.ToString("0.000") & H
+        End Function
+
+        ''' <summary>Opens "Projekt importieren" (1,4) or "exportieren" (1,5) and runs the script on the form.</summary>
+        Private Shared Sub Austausch(Export As Boolean, Skript As Action(Of frmDatenaustausch), ParamArray Weitere() As Action)
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmDatenaustausch)(Skript)
+                       For Each w In Weitere
+                           w()
+                       Next
+                       Geo.Menü(1, If(Export, 5, 4))
+                   End Sub)
+        End Sub
+
+        ''' <summary>G21/G20: "Projekt/Meßdaten an GEO8 (Datei)" with "Punkte" writes the project's
+        ''' points as GEO8 XML into the folder chosen in the folder dialog; "Projekt aus GEO8 (Datei)"
+        ''' lists that folder and imports the file into a new project with the same coordinates.</summary>
+        <Fact>
+        Public Sub GEO8_XML_exportieren_und_in_neues_Projekt_importieren()
+            Geo.Projekt_anlegen("G21x", "1,100.000,200.000,50.000", "2,103.500,204.250,51.125")
+            Dim Ordner = Path.Combine(Geo.Ordner, "G21x_GEO8")
+            Directory.CreateDirectory(Ordner)
+            Austausch(True, Sub(f)
+                                Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 2
+                                Geo.Element(Of Object)(f, "rbExport_Punkte_und_Meßwerte").Checked = True
+                                ' The folder dialog (Mono's own form) is answered with the folder.
+                                Geo.Bei(Of Form)(Sub(d)
+                                                     Dim Dialog = Geo.Element(Of Object)(d, "owner")
+                                                     Dialog.GetType.GetField("selectedPath", Geo.BF).SetValue(Dialog, Ordner)
+                                                     d.DialogResult = DialogResult.OK
+                                                 End Sub)
+                                Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                            End Sub)
+            Dim Datei = Path.Combine(Ordner, "G21x_GIM.xml")
+            Assert.True(File.Exists(Datei), String.Join(" | ", Geo.Meldungen))
+
+            Geo.Projekt_anlegen("G20x")
+            Austausch(False, Sub(f)
+                                 Geo.Element(Of Object)(f, "txtAustauschVerzeichnis").Tag = Ordner
+                                 Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 1
+                                 Geo.Rufe(f, "vorhandene_ImEx_Dateien_auflisten")
+                                 Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 0
+                                 Geo.Element(Of Object)(f, "chkDateiNachImportLöschen").Checked = False
+                                 Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                             End Sub)
+            Assert.True("100,000/200,000/50,000" = Lage("1"), String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("103,500/204,250/51,125", Lage("2"))
+        End Sub
+
+        ''' <summary>G21: "Punkte an BRIMETO (JXL)" writes a JobXML job whose points carry the
+        ''' project's coordinates (North = X, East = Y).</summary>
+        <Fact>
+        Public Sub BRIMETO_JXL_exportieren()
+            Geo.Projekt_anlegen("G21j", "7,512345.678,5432100.125,88.250")
+            Dim Ziel = Path.Combine(Geo.Ordner, "G21j.jxl")
+            Austausch(True, Sub(f)
+                                Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 4
+                                Geo.Element(Of Object)(f, "txtAustauschdatei").Tag = Ziel
+                                Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                            End Sub)
+            Assert.True(File.Exists(Ziel), String.Join(" | ", Geo.Meldungen))
+            Dim Doc As New XmlDocument
+            Doc.Load(Ziel)
+            Dim Punkt = Doc.SelectSingleNode("/JOBFile/Reductions/Point[Name='7']")
+            Assert.Equal("G21j", Doc.DocumentElement.GetAttribute("jobName"))
+            Assert.Equal("5432100.125", Punkt.SelectSingleNode("Grid/North").InnerText)
+            Assert.Equal("512345.678", Punkt.SelectSingleNode("Grid/East").InnerText)
+            Assert.Equal("88.25", Punkt.SelectSingleNode("Grid/Elevation").InnerText)
+        End Sub
+
+        ''' <summary>G20: a point number that comes twice in the import file, with "Mittelung:
+        ''' fragen", opens frmMittelung; its "Mittelung" stores the mean of both.</summary>
+        <Fact>
+        Public Sub Doppelte_Punktnummer_wird_gemittelt()
+            Geo.Projekt_anlegen("G20m")
+            Dim Datei = Path.Combine(Geo.Ordner, "G20m.csv")
+            File.WriteAllLines(Datei, {"5,100.000,200.000,50.000", "5,100.020,200.040,50.060", "6,1.000,2.000,3.000"})
+            Dim Gemittelt As Boolean
+            Try
+                Austausch(False, Sub(f)
+                                     Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 2
+                                     Geo.Element(Of Object)(f, "txtAustauschdatei").Tag = Datei
+                                     Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 2
+                                     Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                 End Sub,
+                          Sub() Geo.Bei(Of frmMittelung)(Sub(m)
+                                                              Gemittelt = True
+                                                              Geo.Rufe(m, "cmdMittelung_Click", Nothing, EventArgs.Empty)
+                                                          End Sub))
+            Finally
+                ' The screen keeps its last choice: the other tests import with "überschreiben".
+                Funktionen.RegWrite_MIDEVO("Datenaustausch", "Mittelung_Import", 0)
+            End Try
+            Assert.True(Gemittelt, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("100,010/200,020/50,030", Lage("5"))
+            Assert.Equal("1,000/2,000/3,000", Lage("6"))
+        End Sub
+
+        ''' <summary>One request of the LAN exchange server: over TCP on 127.0.0.1 when this
+        ''' program's server holds port 6060, else on a stream through its own request handler.</summary>
+        Private Shared Function An_Server(Kopf As String, Optional Daten As Byte() = Nothing) As Byte()
+            Dim Anfrage = Encoding.ASCII.GetBytes(Kopf & vbLf).Concat(If(Daten, {})).ToArray
+            Dim Server = GetType(NorbeTia_DA_Server.Funktionen)
+            If Server.GetField("_Listener", Geo.BF).GetValue(Nothing) IsNot Nothing Then
+                Using Client As New TcpClient("127.0.0.1", NorbeTia_DA_Server.Funktionen.TCP_Port)
+                    Dim S = Client.GetStream
+                    S.Write(Anfrage, 0, Anfrage.Length)
+                    Client.Client.Shutdown(SocketShutdown.Send)
+                    Using Antwort As New MemoryStream
+                        S.CopyTo(Antwort)
+                        Return Antwort.ToArray
+                    End Using
+                End Using
+            End If
+            Using S As New MemoryStream
+                S.Write(Anfrage, 0, Anfrage.Length)
+                S.Position = 0
+                Geo.Rufe(Server, "Anfrage_bearbeiten", S)
+                Return S.ToArray.Skip(Anfrage.Length).ToArray
+            End Using
+        End Function
+
+        ''' <summary>Lets the program's message loop (and so tmrGeo8_Austausch) run until the condition holds.</summary>
+        Private Shared Sub Warten_bis(Bedingung As Func(Of Boolean))
+            Geo.UI(Sub()
+                       Dim Uhr = Stopwatch.StartNew
+                       Do While Not Bedingung() AndAlso Uhr.Elapsed.TotalSeconds < 30
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(50)
+                       Loop
+                   End Sub)
+        End Sub
+
+        ''' <summary>G22: the PC puts a GEO8 point file with its trigger (*.pkt, *.s) and then the
+        ''' project-list request (request.gi) through the LAN exchange server; the program's
+        ''' tmrGeo8_Austausch makes a new project from the point file and answers the request with
+        ''' response.gi, which the PC gets back from the server.</summary>
+        <Fact>
+        Public Sub PC_Austausch_über_Triggerdateien_und_LAN_Server()
+            Geo.Projekt_anlegen("G22", "4,10.000,20.000,30.000")
+            Dim Antwortdatei = Path.Combine(Globale_Objekte.ProgrammPfad, "response.gi")
+            File.Delete(Antwortdatei)
+
+            An_Server("PUT G22neu.pkt", Encoding.Default.GetBytes("V1" & vbCrLf & "3|:|100.5|:|200.25|:|50.125|:||:||:||:|0|:||:||:||:|100" & vbCrLf))
+            An_Server("PUT G22neu.s", {})
+            Dim Projekt = Path.Combine(Globale_Objekte.DatenPfad, "G22neu.db")
+            Warten_bis(Function() Not File.Exists(Path.Combine(Globale_Objekte.ImportPfad, "G22neu.s")) AndAlso File.Exists(Projekt))
+            Assert.True(File.Exists(Projekt), String.Join(" | ", Geo.Meldungen))
+            Dim DB As New SQL_Datenbank
+            Dim Zugriff As New SQL_Datenbankzugriff(DB)
+            DB.Init_Datenbank(Projekt, Nothing, Zugriff, True)
+            Dim Punkte = Zugriff.getPunkte(Nothing, Nothing)
+            DB.Schließe_Verbindungen(False)
+            Assert.Equal("3", Punkte.Single.Punktnummer)
+            Assert.Equal(200.25, Punkte.Single.Lagen(0).X)
+
+            An_Server("PUT request.gi", Encoding.UTF8.GetBytes("<?xml version=""1.0""?><XML_Austausch_Geo8_Schritt1><Schnittstellen_Version>1</Schnittstellen_Version><Anzahl_Tage>7</Anzahl_Tage></XML_Austausch_Geo8_Schritt1>"))
+            Warten_bis(Function() File.Exists(Antwortdatei) AndAlso Not File.Exists(Path.Combine(Globale_Objekte.ProgrammPfad, "request.gi")))
+            Dim Antwort = Encoding.UTF8.GetString(An_Server("GET response.gi"))
+            Assert.True(Antwort.Contains("<BEZEICHNUNG>G22</BEZEICHNUNG>"), Antwort & " | " & String.Join(" | ", Geo.Meldungen))
+
+            ' The PC sends the list back as its choice (request_2.gi) and gets the exported files.
+            File.Delete(Antwortdatei)
+            An_Server("PUT request_2.gi", Encoding.UTF8.GetBytes(Antwort))
+            Warten_bis(Function() File.Exists(Antwortdatei) AndAlso Not File.Exists(Path.Combine(Globale_Objekte.ProgrammPfad, "request_2.gi")))
+            Antwort = Encoding.UTF8.GetString(An_Server("GET response.gi"))
+            Assert.True(Antwort.Contains("G22_PRJ.xml"), Antwort & " | " & String.Join(" | ", Geo.Meldungen))
+            Dim Punktdatei = Encoding.UTF8.GetString(An_Server("GET G22_PRJ.xml"))
+            Assert.True(Punktdatei.Contains("<PNR>4</PNR>"), Punktdatei)
+        End Sub
+    End Class
+End Namespace
