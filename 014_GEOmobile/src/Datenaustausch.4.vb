@@ -692,9 +692,9 @@ Partial Public NotInheritable Class Datenaustausch
                                                 Dim pkt As New Import_Daten
 
                                                 pkt.ABM = punkt.ABM
-                                                pkt.DES = punkt.DES
-                                                pkt.GST = punkt.GST
-                                                pkt.KST = punkt.KST
+                                                pkt.DES = lagen(lCounter).ALKIS_Description
+                                                pkt.GST = lagen(lCounter).ALKIS_Genauigkeitsstufe
+                                                pkt.KST = lagen(lCounter).ALKIS_Koordinatenstatus
                                                 pkt.OA = punkt.OA
                                                 pkt.PNR = punkt.PNR
                                                 pkt.SY = punkt.SY

@@ -25,12 +25,12 @@ Namespace GEOmobile
                    End Sub)
         End Sub
 
-        ''' <summary>G21/G20: "Projekt/Meßdaten an GEO8 (Datei)" with "Punkte" writes the project's
-        ''' points as GEO8 XML into the folder chosen in the folder dialog; "Projekt aus GEO8 (Datei)"
-        ''' lists that folder and imports the file into a new project with the same coordinates.</summary>
+        ''' <summary>G21/G20: "Projekt/Meßdaten an GEO8 (Datei)" with "Punkte und Meßwerte" writes the
+        ''' whole project as GEO8 XML into the folder chosen in the folder dialog; "Projekt aus GEO8
+        ''' (Datei)" lists that folder and imports the file into a new project with the same points.</summary>
         <Fact>
         Public Sub GEO8_XML_exportieren_und_in_neues_Projekt_importieren()
-            Geo.Projekt_anlegen("G21x", "1,100.000,200.000,50.000", "2,103.500,204.250,51.125")
+            Geo.Projekt_anlegen("G21x", "1,100.000,200.000,50.000,12,,,3000", "2,103.500,204.250,51.125")
             Dim Ordner = Path.Combine(Geo.Ordner, "G21x_GEO8")
             Directory.CreateDirectory(Ordner)
             Austausch(True, Sub(f)
@@ -58,6 +58,10 @@ Namespace GEOmobile
                              End Sub)
             Assert.True("100,000/200,000/50,000" = Lage("1"), String.Join(" | ", Geo.Meldungen))
             Assert.Equal("103,500/204,250/51,125", Lage("2"))
+            ' Symbol code and the position's ALKIS accuracy level go along.
+            Dim P = Funktionen.Ermittle_Punkt_zu_PNR("1", -1)
+            Assert.Equal("12", P.Symbolcode)
+            Assert.Equal("3000", P.Lagen(0).ALKIS_Genauigkeitsstufe)
         End Sub
 
         ''' <summary>G21: "Punkte an BRIMETO (JXL)" writes a JobXML job whose points carry the
@@ -180,6 +184,40 @@ Namespace GEOmobile
             Assert.True(Antwort.Contains("G22_PRJ.xml"), Antwort & " | " & String.Join(" | ", Geo.Meldungen))
             Dim Punktdatei = Encoding.UTF8.GetString(An_Server("GET G22_PRJ.xml"))
             Assert.True(Punktdatei.Contains("<PNR>4</PNR>"), Punktdatei)
+        End Sub
+        <Fact>
+        Public Sub X_Vorhandener_Punkt_wird_gemittelt()
+            Geo.Projekt_anlegen("G20v", "5,100.000,200.000,50.000")
+            Dim Datei = Path.Combine(Geo.Ordner, "G20v.csv")
+            File.WriteAllLines(Datei, {"5,100.020,200.040,50.060"})
+            Dim Gemittelt As Boolean
+            Try
+                Austausch(False, Sub(f)
+                                     Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 2
+                                     Geo.Element(Of Object)(f, "txtAustauschdatei").Tag = Datei
+                                     Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 2
+                                     Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                 End Sub,
+                          Sub() Geo.Bei(Of frmMittelung)(Sub(m)
+                                                              Gemittelt = True
+                                                              Geo.Rufe(m, "cmdMittelung_Click", Nothing, EventArgs.Empty)
+                                                          End Sub))
+            Finally
+                Funktionen.RegWrite_MIDEVO("Datenaustausch", "Mittelung_Import", 0)
+            End Try
+            Assert.True(Gemittelt, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("100,010/200,020/50,030", Lage("5"))
+        End Sub
+
+        <Fact>
+        Public Sub X_Offenes_Projekt_wird_nicht_überschrieben()
+            Geo.Projekt_anlegen("G22o", "4,10.000,20.000,30.000")
+            An_Server("PUT G22o.pkt", Encoding.Default.GetBytes("V1" & vbCrLf & "3|:|100.5|:|200.25|:|50.125|:||:||:||:|0|:||:||:||:|100" & vbCrLf))
+            An_Server("PUT G22o.s", {})
+            Warten_bis(Function() Not File.Exists(Path.Combine(Globale_Objekte.ImportPfad, "G22o.s")))
+            Assert.True(Geo.Meldungen.Any(Function(m) m.Contains("G22o.pkt")), String.Join(" | ", Geo.Meldungen))
+            Assert.True(File.Exists(Path.Combine(Globale_Objekte.ImportPfad, "G22o.pkt")))
+            Assert.Null(Lage("3"))
         End Sub
     End Class
 End Namespace
