@@ -7,6 +7,13 @@ Imports GEO_mobile
 Namespace GEOmobile
     <Collection("GEO mobile")>
     Public Class AustauschTests
+        Implements IDisposable
+
+        ''' <summary>The messages of an exchange ("Importvorgang beendet!") are not left to the next test.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Geo.UI(Sub() Geo.Leeren())
+        End Sub
+
         Private Shared Function Lage(PNR As String) As String
             Dim P = Funktionen.Ermittle_Punkt_zu_PNR(PNR, -1)
             If P Is Nothing Then Return Nothing
@@ -169,7 +176,7 @@ Namespace GEOmobile
             Dim Punkte = Zugriff.getPunkte(Nothing, Nothing)
             DB.Schließe_Verbindungen(False)
             Assert.Equal("3", Punkte.Single.Punktnummer)
-            Assert.Equal(200.25, Punkte.Single.Lagen(0).X)
+            Assert.Equal({100.5, 200.25, 50.125}, {Punkte.Single.Lagen(0).Y, Punkte.Single.Lagen(0).X, Punkte.Single.Höhen(0).cs})
 
             An_Server("PUT request.gi", Encoding.UTF8.GetBytes("<?xml version=""1.0""?><XML_Austausch_Geo8_Schritt1><Schnittstellen_Version>1</Schnittstellen_Version><Anzahl_Tage>7</Anzahl_Tage></XML_Austausch_Geo8_Schritt1>"))
             Warten_bis(Function() File.Exists(Antwortdatei) AndAlso Not File.Exists(Path.Combine(Globale_Objekte.ProgrammPfad, "request.gi")))
@@ -185,8 +192,10 @@ Namespace GEOmobile
             Dim Punktdatei = Encoding.UTF8.GetString(An_Server("GET G22_PRJ.xml"))
             Assert.True(Punktdatei.Contains("<PNR>4</PNR>"), Punktdatei)
         End Sub
+        ''' <summary>G20: with "Mittelung: fragen" a file point whose number the project already has
+        ''' opens frmMittelung with the old and the new position; "Mittelung" stores their mean.</summary>
         <Fact>
-        Public Sub X_Vorhandener_Punkt_wird_gemittelt()
+        Public Sub Vorhandener_Punkt_wird_mit_dem_Importpunkt_gemittelt()
             Geo.Projekt_anlegen("G20v", "5,100.000,200.000,50.000")
             Dim Datei = Path.Combine(Geo.Ordner, "G20v.csv")
             File.WriteAllLines(Datei, {"5,100.020,200.040,50.060"})
@@ -209,8 +218,11 @@ Namespace GEOmobile
             Assert.Equal("100,010/200,020/50,030", Lage("5"))
         End Sub
 
+
+        ''' <summary>G22: a point file with the name of the open project is not imported by the
+        ''' timer: its trigger is dropped with a message and the file stays for a manual import.</summary>
         <Fact>
-        Public Sub X_Offenes_Projekt_wird_nicht_überschrieben()
+        Public Sub Punktdatei_des_offenen_Projekts_wird_nicht_automatisch_importiert()
             Geo.Projekt_anlegen("G22o", "4,10.000,20.000,30.000")
             An_Server("PUT G22o.pkt", Encoding.Default.GetBytes("V1" & vbCrLf & "3|:|100.5|:|200.25|:|50.125|:||:||:||:|0|:||:||:||:|100" & vbCrLf))
             An_Server("PUT G22o.s", {})
