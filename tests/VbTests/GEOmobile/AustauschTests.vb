@@ -231,5 +231,41 @@ Namespace GEOmobile
             Assert.True(File.Exists(Path.Combine(Globale_Objekte.ImportPfad, "G22o.pkt")))
             Assert.Null(Lage("3"))
         End Sub
+        ''' <summary>G20: a GEO8 text export (version line, points, a line to a point given by its
+        ''' coordinates, a label, an area, a parameter) imported through "Projekt aus GEO8 (Datei)":
+        ''' the line's coordinate end becomes a helper point, and the file is deleted afterwards.</summary>
+        <Fact>
+        Public Sub GEO8_Textdatei_importieren()
+            Geo.Projekt_anlegen("G20t")
+            Dim Ordner = Path.Combine(Geo.Ordner, "G20t_GEO8")
+            Directory.CreateDirectory(Ordner)
+            File.WriteAllLines(Path.Combine(Ordner, "G20t.pkt"), {"V1",
+                "1|:|100.5|:|200.25|:|50.125|:|12|:||:||:||:|3000|:||:||:|",
+                "2|:|110.5|:|210.25|:||:||:||:||:||:||:||:||:||:|",
+                "L|:|1|:|2|:|0|:|0",
+                "L|:|2|:|120.5.220.25|:|0|:|0",
+                "T|:|ABM1|:|105.5|:|205.25|:|50.0|:|ABM",
+                "F|:|A|:|100.5|:|200.25|:|110.5|:|210.25|:|120.5|:|200.25",
+                "P|:|land|:|by"}, Encoding.Default)
+            Austausch(False, Sub(f)
+                                 Geo.Element(Of Object)(f, "txtAustauschVerzeichnis").Tag = Ordner
+                                 Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 1
+                                 Geo.Rufe(f, "vorhandene_ImEx_Dateien_auflisten")
+                                 Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 0
+                                 Geo.Element(Of Object)(f, "chkDateiNachImportLöschen").Checked = True
+                                 Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                             End Sub)
+            Dim M = String.Join(" | ", Geo.Meldungen)
+            Assert.True("100,500/200,250/50,125" = Lage("1"), M)
+            Assert.Equal("110,500/210,250", Lage("2"))
+            Assert.Equal("3000", Funktionen.Ermittle_Punkt_zu_PNR("1", -1).Lagen(0).ALKIS_Genauigkeitsstufe)
+            Assert.Equal(2, Globale_Objekte.Linien_aus_DB.Count)
+            Dim Hilfspunkt = Globale_Objekte.Linien_aus_DB.Single(Function(l) l.PNR1 = "2").PNR2
+            Assert.Equal("120,500/220,250", Lage(Hilfspunkt))
+            Assert.Equal("ABM1", Globale_Objekte.Beschriftungen_aus_DB.Single.Text)
+            Assert.Equal(3, Globale_Objekte.Flächen_aus_DB.Single.X.Count)
+            Assert.Equal("BY", Globale_Objekte.Parameter.Bundesland)
+            Assert.False(File.Exists(Path.Combine(Ordner, "G20t.pkt")))
+        End Sub
     End Class
 End Namespace
