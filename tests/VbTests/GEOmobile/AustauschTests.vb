@@ -92,13 +92,9 @@ Namespace GEOmobile
             Assert.Equal("88.25", Punkt.SelectSingleNode("Grid/Elevation").InnerText)
         End Sub
 
-        ''' <summary>G20: a point number that comes twice in the import file, with "Mittelung:
-        ''' fragen", opens frmMittelung; its "Mittelung" stores the mean of both.</summary>
-        <Fact>
-        Public Sub Doppelte_Punktnummer_wird_gemittelt()
-            Geo.Projekt_anlegen("G20m")
-            Dim Datei = Path.Combine(Geo.Ordner, "G20m.csv")
-            File.WriteAllLines(Datei, {"5,100.000,200.000,50.000", "5,100.020,200.040,50.060", "6,1.000,2.000,3.000"})
+        ''' <summary>Imports the CSV file with "Mittelung: fragen" and answers frmMittelung with
+        ''' "Mittelung"; True when frmMittelung came.</summary>
+        Private Shared Function Mit_Mittelung_importieren(Datei As String) As Boolean
             Dim Gemittelt As Boolean
             Try
                 Austausch(False, Sub(f)
@@ -115,7 +111,17 @@ Namespace GEOmobile
                 ' The screen keeps its last choice: the other tests import with "überschreiben".
                 Funktionen.RegWrite_MIDEVO("Datenaustausch", "Mittelung_Import", 0)
             End Try
-            Assert.True(Gemittelt, String.Join(" | ", Geo.Meldungen))
+            Return Gemittelt
+        End Function
+
+        ''' <summary>G20: a point number that comes twice in the import file, with "Mittelung:
+        ''' fragen", opens frmMittelung; its "Mittelung" stores the mean of both.</summary>
+        <Fact>
+        Public Sub Doppelte_Punktnummer_wird_gemittelt()
+            Geo.Projekt_anlegen("G20m")
+            Dim Datei = Path.Combine(Geo.Ordner, "G20m.csv")
+            File.WriteAllLines(Datei, {"5,100.000,200.000,50.000", "5,100.020,200.040,50.060", "6,1.000,2.000,3.000"})
+            Assert.True(Mit_Mittelung_importieren(Datei), String.Join(" | ", Geo.Meldungen))
             Assert.Equal("100,010/200,020/50,030", Lage("5"))
             Assert.Equal("1,000/2,000/3,000", Lage("6"))
         End Sub
@@ -158,7 +164,8 @@ Namespace GEOmobile
         ''' <summary>G22: the PC puts a GEO8 point file with its trigger (*.pkt, *.s) and then the
         ''' project-list request (request.gi) through the LAN exchange server; the program's
         ''' tmrGeo8_Austausch makes a new project from the point file and answers the request with
-        ''' response.gi, which the PC gets back from the server.</summary>
+        ''' response.gi, which the PC gets back from the server; the list sent back as request_2.gi
+        ''' is answered with the exported point file, which the PC gets as well.</summary>
         <Fact>
         Public Sub PC_Austausch_über_Triggerdateien_und_LAN_Server()
             Geo.Projekt_anlegen("G22", "4,10.000,20.000,30.000")
@@ -192,6 +199,7 @@ Namespace GEOmobile
             Dim Punktdatei = Encoding.UTF8.GetString(An_Server("GET G22_PRJ.xml"))
             Assert.True(Punktdatei.Contains("<PNR>4</PNR>"), Punktdatei)
         End Sub
+
         ''' <summary>G20: with "Mittelung: fragen" a file point whose number the project already has
         ''' opens frmMittelung with the old and the new position; "Mittelung" stores their mean.</summary>
         <Fact>
@@ -199,25 +207,9 @@ Namespace GEOmobile
             Geo.Projekt_anlegen("G20v", "5,100.000,200.000,50.000")
             Dim Datei = Path.Combine(Geo.Ordner, "G20v.csv")
             File.WriteAllLines(Datei, {"5,100.020,200.040,50.060"})
-            Dim Gemittelt As Boolean
-            Try
-                Austausch(False, Sub(f)
-                                     Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 2
-                                     Geo.Element(Of Object)(f, "txtAustauschdatei").Tag = Datei
-                                     Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 2
-                                     Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
-                                 End Sub,
-                          Sub() Geo.Bei(Of frmMittelung)(Sub(m)
-                                                              Gemittelt = True
-                                                              Geo.Rufe(m, "cmdMittelung_Click", Nothing, EventArgs.Empty)
-                                                          End Sub))
-            Finally
-                Funktionen.RegWrite_MIDEVO("Datenaustausch", "Mittelung_Import", 0)
-            End Try
-            Assert.True(Gemittelt, String.Join(" | ", Geo.Meldungen))
+            Assert.True(Mit_Mittelung_importieren(Datei), String.Join(" | ", Geo.Meldungen))
             Assert.Equal("100,010/200,020/50,030", Lage("5"))
         End Sub
-
 
         ''' <summary>G22: a point file with the name of the open project is not imported by the
         ''' timer: its trigger is dropped with a message and the file stays for a manual import.</summary>
@@ -231,6 +223,7 @@ Namespace GEOmobile
             Assert.True(File.Exists(Path.Combine(Globale_Objekte.ImportPfad, "G22o.pkt")))
             Assert.Null(Lage("3"))
         End Sub
+
         ''' <summary>G20: a GEO8 text export (version line, points, a line to a point given by its
         ''' coordinates, a label, an area, a parameter) imported through "Projekt aus GEO8 (Datei)":
         ''' the line's coordinate end becomes a helper point, and the file is deleted afterwards.</summary>
