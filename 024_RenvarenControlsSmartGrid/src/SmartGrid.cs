@@ -5486,6 +5486,9 @@ namespace Renvaren.Controls.SmartGrid
                 }
                 else if (change == ChangeType.Clear)
                 {
+                    // The rows are gone before the editor hides: hiding it can paint at once, and
+                    // that paint must not look up the cleared active row.
+                    this.m_activeRowIndex = -1;
                     if (this.EditingTextBox != null && (this.EditingTextBox.Visible || this.m_bIsInEditMode))
                     {
                         this.EditingTextBox.Hide();
