@@ -230,7 +230,7 @@ Partial Public Class frmMivimextion
         End If
         ' Results are recalculated only when control points exist. Otherwise the focus moves to
         ' the page switch.
-        If _Paßpunkte.AnzPP > 0 Then
+        If _Paßpunkte IsNot Nothing AndAlso _Paßpunkte.AnzPP > 0 Then
             If Neupunkte_zu_löschen.Count > 0 AndAlso _Neupunkte.Count > 0 Then
                 ' Removes from the end backwards so the indices collected in Neupunkte_zu_löschen
                 ' still point at the right entries.
