@@ -1,5 +1,5 @@
 // Stands in for the Renvaren toolkit (Renvaren.Controls.DetailView.DetailView): a form-like view that
-// lays its items out in rows and pages (an ItemPageBreak starts a page), draws each item's label and
+// lays its items out in rows and pages (an ItemPageBreak ends a page), draws each item's label and
 // value, lets the user edit text/numeric/combo items in place, toggles check items and raises the
 // item and page events.
 using System;
@@ -33,12 +33,12 @@ namespace Renvaren.Controls.DetailView
         /// <summary>The page's items by their place on the page.</summary>
         public Item this[int index] => Items[index];
         /// <summary>Index in the view's Items of the page's first item.</summary>
-        public int FirstIndex => Items.Count > 0 ? _owner.Items.IndexOf(Items[0]) : (PagingItem != null ? _owner.Items.IndexOf(PagingItem) + 1 : 0);
+        public int FirstIndex => Items.Count > 0 ? _owner.Items.IndexOf(Items[0]) : (PagingItem != null ? _owner.Items.IndexOf(PagingItem) : 0);
         public bool IsCurrent => _owner.CurrentPageIndex == Index;
         /// <summary>Turns the view to this page.</summary>
         public void Show() => _owner.CurrentPageIndex = Index;
-        /// <summary>The page break that starts the page (Nothing for items before the first break).</summary>
-        public ItemPageBreak PagingItem { get; }
+        /// <summary>The page break that ends the page, its tab (Nothing for items after the last break).</summary>
+        public ItemPageBreak PagingItem { get; internal set; }
         /// <summary>The page's title (its page break's text).</summary>
         public string Text
         {
@@ -275,8 +275,8 @@ namespace Renvaren.Controls.DetailView
             Page cur = null;
             foreach (var it in _items)
             {
-                if (it is ItemPageBreak pb) { cur = new Page(this, _pages.Count, pb); _pages.Add(cur); continue; }
-                if (cur == null) { cur = new Page(this, 0, null); _pages.Add(cur); }
+                if (cur == null) { cur = new Page(this, _pages.Count, null); _pages.Add(cur); }
+                if (it is ItemPageBreak pb) { cur.PagingItem = pb; cur = null; continue; }
                 cur.Items.Add(it);
             }
             if (_pages.Count == 0) _pages.Add(new Page(this, 0, null));
