@@ -224,6 +224,8 @@ Namespace GEOmobile
                 End If
                 ' Windows of other tests (GalriZo, the Today screen) belong to their own threads.
                 If f.InvokeRequired Then Continue For
+                ' A screen whose Load still runs (its DoEvents lets this tick in) is driven once it has shown.
+                If Not CBool(If(GetType(Form).GetField("shown_raised", BF)?.GetValue(f), True)) Then Continue For
                 Dim i = _Skripte.FindIndex(Function(s) s.Key Is f.GetType OrElse (s.Key Is GetType(Form) AndAlso Not (f Is _Pumpe OrElse TypeOf f Is frmMain OrElse TypeOf f Is MDIParentform OrElse f.GetType.Name = "NorbeTia_OverlayForm")))
                 If i < 0 Then
                     ' A screen no script waits for is closed after some 5 s, so that a test ends.
@@ -255,6 +257,8 @@ Namespace GEOmobile
                                                             Meldungen.Add("NICHT GESCHLOSSEN " & f.GetType.Name)
                                                             f.Hide()
                                                         End If
+                                                        ' A dialog the program keeps (myfrmParameter) is driven again when it shows again.
+                                                        _Gesehen.Remove(f)
                                                     End Try
                                                 End Sub))
             Next
