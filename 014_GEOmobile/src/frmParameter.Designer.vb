@@ -424,13 +424,11 @@ Partial Class frmParameter
         Me.Item4.Name = "Item4"
         Me.txtmittlRechtswert.Name = "txtmittlRechtswert"
         Me.txtmittlRechtswert.Label = "mittl. Rechtswert:"
-        Me.txtmittlRechtswert.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
         Me.cmdmittlRechtswert.Name = "cmdmittlRechtswert"
         Me.cmdmittlRechtswert.Text = "berechnen"
         Me.ItemTrenner_Erdradius.Name = "ItemTrenner_Erdradius"
         Me.txtErdradius.Name = "txtErdradius"
         Me.txtErdradius.Label = "Erdradius:"
-        Me.txtErdradius.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.ItemTrenner_Faktor.Name = "ItemTrenner_Faktor"
         Me.headerFakt.Name = "headerFakt"
         Me.headerFakt.Label = "Faktor:"
@@ -462,8 +460,6 @@ Partial Class frmParameter
         Me.Item5.Name = "Item5"
         Me.txtmittlGelHöhe.Name = "txtmittlGelHöhe"
         Me.txtmittlGelHöhe.Label = "mittl. Geländehöhe:"
-        Me.txtmittlGelHöhe.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.txtmittlGelHöhe.Minimum = New Decimal(New Integer() {999, 0, 0, -2147483648})
         Me.cmdmittlGelHöhe.Name = "cmdmittlGelHöhe"
         Me.cmdmittlGelHöhe.Text = "berechnen"
         Me.Item34.Name = "Item34"

@@ -298,7 +298,9 @@ namespace Renvaren.Controls.DetailView
 
         private object Current => _value ?? (_allowNone ? null : (object)0m);
         private void ShowValue() => base.Text = Format(Current);
-        public bool AutoCorrectValue { get; set; } = true;
+        /// <summary>Whether a value is kept within Minimum..Maximum (off unless a form turns it on, as the
+        /// screens' designer code does).</summary>
+        public bool AutoCorrectValue { get; set; }
         public bool AutoUpdateValue { get; set; } = true;
         public bool ShowArrows { get; set; } = true;
         public int UpDownWidth { get; set; } = 16;
