@@ -269,6 +269,8 @@ namespace Renvaren.Controls.DetailView
             return -1;
         }
 
+        private readonly ItemPageBreak _firstPagingItem = new ItemPageBreak();
+
         private void BuildPages()
         {
             _pages.Clear();
@@ -276,7 +278,8 @@ namespace Renvaren.Controls.DetailView
             foreach (var it in _items)
             {
                 if (it is ItemPageBreak pb) { cur = new Page(this, _pages.Count, pb); _pages.Add(cur); continue; }
-                if (cur == null) { cur = new Page(this, 0, null); _pages.Add(cur); }
+                // The first page's tab has a paging item of its own, as the program reads Pages(0).PagingItem.
+                if (cur == null) { cur = new Page(this, 0, _firstPagingItem); _pages.Add(cur); }
                 cur.Items.Add(it);
             }
             if (_pages.Count == 0) _pages.Add(new Page(this, 0, null));
