@@ -69,5 +69,50 @@ Namespace GEOmobile
             Assert.InRange(P.Lagen(0).X, 207.0, 212.5)
             Assert.DoesNotContain(Geo.Meldungen, Function(m) m.StartsWith("SKRIPTFEHLER") OrElse m.StartsWith("UNERWARTET") OrElse m.StartsWith("AUSNAHME"))
         End Sub
+
+        ''' <summary>While the telemetry menu (ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK) is open,
+        ''' the command runs in it; then its close button.</summary>
+        Private Shared Sub Im_Telemetriemenü(Befehl As String)
+            Dim Uhr As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler Uhr.Tick, Sub()
+                                     For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
+                                         For Each c As Control In o.Controls
+                                             If TypeOf c Is ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK Then
+                                                 Uhr.Stop()
+                                                 Geo.Rufe(c, Befehl, Nothing, New Renvaren.Controls.DetailView.ItemEventArgs)
+                                                 Geo.Rufe(c, "cmdSchließen_Click", Nothing, EventArgs.Empty)
+                                                 Exit Sub
+                                             End If
+                                         Next
+                                     Next
+                                 End Sub
+            Uhr.Start()
+        End Sub
+
+        ''' <summary>G8: the remote menu, opened as the I button's long press does, switches the
+        ''' mock's laser pointer on; once it closes, the polar screen measures reflectorless.</summary>
+        <Fact>
+        Public Sub Telemetriemenü_Laserpointer_schaltet_auf_reflektorlos()
+            Geo.Projekt_anlegen("G8", "1,100.000,200.000,50.000")
+            Mock_einstellen()
+            Dim Modus_vorher, Modus_nachher As Object
+            Dim Laser As Boolean
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPolarpunktberechnung)(Sub(f)
+                                                               Treiber_auf_Mock_DLL()
+                                                               Geo.Eingabe(f, "txtPNR_1", "1")
+                                                               Geo.Element(Of Object)(f, "DetailView1").Pages(1).Show()
+                                                               Modus_vorher = f.Messmodus
+                                                               Im_Telemetriemenü("cmdLaserpointer_Clicked")
+                                                               Geo.Rufe(f, "cmdAbsteckung_I_Rechtsklick", Geo.Element(Of Object)(f, "cmdMessung_I"))
+                                                               Modus_nachher = f.Messmodus
+                                                               Laser = Globale_Objekte.Tachymetertreiber.Laserpointer_Status()
+                                                           End Sub)
+                       Geo.Menü(0, 2)
+                   End Sub)
+            Assert.Equal(NorbeTia.Tachymeter.Parameter.Messmodus.Richtung_Strecke_Zenit, Modus_vorher)
+            Assert.True(Laser, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal(NorbeTia.Tachymeter.Parameter.Messmodus.Verlängerung_mit_PNR, Modus_nachher)
+        End Sub
     End Class
 End Namespace
