@@ -8,7 +8,7 @@ Namespace GEOmobile
 
         ''' <summary>The settings' instrument is the SDK's mock total station ("BRIMETO Test"), chosen
         ''' in frmParameter; the licence holds the telemetry driver module that it asks for.</summary>
-        Private Shared Sub Mock_einstellen()
+        Private Shared Sub Mock_einstellen(Optional Hz_V_anfahren As Boolean = False)
             Globale_Objekte.Lizenz.Modul_Telemetrietreiber = Softlock.Lizenz.eModulstatus.Vollversion
             Geo.UI(Sub()
                        Geo.Bei(Of frmParameter)(Sub(f)
@@ -17,6 +17,7 @@ Namespace GEOmobile
                                                         If Typ.Items(i).ToString = "BRIMETO Test" Then Typ.SelectedIndex = i
                                                     Next
                                                     Geo.Rufe(f, "cmbTachymetertyp_Changed", Typ, New Renvaren.Controls.DetailView.ItemEventArgs)
+                                                    If Hz_V_anfahren Then Geo.Element(Of Object)(f, "cmbSollwertabsteckung").SelectedIndex = 1
                                                     Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
                                                 End Sub)
                        Geo.Menü(1, 3)
@@ -113,6 +114,36 @@ Namespace GEOmobile
             Assert.Equal(NorbeTia.Tachymeter.Parameter.Messmodus.Richtung_Strecke_Zenit, Modus_vorher)
             Assert.True(Laser, String.Join(" | ", Geo.Meldungen))
             Assert.Equal(NorbeTia.Tachymeter.Parameter.Messmodus.Verlängerung_mit_PNR, Modus_nachher)
+        End Sub
+
+        ''' <summary>G7 stake-out: from station 1 oriented on 2, point 4 (Y 103, X 209, 9,487 m away) is
+        ''' turned to by the mock (Anfahren) and measured reflectorless: the mock measures in the
+        ''' turned direction, so the transverse difference is 0 and the longitudinal one is what the
+        ''' mock's 7.5 to 12.5 m leave.</summary>
+        <Fact>
+        Public Sub Absteckung_mit_Anfahren()
+            Geo.Projekt_anlegen("G7ab", "1,100.000,200.000,50.000", "2,100.000,300.000,50.000", "4,103.000,209.000,50.000")
+            Mock_einstellen(True)
+            Dim dQ As String = Nothing, dL As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPolarpunktberechnung)(Sub(f)
+                                                               Treiber_auf_Mock_DLL()
+                                                               Geo.Eingabe(f, "txtPNR_1", "1")
+                                                               Geo.Element(Of Object)(f, "DetailView1").Pages(1).Show()
+                                                               Messen(f, "2", Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, "cmdMessung_R")
+                                                               Geo.Rufe(f, "cmdHinzu_Click", Nothing, EventArgs.Empty)
+                                                               Geo.Element(Of Object)(f, "DetailView1").Pages(2).Show()
+                                                               Geo.Eingabe(f, "txtPNR_Absteckung", "4")
+                                                               Geo.Klick(f, "cmdAbsteckung_Anfahren_Clicked")
+                                                               Geo.Rufe(f, "cmdAbsteckung_FGRI_Click", Geo.Element(Of Object)(f, "cmdAbsteckung_R"))
+                                                               dQ = CStr(Geo.Element(Of Object)(f, "HeaderAbsteckungDQ").Text)
+                                                               dL = CStr(Geo.Element(Of Object)(f, "HeaderAbsteckungDL").Text)
+                                                           End Sub)
+                       Geo.Bei(Of frmPolarpunktberechnung_Orientierung)(Sub(f) Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty))
+                       Geo.Menü(0, 2)
+                   End Sub)
+            Assert.True(dQ = "0,000", dQ & " / " & dL & " || " & String.Join(" | ", Geo.Meldungen))
+            Assert.InRange(Math.Abs(CDbl(dL)), 0.0, 3.02)
         End Sub
     End Class
 End Namespace
