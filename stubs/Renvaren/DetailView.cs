@@ -1,5 +1,5 @@
 // Stands in for the Renvaren toolkit (Renvaren.Controls.DetailView.DetailView): a form-like view that
-// lays its items out in rows and pages (an ItemPageBreak starts a page), draws each item's label and
+// lays its items out in rows and pages (an ItemPageBreak ends a page), draws each item's label and
 // value, lets the user edit text/numeric/combo items in place, toggles check items and raises the
 // item and page events.
 using System;
@@ -22,7 +22,7 @@ namespace Renvaren.Controls.DetailView
         protected override void ClearItems() { foreach (var i in this) i.Parent = null; base.ClearItems(); _owner.SelectedItem = null; _owner.RelayoutItems(); }
     }
 
-    /// <summary>A page of a DetailView: the items from one ItemPageBreak to the next.</summary>
+    /// <summary>A page of a DetailView: the items up to and ending with an ItemPageBreak.</summary>
     public class Page
     {
         private readonly DetailView _owner;
@@ -33,11 +33,11 @@ namespace Renvaren.Controls.DetailView
         /// <summary>The page's items by their place on the page.</summary>
         public Item this[int index] => Items[index];
         /// <summary>Index in the view's Items of the page's first item.</summary>
-        public int FirstIndex => Items.Count > 0 ? _owner.Items.IndexOf(Items[0]) : (PagingItem != null ? _owner.Items.IndexOf(PagingItem) + 1 : 0);
+        public int FirstIndex => Items.Count > 0 ? _owner.Items.IndexOf(Items[0]) : (PagingItem != null ? _owner.Items.IndexOf(PagingItem) : 0);
         public bool IsCurrent => _owner.CurrentPageIndex == Index;
         /// <summary>Turns the view to this page.</summary>
         public void Show() => _owner.CurrentPageIndex = Index;
-        /// <summary>The page break that starts the page (Nothing for items before the first break).</summary>
+        /// <summary>The page break that ends the page (Nothing for items after the last break).</summary>
         public ItemPageBreak PagingItem { get; }
         /// <summary>The page's title (its page break's text).</summary>
         public string Text
@@ -272,14 +272,14 @@ namespace Renvaren.Controls.DetailView
         private void BuildPages()
         {
             _pages.Clear();
-            Page cur = null;
+            // A page break ends its page and carries its title (the forms end with one).
+            var vorher = new List<Item>();
             foreach (var it in _items)
             {
-                if (it is ItemPageBreak pb) { cur = new Page(this, _pages.Count, pb); _pages.Add(cur); continue; }
-                if (cur == null) { cur = new Page(this, 0, null); _pages.Add(cur); }
-                cur.Items.Add(it);
+                if (it is ItemPageBreak pb) { var p = new Page(this, _pages.Count, pb); p.Items.AddRange(vorher); _pages.Add(p); vorher.Clear(); continue; }
+                vorher.Add(it);
             }
-            if (_pages.Count == 0) _pages.Add(new Page(this, 0, null));
+            if (vorher.Count > 0 || _pages.Count == 0) { var p = new Page(this, _pages.Count, null); p.Items.AddRange(vorher); _pages.Add(p); }
             if (_currentPage >= _pages.Count) _currentPage = _pages.Count - 1;
         }
 

@@ -237,6 +237,8 @@ Namespace GEOmobile
                     End If
                     Continue For
                 End If
+                ' A form whose Load calls DoEvents is visible before its Load has ended: its script waits.
+                If Not CBool(GetType(Form).GetField("is_loaded", BF).GetValue(f)) Then Continue For
                 Dim Skript = _Skripte(i).Value
                 _Skripte.RemoveAt(i)
                 _Gesehen.Add(f)

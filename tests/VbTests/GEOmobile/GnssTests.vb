@@ -1,0 +1,137 @@
+Imports System.Threading
+Imports System.Windows.Forms
+Imports GEO_mobile
+
+Namespace GEOmobile
+    <Collection("GEO mobile")>
+    Public Class GnssTests
+        Implements IDisposable
+
+        ''' <summary>NorbeTia.GNSS's program folder before the test set it to GEO mobile's.</summary>
+        Private _GNSS_Programmpfad As Object
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If _GNSS_Programmpfad IsNot Nothing Then GetType(Global.NorbeTia.GNSS.Globale_Objekte).GetField("_ProgrammPfad_CACHE", Geo.BF).SetValue(Nothing, _GNSS_Programmpfad)
+        End Sub
+
+        ''' <summary>NMEA epochs (GGA, GSA, GST, GGQ) one second apart, as gps.txt for the replay
+        ''' receiver; the latitude alternates between 51° 31,01528235' and 31,01529235' (1,9 cm), the
+        ''' GST gives the standard deviations of latitude and longitude.</summary>
+        Private Shared Function NMEA_Epochen(Sigma_Breite As String, Sigma_Länge As String) As String()
+            Dim Zeilen As New List(Of String)
+            For i = 0 To 39
+                Dim Zeit = New Date(2026, 1, 1, 10, 15, 0).AddSeconds(i).ToString("HHmmss") & ".00"
+                Dim Breite = If(i Mod 2 = 0, "5131.01528235", "5131.01529235")
+                Zeilen.Add(Satz("GPGGA," & Zeit & "," & Breite & ",N,00619.17325657,E,4,08,0.9,24.809,M,47.392,M,1.0,0012"))
+                Zeilen.Add(Satz("GNGSA,A,3,05,07,13,20,30,66,67,75,,,,,1.8,0.9,1.6"))
+                Zeilen.Add(Satz("GPGST," & Zeit & ",0.5," & Sigma_Breite & "," & Sigma_Länge & ",45.0," & Sigma_Breite & "," & Sigma_Länge & ",0.020"))
+                Zeilen.Add(Satz("GNGGQ," & Zeit & ",010126," & Breite & ",N,00619.17325657,E,3,08,0.012,24.809,M"))
+            Next
+            Return Zeilen.ToArray
+        End Function
+
+        ''' <summary>"$" & sentence & "*" & checksum (XOR of its characters).</summary>
+        Private Shared Function Satz(Inhalt As String) As String
+            Dim Prüfsumme As Integer
+            For Each c In Inhalt
+                Prüfsumme = Prüfsumme Xor AscW(c)
+            Next
+            Return "$" & Inhalt & "*" & Prüfsumme.ToString("X2")
+        End Function
+
+        ''' <summary>A project in ETRS89/UTM zone 32 with the replay receiver ("Antennendummy
+        ''' (Datei)"), both chosen in the settings as the menu opens them.</summary>
+        Private Sub Einrichten(Projekt As String, NMEA As String())
+            Geo.Projekt_anlegen(Projekt)
+            Globale_Objekte.Lizenz.Modul_GPS_Erfassung = Softlock.Lizenz.eModulstatus.Vollversion
+            ' The receiver reads gps.txt from NorbeTia.GNSS's program folder: here GEO mobile's.
+            Dim Programm = Path.Combine(Geo.Ordner, "Programm")
+            Dim Feld = GetType(Global.NorbeTia.GNSS.Globale_Objekte).GetField("_ProgrammPfad_CACHE", Geo.BF)
+            _GNSS_Programmpfad = If(Feld.GetValue(Nothing), "")
+            Feld.SetValue(Nothing, Programm)
+            File.WriteAllLines(Path.Combine(Programm, "gps.txt"), NMEA)
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmParameter)(Sub(f)
+                                                    Wählen(f, "cmbLST", "489", "cmbLST_Changed")
+                                                    Wählen(f, "cmbGNSS_Antenne", "Antennendummy (Datei)", "cmbGNSS_Antenne_Changed")
+                                                    Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                End Sub)
+                       ' The menu shows the settings form that the new project already used.
+                       DirectCast(GetType(Geo).GetField("_Gesehen", Geo.BF).GetValue(Nothing), HashSet(Of Form)).Remove(Globale_Objekte.myfrmParameter)
+                       Geo.Menü(1, 3)
+                   End Sub)
+        End Sub
+
+        Private Shared Sub Wählen(Form As Object, Feld As String, Eintrag As String, Handler As String)
+            Dim Liste = Geo.Element(Of Object)(Form, Feld)
+            For i = 0 To Liste.Items.Length - 1
+                If Liste.Items(i).ToString = Eintrag Then Liste.SelectedIndex = i
+            Next
+            Geo.Rufe(Form, Handler, Liste, New Renvaren.Controls.DetailView.ItemEventArgs)
+        End Sub
+
+        ''' <summary>Lets the screen's timer run until the condition holds (at most 20 s).</summary>
+        Private Shared Sub Warten(Bedingung As Func(Of Boolean))
+            Dim Uhr = Stopwatch.StartNew
+            Do Until Bedingung() OrElse Uhr.ElapsedMilliseconds > 20000
+                Application.DoEvents()
+                Thread.Sleep(20)
+            Loop
+        End Sub
+
+        ''' <summary>On the GNSS screen as the menu opens it: connect the receiver, measure point 100
+        ''' (antenna height 1,5 m) until the screen stops by itself after 15 epochs, add it, and
+        ''' disconnect. Returns the epochs measured.</summary>
+        Private Shared Function Punkt_100_messen() As Integer
+            Dim Epochen As Integer
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmGPS_Messung)(Sub(f)
+                                                      Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                      Warten(Function() Geo.Element(Of Boolean)(f, "_GPS_Daten_Übertragung_aktiv"))
+                                                      Geo.Eingabe(f, "txtPNR_N", "100")
+                                                      Geo.Element(Of Object)(f, "txtAntennenhöhe").Value = 1.5
+                                                      Dim Start = Geo.Element(Of Object)(f, "cmdMessung_StartStop")
+                                                      Geo.Rufe(f, "cmdMessung_StartStop_Click", Start, EventArgs.Empty)
+                                                      Warten(Function() Not Geo.Element(Of Boolean)(f, "Messung_läuft"))
+                                                      Epochen = Geo.Element(Of Object)(f, "_Messung_GGA").Count
+                                                      Geo.Rufe(f, "cmdHinzu_Click", Nothing, EventArgs.Empty)
+                                                      Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                  End Sub)
+                       Geo.Menü(0, 3)
+                   End Sub)
+            Return Epochen
+        End Function
+
+        ''' <summary>G9: point 100 measured through the GNSS screen with the replay receiver is
+        ''' stored in the project's ETRS89/UTM 32 at the mean of its 15 epochs (E 32314027,081,
+        ''' N 5710717,429 for 51° 31,015287' N 6° 19,173257' E), at the ellipsoidal height 72,201 m
+        ''' less the antenna, and its step keeps the quality from the GST (KQ 2D √(0,009² + 0,012²)).</summary>
+        <Fact>
+        Public Sub Punkt_messen_und_speichern()
+            Einrichten("G9", NMEA_Epochen("0.009", "0.012"))
+            Dim Epochen = Punkt_100_messen()
+            Dim P = Funktionen.Ermittle_Punkt_zu_PNR("100", -1)
+            Assert.True(P IsNot Nothing, "Epochen " & Epochen & ": " & String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("489", P.Lagen(0).Lagestatus)
+            Assert.Equal(32314027.081, P.Lagen(0).Y, 3)
+            ' The epochs lie at N 5710717,420 and 5710717,438.
+            Assert.InRange(P.Lagen(0).X, 5710717.428, 5710717.431)
+            Assert.Equal(70.701, P.Höhen(0).cs, 3)
+            Dim Schritt = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritte_zu_PNR("100").Single
+            Assert.Equal(15, Schritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.GPS_Anzahl_der_Epochen))
+            Assert.Equal(0.015, Schritt.hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.GPS_KQ_2D), 3)
+        End Sub
+
+        ''' <summary>G9's quality limit: epochs with KQ 0,050 m (GST 0,03 / 0,04) exceed the project's
+        ''' 0,030 m; the screen asks, the measurement is discarded, and adding the point is refused.</summary>
+        <Fact>
+        Public Sub KQ_über_dem_Grenzwert_wird_verworfen()
+            Einrichten("G9KQ", NMEA_Epochen("0.03", "0.04"))
+            Geo.Antwort("Messung verwerfen?", 0)
+            Punkt_100_messen()
+            Assert.Contains(Geo.Meldungen, Function(m) m.StartsWith("Grenzwert für KQ wurde überschritten (KQ: 0,050 m > Grenzwert: 0,030 m)!"))
+            Assert.Contains("Der aktuelle Punkt hat noch keine Messwerte!", Geo.Meldungen)
+            Assert.Null(Funktionen.Ermittle_Punkt_zu_PNR("100", -1))
+        End Sub
+    End Class
+End Namespace
