@@ -15,13 +15,14 @@ Namespace GEOmobile
         End Sub
 
         ''' <summary>NMEA epochs (GGA, GSA, GST, GGQ) one second apart, as gps.txt for the replay
-        ''' receiver; the latitude alternates between 51° 31,01528235' and 31,01529235' (1,9 cm), the
-        ''' GST gives the standard deviations of latitude and longitude.</summary>
-        Private Shared Function NMEA_Epochen(Sigma_Breite As String, Sigma_Länge As String) As String()
+        ''' receiver; the latitude alternates between 51° 31,01528235' and the second one (by default
+        ''' 31,01529235', 1,9 cm north), the GST gives the standard deviations of latitude and
+        ''' longitude.</summary>
+        Private Shared Function NMEA_Epochen(Sigma_Breite As String, Sigma_Länge As String, Optional Breite_2 As String = "5131.01529235") As String()
             Dim Zeilen As New List(Of String)
             For i = 0 To 39
                 Dim Zeit = New Date(2026, 1, 1, 10, 15, 0).AddSeconds(i).ToString("HHmmss") & ".00"
-                Dim Breite = If(i Mod 2 = 0, "5131.01528235", "5131.01529235")
+                Dim Breite = If(i Mod 2 = 0, "5131.01528235", Breite_2)
                 Zeilen.Add(Satz("GPGGA," & Zeit & "," & Breite & ",N,00619.17325657,E,4,08,0.9,24.809,M,47.392,M,1.0,0012"))
                 Zeilen.Add(Satz("GNGSA,A,3,05,07,13,20,30,66,67,75,,,,,1.8,0.9,1.6"))
                 Zeilen.Add(Satz("GPGST," & Zeit & ",0.5," & Sigma_Breite & "," & Sigma_Länge & ",45.0," & Sigma_Breite & "," & Sigma_Länge & ",0.020"))
@@ -132,6 +133,30 @@ Namespace GEOmobile
             Assert.Contains(Geo.Meldungen, Function(m) m.StartsWith("Grenzwert für KQ wurde überschritten (KQ: 0,050 m > Grenzwert: 0,030 m)!"))
             Assert.Contains("Der aktuelle Punkt hat noch keine Messwerte!", Geo.Meldungen)
             Assert.Null(Funktionen.Ermittle_Punkt_zu_PNR("100", -1))
+        End Sub
+
+        ''' <summary>G9's stake-out (north): the target 200 lies 3 m east, 4 m north and 1 m above the
+        ''' receiver's position (E 32314027,081, N 5710717,420, ellipsoidal height 72,201 m less the
+        ''' antenna of 1,5 m); the stake-out page shows dQ 3,000, dL 4,000 and dZ 1,000.</summary>
+        <Fact>
+        Public Sub Absteckung_zeigt_Abstand_zum_Zielpunkt()
+            Einrichten("G9Abst", NMEA_Epochen("0.009", "0.012", "5131.01528235"))
+            Geo.Importieren("G9Abst", {"200,32314030.081,5710721.420,71.701"})
+            Dim Werte As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmGPS_Messung)(Sub(f)
+                                                      Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                      Geo.Element(Of Object)(f, "DetailView1").CurrentPageIndex = 2
+                                                      Geo.Element(Of Object)(f, "txtAbsteckung_Antennenhöhe").Value = 1.5
+                                                      Geo.Eingabe(f, "txtPNR_Absteckung", "200")
+                                                      Dim DQ = Geo.Element(Of Object)(f, "HeaderAbsteckungDQ")
+                                                      Warten(Function() CStr(DQ.Text) <> "")
+                                                      Werte = String.Join(" ", {"HeaderAbsteckungDQ", "HeaderAbsteckungDL", "HeaderAbsteckungDZ"}.Select(Function(n) CStr(Geo.Element(Of Object)(f, n).Text)))
+                                                      Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                  End Sub)
+                       Geo.Menü(0, 3)
+                   End Sub)
+            Assert.True("3,000 4,000 1,000" = Werte, Werte & " | " & String.Join(" | ", Geo.Meldungen))
         End Sub
     End Class
 End Namespace
