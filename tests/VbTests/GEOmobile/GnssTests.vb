@@ -8,10 +8,10 @@ Namespace GEOmobile
         Implements IDisposable
 
         ''' <summary>NorbeTia.GNSS's program folder before the test set it to GEO mobile's.</summary>
-        Private _GNSS_Programmpfad As Object
+        Private _GNSS_Programmpfad As Object, _GNSS_Programmpfad_gesetzt As Boolean
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If _GNSS_Programmpfad IsNot Nothing Then GetType(Global.NorbeTia.GNSS.Globale_Objekte).GetField("_ProgrammPfad_CACHE", Geo.BF).SetValue(Nothing, _GNSS_Programmpfad)
+            If _GNSS_Programmpfad_gesetzt Then GetType(Global.NorbeTia.GNSS.Globale_Objekte).GetField("_ProgrammPfad_CACHE", Geo.BF).SetValue(Nothing, _GNSS_Programmpfad)
         End Sub
 
         ''' <summary>NMEA epochs (GGA, GSA, GST, GGQ) one second apart, as gps.txt for the replay
@@ -48,7 +48,8 @@ Namespace GEOmobile
             ' The receiver reads gps.txt from NorbeTia.GNSS's program folder: here GEO mobile's.
             Dim Programm = Path.Combine(Geo.Ordner, "Programm")
             Dim Feld = GetType(Global.NorbeTia.GNSS.Globale_Objekte).GetField("_ProgrammPfad_CACHE", Geo.BF)
-            _GNSS_Programmpfad = If(Feld.GetValue(Nothing), "")
+            _GNSS_Programmpfad = Feld.GetValue(Nothing)
+            _GNSS_Programmpfad_gesetzt = True
             Feld.SetValue(Nothing, Programm)
             File.WriteAllLines(Path.Combine(Programm, "gps.txt"), NMEA)
             Geo.UI(Sub()
