@@ -16,6 +16,8 @@ Public Class ctrlPunktmatrix_GDI
         MyBase.New()
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
         BackColor = Color.White
+        ' Fills the scrolling frame: the frame's scaling is not applied a second time to the graphic.
+        Dock = DockStyle.Fill
     End Sub
 
     ''' <summary>The unzoomed graphic is as large as the visible area; the display is rebuilt for it.</summary>

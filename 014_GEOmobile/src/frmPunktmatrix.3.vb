@@ -253,6 +253,8 @@ Partial Public Class frmPunktmatrix
         ' one, leaves it off.
         _Farbe_anhand_DES = (MIDEVO_INI.INI_Wert_lesen(MIDEVO_INI.INIWert.Grafik_Farbe_anhand_DES) = "1")
 
+        ' The points handed in are read anew (the constructor's ReInit without points has used the flag up).
+        picGrafik.CtrlPunktmatrix1.Punkte_aus_Punktspeicher_ermitteln = True
         picGrafik.CtrlPunktmatrix1.ReInit(Punkte, _Letzte_Zoomstufe_wiederhergestellt, Punktwahl_Berechnungsart)
 
         _Hinzu_Button_Beschriftungen = Hinzu_Button_Beschriftungen
@@ -338,7 +340,7 @@ Partial Public Class frmPunktmatrix
 
 #Region "Events allgemein und für ribMenu"
 
-    Private Sub frmPunktmatrix_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
+    Private Sub frmPunktmatrix_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated, Me.Shown
         Try
 
             ' While this flag is set, the whole activation logic including zoom restore is

@@ -19,6 +19,8 @@ Partial Public Class frmPunktmatrix
         Einstellungen_anzeigen()
         Toolbar_Buttons_anzeigen(0)
         Maßstab_aktualisieren()
+        ' The graphic opens on the middle of the project.
+        picGrafik.CtrlPunktmatrix1.Zentriere_Mittelpunkt_der_Grafik()
     End Sub
 
     Private Sub frmPunktmatrix_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged

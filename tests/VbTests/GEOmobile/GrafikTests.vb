@@ -1,0 +1,90 @@
+Imports System.Windows.Forms
+Imports GEO_mobile
+
+Namespace GEOmobile
+    <Collection("GEO mobile")>
+    Public Class GrafikTests
+        Private Shared Function Grafik(f As frmPunktmatrix) As ctrlPunktmatrix_Basis
+            Return Geo.Element(Of ctrlPunktmatrix_Basis)(Geo.Element(Of Object)(f, "picGrafik"), "CtrlPunktmatrix1")
+        End Function
+
+        ''' <summary>Where the point lies in the visible part of the graphic (Nothing: not there).</summary>
+        Private Shared Function Bildposition(f As frmPunktmatrix, PNR As String) As Drawing.Point?
+            Dim G = Grafik(f)
+            Dim P = G.Punkte.FirstOrDefault(Function(q) q.Punktnummer = PNR)
+            If P Is Nothing Then Return Nothing
+            Dim Pos As New Drawing.Point(CInt(P.X) - Geo.Element(Of Integer)(G, "Scroll_X"), CInt(P.Y) - Geo.Element(Of Integer)(G, "Scroll_Y"))
+            If Not G.ClientRectangle.Contains(Pos) Then Return Nothing
+            Return Pos
+        End Function
+
+        ''' <summary>A tap on the point, as the finger gives it to the graphic.</summary>
+        Private Shared Sub Antippen(f As frmPunktmatrix, PNR As String)
+            Dim Pos = Bildposition(f, PNR).Value
+            Dim Maus As New MouseEventArgs(MouseButtons.Left, 1, Pos.X + 1, Pos.Y - 1, 0)
+            Geo.Rufe(Grafik(f), "OnMouseDown", Maus)
+            Geo.Rufe(Grafik(f), "OnMouseUp", Maus)
+        End Sub
+
+        ''' <summary>G24: "Grafik" opens the graphic with the project's points in view; a tap on a
+        ''' point selects it and shows its number.</summary>
+        <Fact>
+        Public Sub Grafik_zeigt_die_Punkte_und_wählt_den_angetippten()
+            Geo.Projekt_anlegen("G24", "1,100.000,200.000,0", "2,110.000,200.000,0", "3,105.000,210.000,0")
+            Dim Sichtbar As String = Nothing, Gewählt As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f)
+                                                      Sichtbar = String.Join(",", {"1", "2", "3"}.Where(Function(n) Bildposition(f, n).HasValue))
+                                                      Antippen(f, "2")
+                                                      Gewählt = Geo.Element(Of Control)(f, "LabelPNR").Text
+                                                  End Sub)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True("1,2,3" = Sichtbar, Sichtbar & " " & String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("2", Gewählt)
+        End Sub
+
+        ''' <summary>G24 in a calculation: the points M1 and M2 of the arc intersection are tapped in
+        ''' the graphic and taken with the add button; the graphic closes and the screen has them.</summary>
+        <Fact>
+        Public Sub Punktwahl_in_der_Grafik_füllt_die_Berechnung()
+            Geo.Projekt_anlegen("G24wahl", "1,100.000,200.000,0", "2,106.000,200.000,0")
+            Dim PNR As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmBogenschnitt)(Sub(f)
+                                                       Geo.Bei(Of frmPunktmatrix)(Sub(g)
+                                                                                      For Each n In {"1", "2"}
+                                                                                          Antippen(g, n)
+                                                                                          Geo.Rufe(g, "cmdHinzu_Click", Nothing, EventArgs.Empty)
+                                                                                      Next
+                                                                                  End Sub)
+                                                       Geo.Klick(f, "cmdPNR_1_Clicked")
+                                                       PNR = CStr(Geo.Element(Of Object)(f, "txtPNR_1").Value) & "/" & CStr(Geo.Element(Of Object)(f, "txtPNR_2").Value)
+                                                   End Sub)
+                       Geo.Menü(0, 7)
+                   End Sub)
+            Assert.True("1/2" = PNR, PNR & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
+
+        ''' <summary>G24: a line drawn in the graphic (line mode, tap start and end) is stored with the
+        ''' project when the graphic closes and is there when it opens again.</summary>
+        <Fact>
+        Public Sub Linie_aus_der_Grafik_bleibt_im_Projekt()
+            Geo.Projekt_anlegen("G24linie", "1,100.000,200.000,0", "2,110.000,200.000,0")
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f)
+                                                      Geo.Rufe(f, "cmdLinie_PLUS_Checked", True)
+                                                      Antippen(f, "1")
+                                                      Antippen(f, "2")
+                                                  End Sub)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Dim Linien As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f) Linien = String.Join(",", Grafik(f).Linien.Select(Function(l) l.Punkt_1_Nummer & "-" & l.Punkt_2_Nummer)))
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True("1-2" = Linien, Linien & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
+    End Class
+End Namespace
