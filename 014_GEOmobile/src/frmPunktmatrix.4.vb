@@ -414,10 +414,11 @@ Partial Public Class frmPunktmatrix
             If LSTs_geändert Then .Punkte_aus_Punktspeicher_ermitteln = True
             .Anzeige_neu_aufbauen(True)
         End With
-        PanelEinstellungen.Visible = False
+        ' The search list is asked while the settings still show (hidden with them, it is never visible).
         If lvPNR_Suche.Visible AndAlso lvPNR_Suche.SelectedItems.Count > 0 Then
             picGrafik.CtrlPunktmatrix1.Springe_zu_PNR(lvPNR_Suche.SelectedItems(0).Text, True)
         End If
+        PanelEinstellungen.Visible = False
         Maßstab_aktualisieren()
     End Sub
 

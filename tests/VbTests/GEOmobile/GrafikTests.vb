@@ -44,6 +44,26 @@ Namespace GEOmobile
             Assert.Equal("2", Gewählt)
         End Sub
 
+        ''' <summary>G24's point search (settings, last page): the number typed lists the point; OK
+        ''' selects it and brings it to the middle of the view.</summary>
+        <Fact>
+        Public Sub Punktsuche_zentriert_den_Punkt()
+            Geo.Projekt_anlegen("G24suche", "1,100.000,200.000,0", "2,110.000,200.000,0", "3,105.000,210.000,0")
+            Dim Ergebnis As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f)
+                                                      Geo.Rufe(f, "cmdEinstellungen_Click", Nothing, EventArgs.Empty)
+                                                      Geo.Element(Of Object)(f, "DetailView1").CurrentPageIndex = 2
+                                                      Geo.Rufe(Geo.Element(Of Object)(f, "txtPNR_Suche"), "CommitText", "3")
+                                                      Geo.Rufe(f, "cmdEinstellungen_OK_Click", Nothing, EventArgs.Empty)
+                                                      Dim Mitte As New Drawing.Point(Grafik(f).Width \ 2, Grafik(f).Height \ 2)
+                                                      Ergebnis = Geo.Element(Of Control)(f, "LabelPNR").Text & " " & Bildposition(f, "3").Equals(Mitte)
+                                                  End Sub)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True("3 True" = Ergebnis, Ergebnis & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
+
         ''' <summary>G24 in a calculation: the points M1 and M2 of the arc intersection are tapped in
         ''' the graphic and taken with the add button; the graphic closes and the screen has them.</summary>
         <Fact>
