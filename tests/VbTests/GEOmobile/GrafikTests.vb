@@ -106,5 +106,42 @@ Namespace GEOmobile
                    End Sub)
             Assert.True("1-2" = Linien, Linien & " " & String.Join(" | ", Geo.Meldungen))
         End Sub
+
+        ''' <summary>G25: "Projektfotos" starts the camera; the photo it saves is copied into the
+        ''' project's photo folder, listed, and after OK kept with the project.</summary>
+        <Fact>
+        Public Sub Projektfoto_wird_im_Projekt_gespeichert()
+            Geo.Projekt_anlegen("G25")
+            Dim Kamera = Path.Combine(Geo.Ordner, "Kamera")
+            Environment.SetEnvironmentVariable("NORBETIA_KAMERA_ORDNER", Kamera)
+            Dim Zeilen As Integer = -1
+            ' The dialog waits in its own loop until OK: a timer in that loop plays the camera and the user.
+            Dim Uhr As New Timer With {.Interval = 100}
+            AddHandler Uhr.Tick, Sub()
+                                     Dim Dialog = Application.OpenForms.OfType(Of MideVo_Controls.NorbeTia_OverlayForm).SelectMany(Function(f) f.Controls.OfType(Of ctrlFotos)).FirstOrDefault
+                                     If Dialog Is Nothing Then Exit Sub
+                                     If Zeilen < 0 Then
+                                         Dim Bild = Path.Combine(Geo.Ordner, "aufnahme.jpg")
+                                         Using B As New Drawing.Bitmap(64, 48)
+                                             B.Save(Bild, Drawing.Imaging.ImageFormat.Jpeg)
+                                         End Using
+                                         File.Move(Bild, Path.Combine(Kamera, "WP_0001.jpg"))
+                                         Zeilen = 0
+                                     ElseIf Dialog.Foto_Dateinamen_nach_Dialog.Count > 0 Then
+                                         Uhr.Stop()
+                                         Zeilen = Dialog.Foto_Dateinamen_nach_Dialog.Count
+                                         Geo.Rufe(Dialog, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                     End If
+                                 End Sub
+            Geo.UI(Sub()
+                       Uhr.Start()
+                       Geo.Menü(1, 8)
+                       Uhr.Dispose()
+                   End Sub)
+            Dim Fotos = Funktionen.Fotos_zum_Projekt
+            Assert.True(Zeilen = 1 AndAlso Fotos.Count = 1, Zeilen & " " & String.Join(",", Fotos) & " " & String.Join(" | ", Geo.Meldungen))
+            Assert.StartsWith("P-G25_", Fotos(0))
+            Assert.True(File.Exists(Path.Combine(Funktionen.Fotopfad_zum_aktuellen_Projekt, Fotos(0))))
+        End Sub
     End Class
 End Namespace
