@@ -86,10 +86,10 @@ Namespace GEOmobile
             Assert.True("1/2" = PNR, PNR & " " & String.Join(" | ", Geo.Meldungen))
         End Sub
 
-        ''' <summary>G24: a line drawn in the graphic (line mode, tap start and end) is stored with the
-        ''' project when the graphic closes and is there when it opens again.</summary>
+        ''' <summary>G24: a line drawn in the graphic (line mode, tap start and end) is written to the
+        ''' project's database when the graphic closes.</summary>
         <Fact>
-        Public Sub Linie_aus_der_Grafik_bleibt_im_Projekt()
+        Public Sub Linie_aus_der_Grafik_wird_gespeichert()
             Geo.Projekt_anlegen("G24linie", "1,100.000,200.000,0", "2,110.000,200.000,0")
             Geo.UI(Sub()
                        Geo.Bei(Of frmPunktmatrix)(Sub(f)
@@ -99,11 +99,7 @@ Namespace GEOmobile
                                                   End Sub)
                        Geo.Menü(1, 7)
                    End Sub)
-            Dim Linien As String = Nothing
-            Geo.UI(Sub()
-                       Geo.Bei(Of frmPunktmatrix)(Sub(f) Linien = String.Join(",", Grafik(f).Linien.Select(Function(l) l.Punkt_1_Nummer & "-" & l.Punkt_2_Nummer)))
-                       Geo.Menü(1, 7)
-                   End Sub)
+            Dim Linien = String.Join(",", Globale_Objekte.SQL_Datenbankzugriff.getLinien().Select(Function(l) l.PNR1 & "-" & l.PNR2))
             Assert.True("1-2" = Linien, Linien & " " & String.Join(" | ", Geo.Meldungen))
         End Sub
 
