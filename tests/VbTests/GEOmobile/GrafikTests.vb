@@ -53,7 +53,8 @@ Namespace GEOmobile
             Geo.UI(Sub()
                        Geo.Bei(Of frmPunktmatrix)(Sub(f)
                                                       Geo.Rufe(f, "cmdEinstellungen_Click", Nothing, EventArgs.Empty)
-                                                      Geo.Element(Of Object)(f, "DetailView1").CurrentPageIndex = 2
+                                                      Dim Ansicht = Geo.Element(Of Object)(f, "DetailView1")
+                                                      Ansicht.CurrentPageIndex = Ansicht.Pages.Count - 1
                                                       Geo.Rufe(Geo.Element(Of Object)(f, "txtPNR_Suche"), "CommitText", "3")
                                                       Geo.Rufe(f, "cmdEinstellungen_OK_Click", Nothing, EventArgs.Empty)
                                                       Dim Mitte As New Drawing.Point(Grafik(f).Width \ 2, Grafik(f).Height \ 2)
