@@ -577,7 +577,7 @@ Partial Public NotInheritable Class Funktionen
     End Sub
 
     ''' <summary>Verbindet die Auswahlhilfe-Control-Klasse mit eine Funktion die aus dem Dialogkontext geschlossen wird</summary>
-    Private Shared Sub _myAuswahlhilfe_Fenster_geschlossen()
+    Private Shared Sub _myAuswahlhilfe_Fenster_geschlossen() Handles _myAuswahlhilfe.Fenster_geschlossen
         ' OK takes the chosen label, and any other result leaves the empty string; both end the
         ' wait loop.
         If _myAuswahlhilfe.DialogResult = Windows.Forms.DialogResult.OK Then _myAuswahlhilfe_getroffene_Auswahl = _myAuswahlhilfe.Gewählte_Bezeichnung()
