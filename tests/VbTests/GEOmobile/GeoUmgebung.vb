@@ -200,8 +200,7 @@ Namespace GEOmobile
 
         Private Sub Uhr_Tick_Formulare()
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                ' A form shown again (frmParameter is kept and reopened) runs a script that waits for its type.
-                If f.IsDisposed OrElse Not f.Visible OrElse (_Gesehen.Contains(f) AndAlso Not _Skripte.Any(Function(s) s.Key Is f.GetType)) Then Continue For
+                If f.IsDisposed OrElse Not f.Visible OrElse _Gesehen.Contains(f) Then Continue For
                 If f.GetType.Name = "MessageBoxForm" AndAlso f.GetType.GetField("_items", BF) IsNot Nothing Then
                     _Gesehen.Add(f)
                     Dim Items = DirectCast(f.GetType.GetField("_items", BF).GetValue(f), Array)

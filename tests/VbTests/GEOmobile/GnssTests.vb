@@ -58,8 +58,6 @@ Namespace GEOmobile
                                                     Wählen(f, "cmbGNSS_Antenne", "Antennendummy (Datei)", "cmbGNSS_Antenne_Changed")
                                                     Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
                                                 End Sub)
-                       ' The menu shows the settings form that the new project already used.
-                       DirectCast(GetType(Geo).GetField("_Gesehen", Geo.BF).GetValue(Nothing), HashSet(Of Form)).Remove(Globale_Objekte.myfrmParameter)
                        Geo.Menü(1, 3)
                    End Sub)
         End Sub
