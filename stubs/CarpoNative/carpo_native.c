@@ -132,6 +132,15 @@ EXPORT void CSharp_BrimetoBrasatecCommon_ISensorProxy_addConnectionStateChangedL
 EXPORT void CSharp_BrimetoBrasatecCommon_ISensorProxy_removeConnectionStateChangedListener(carpo_object *self, carpo_object *l) { (void)self; (void)l; }
 
 /* ---- connection ---- */
+/* The Carpo drivers' own code and metadata (001, 002, 008, 011, 028) name no connection type, so
+ * a sensor's list of supported connection types is empty. */
+EXPORT carpo_object *CSharp_BrimetoBrasatecCommon_ISensorProxy_listSupportedConnectionTypes(carpo_object *sensor)
+{
+    (void)sensor;
+    return new_object(OBJ_VECTOR, NULL);
+}
+EXPORT unsigned int CSharp_BrimetoBrasatecCommon_ConnectionTypeVector_size(carpo_object *self) { (void)self; return 0; }
+
 EXPORT carpo_object *CSharp_BrimetoBrasatecCommon_new_IConnectionParameterVector__SWIG_0(void) { return new_object(OBJ_VECTOR, NULL); }
 EXPORT unsigned int CSharp_BrimetoBrasatecCommon_IConnectionParameterVector_size(carpo_object *self) { (void)self; return 0; }
 
@@ -187,6 +196,13 @@ static void delete_object(carpo_object *o)
     free(o);
 }
 
+/* The driver frees the sensor it created. */
+EXPORT void CSharp_BrimetoBrasatecCommon_IDriverProxy_destroySensor(carpo_object *driver, carpo_object *sensor)
+{
+    (void)driver;
+    delete_object(sensor);
+}
+
 #define DELETE_FUNCTION(type) EXPORT void CSharp_BrimetoBrasatecCommon_delete_##type(carpo_object *o) { delete_object(o); }
 DELETE_FUNCTION(IApplicationLicenseProxy)
 DELETE_FUNCTION(IConnectionStateChangedListenerProxy)
@@ -194,6 +210,7 @@ DELETE_FUNCTION(IDriverProxy)
 DELETE_FUNCTION(IDriverInformationProxy)
 DELETE_FUNCTION(ISensorProxy)
 DELETE_FUNCTION(IConnectionParameterVector)
+DELETE_FUNCTION(ConnectionTypeVector)
 DELETE_FUNCTION(ConnectionSettingsProxy)
 DELETE_FUNCTION(IDriverManagerProxy)
 DELETE_FUNCTION(IConnectionParameterProxy)

@@ -2,6 +2,8 @@
  * (034's CloudScanner writes scan points through it). The original writes the vendor's cloud
  * format; this one writes the same points as text, one "x y z r g b i" line per point, into the
  * file the writer is created with. */
+#define _GNU_SOURCE
+#include <locale.h>
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -59,12 +61,16 @@ int32_t CSharp_RWCXCloudWriter_AddPointToCloud(void *cloudWriter, void *pointLis
     CloudWriter *w = cloudWriter;
     PointList *l = pointList;
     if (!w || !w->file || !l) return 0;
-    for (size_t k = 0; k < l->count; k++) {
+    /* The numbers get a decimal point whatever the process locale (Mono sets it from LANG). */
+    locale_t c_numeric = newlocale(LC_NUMERIC_MASK, "C", (locale_t)0), previous = uselocale(c_numeric);
+    int ok = 1;
+    for (size_t k = 0; ok && k < l->count; k++) {
         Point *p = &l->items[k];
-        if (fprintf(w->file, "%.6f %.6f %.6f %u %u %u %u\n", p->x, p->y, p->z, p->r, p->g, p->b, p->i) < 0)
-            return 0;
+        ok = fprintf(w->file, "%.6f %.6f %.6f %u %u %u %u\n", p->x, p->y, p->z, p->r, p->g, p->b, p->i) >= 0;
     }
-    return fflush(w->file) == 0;
+    uselocale(previous);
+    freelocale(c_numeric);
+    return ok && fflush(w->file) == 0;
 }
 
 void *CSharp_new_PointList(void)

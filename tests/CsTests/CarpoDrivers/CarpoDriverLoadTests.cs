@@ -74,16 +74,36 @@ namespace CsTests.CarpoDrivers
 
         /// <summary>
         /// The Focus30 driver created behind a licence the test makes (the driver's own
-        /// constructor, as the DriverManager calls it once a licence is found), and its sensor.
+        /// constructor, as the DriverManager calls it once a licence is found).
         /// </summary>
-        private static ISensor CreateLicensedFocus30Sensor()
+        private static IDriver CreateLicensedFocus30Driver()
         {
             Type driverType = Assembly.LoadFrom(Path.Combine(ProgramDirectory, "lib", "brasatec", "Drivers", "Brimeto.Brasatec.Driver.CarpoBased.Driver.Focus30.Windows.dll"))
                 .GetTypes().Single(t => typeof(IDriver).IsAssignableFrom(t) && !t.IsAbstract);
             var constructor = driverType.GetConstructor(BindingFlags.Instance | BindingFlags.NonPublic, null, new[] { typeof(IApplicationLicense) }, null);
 
-            var driver = (IDriver)constructor.Invoke(new object[] { new TestLicense() });
-            return driver.CreateSensor();
+            return (IDriver)constructor.Invoke(new object[] { new TestLicense() });
+        }
+
+        private static ISensor CreateLicensedFocus30Sensor()
+        {
+            return CreateLicensedFocus30Driver().CreateSensor();
+        }
+
+        /// <summary>
+        /// GEO mobile asks the sensor for its connection types before it connects and removes the
+        /// sensor when it closes the link (019 Funktionen_Brimeto_TPSDK); the driver's code names
+        /// no connection type.
+        /// </summary>
+        [Fact]
+        public void Focus30_BehindALicence_ListsItsConnectionTypesAndItsSensorIsRemoved()
+        {
+            IDriver driver = CreateLicensedFocus30Driver();
+            ISensor sensor = driver.CreateSensor();
+
+            Assert.Empty(sensor.ListSupportedConnectionTypes());
+            driver.RemoveSensor(sensor);
+            driver.Dispose();
         }
 
         [Fact]
