@@ -580,7 +580,8 @@ Public Module Funktionen
     End Function
 
     Public Function ist_gültiger_Dateiname(ByVal Dateiname As String) As Boolean
-        If String.IsNullOrWhiteSpace(Dateiname) Then Return False
+        ' An empty name passes: its callers read it as a cancelled input box.
+        If String.IsNullOrWhiteSpace(Dateiname) Then Return Dateiname = ""
         Return Dateiname.IndexOfAny(Path.GetInvalidFileNameChars) < 0
     End Function
 

@@ -64,11 +64,12 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
             .PP1 = _PP1
             .PP2 = _PP2
 
-            If _Punkt_Höhen(0) IsNot Nothing AndAlso _Punkt_Höhen(1) IsNot Nothing AndAlso _Punkt_Höhen(2) IsNot Nothing AndAlso _Punkt_Höhen(3) IsNot Nothing Then
+            ' In Lotfußpunkt_Modus line 2 is a single point: the height comes from line 1 alone.
+            If Lotfußpunkt_Modus = False AndAlso _Punkt_Höhen(0) IsNot Nothing AndAlso _Punkt_Höhen(1) IsNot Nothing AndAlso _Punkt_Höhen(2) IsNot Nothing AndAlso _Punkt_Höhen(3) IsNot Nothing Then
                 .m_HöhenOption = Geradenschnitt.HöhenOptionen.Beide_Geraden
             ElseIf _Punkt_Höhen(0) IsNot Nothing AndAlso _Punkt_Höhen(1) IsNot Nothing Then
                 .m_HöhenOption = Geradenschnitt.HöhenOptionen.nur_Gerade_1
-            ElseIf _Punkt_Höhen(2) IsNot Nothing AndAlso _Punkt_Höhen(3) IsNot Nothing Then
+            ElseIf Lotfußpunkt_Modus = False AndAlso _Punkt_Höhen(2) IsNot Nothing AndAlso _Punkt_Höhen(3) IsNot Nothing Then
                 .m_HöhenOption = Geradenschnitt.HöhenOptionen.nur_Gerade_2
             Else
                 .m_HöhenOption = Geradenschnitt.HöhenOptionen.keine_Geraden

@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports GEO_mobile
 
 Namespace GEOmobile
@@ -112,6 +113,31 @@ Namespace GEOmobile
                    End Sub)
             Assert.True("G2Rest" = Globale_Objekte.Projektname, String.Join(" | ", Geo.Meldungen))
             Assert.NotNull(Funktionen.Ermittle_Punkt_zu_PNR("1", -1))
+        End Sub
+        ''' <summary>G2: "Abbrechen" in the new project's name box cancels: no project is made and no
+        ''' "ungültige Zeichen" shows. Should the box come again, its second script enters the open
+        ''' project's name, which "Abbrechen" on "bereits vorhanden" ends, so the test fails, not hangs.</summary>
+        <Fact>
+        Public Sub Neues_Projekt_abbrechen()
+            Geo.Projekt_anlegen("G2Da")
+            Dim Daten = Globale_Objekte.DatenPfad
+            Dim Vorher = Directory.GetFiles(Daten, "*.db").Length
+            Dim Box = Function(f As Form) f.Controls.OfType(Of ctrlInputbox).First
+            Geo.UI(Sub()
+                       Geo.Menü(1, 0)
+                       Geo.Bei(Of MideVo_Controls.NorbeTia_OverlayForm)(Sub(f) Geo.Rufe(Box(f), "cmdAbbrechen_Click", Nothing, EventArgs.Empty))
+                       Geo.Bei(Of MideVo_Controls.NorbeTia_OverlayForm)(Sub(f)
+                                                                            Geo.Element(Of TextBox)(Box(f), "TextBox1").Text = "G2Da"
+                                                                            Geo.Rufe(Box(f), "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                                        End Sub)
+                       Geo.Antwort("bereits vorhanden", 1)
+                       Geo.Rufe(Globale_Objekte.myfrmMain, "cmdProjekt_neu_Click", Nothing, EventArgs.Empty)
+                   End Sub)
+            Dim Meldungen = String.Join(" | ", Geo.Meldungen)
+            Geo.Leeren()
+            Assert.True(Meldungen = "", Meldungen)
+            Assert.Equal(Vorher, Directory.GetFiles(Daten, "*.db").Length)
+            Assert.Equal("G2Da", Globale_Objekte.Projektname)
         End Sub
     End Class
 End Namespace

@@ -102,6 +102,30 @@ Namespace GEOmobile
             Assert.StartsWith("105,000   200,000", YX)
         End Sub
 
+        ''' <summary>G11 perpendicular foot: after the lines 1-2 and 3-4 (all with heights), point 3 is
+        ''' made "Lotpunkt" through its choice list and given point 5 (Y 110, X 200). Its foot on 1 (Y 100,
+        ''' X 200, Z 50) to 2 (Y 110, X 210, Z 60) lies half-way at Y 105, X 205 with line 1's height 55.</summary>
+        <Fact>
+        Public Sub Lotfußpunkt_Höhe_aus_Gerade_1()
+            Geo.Projekt_anlegen("G11Lot", "1,100.000,200.000,50.000", "2,110.000,210.000,60.000", "3,100.000,210.000,40.000", "4,110.000,200.000,70.000", "5,110.000,200.000,80.000")
+            Dim YXZ As String = Nothing, Lot As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmGeraden_Parallelen_Schnitt)(Sub(f)
+                                                                     For i = 1 To 4
+                                                                         Geo.Eingabe(f, "txtPNR_" & i, CStr(i))
+                                                                     Next
+                                                                     Geo.Antwort("Punkt 3 verwenden als", 1)
+                                                                     Geo.Rufe(f, "cmdPNR_3_Rechtsklick_Rechtsklick", Geo.Element(Of Object)(f, "cmdPNR_3_Rechtsklick"))
+                                                                     Geo.Eingabe(f, "txtPNR_3", "5")
+                                                                     YXZ = CStr(Geo.Element(Of Object)(f, "lbYXZ").Value)
+                                                                     Lot = CStr(Geo.Element(Of Object)(f, "lbN_3_4").Value)
+                                                                 End Sub)
+                       Geo.Menü(0, 5)
+                   End Sub)
+            Assert.True("105,000   205,000   55,000" = YXZ, YXZ & " " & String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("7,071", Lot)
+        End Sub
+
         ''' <summary>G12: the line 1-2 (X 200) cuts the circle of radius 5 about 3 (Y 105, X 203) at
         ''' Y 101 and Y 109.</summary>
         <Fact>
