@@ -11,8 +11,9 @@ namespace BuildInfo
 {
     /// <summary>
     /// Simulated RTK driver: answers capability queries with fixed lists, builds settings objects
-    /// filled with sample data, and moves SurveyState through Converging, InSurvey, Ending and Idle
-    /// while driving the sensor's simulator.
+    /// filled with sample data, and moves SurveyState through Converging (then CollectingBaseData
+    /// with the external-correction link), InSurvey, Ending and Idle while driving the sensor's
+    /// simulator.
     /// </summary>
     internal class MockRtkDriver : BrasatecRtkBase
     {
@@ -83,6 +84,7 @@ namespace BuildInfo
             yield return LinkParameterType.InternalModemSettings;
             yield return LinkParameterType.InternalRadioSettings;
             yield return LinkParameterType.RTXSatelliteSettings;
+            yield return LinkParameterType.ExternalCorrectionData;
         }
 
         /// <summary>
@@ -206,6 +208,9 @@ namespace BuildInfo
                     return new LinkParameterInternalBluetoothSettings(); 
                 case LinkParameterType.RTXSatelliteSettings:
                     return new LinkParameterRTXSatelliteSettings();
+                case LinkParameterType.ExternalCorrectionData:
+                    // The receiver reports each chunk of correction data it is given.
+                    return new LinkParameterExternalCorrectionDataSettings((data, length) => OnRtkDataReceived(length), () => { });
                 default:
                     // Only reached for types that pass IsSupported but are not built here.
                     throw new ArgumentException("Invalid link parameter type.", "link parameter type");
@@ -297,6 +302,10 @@ namespace BuildInfo
                     corrSource.RequestMountPoint(() => MockMountpointList.MountPointLists("ITRF_2008"));
                 }
             }
+
+            // With the external-correction link, base data comes from the caller while the station is set.
+            if (settings.LinkParameter is LinkParameterExternalCorrectionDataSettings)
+                SurveyState = Brimeto.Brasatec.Interfaces.Gnss.Rtk.SurveyState.CollectingBaseData;
 
             // The reference station is chosen by the enum name of the source type, so renaming an
             // enum member changes which station the simulator is asked for. CorrectionDataSource
