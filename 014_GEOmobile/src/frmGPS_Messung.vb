@@ -105,7 +105,8 @@ Partial Public Class frmGPS_Messung
     ' Variable zum Event-Handling bei berechtigten bzw. ungewollten Auslösungen durch CheckedChanged_Invokes oder Klicks
     Private _Verarbeite_Tastendruck As Boolean
     Private _Position_aktuell As Integer
-    Private _GPS_Punkte As List(Of GPS_Punkt) = New List(Of GPS_Punkt)
+    ' Never empty, from the start: Load lets a close in (DoEvents) before Leeren sets the first point.
+    Private _GPS_Punkte As List(Of GPS_Punkt) = New List(Of GPS_Punkt) From {New GPS_Punkt(0)}
 
 #Region "Berechnung bearbeiten"
     ''' <summary>

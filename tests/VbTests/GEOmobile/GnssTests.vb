@@ -102,6 +102,25 @@ Namespace GEOmobile
             Return Epochen
         End Function
 
+        ''' <summary>G9, G30: on a new project with the default settings (no receiver) the GNSS tile's
+        ''' screen closes without an exception or error box, also when the close comes while its Load
+        ''' still runs (its first DoEvents takes the close queued before the tap), and the menu is
+        ''' back.</summary>
+        <Fact>
+        Public Sub Schließen_auf_neuem_Projekt_ohne_Empfänger()
+            Geo.Projekt_anlegen("G9Neu")
+            Dim Bildschirm As frmGPS_Messung = Nothing
+            Geo.UI(Sub()
+                       Globale_Objekte.myfrmMain.BeginInvoke(New MethodInvoker(Sub()
+                                                                                   Bildschirm = Globale_Objekte.myfrmGPSMessung
+                                                                                   Bildschirm.Close()
+                                                                               End Sub))
+                       Geo.Menü(0, 3)
+                   End Sub)
+            Assert.Empty(Geo.Meldungen)
+            Assert.False(Bildschirm.Visible)
+        End Sub
+
         ''' <summary>G9: point 100 measured through the GNSS screen with the replay receiver is
         ''' stored in the project's ETRS89/UTM 32 at the mean of its 15 epochs (E 32314027,081,
         ''' N 5710717,429 for 51° 31,015287' N 6° 19,173257' E), at the ellipsoidal height 72,201 m
