@@ -386,7 +386,10 @@ Partial Public Class frmMain
                     ' Moves the item by removing it from the BindingSource and inserting it one
                     ' place lower. For example, with five items, index 2 is removed, leaving four,
                     ' and is reinserted at 3, so it swaps with its former neighbour. The range
-                    ' relies on cmdRunter being enabled only above the last data row.
+                    ' relies on cmdRunter being enabled only above the last data row. The grid
+                    ' edits on enter: clearing its current cell first ends the edit, as an open
+                    ' editor would write its old text into the moved rows (Mono).
+                    DataGrid.CurrentCell = Nothing
                     binding.RemoveAt(intPos)
                     intPos = intPos + 1
                     binding.Insert(intPos, availableItem)
@@ -403,6 +406,7 @@ Partial Public Class frmMain
                     Dim binding As BindingSource = DataGrid.DataSource
                     Dim intPos As Integer = DataGrid.CurrentRow.Index
                     Dim availableItem As Object = binding(intPos)
+                    DataGrid.CurrentCell = Nothing
                     binding.RemoveAt(intPos)
                     intPos = intPos + 1
                     binding.Insert(intPos, availableItem)
@@ -428,6 +432,7 @@ Partial Public Class frmMain
                     Dim availableItem As Object = binding(intPos)
                     ' Mirrors the downward move: the item is removed and reinserted one place
                     ' higher, which cmdHoch allows only below the first row.
+                    DataGrid.CurrentCell = Nothing
                     binding.RemoveAt(intPos)
                     intPos = intPos - 1
                     binding.Insert(intPos, availableItem)
@@ -440,6 +445,7 @@ Partial Public Class frmMain
                     Dim binding As BindingSource = DataGrid.DataSource
                     Dim intPos As Integer = DataGrid.CurrentRow.Index
                     Dim availableItem As Object = binding(intPos)
+                    DataGrid.CurrentCell = Nothing
                     binding.RemoveAt(intPos)
                     intPos = intPos - 1
                     binding.Insert(intPos, availableItem)

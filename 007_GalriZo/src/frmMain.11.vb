@@ -27,7 +27,9 @@ Partial Public Class frmMain
         Try
             ' The import replaces the symbol code list: the list behind the grid is cleared, as the
             ' bound grid's Rows.Clear does on .NET (Mono's grid clears only its rows); the grid
-            ' shows the new list at ResetBindings below.
+            ' shows the new list at ResetBindings below. The edit in the grid is ended first: an open
+            ' editor would write its old value into the new list (Mono).
+            DataGridView_SY.EndEdit()
             _Symbolcodes.Clear()
 
             Dim Datei As New FileInfo(Importdatei)

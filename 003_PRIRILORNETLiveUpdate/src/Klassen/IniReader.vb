@@ -9,7 +9,11 @@ Namespace Klassen
         Private ReadOnly _Daten As IniParser.Model.IniData
 
         Public Sub New(Pfad As String)
-            _Daten = New IniParser.Model.IniDataCaseInsensitive(New IniParser.FileIniDataParser().ReadFile(Pfad))
+            ' The parser's own setting makes sections and keys match ignoring case (a copy into
+            ' IniDataCaseInsensitive did so for the sections only).
+            Dim Parser As New IniParser.FileIniDataParser()
+            Parser.Parser.Configuration.CaseInsensitive = True
+            _Daten = Parser.ReadFile(Pfad)
         End Sub
 
         Public Function ReadString(Abschnitt As String, Schlüssel As String, Standardwert As String) As String

@@ -205,6 +205,44 @@ Namespace GalriZoTests
             Assert.Equal({"Lizenz erfolgreich aktualisiert."}, Dialoge.Meldungen.ToArray())
         End Sub
 
+        ''' <summary>
+        ''' Shows the form with the list of this tab open and the cell of the given row selected: the
+        ''' grids edit on enter, so the cell's editor is open, as after a click into the row. The list
+        ''' is enabled as the form's timer does once the files are loaded.
+        ''' </summary>
+        Private Function Liste_zeigen(Reiter As String, Grid As String, Zeile As Integer) As DataGridView
+            Form.Show()
+            CType(Element("TabControl2"), TabControl).SelectedTab = Element("Tab_Einrichtung")
+            CType(Element("TabControl1"), TabControl).SelectedTab = Element(Reiter)
+            Dim Liste As DataGridView = Element(Grid)
+            Liste.Enabled = True
+            Liste.Focus()
+            Liste.CurrentCell = Liste.Rows(Zeile).Cells(0)
+            Liste.Rows(Zeile).Selected = True
+            Application.DoEvents()
+            Return Liste
+        End Function
+
+        <Fact>
+        Public Sub Zeile_hoch_und_Symbolcode_Import_bei_offenem_Zelleditor()
+            File.WriteAllText(Path.Combine(Parameterordner, "Meßstapel.xml"),
+                "<?xml version=""1.0""?>" & vbLf & "<ArrayOfMeßstapel><Meßstapel><Name>Stapel West</Name></Meßstapel>" &
+                "<Meßstapel><Name>Stapel Ost</Name></Meßstapel><Meßstapel><Name>Stapel Nord</Name></Meßstapel></ArrayOfMeßstapel>")
+            Dim Liste = Liste_zeigen("TabPage_Meßstapel_XML", "DataGridView_Meßstapel", 1)
+            Assert.True(Liste.IsCurrentCellInEditMode)
+            Aufruf("cmdHoch_Click", Nothing, EventArgs.Empty)
+            Aufruf("cmdOK_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"Stapel Ost", "Stapel West", "Stapel Nord"}, XDocument.Load(Path.Combine(Parameterordner, "Meßstapel.xml")).Descendants("Name").Select(Function(x) x.Value).ToArray())
+
+            Liste = Liste_zeigen("TabPage_SY_XML", "DataGridView_SY", 0)
+            Assert.True(Liste.IsCurrentCellInEditMode)
+            Dialoge.Dateiname = Path.Combine(Ordner, "SY.par")
+            File.WriteAllText(Dialoge.Dateiname, "SY,501,Pegel" & vbLf & "SY,502,Schacht" & vbLf)
+            Aufruf("cmdImport_Click", Nothing, EventArgs.Empty)
+            Aufruf("cmdOK_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"501", "502"}, XDocument.Load(Path.Combine(Parameterordner, "SY.xml")).Descendants("Wert").Select(Function(x) x.Value).ToArray())
+        End Sub
+
     End Class
 
     ''' <summary>

@@ -10,9 +10,10 @@ Namespace LiveUpdateTests
 
     ''' <summary>
     ''' Runs "NorbeTia Tablet Update.exe silent" (as GalriZo starts it) in a folder of its own. Its
-    ''' proxy.ini points at a proxy on 127.0.0.1 that this test runs: it answers the CONNECT for the
-    ''' update server with TLS under a certificate from a CA of the test (trusted only in the child's
-    ''' own HOME) and serves Version.txt and glu5.xex.
+    ''' proxy.ini (its keys capitalised: they are read ignoring case) points at a proxy on 127.0.0.1
+    ''' that this test runs: it answers the CONNECT for the update server with TLS under a
+    ''' certificate from a CA of the test (trusted only in the child's own HOME) and serves
+    ''' Version.txt and glu5.xex.
     ''' </summary>
     Public Class LiveUpdateTests
         Implements IDisposable
@@ -46,7 +47,7 @@ Namespace LiveUpdateTests
 
             Listener.Start()
             Dim Port As Integer = CType(Listener.LocalEndpoint, IPEndPoint).Port
-            File.WriteAllText(Path.Combine(Programmordner, "proxy.ini"), "[Proxy]" & vbLf & "adresse=127.0.0.1" & vbLf & "port=" & Port & vbLf)
+            File.WriteAllText(Path.Combine(Programmordner, "proxy.ini"), "[Proxy]" & vbLf & "Adresse=127.0.0.1" & vbLf & "Port=" & Port & vbLf)
             Dim Annehmen As New Threading.Thread(AddressOf Proxy) With {.IsBackground = True}
             Annehmen.Start()
         End Sub
@@ -199,7 +200,8 @@ Namespace LiveUpdateTests
             Assert.Equal(File.ReadAllBytes(glu5), File.ReadAllBytes(Path.Combine(Programmordner, "glu5.exe")))
             Dim Marke As String = Path.Combine(Programmordner, "glu5_ran.txt")
             Dim Uhr = Stopwatch.StartNew()
-            While Not File.Exists(Marke) AndAlso Uhr.ElapsedMilliseconds < 30000
+            ' The file exists a moment before glu5 has written it.
+            While (Not File.Exists(Marke) OrElse New FileInfo(Marke).Length = 0) AndAlso Uhr.ElapsedMilliseconds < 30000
                 Threading.Thread.Sleep(200)
             End While
             Assert.Equal("prog=geointtab", File.ReadAllText(Marke))

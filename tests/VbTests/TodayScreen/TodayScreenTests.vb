@@ -3,10 +3,11 @@ Imports System.Diagnostics
 Namespace TodayScreenTests
 
     ''' <summary>
-    ''' A tap on the Today-screen item on a device without NorbeTia. The item searches the whole device
-    ''' from its root, so the tap runs in a root of its own (a mount namespace with /usr, /etc, /dev, a
-    ''' fresh /proc and the X socket, through unshare and chroot), hosted by a small program that puts
-    ''' the item on a form, taps it and reports the message box's text.
+    ''' A tap on the Today-screen item, on a device without NorbeTia and on one with it. The item
+    ''' searches the whole device from its root, so the tap runs in a root of its own (a mount
+    ''' namespace with /usr, /etc, /dev, a fresh /proc and the X socket, through unshare and chroot),
+    ''' hosted by a small program that puts the item on a form, taps it, reports the message box's
+    ''' text and waits for the programs that the tap started.
     ''' </summary>
     Public Class TodayScreenTests
         Implements IDisposable
@@ -23,14 +24,16 @@ Namespace TodayScreenTests
             "    if (fi != null) { Console.WriteLine(""MSG:"" + fi.GetValue(f)); t.Stop(); f.Close(); return; } } };" & vbLf &
             "  t.Start();" & vbLf &
             "  typeof(Control).GetMethod(""OnClick"", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(item, new object[] { EventArgs.Empty });" & vbLf &
+            "  foreach (var p in System.Diagnostics.Process.GetProcesses()) if (p.Id != System.Diagnostics.Process.GetCurrentProcess().Id) p.WaitForExit();" & vbLf &
             "} }"
 
         Public Sub Dispose() Implements IDisposable.Dispose
             Directory.Delete(Ordner, True)
         End Sub
 
-        <Fact>
-        Public Sub Tippen_ohne_installiertes_NorbeTia_endet_mit_Meldung()
+        ''' <summary>Taps the item in its own root, whose folder /app holds the item and its host, and
+        ''' the files that <paramref name="Anlegen"/> puts there; returns the host's output.</summary>
+        Private Function Tippen(Anlegen As Action(Of String)) As String
             Dim Wurzel As String = Path.Combine(Ordner, "root")
             For Each d In {"usr", "etc", "dev", "proc", "tmp/.X11-unix", "app"}
                 Directory.CreateDirectory(Path.Combine(Wurzel, d))
@@ -43,6 +46,7 @@ Namespace TodayScreenTests
                 Dim Parameter As New CodeDom.Compiler.CompilerParameters({"System.dll", "System.Windows.Forms.dll"}) With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(Wurzel, "app", "TapHost.exe")}
                 Assert.False(Compiler.CompileAssemblyFromSource(Parameter, Host).Errors.HasErrors)
             End Using
+            Anlegen(Path.Combine(Wurzel, "app"))
             Dim Xauth As String = Environment.GetEnvironmentVariable("XAUTHORITY")
             If Not String.IsNullOrEmpty(Xauth) AndAlso File.Exists(Xauth) Then File.Copy(Xauth, Path.Combine(Wurzel, "tmp", "xauth"))
             Dim Skript As String = Path.Combine(Ordner, "tap.sh")
@@ -59,8 +63,28 @@ Namespace TodayScreenTests
                 Ausgabe = p.StandardOutput.ReadToEnd()
                 Assert.True(p.WaitForExit(120000))
             End Using
+            Return Ausgabe
+        End Function
 
-            Assert.Contains("MSG:NorbeTia nicht gefunden!", Ausgabe)
+        <Fact>
+        Public Sub Tippen_ohne_installiertes_NorbeTia_endet_mit_Meldung()
+            Assert.Contains("MSG:NorbeTia nicht gefunden!", Tippen(Sub(App) Return))
+        End Sub
+
+        ' The launcher beside "geo mobile.exe", under the file name the build gives it (010), here
+        ' a program that notes its start.
+        <Fact>
+        Public Sub Tippen_startet_den_Starter_neben_geo_mobile()
+            Dim Starter As String = Path.GetFileName(GetType(Global.Start.frmSplash).Assembly.Location)
+            Dim Ausgabe = Tippen(Sub(App)
+                                     File.WriteAllText(Path.Combine(App, "geo mobile.exe"), "")
+                                     Using Compiler As New Microsoft.CSharp.CSharpCodeProvider()
+                                         Dim Parameter As New CodeDom.Compiler.CompilerParameters() With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(App, Starter)}
+                                         Assert.False(Compiler.CompileAssemblyFromSource(Parameter, "class S { static void Main() { System.IO.File.WriteAllText(""/tmp/gestartet"", ""ja""); } }").Errors.HasErrors)
+                                     End Using
+                                 End Sub)
+            Assert.DoesNotContain("MSG:", Ausgabe)
+            Assert.Equal("ja", File.ReadAllText(Path.Combine(Ordner, "root", "tmp", "gestartet")))
         End Sub
 
     End Class
