@@ -1,5 +1,5 @@
 ''' <summary>
-''' Entry for the launcher Start.exe (010): it shows its splash, switches to full screen and then runs
+''' Entry for the launcher start.exe (010): it shows its splash, switches to full screen and then runs
 ''' GEO mobile's own start-up in its process.
 ''' </summary>
 Public NotInheritable Class Start_EXE_Hilfsklasse
