@@ -138,10 +138,8 @@ Public Class ctrlBitteWarten
     Private Sub Aktualisieren_Stop()
         _Aktualisieren_aktiv = False
 
-        If _Thread_Refresh_Marquee IsNot Nothing Then
-            _Thread_Refresh_Marquee.Abort()
-            _Thread_Refresh_Marquee = Nothing
-        End If
+        ' The thread is not aborted (an abort lands wherever it runs): it ends after its pause.
+        _Thread_Refresh_Marquee = Nothing
 
     End Sub
 
@@ -151,21 +149,24 @@ Public Class ctrlBitteWarten
 
                 Threading.Thread.Sleep(200)
 
-                If ist_Abbruch_möglich Then
-                    Cursor_Default()
-                End If
-
-                Me.Refresh()
-                Me.Invalidate()
-                Me.Update()
-
-                System.Windows.Forms.Application.DoEvents()
+                ' A stopped or replaced thread ends here. The redraw runs on the overlay's window
+                ' thread: drawn from this thread it raced that thread's own drawing under Mono.
+                If Threading.Thread.CurrentThread IsNot _Thread_Refresh_Marquee Then Exit Do
+                BeginInvoke(New MethodInvoker(AddressOf Aktualisieren_Anzeige))
             Loop
 
         Catch ex As Exception
 
         End Try
 
+    End Sub
+
+    Private Sub Aktualisieren_Anzeige()
+        If ist_Abbruch_möglich Then
+            Cursor_Default()
+        End If
+
+        Me.Refresh()
     End Sub
 
     Public Sub Stoppen()
