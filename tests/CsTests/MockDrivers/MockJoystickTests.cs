@@ -28,7 +28,8 @@ namespace CsTests.MockDrivers
                 var after = idleAngles.GetIdleAngles();
 
                 Assert.True(after.HorizontalAngle - before.HorizontalAngle > 4 * Degree, "Hz did not turn");
-                Assert.Equal(before.VerticalAngle, after.VerticalAngle, 4);
+                // The mock adds up to 0.00005° of noise to each axis on every tick: V keeps within 1e-4 rad.
+                Assert.InRange(after.VerticalAngle - before.VerticalAngle, -1e-4, 1e-4);
             }
         }
     }
