@@ -1,4 +1,4 @@
-Imports System.Globalization
+﻿Imports System.Globalization
 Imports System.IO.Compression
 Imports System.Reflection
 Imports System.Threading
@@ -31,6 +31,8 @@ Namespace GalriZoTests
             Assert.Equal(Path.GetDirectoryName(GetType(GalriZo.frmMain).Assembly.Location), Programmordner)
             Parameterordner = Path.Combine(Programmordner, "Parameter")
             Datenordner = Path.Combine(Directory.GetParent(Programmordner).FullName, "Daten")
+            ' Each test starts with only its own lists (the build copies GEO mobile's into the folder).
+            If Directory.Exists(Parameterordner) Then Directory.Delete(Parameterordner, True)
             Directory.CreateDirectory(Parameterordner)
             Directory.CreateDirectory(Ordner)
             File.WriteAllText(Path.Combine(Parameterordner, "SY.xml"),
@@ -255,6 +257,7 @@ Namespace GalriZoTests
         Public ReadOnly Meldungen As New List(Of String)
         Public Dateiname As String
         Private WithEvents Takt As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+        Private _Klick_läuft As Boolean
 
         Private Sub Takt_Tick(sender As Object, e As EventArgs) Handles Takt.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -262,12 +265,26 @@ Namespace GalriZoTests
                     Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                     Dim Knöpfe As MessageBoxButtons = f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                     f.DialogResult = If(Knöpfe = MessageBoxButtons.YesNo OrElse Knöpfe = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK)
-                ElseIf f.Modal AndAlso Dateiname IsNot Nothing Then
+                ElseIf f.Modal AndAlso Dateiname IsNot Nothing AndAlso Not _Klick_läuft Then
                     Dim Namensfeld = Steuerelemente(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim Knopf = Steuerelemente(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
                     If Namensfeld IsNot Nothing AndAlso Knopf IsNot Nothing Then
-                        Namensfeld.Text = Dateiname
-                        Knopf.PerformClick()
+                        ' Clicked from the message loop, not inside the tick: a message box that the
+                        ' click opens is answered by the next tick (a tick does not run while the last
+                        ' one has not returned). As a user would, the file's folder is opened first:
+                        ' Mono's dialog starts in ~/Desktop, and while the folder it shows does not
+                        ' exist its CheckPathExists refuses every name.
+                        Dim Ansicht = Steuerelemente(f).First(Function(c) c.GetType().Name = "MWFFileView")
+                        _Klick_läuft = True
+                        f.BeginInvoke(New MethodInvoker(Sub()
+                                                            Try
+                                                                Ansicht.GetType().GetMethod("ChangeDirectory", {GetType(Object), GetType(String)}).Invoke(Ansicht, {Nothing, Path.GetDirectoryName(Dateiname)})
+                                                                Namensfeld.Text = Dateiname
+                                                                Knopf.PerformClick()
+                                                            Finally
+                                                                _Klick_läuft = False
+                                                            End Try
+                                                        End Sub))
                     End If
                 End If
             Next
