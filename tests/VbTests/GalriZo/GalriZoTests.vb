@@ -1,4 +1,4 @@
-﻿Imports System.Globalization
+Imports System.Globalization
 Imports System.IO.Compression
 Imports System.Reflection
 Imports System.Threading
