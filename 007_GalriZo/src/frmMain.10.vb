@@ -350,6 +350,9 @@ Partial Public Class frmMain
                         Rowliste.Add(DataGrid.Rows(DataGrid.SelectedCells(0).RowIndex))
                     End If
                     If Rowliste.Count > 0 Then
+                        ' Clearing the current cell ends the edit, as an open editor would write its
+                        ' text into the row after the removed one (Mono).
+                        DataGrid.CurrentCell = Nothing
                         For Each row As DataGridViewRow In Rowliste
                             If Not row.IsNewRow Then
                                 If TypeOf DataGrid.DataSource Is BindingSource Then

@@ -226,7 +226,7 @@ Namespace GalriZoTests
         End Function
 
         <Fact>
-        Public Sub Zeile_hoch_und_Symbolcode_Import_bei_offenem_Zelleditor()
+        Public Sub Zeile_hoch_Löschen_und_Symbolcode_Import_bei_offenem_Zelleditor()
             File.WriteAllText(Path.Combine(Parameterordner, "Meßstapel.xml"),
                 "<?xml version=""1.0""?>" & vbLf & "<ArrayOfMeßstapel><Meßstapel><Name>Stapel West</Name></Meßstapel>" &
                 "<Meßstapel><Name>Stapel Ost</Name></Meßstapel><Meßstapel><Name>Stapel Nord</Name></Meßstapel></ArrayOfMeßstapel>")
@@ -235,6 +235,11 @@ Namespace GalriZoTests
             Aufruf("cmdHoch_Click", Nothing, EventArgs.Empty)
             Aufruf("cmdOK_Click", Nothing, EventArgs.Empty)
             Assert.Equal({"Stapel Ost", "Stapel West", "Stapel Nord"}, XDocument.Load(Path.Combine(Parameterordner, "Meßstapel.xml")).Descendants("Name").Select(Function(x) x.Value).ToArray())
+            Liste = Liste_zeigen("TabPage_Meßstapel_XML", "DataGridView_Meßstapel", 1)
+            Assert.True(Liste.IsCurrentCellInEditMode)
+            Aufruf("cmdLöschen_Click", Nothing, EventArgs.Empty)
+            Aufruf("cmdOK_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"Stapel Ost", "Stapel Nord"}, XDocument.Load(Path.Combine(Parameterordner, "Meßstapel.xml")).Descendants("Name").Select(Function(x) x.Value).ToArray())
 
             Liste = Liste_zeigen("TabPage_SY_XML", "DataGridView_SY", 0)
             Assert.True(Liste.IsCurrentCellInEditMode)
