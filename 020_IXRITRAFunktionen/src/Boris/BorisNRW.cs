@@ -435,8 +435,8 @@ namespace IXRITRA.Funktionen.Boris
 							decimal tmpitm;
 							// GFZ and GRZ keep their default of -1 when the value cannot be
 							// parsed; -1 therefore means no usable value, not zero.
-							if (decimal.TryParse(p.SelectToken("gfz").ToString(), out tmpitm)) itm.GFZ = tmpitm;
-							if (decimal.TryParse(p.SelectToken("grz").ToString(), out tmpitm)) itm.GRZ = tmpitm;
+							if (decimal.TryParse(Convert.ToString(p.SelectToken("gfz")), out tmpitm)) itm.GFZ = tmpitm;
+							if (decimal.TryParse(Convert.ToString(p.SelectToken("grz")), out tmpitm)) itm.GRZ = tmpitm;
 
 							lstData.Add(itm);
 
