@@ -83,13 +83,12 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 		{
 			if (sourceFileName == destFileName) throw new Exception("Quell- und Ziel Datei sind identisch");
 
-			// GetFiles matches by prefix, so the first hit can be a different file that only
-			// starts with this name.
-			GsLiteFileInfo sourceFilInfo = GetFiles(sourceFileName).FirstOrDefault();
+			// GetFiles matches by prefix, so only the hit with exactly this name is taken.
+			GsLiteFileInfo sourceFilInfo = GetFiles(sourceFileName).FirstOrDefault(x => x.FullName == sourceFileName);
 
 			if (sourceFilInfo == null) throw new Exception("Quell-Datei nicht vorhanden");
 
-			GsLiteFileInfo destFileInfo = GetFiles(destFileName).FirstOrDefault();
+			GsLiteFileInfo destFileInfo = GetFiles(destFileName).FirstOrDefault(x => x.FullName == destFileName);
 
 			if (destFileInfo != null && !overwrite)
 			{
