@@ -113,10 +113,10 @@ namespace IXRITRA.Funktionen.Datenbank
              
             // For "data.db" this is "data-log.db". Its write time is used when that file exists.
             string logPfad = Path.Combine(Path.GetDirectoryName(DatabasePath), Path.GetFileNameWithoutExtension(DatabasePath) + "-log" + Path.GetExtension(DatabasePath));
-            if (!File.Exists(logPfad))
-                d = File.GetLastWriteTimeUtc(DatabasePath);
+            if (!System.IO.File.Exists(logPfad))
+                d = System.IO.File.GetLastWriteTimeUtc(DatabasePath);
             else
-                d = File.GetLastWriteTimeUtc(logPfad);
+                d = System.IO.File.GetLastWriteTimeUtc(logPfad);
 
             return d;
         }

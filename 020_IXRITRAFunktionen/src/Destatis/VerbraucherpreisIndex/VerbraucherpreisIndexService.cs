@@ -94,7 +94,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
             var path = LokaleDatei();
 
             Licensing.License VPIFile = null;
-            var b = File.ReadAllBytes(LokaleDatei());
+            var b = System.IO.File.ReadAllBytes(LokaleDatei());
             using (MemoryStream ms = new MemoryStream(b))
             {
                 VPIFile = (Licensing.License)serializer.Deserialize(ms);
@@ -106,7 +106,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
         {
             var datei = LokaleDatei();
 
-            if (File.Exists(datei))
+            if (System.IO.File.Exists(datei))
             {
                 Licensing.License VPID = GetLokaleDatendatei();
                 // Returns null without any network access when no local file exists.
@@ -132,7 +132,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
 
             var path = LokaleDatei();
 
-            if (File.Exists(path))
+            if (System.IO.File.Exists(path))
             {
 
                 var vpidLokal = GetLokaleDatendatei();
@@ -152,7 +152,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
                         // Overwrites the local file, so the next call compares against the new
                         // stand.
                         serializer.Serialize(ms, VPID);
-                        File.WriteAllBytes(LokaleDatei(), ms.ToArray());
+                        System.IO.File.WriteAllBytes(LokaleDatei(), ms.ToArray());
                     }
                 }
                 else
@@ -169,7 +169,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
                 using (MemoryStream ms = new MemoryStream())
                 {
                     serializer.Serialize(ms, VPID);
-                    File.WriteAllBytes(LokaleDatei(), ms.ToArray());
+                    System.IO.File.WriteAllBytes(LokaleDatei(), ms.ToArray());
                 }
             }
 
