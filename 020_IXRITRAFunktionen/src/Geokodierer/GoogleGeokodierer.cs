@@ -54,6 +54,7 @@ namespace IXRITRA.Funktionen.Geokodierer
                 else
                     strAdresse = Ortsname;
             }
+            strAdresse = strAdresse + Land;
             // Encoded so that spaces and umlauts survive in the query string.
             strAdresse = HttpUtility.UrlEncode(strAdresse);
 
