@@ -120,7 +120,7 @@ namespace IXRITRA.Funktionen.JsonRpc
                 if (SslVerwenden)
                 {
                     var clientStream = new SslStream(_client.GetStream(), false, new RemoteCertificateValidationCallback(ValidateClientCertificate), null, EncryptionPolicy.RequireEncryption);
-                    clientStream.AuthenticateAsClient("sss", null, SslProtocols.Default, false);
+                    clientStream.AuthenticateAsClient(addresses[0].ToString(), null, SslProtocols.Tls12, true);
                     stream = clientStream;
                 }
                 else
@@ -168,12 +168,16 @@ namespace IXRITRA.Funktionen.JsonRpc
             {
                 Header = Header + "_";
             }
-            var udpClient = new UdpClient();
+            using (var udpClient = new UdpClient())
+            {
             udpClient.Client.Bind(new IPEndPoint(IPAddress.Any, JsonRpcKonstanten.UDPBroadCastPort));
             udpClient.EnableBroadcast = true;
+            using (ct.Register(() => udpClient.Close()))
             while (!ct.IsCancellationRequested)
             {
-                UdpReceiveResult erg = await udpClient.ReceiveAsync();
+                UdpReceiveResult erg;
+                try { erg = await udpClient.ReceiveAsync(); }
+                catch (Exception) when (ct.IsCancellationRequested) { break; }
                 string strData = System.Text.Encoding.UTF8.GetString(erg.Buffer);
                 if (!string.IsNullOrWhiteSpace(strData))
                 {
@@ -193,6 +197,7 @@ namespace IXRITRA.Funktionen.JsonRpc
                         return Ergebniss;
                     }
                 }
+            }
             }
             return default(T);
         }

@@ -50,7 +50,7 @@ namespace IXRITRA.Funktionen.JsonRpc
                 _logger.Information("verwende SSL Stream");
                 var clientStream = new SslStream(_client.GetStream(), false, new RemoteCertificateValidationCallback(ValidateClientCertificate), null, EncryptionPolicy.RequireEncryption);
                 _logger.Debug("AuthenticateAsClient");
-                clientStream.AuthenticateAsClient(string.Empty, null, SslProtocols.Tls12, false);
+                clientStream.AuthenticateAsClient(addresses[0].ToString(), null, SslProtocols.Tls12, true);
                 _logger.Debug("Schalte MultiplexingStream Stream auf");
                 _multiplexingStream = await Nerdbank.Streams.MultiplexingStream.CreateAsync(clientStream);
             }
