@@ -69,10 +69,11 @@ namespace IXRITRA.Funktionen.JsonRpc
         private void _Start(T ServerTarget)
         {
             Funktionen.Logger.Information("Warte auf eingehende Verbidungen");
+            CancellationTokenSource cts = ServerCts;
             _TcpListener.Start();
             this.Port = int.Parse(_TcpListener.LocalEndpoint.ToString().Split(':')[1]);
             Funktionen.Logger.Debug($"verwende Port: {Port}");
-            while (!ServerCts.IsCancellationRequested)
+            while (!cts.IsCancellationRequested)
             {
                 TcpClient client = _TcpListener.AcceptTcpClient();
                 Funktionen.Logger.Information("Client verbdunden");
@@ -89,7 +90,8 @@ namespace IXRITRA.Funktionen.JsonRpc
                     Funktionen.Logger.Warning("keine Bi direktionale Verbindung; ClientConnected Event nicht aufgeschaltet");
                 }
             }
-            _TcpListener.Stop();
+            if (ServerCts == cts)
+                _TcpListener.Stop();
         }
 
         /// <summary>
@@ -122,7 +124,10 @@ namespace IXRITRA.Funktionen.JsonRpc
         public void Stop()
         {
             if (ServerCts != null)
+            {
                 ServerCts.Cancel();
+                _TcpListener.Stop();
+            }
         }
 
         /// <summary>
