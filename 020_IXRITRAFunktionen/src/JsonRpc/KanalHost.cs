@@ -68,6 +68,7 @@ namespace IXRITRA.Funktionen.JsonRpc
 
         private async void _Start(X509Certificate2 sslCertifikat, IEnumerable<IKanal> lstKanäle)
         {
+            var serverCts = _serverCts;
             _logger.TraceStart();
             _logger.Information("Warte auf eingehende Verbidungen");
             _TcpListener.Start();
@@ -75,9 +76,9 @@ namespace IXRITRA.Funktionen.JsonRpc
             Port = int.Parse(_TcpListener.LocalEndpoint.ToString().Split(':')[1]);
             _logger.Debug($"verwende Port: {Port}");
 
-            // Cancellation is checked only between accepts. AcceptTcpClient blocks, so a Stop is
-            // noticed after the next client arrives.
-            while (!_serverCts.IsCancellationRequested)
+            // Cancellation is checked between accepts. Stop also stops the listener, which ends a
+            // waiting AcceptTcpClient.
+            while (!serverCts.IsCancellationRequested)
             {
 
                 // A failure in accept, handshake or multiplexing is logged, and the loop then
@@ -86,13 +87,17 @@ namespace IXRITRA.Funktionen.JsonRpc
                 {
                     var tcpClient = _TcpListener.AcceptTcpClient();
                     _logger.Information("Client verbunden");
+                    _ = Task.Run(async () =>
+                    {
+                        try
+                        {
 
 
                     _logger.Information("erstelle SSL Verschlüsselung");
                     var sslStream = new SslStream(tcpClient.GetStream(), leaveInnerStreamOpen: false, userCertificateValidationCallback: null, userCertificateSelectionCallback: null, encryptionPolicy: EncryptionPolicy.RequireEncryption);
 
                     // No client certificate is requested. TLS 1.2 is the only protocol allowed.
-                    sslStream.AuthenticateAsServer(sslCertifikat, clientCertificateRequired: false, enabledSslProtocols: SslProtocols.Tls12, checkCertificateRevocation: false);
+                    await sslStream.AuthenticateAsServerAsync(sslCertifikat, clientCertificateRequired: false, enabledSslProtocols: SslProtocols.Tls12, checkCertificateRevocation: false);
                     var mp = await MultiplexingStream.CreateAsync(sslStream);
 
                     foreach (var kanal in lstKanäle)
@@ -115,13 +120,20 @@ namespace IXRITRA.Funktionen.JsonRpc
                             ClientConnected?.Invoke(this, kanal.KanalBezeichnung, rpc);
                         });
                     }
+                        }
+                        catch (Exception ex)
+                        {
+                            Funktionen.Logger.Error("", ex);
+                        }
+                    });
                 }
                 catch (Exception ex)
                 {
                     Funktionen.Logger.Error("", ex);
                 }
             }
-            _TcpListener.Stop();
+            if (_serverCts == serverCts)
+                _TcpListener.Stop();
         }
 
         public void StartMitSsl(IEnumerable<IKanal> kanäle, X509Certificate2 sslCertifikat )
@@ -141,13 +153,14 @@ namespace IXRITRA.Funktionen.JsonRpc
         }
 
         /// <summary>
-        /// Only signals cancellation. The loop stops the listener itself when it exits.
+        /// Signals cancellation and stops the listener, so a waiting accept ends.
         /// </summary>
         public void Stop()
         {
             if (_serverCts != null)
             {
                 _serverCts.Cancel();
+                _TcpListener.Stop();
             }
         }
     }
