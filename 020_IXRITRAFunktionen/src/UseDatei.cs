@@ -31,6 +31,8 @@ namespace IXRITRA.Funktionen
       {
          if ( System.IO.File.Exists( _DateiPfad ) )
          {
+            if ( SperrDatei != null )
+               SperrDatei.Unlock();
             SperrDatei = GetSperrInfo();
             // The held handle is released first, because deleting while our own stream is open
             // would fail.
