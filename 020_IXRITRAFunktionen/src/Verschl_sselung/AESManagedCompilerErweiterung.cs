@@ -14,6 +14,7 @@ namespace IXRITRA.Funktionen.Verschlüsselung
             {
                 MemoryStream ziel = new MemoryStream();
                 await cs.CopyToAsync(ziel);
+                ziel.Position = 0;
                 return ziel;
             }
         }
