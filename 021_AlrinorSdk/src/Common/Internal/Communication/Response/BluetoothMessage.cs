@@ -53,7 +53,7 @@ namespace Alrinor.Sdk.Common.Internal.Communication.Response
 
             // Two null payloads count as equal, and non-null payloads are compared byte by byte.
             // Timestamps must also match exactly.
-            return string.Equals(this.CharacteristicId, other.CharacteristicId) && ((this.Data == null && other.Data == null) || this.Data?.SequenceEqual(other.Data) == true) && this.Timestamp.Equals(other.Timestamp);
+            return string.Equals(this.CharacteristicId, other.CharacteristicId) && ((this.Data == null && other.Data == null) || (other.Data != null && this.Data?.SequenceEqual(other.Data) == true)) && this.Timestamp.Equals(other.Timestamp);
         }
 
         /// <summary>
@@ -93,8 +93,8 @@ namespace Alrinor.Sdk.Common.Internal.Communication.Response
             unchecked
             {
                 var hashCode = this.CharacteristicId != null ? this.CharacteristicId.GetHashCode() : 0;
-                // The payload hash comes from the array reference, not its bytes.
-                hashCode = (hashCode * 397) ^ (this.Data != null ? this.Data.GetHashCode() : 0);
+                // The payload hash comes from its bytes, not the array reference.
+                hashCode = (hashCode * 397) ^ (this.Data != null ? this.Data.Aggregate(17, (h, b) => (h * 31) + b) : 0);
                 hashCode = (hashCode * 397) ^ this.Timestamp.GetHashCode();
                 return hashCode;
             }
