@@ -104,8 +104,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Measure
                 return true;
             }
 
-            // Compares the raw values within 0.001, ignoring the unit. The hash, by contrast, uses
-            // the exact value.
+            // Compares the raw values within 0.001, ignoring the unit. The hash therefore depends on
+            // neither.
             return Math.Abs(OriginalValue - other.OriginalValue) < 0.001f;
         }
 
@@ -132,8 +132,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Measure
         {
             unchecked
             {
-                // Combines the exact raw value with the unit enum.
-                return OriginalValue.GetHashCode() * 397 ^ _unitEnum;
+                // Uses only the runtime type, since equal values may differ in raw value and unit.
+                return GetType().GetHashCode();
             }
         }
     }
