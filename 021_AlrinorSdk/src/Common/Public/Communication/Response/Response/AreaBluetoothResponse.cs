@@ -70,9 +70,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        // A null Area hashes as 0. The base hash is mixed in with the same 397 multiply-and-xor
-        // pattern used by the other responses.
-        return (base.GetHashCode() * 397) ^ (Area != null ? Area.GetHashCode() : 0);
+        // A null Area hashes as 0. Only Area is hashed, matching what equality compares.
+        return Area != null ? Area.GetHashCode() : 0;
       }
     }
 
