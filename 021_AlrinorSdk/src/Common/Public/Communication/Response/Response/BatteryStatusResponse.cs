@@ -64,7 +64,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = base.GetHashCode();
+        var hashCode = 0;
         // unchecked lets the multiplication by 397 wrap around on overflow instead of throwing.
         hashCode = (hashCode*397) ^ BatteryVoltage.GetHashCode();
         // The enum is cast to its integer value so it can be mixed into the hash.
