@@ -72,7 +72,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
       unchecked
       {
         // Derived replies chain onto this hash, so changing it changes all of their hashes.
-        return (base.GetHashCode() * 397) ^ (Distance != null ? Distance.GetHashCode() : 0);
+        return Distance != null ? Distance.GetHashCode() : 0;
       }
     }
 
