@@ -75,7 +75,6 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
         // This uses a different seed-and-multiply pattern from the 397 xor used elsewhere. Hash
         // values from different response types are never meant to be compared.
         var hashCode = 759510305;
-        hashCode = hashCode*(-1521134295) + base.GetHashCode();
         // The default comparer returns 0 for a null string instead of throwing.
         hashCode = hashCode*(-1521134295) + EqualityComparer<string>.Default.GetHashCode(ErrorCode);
         hashCode = hashCode*(-1521134295) + EqualityComparer<string>.Default.GetHashCode(ErrorDescription);
