@@ -64,8 +64,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        // Includes the raw answer's hash as well as the temperature. A null temperature adds 0.
-        return (base.GetHashCode() * 397) ^ (Temperature != null ? Temperature.GetHashCode() : 0);
+        // Uses only the temperature, matching Equals. A null temperature gives 0.
+        return Temperature != null ? Temperature.GetHashCode() : 0;
       }
 
     }
