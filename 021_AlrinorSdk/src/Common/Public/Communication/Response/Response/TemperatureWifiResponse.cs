@@ -84,9 +84,9 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        // Starts from the raw answer's hash. Each step multiplies by 397, wrapping under
+        // Starts from zero. Each step multiplies by 397, wrapping under
         // unchecked, then XORs the next reading; a null reading hashes to 0.
-        var hashCode = base.GetHashCode();
+        var hashCode = 0;
         hashCode = (hashCode * 397) ^ BleTemp.GetHashCode();
         hashCode = (hashCode * 397) ^ EdmTemp.GetHashCode();
         hashCode = (hashCode * 397) ^ HzTemp.GetHashCode();
