@@ -62,8 +62,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        // Combines the raw answer's hash with the transmit hash; null transmit adds 0.
-        var hashCode = base.GetHashCode();
+        // Uses only the transmit hash, matching Equals; null transmit adds 0.
+        var hashCode = 0;
         hashCode = (hashCode * 397) ^ (Transmit != null ? Transmit.GetHashCode() : 0);
         return hashCode;
       }
