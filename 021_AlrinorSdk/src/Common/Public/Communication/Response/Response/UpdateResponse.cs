@@ -115,9 +115,9 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
         {
             unchecked
             {
-                // Seeds with the raw answer's hash, then folds each field in order with *397 and
+                // Seeds with zero, then folds each field in order with *397 and
                 // XOR. Changing the order changes the hash values but not equality.
-                var hashCode = base.GetHashCode();
+                var hashCode = 0;
                 hashCode = (hashCode * 397) ^ (UpdateBlockSize != null ? UpdateBlockSize.GetHashCode() : 0);
                 hashCode = (hashCode * 397) ^ UpdateFlagSuccessful.GetHashCode();
                 hashCode = (hashCode * 397) ^ WriteSuccessful.GetHashCode();
