@@ -67,8 +67,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        // Combines the raw answer's hash with the volume's; a null volume adds 0.
-        return (base.GetHashCode() * 397) ^ (Volume != null ? Volume.GetHashCode() : 0);
+        // Uses only the volume's hash, as Equals ignores the raw answer; a null volume gives 0.
+        return Volume != null ? Volume.GetHashCode() : 0;
       }
     }
   }
