@@ -111,6 +111,12 @@ namespace Windows.Devices.Enumeration
     public sealed class DeviceInformationCustomPairing
     {
         public event TypedEventHandler<DeviceInformationCustomPairing, DevicePairingRequestedEventArgs> PairingRequested;
+
+        public Task<DevicePairingResult> PairAsync(DevicePairingKinds pairingKindsSupported)
+        {
+            // No radio: nothing can be paired, so no pairing is requested either.
+            return Task.FromResult(new DevicePairingResult(DevicePairingResultStatus.NotReadyToPair));
+        }
     }
 
     public sealed class DevicePairingRequestedEventArgs

@@ -150,7 +150,7 @@ namespace Alrinor.Sdk.Communication.Communication.Bluetooth.NativeWrappers
                     args.Accept();
             };
 
-            var pairResult = await _device.DeviceInformation.Pairing.PairAsync();
+            var pairResult = await customPairing.PairAsync(DevicePairingKinds.ConfirmOnly);
             // Already paired counts as success, so repeated calls stay true.
             return pairResult.Status == DevicePairingResultStatus.Paired || pairResult.Status == DevicePairingResultStatus.AlreadyPaired;
         }
