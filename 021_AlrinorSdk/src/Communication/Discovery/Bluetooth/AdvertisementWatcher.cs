@@ -102,6 +102,12 @@ namespace Alrinor.Sdk.Communication.Discovery.Bluetooth
                 // is raised.
                 using (var device = await BluetoothLEDevice.FromBluetoothAddressAsync(args.BluetoothAddress))
                 {
+                    if (device == null)
+                    {
+                        Logger.Debug($"Could not open device {nameWithSerial}");
+                        return;
+                    }
+
                     wrapper =
                         new DeviceInformationWrapper(device.DeviceId,
                             nameWithSerial);
