@@ -16,6 +16,11 @@ namespace Alrinor.Sdk.Communication.Discovery.Bluetooth
         {
             using (var device = await BluetoothLEDevice.FromIdAsync(deviceId))
             {
+                if (device == null)
+                {
+                    return false;
+                }
+
                 return device.DeviceInformation.Pairing.IsPaired ||
                        device.ConnectionStatus == BluetoothConnectionStatus.Connected;
             }
