@@ -295,7 +295,8 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
         protected override async Task SendCommandInternal(string commandName, byte[] payload, TimeSpan timeout, CancellationToken ct)
         {
             _commandCts = CancellationTokenSource.CreateLinkedTokenSource(ct);
-            await _commandExecutor.SendCommand(commandName, payload, timeout, CommandCharacteristicId);
+            var sendTask = _commandExecutor.SendCommand(commandName, payload, timeout, CommandCharacteristicId);
+            await await Task.WhenAny(sendTask, Task.Delay(Timeout.Infinite, _commandCts.Token));
             _commandCts.Dispose();
             _commandCts = null;
         }
