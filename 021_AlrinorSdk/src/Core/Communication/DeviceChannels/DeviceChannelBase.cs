@@ -77,7 +77,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
             return await Task.Run(async () =>
             {
-                // Only token is replaced here; Task.Run already received the caller's token.
+                // Only token is replaced here; Task.Run is not given the caller's token, so this body always runs.
                 if (token == default(CancellationToken))
                     token = CancellationToken.None;
 
@@ -113,7 +113,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
                     await Disconnect();
                     return new ConnectionResult(ex);
                 }
-            }, token).ConfigureAwait(false);
+            }, CancellationToken.None).ConfigureAwait(false);
         }
 
         public Task SendCommand(string commandName, byte[] payload, TimeSpan timeout, CancellationToken ct)
