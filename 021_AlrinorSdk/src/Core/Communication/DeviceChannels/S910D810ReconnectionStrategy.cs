@@ -24,6 +24,9 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
         public async Task Reconnect(IBluetoothLEDevice device, TimeSpan delay = default(TimeSpan))
         {
+            if (device == null)
+                throw new ArgumentNullException(nameof(device));
+
             // A zero delay means "not given", so a caller cannot ask for no pause; it falls back
             // to 20 seconds.
             if (delay == default(TimeSpan))
@@ -54,8 +57,8 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
         /// <summary>
         /// Polls four times with shrinking gaps of 5, 4, 3 and 2 seconds, so success needs about 14
-        /// seconds of unbroken connection. A null device returns false at once, which makes the
-        /// caller's loop spin without delay.
+        /// seconds of unbroken connection. A null device returns false at once; Reconnect rejects
+        /// a null device before the caller's loop can run.
         /// </summary>
         private static async Task<bool> ValidateConnected(IBluetoothLEDevice device)
         {
