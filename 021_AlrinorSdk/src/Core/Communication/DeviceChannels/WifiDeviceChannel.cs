@@ -81,9 +81,9 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
         }
 
         /// <summary>
-        /// async void, so an exception thrown from Disconnect or Connect here is not observed by
-        /// any caller. It reconnects only on a Connected report that follows a lost state; a
-        /// repeated Connected report does nothing.
+        /// async void, so an exception thrown from Disconnect or Connect here is reported through
+        /// OnError instead of escaping. It reconnects only on a Connected report that follows a
+        /// lost state; a repeated Connected report does nothing.
         /// </summary>
         private async void TcpConnectionWatcherOnConnectionFailed(object sender, WifiConnectionStateChangedArgs e)
         {
@@ -94,9 +94,16 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
                     // The state is advanced before Disconnect, which also removes this handler
                     // from the watcher, so later watcher events do not reach this reconnect.
                     ConnectionState.Next(false);
-                    await Disconnect();
-                    await Task.Delay(100);                    
-                    await Connect();
+                    try
+                    {
+                        await Disconnect();
+                        await Task.Delay(100);
+                        await Connect();
+                    }
+                    catch (Exception exception)
+                    {
+                        OnError(false, exception);
+                    }
                 }
             }
             else
