@@ -64,7 +64,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
             {
                 var startTime = DateTime.UtcNow;
 
-                while (true)
+                while (!ct.IsCancellationRequested)
                 {
                     try
                     {
@@ -100,7 +100,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
                         break;
                     }
                 }
-            }, ct);
+            }, ct).ContinueWith(t => udpClient.Dispose());
         }
     }
 }
