@@ -71,8 +71,8 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
 
                 Logger.Debug($"{data.Length} bytes written, stream flushed");
 
-                // Waits at most five seconds for TransmissionFinished.
-                await _mre.WaitOneAsync(TimeSpan.FromSeconds(5), CancellationToken.None);
+                // Waits at most the given timeout for TransmissionFinished.
+                await _mre.WaitOneAsync(timeout, ct);
 
                 Logger.Debug("Finishing transmission");
             }
