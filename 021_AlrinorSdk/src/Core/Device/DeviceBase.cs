@@ -125,8 +125,9 @@ namespace Alrinor.Sdk.Core.Device
                     AvailableCommands = default(T);
                 }
 
-                // Subscribed only on a successful connect; calling Connect twice successfully
-                // subscribes twice and each packet is then parsed twice.
+                // Subscribed only on a successful connect; any earlier subscription is removed
+                // first, so each packet is parsed once.
+                DeviceChannel.DataReceived -= OnAsyncDataReceived;
                 DeviceChannel.DataReceived += OnAsyncDataReceived;
             }
 
