@@ -81,9 +81,9 @@ namespace Alrinor.Sdk.Core.Device.Observers
             {
                 lock (Locker)
                 {
-                    // The filter is applied lazily after the lock is released, so callers
-                    // enumerate the live list without holding the lock.
-                    return _allDevices.Where(d => d.State.IsAvailable);
+                    // The filter is applied inside the lock, so callers enumerate a copy
+                    // without holding the lock.
+                    return _allDevices.Where(d => d.State.IsAvailable).ToList();
                 }
             }
         }
@@ -271,12 +271,17 @@ namespace Alrinor.Sdk.Core.Device.Observers
                 IsDisposed = true;
             }
             StopObserving();
-            // Runs without the lock, while a handler already queued can still add to the list.
-            foreach (var device in _allDevices)
+            // Walks a copy taken under the lock, since a handler already queued can still add to
+            // the list.
+            List<BluetoothDeviceInfo> devices;
+            lock (Locker)
+                devices = new List<BluetoothDeviceInfo>(_allDevices);
+            foreach (var device in devices)
             {
                 await device.DisposeAsync();
             }
-            _allDevices.Clear();
+            lock (Locker)
+                _allDevices.Clear();
             _advertisementWatcher.Added -= WatcherOnAdded;
             _watcher.Added -= WatcherOnAdded;
             _watcher.Removed -= WatcherOnRemoved;
