@@ -47,7 +47,8 @@ namespace Alrinor.Sdk.Core.Device.Observers
 
             // Restarting begins with an empty list, so devices found before a stop must be
             // rediscovered.
-            _devices.Clear();
+            lock (_devices)
+                _devices.Clear();
             Logger.Debug($"Starting {GetType().Name}");
             _cts = new CancellationTokenSource();
 
@@ -79,7 +80,14 @@ namespace Alrinor.Sdk.Core.Device.Observers
         /// <value>
         /// The available devices.
         /// </value>
-        public IEnumerable<IDeviceInfo> AvailableDevices => _devices.Cast<IDeviceInfo>();
+        public IEnumerable<IDeviceInfo> AvailableDevices
+        {
+            get
+            {
+                lock (_devices)
+                    return _devices.Cast<IDeviceInfo>().ToList();
+            }
+        }
 
         /// <summary>
         /// Used to notify about monitoring/scanning errors.
@@ -170,7 +178,9 @@ namespace Alrinor.Sdk.Core.Device.Observers
                     // Wifi device is still available.  As the connection checking algorithm takes some time
                     // (in order to find out if device is connected) and the shared discovery list might change 
                     // during this period, we perform the connection checking on a copy of this list
-                    List<T> devices = new List<T>(_devices);
+                    List<T> devices;
+                    lock (_devices)
+                        devices = new List<T>(_devices);
 
                     // Iterating the copy keeps removals below and additions from a concurrent scan
                     // from breaking this enumeration.
@@ -183,7 +193,8 @@ namespace Alrinor.Sdk.Core.Device.Observers
                             // If the device is no longer connected we remove it from the list of available devices, otherwise the 
                             // lists contents remains the same
                             // Observers are responsible for adding/removing Wifi  devices to their internal list
-                            _devices.Remove(deviceInfo);
+                            lock (_devices)
+                                _devices.Remove(deviceInfo);
                         }
                     }
                 }
@@ -213,8 +224,11 @@ namespace Alrinor.Sdk.Core.Device.Observers
         {
             // Duplicates are ignored, so a device seen on every scan is filtered and added only
             // once, and equality of T decides what counts as the same device.
-            if (_devices.Contains(deviceInfo))
-                return;
+            lock (_devices)
+            {
+                if (_devices.Contains(deviceInfo))
+                    return;
+            }
 
             // Check if connected device is allowed by filtering service    
             if (!_devicesFilteringService.IsDeviceAllowed(deviceInfo))
@@ -225,7 +239,11 @@ namespace Alrinor.Sdk.Core.Device.Observers
                 return;
             }
 
-            _devices.Add(deviceInfo);
+            lock (_devices)
+            {
+                if (!_devices.Contains(deviceInfo))
+                    _devices.Add(deviceInfo);
+            }
         }
 
         #region IDisposable Support
@@ -248,7 +266,11 @@ namespace Alrinor.Sdk.Core.Device.Observers
             // the list is walked.
             StopObserving();
 
-            foreach (var device in _devices)
+            List<T> devicesToDispose;
+            lock (_devices)
+                devicesToDispose = new List<T>(_devices);
+
+            foreach (var device in devicesToDispose)
             {
                 await device.DisposeAsync().ConfigureAwait(false);
             }
