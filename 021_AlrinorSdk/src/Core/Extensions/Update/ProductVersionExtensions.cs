@@ -17,7 +17,7 @@ namespace Alrinor.Sdk.Core.Extensions.Update
             {
                 using (var stream = await client.GetStreamAsync(newVersion.Url))
                 {
-                    using (var fileStream = File.OpenWrite(path))
+                    using (var fileStream = File.Create(path))
                     {
                         await stream.CopyToAsync(fileStream);
                     }
@@ -95,6 +95,13 @@ namespace Alrinor.Sdk.Core.Extensions.Update
                             throw new IOException("Archive entry " + entry.FullName + " lies outside the destination directory");
                         }
 
+                        if (string.IsNullOrEmpty(entry.Name))
+                        {
+                            Directory.CreateDirectory(entryPath);
+                            continue;
+                        }
+
+                        Directory.CreateDirectory(Path.GetDirectoryName(entryPath));
                         entry.ExtractToFile(entryPath);
                     }
                 }
