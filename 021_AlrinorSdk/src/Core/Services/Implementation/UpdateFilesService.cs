@@ -61,10 +61,10 @@ namespace Alrinor.Sdk.Core.Services.Implementation
                 var component = product.Components.SelectCorrectFirmware(versionInfo.Fta.Serial);
                 Logger.Trace($"Selected component: {component?.Identifier}");
 
-                var componentUpdate = await GetFirmware(component, versionInfo.Fta, versionType, "cmp");
+                var componentUpdate = component == null ? null : await GetFirmware(component, versionInfo.Fta, versionType, "cmp");
                 Logger.Trace($"Selected firmware based on component: {componentUpdate?.ProductIdentifier} - current version: {componentUpdate?.CurrentVersion}, next version: {componentUpdate?.NextVersion}");
 
-                return new DownloadResult(new UpdatePackage(product.Brand.Identifier, deviceUpdate, new[] { (ComponentUpdate)componentUpdate }));
+                return new DownloadResult(new UpdatePackage(product.Brand.Identifier, deviceUpdate, componentUpdate == null ? null : new[] { (ComponentUpdate)componentUpdate }));
             }
             catch (Exception ex)
             {
