@@ -69,9 +69,9 @@ namespace Renvaren.Controls.Keyboard
 			for(i = 0; i < n; ++i) 
 				if(char.IsLetter(sSz[i])) 
 					break;
-			// Convert.ToSingle uses the current culture, so "9.75" can fail or misread where the
-			// comma is the decimal separator.
-			float fSize = Convert.ToSingle(sSz.Substring(0, i).Trim());
+			// Convert.ToSingle uses the invariant culture, so "9.75" reads the same whatever the
+			// decimal separator of the current culture is.
+			float fSize = Convert.ToSingle(sSz.Substring(0, i).Trim(), CultureInfo.InvariantCulture);
 			FontStyle style = FontStyle.Regular;
 			if(sStyle.Length > 0 && sStyle.StartsWith("style")) 
 			{
@@ -175,7 +175,7 @@ namespace Renvaren.Controls.Keyboard
 			else if(pd.PropertyType == typeof(ImageList))
 				pd.SetValue(obj, GetImageList((string)value));
 			else
-				pd.SetValue(obj, Convert.ChangeType(value, pd.PropertyType, CultureInfo.CurrentCulture));		
+				pd.SetValue(obj, Convert.ChangeType(value, pd.PropertyType, CultureInfo.InvariantCulture));		
 		}
 		public CustKeybConversion(ISite site, CustomKeyboard.DesignTimeCallback _designTimeCallback)
 		{
