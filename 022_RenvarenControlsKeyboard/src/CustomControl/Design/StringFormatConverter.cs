@@ -20,10 +20,8 @@ namespace CustomControl.Design
             //value -> cast obj and to become StringFormat obj 
             StringFormat format = (StringFormat)value;
 
-            // Delegates to a fresh converter's ConvertToString, which calls this class's ConvertTo
-            // again for a string target.
-            StringFormatConverter formatConvertToString = new StringFormatConverter();
-            return String.Format("{0}", formatConvertToString.ConvertToString(format));
+            // Writes the alignment, line alignment, trimming and flags separated by semicolons.
+            return String.Format("{0}; {1}; {2}; {3}", format.Alignment, format.LineAlignment, format.Trimming, format.FormatFlags);
 
         }
 
@@ -35,12 +33,14 @@ namespace CustomControl.Design
             try
             {
 
-                // Casting the string to StringFormat always throws, so the catch turns every call
-                // into ArgumentException.
-                StringFormat format = (StringFormat)value;
-
-                StringFormatConverter formatConvert = new StringFormatConverter();
-                format = (StringFormat)formatConvert.ConvertFromString(formatString);
+                // Reads the semicolon separated values written by ToString; a bad value ends in
+                // ArgumentException.
+                String[] parts = formatString.Split(';');
+                StringFormat format = new StringFormat();
+                format.Alignment = (StringAlignment)Enum.Parse(typeof(StringAlignment), parts[0].Trim());
+                format.LineAlignment = (StringAlignment)Enum.Parse(typeof(StringAlignment), parts[1].Trim());
+                format.Trimming = (StringTrimming)Enum.Parse(typeof(StringTrimming), parts[2].Trim());
+                format.FormatFlags = (StringFormatFlags)Enum.Parse(typeof(StringFormatFlags), parts[3].Trim());
                 return format;
 
             }
@@ -94,10 +94,12 @@ namespace CustomControl.Design
                CultureInfo culture, Object value, Type destinationType)
         {
 
-            // Only string output is handled here; InstanceDescriptor output is left to the base
+            // String and InstanceDescriptor output are handled here; other targets go to the base
             // converter.
             if (destinationType == typeof(String))
                 return ToString(value);
+            if (destinationType == typeof(InstanceDescriptor) && value is StringFormat)
+                return new InstanceDescriptor(typeof(StringFormat).GetConstructor(new Type[] { typeof(StringFormatFlags) }), new Object[] { ((StringFormat)value).FormatFlags }, false);
             return base.ConvertTo(context, culture, value, destinationType);
         }
 
