@@ -515,8 +515,8 @@ namespace Renvaren.Controls.Keyboard
             if (type == KeyDescriptor.KeyDataSource.KeyText)
             {
                 // SendKeys.Send treats + ^ % ~ ( ) { } as modifiers or groups, so KeyText
-                // containing them is not typed literally.
-                SendKeys(e.Key.KeyText);
+                // is wrapped in braces character by character to be typed literally.
+                SendKeys(EscapeSendKeysText(e.Key.KeyText));
                 return;
             }
             else
@@ -524,6 +524,20 @@ namespace Renvaren.Controls.Keyboard
                 this.SendKeyDownToParent(keys);
                 this.SendKeyUpToParent(keys);
             }
+        }
+        private static string EscapeSendKeysText(string aText)
+        {
+            if (aText == null)
+                return aText;
+            System.Text.StringBuilder sb = new System.Text.StringBuilder(aText.Length);
+            foreach (char c in aText)
+            {
+                if ("+^%~(){}[]".IndexOf(c) >= 0)
+                    sb.Append('{').Append(c).Append('}');
+                else
+                    sb.Append(c);
+            }
+            return sb.ToString();
         }
         #endregion
 
