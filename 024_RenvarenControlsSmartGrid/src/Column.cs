@@ -61,6 +61,7 @@ namespace Renvaren.Controls.SmartGrid
 			m_HeaderText = headerText;
 			m_DataMember = dataMember;
 			m_ImageMember = "";
+			m_fillWeight = 100;
 		}
 
 		/// <summary>
@@ -70,6 +71,8 @@ namespace Renvaren.Controls.SmartGrid
 		public Column(Column column)
 		{
 			m_width = column.m_width;
+			m_minimumWidth = column.m_minimumWidth;
+			m_fillWeight = column.m_fillWeight;
 			m_HeaderText = column.m_HeaderText;
 			m_DataMember = column.m_DataMember;
 			m_ImageMember = column.m_ImageMember;
