@@ -226,7 +226,10 @@ namespace Renvaren.Controls.SmartGrid
             base.OnClearComplete();
             // Parent is null after Dispose. The clear event carries no column and index -1.
             if (Parent != null)
+            {
+                UpdateColumnDistances();
                 Parent.OnColumnsChanged(new ColumnsChangedEventArgs(null, -1, ChangeType.Clear));
+            }
         }
 
         /// <summary>
