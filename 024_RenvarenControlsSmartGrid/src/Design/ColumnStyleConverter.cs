@@ -47,7 +47,7 @@ namespace Renvaren.Controls.SmartGrid.Design
         try
         {
           //default
-          Type type = Type.GetType("Renvaren.Controls.SmartGrid.Style");
+          Type type = context.Instance.GetType().Assembly.GetType("Renvaren.Controls.SmartGrid.Style");
           FieldInfo info = type.GetField("DefaultName");
           string defValue = Convert.ToString(info.GetValue(null));
 
