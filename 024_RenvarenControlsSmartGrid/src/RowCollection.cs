@@ -159,7 +159,8 @@ namespace Renvaren.Controls.SmartGrid
 			// as showing.
 			if (row.Height > 0 && height == 0) // if hiding the row, update topmostIndex
 			{
-				--m_nVisibleCount;
+				if (row != m_HeaderRow)
+					--m_nVisibleCount;
 				if (Parent.TopmostRowIndexInternal == index)
 				{
                     Parent.TopmostRowIndexInternal = GetNextVisibleRowIndex(index, -1);
@@ -177,7 +178,8 @@ namespace Renvaren.Controls.SmartGrid
 			}
 			else if (row.Height == 0 && height > 0) // if showing the row update numVisible
 			{
-				++m_nVisibleCount;
+				if (row != m_HeaderRow)
+					++m_nVisibleCount;
 			}
 
 			int oldHeight = row.Height;
