@@ -73,7 +73,7 @@ namespace Renvaren.Controls.SmartGrid
 				if (align == Alignment.Default)
 					align = Column.Alignment;
 				if (align == Alignment.Default)
-					align = RightToLeft ? Alignment.BottomRight : Alignment.BottomLeft;
+					align = RightToLeft ? Alignment.MiddleRight : Alignment.MiddleLeft;
 				DrawStringOptions opt = DrawStringOptions.Clip;
 				GraphicsEx.DrawAlignedString(gr, text, s.Font, SmartGrid.GetBrush(foreColor), textRect, (Renvaren.Drawing.Alignment)align, opt);
 			}
