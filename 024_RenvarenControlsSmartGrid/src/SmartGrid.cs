@@ -427,8 +427,11 @@ namespace Renvaren.Controls.SmartGrid
             m_ToolTip = null;
             m_dbConnector = null;
             m_borderPen = null;
-            // This balances the AddRef in the constructor.
-            Renvaren.Drawing.BackBufferManager.Release();
+            // This balances the AddRef in the constructor, unless DoubleBuffered already released it.
+            if (this.m_doubleBuffered)
+            {
+                Renvaren.Drawing.BackBufferManager.Release();
+            }
 
             if (imgChecked != null)
             {
@@ -3632,7 +3635,7 @@ namespace Renvaren.Controls.SmartGrid
                         {
                             activeIndex++;
                         }
-                        else
+                        else if (activeIndex > m_dragDropColumn.columnIndexStart && activeIndex <= m_dragDropColumn.columnIndexEnd)
                         {
                             activeIndex--;
                         }
@@ -3649,7 +3652,7 @@ namespace Renvaren.Controls.SmartGrid
                             {
                                 m_nEditedColumn++;
                             }
-                            else
+                            else if (m_nEditedColumn > m_dragDropColumn.columnIndexStart && m_nEditedColumn <= m_dragDropColumn.columnIndexEnd)
                             {
                                 m_nEditedColumn--;
                             }
@@ -6121,7 +6124,7 @@ namespace Renvaren.Controls.SmartGrid
                 {
                     m_dataSource = dataSource;
                 }
-                if (AutoColumns)
+                if (AutoColumns && m_listManager != null)
                 {
                     PropertyDescriptorCollection props = m_listManager.GetItemProperties();
                     for (int i = 0; i < props.Count; i++)
