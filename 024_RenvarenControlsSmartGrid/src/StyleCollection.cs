@@ -142,7 +142,7 @@ namespace Renvaren.Controls.SmartGrid
         public Style this[int index]
         {
             get { return (Style)InnerList[index]; }
-            set { InnerList[index] = value; }
+            set { List[index] = value; }
         }
 
         /// <summary>
