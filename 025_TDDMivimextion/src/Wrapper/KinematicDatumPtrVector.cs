@@ -135,7 +135,7 @@ public class KinematicDatumPtrVector : IEnumerable<KinematicDatumProxy> {
   public KinematicDatumProxy getitem(int index) {
     IntPtr cPtr = TDDMivimextionPINVOKE.KinematicDatumPtrVector_getitem(swigCPtr, index);
     // A zero pointer from the native side yields null instead of a wrapper.
-    KinematicDatumProxy ret = (cPtr == IntPtr.Zero) ? null : new KinematicDatumProxy(cPtr, true);
+    KinematicDatumProxy ret = (cPtr == IntPtr.Zero) ? null : new KinematicDatumProxy(cPtr, false);
     if (TDDMivimextionPINVOKE.SWIGPendingException.Pending) throw TDDMivimextionPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
