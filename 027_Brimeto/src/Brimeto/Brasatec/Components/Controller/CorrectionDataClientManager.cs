@@ -92,7 +92,8 @@ namespace Brimeto.Brasatec.Components.Controller
                     {
                         _rtkSurvey.SurveyStateChanged -= _rtkSurvey_SurveyStateChanged;
                         // Once removed, a later prepare for this survey creates a fresh client.
-                        CorrectionDataClientManager.Instance._correctionDataClients.Remove(_rtkSurvey);
+                        lock (CorrectionDataClientManager.Instance._correctionDataClients)
+                            CorrectionDataClientManager.Instance._correctionDataClients.Remove(_rtkSurvey);
                     });
                 }
             }
@@ -152,6 +153,7 @@ namespace Brimeto.Brasatec.Components.Controller
         /// </summary>
         public CorrectionDataClient GetCorrectionDataClient(IBrasatecRtkSurvey brasatecRtkSurvey)
         {
+            lock (_correctionDataClients)
             if(_correctionDataClients.ContainsKey(brasatecRtkSurvey))
             {
                 return _correctionDataClients[brasatecRtkSurvey];
@@ -167,6 +169,7 @@ namespace Brimeto.Brasatec.Components.Controller
             string server, int port)
         {
             CorrectionDataClient cdc;
+            lock (_correctionDataClients)
             if (!_correctionDataClients.ContainsKey(brasatecRtkSurvey))
             {
                 cdc = new CorrectionDataClient();
