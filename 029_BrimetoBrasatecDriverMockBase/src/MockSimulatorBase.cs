@@ -414,7 +414,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
             var sin = Math.Sin(hAngle);
 
             var tiltX = offsetX * cos + offsetY * sin;
-            var tiltY = offsetX * sin + offsetY * cos;
+            var tiltY = -offsetX * sin + offsetY * cos;
 
             var state = TiltState.BothAxesInTolerance;
             // The tolerance is 0.15 degrees on either axis. Because each offset is at most 0.15
@@ -520,8 +520,9 @@ namespace Brimeto.Brasatec.Driver.MockBase
 
 
             // Raise Randomize the Tilt no more than 0.0001 Degrees
-            if (__tiltChanged != null)
-                __tiltChanged(this, new TiltChangedEventArgs(GetTilt()));
+            EventHandler<TiltChangedEventArgs> tiltHandle = __tiltChanged;
+            if (tiltHandle != null)
+                tiltHandle(this, new TiltChangedEventArgs(GetTilt()));
         }
 
         private double GetTiltOffsetY()
