@@ -187,7 +187,7 @@ namespace BuildInfo
                         break;
                 }
             }
-            _sensor.Simulator.WriteSatelliteMask(minElevation, trackGPS, trackGlonass, trackGalileo, trackQzss);
+            _sensor.Simulator.WriteSatelliteMask(minElevation, trackGPS, trackGlonass, trackGalileo, trackBeidou, trackQzss);
         }
 
         /// <summary>

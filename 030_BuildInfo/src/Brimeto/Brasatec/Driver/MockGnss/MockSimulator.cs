@@ -449,11 +449,12 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
             trackQZSS = _trackQzss;
         }
 
-        internal void WriteSatelliteMask(double minElevation, bool trackGPS, bool trackGlonass, bool trackGalileo, bool trackQZSS) {
+        internal void WriteSatelliteMask(double minElevation, bool trackGPS, bool trackGlonass, bool trackGalileo, bool trackBeiDou, bool trackQZSS) {
             _minElevation = minElevation;
             _trackGps = trackGPS;
             _trackGlonass = trackGlonass;
             _trackGalileo = trackGalileo;
+            _trackBds = trackBeiDou;
             _trackQzss = trackQZSS;
         }
         #endregion
