@@ -249,6 +249,7 @@ namespace App.Scanning
         private void StartNewScan(IScanParameter scanParameter)
         {
             UpdateParameter(scanParameter);
+            ScanningState = ScanState.Starting;
             // The scan runs on a thread-pool task, and StartScan returns before any point is
             // produced.
             Task.Run(() => InitPointPerPacket(true));
@@ -258,6 +259,7 @@ namespace App.Scanning
         {
             // Passing false keeps _pointDonePreviously and the object distance, so progress
             // continues from where it was.
+            ScanningState = ScanState.Resuming;
             Task.Run(() => InitPointPerPacket(false));
         }
 
