@@ -114,12 +114,12 @@ namespace CalibrationHosting
                                 throw new NoTargetConfiguredException();
                             }
 
-                            if (!(target is IDirectReflexTarget))
+                            if (target is IDirectReflexTarget)
                             {
                                 throw new TargetNotSupportedException();
                             }
 
-                            // Checked after the direct reflex test, so a non-reflex target reports
+                            // Checked after the direct reflex test, so a direct reflex target reports
                             // TargetNotSupportedException rather than a working mode error.
                             if (!(target is IPrismAdvancedTarget) || (target as IPrismAdvancedTarget).WorkingMode == WorkingMode.Standard)
                             {
@@ -188,7 +188,7 @@ namespace CalibrationHosting
                                 throw new NoTargetConfiguredException();
                             }
 
-                            if (!(target is IDirectReflexTarget))
+                            if (target is IDirectReflexTarget)
                             {
                                 throw new TargetNotSupportedException();
                             }
