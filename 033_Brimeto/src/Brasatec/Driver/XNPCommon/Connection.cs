@@ -1046,30 +1046,35 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             };
             deviceHandler.FiEvent += xnpFiEventHandler;
             this.xnpClient.ConnectionEvent += connectioEventHandler;
-            Brimeto.Types.Devices.IResponseData responseData;
-            var requestInfo = SendRequestWithInfo(requestData, deviceHandler, out responseData);
-            if (!requestInfo.IsOk)
+            try
             {
-                throw this._instrument.MapToException(requestInfo.Status, requestInfo.ErrorInfo, RootCauses);
-            }
+                Brimeto.Types.Devices.IResponseData responseData;
+                var requestInfo = SendRequestWithInfo(requestData, deviceHandler, out responseData);
+                if (!requestInfo.IsOk)
+                {
+                    throw this._instrument.MapToException(requestInfo.Status, requestInfo.ErrorInfo, RootCauses);
+                }
 
-            // On timeout, a recorded link drop takes precedence. Otherwise a timeout while still
-            // connected is reported as a timeout, and anything else as not connected.
-            if (!EventResetEvent.WaitOne(timeOutMs))
+                // On timeout, a recorded link drop takes precedence. Otherwise a timeout while still
+                // connected is reported as a timeout, and anything else as not connected.
+                if (!EventResetEvent.WaitOne(timeOutMs))
+                {
+                    if (hadLinkDown)
+                    {
+                        throw new NotConnectedException("Linkdown occured within command.");
+                    }
+                    if (this.IsConnected)
+                    {
+                        throw new OperationTimeoutException(string.Format("Timeout while waiting for {0}.", typeof(TEventData)));
+                    }
+                    throw new NotConnectedException();
+                }
+            }
+            finally
             {
-                if (hadLinkDown)
-                {
-                    throw new NotConnectedException("Linkdown occured within command.");
-                }
-                if (this.IsConnected)
-                {
-                    throw new OperationTimeoutException(string.Format("Timeout while waiting for {0}.", typeof(TEventData)));
-                }
-                throw new NotConnectedException();
+                deviceHandler.FiEvent -= xnpFiEventHandler;
+                this.xnpClient.ConnectionEvent -= connectioEventHandler;
             }
-
-            deviceHandler.FiEvent -= xnpFiEventHandler;
-            this.xnpClient.ConnectionEvent -= connectioEventHandler;
 
             // The wait can end with no event captured when the link went down. That case is
             // reported as a lost connection.
