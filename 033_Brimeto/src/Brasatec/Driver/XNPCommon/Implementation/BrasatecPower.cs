@@ -105,12 +105,16 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             }
 
             // ac status
+            this.externalPower.State = GetExternalPowerState(e.Status.AcLine);
             if (e.Status.AcLine != Ac.Offline)
             {
-                this.externalPower.State = GetExternalPowerState(e.Status.AcLine);
                 // External power is checked last, so any AC state other than offline takes
                 // priority over both batteries.
                 this.CurrentPowerSource = this.externalPower;
+            }
+            else if (this.CurrentPowerSource == this.externalPower)
+            {
+                this.CurrentPowerSource = this.primaryInternalBattery;
             }
 
             // Raised on every battery report, not only when the source changes, so listeners see
