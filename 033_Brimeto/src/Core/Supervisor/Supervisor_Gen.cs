@@ -754,6 +754,19 @@ namespace Brimeto.Core.Supervisor {
 				throw;
 			}
 		}
+		
+		public override void ParseBinaryStream(System.IO.BinaryReader reader, Int32 count) {
+			try {
+				Globals.UnPack<TU8>(reader, out this._stateId);
+				Globals.UnPack<TU16>(reader, out this._deviceAddress);
+				Globals.UnPack<TU32>(reader, out this._deviceSerial);
+				Globals.UnPack<TU8>(reader, out this._deviceType);
+				this.Parsed = ParsedStatus.Complete;
+			} catch (System.Exception) {
+				Parsed = ParsedStatus.Failed;
+				throw;
+			}
+		}
 		#endregion
 	
 	}

@@ -722,6 +722,20 @@ namespace Brimeto.Core.Supervisor
             }
         }
 
+        public override void ParseBinaryStream(BinaryReader reader, Int32 count)
+        {
+            try {
+                Globals.UnPack(reader, out detectedCapabilities);
+                Globals.UnPack(reader, out actualCapabilities);
+
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (Exception) {
+                Parsed = ParsedStatus.Failed;
+                throw;
+            }
+        }
+
         #endregion
     }
 

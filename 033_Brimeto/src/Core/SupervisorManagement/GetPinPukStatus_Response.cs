@@ -145,6 +145,21 @@ namespace Brimeto.Core.SupervisorManagement
             }
  
         }
+
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                Globals.UnPack(reader, out status);
+                Globals.UnPack(reader, out triesRemaining);
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (Exception)
+            {
+                Parsed = ParsedStatus.Failed;
+                throw;
+            }
+        }
         #endregion
 
     }

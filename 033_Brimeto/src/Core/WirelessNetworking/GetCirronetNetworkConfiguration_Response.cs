@@ -106,6 +106,21 @@ namespace Brimeto.Core.WirelessNetworking
             }
         }
 
+        public override void ParseBinaryStream(System.IO.BinaryReader reader, int count)
+        {
+            try
+            {
+                Globals.UnPack(reader, out this.networkNumber);
+                Globals.UnPack(reader, out this.lockoutKey);
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (Exception)
+            {
+                Parsed = ParsedStatus.Failed;
+                throw;
+            }
+        }
+
         #endregion
     }
 }
