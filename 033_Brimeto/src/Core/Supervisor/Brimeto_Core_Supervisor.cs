@@ -135,6 +135,19 @@ namespace Brimeto.Core.Supervisor
                 return 3;
             }
         }
+        public override void ToBinaryStream(System.IO.BinaryWriter writer)
+        {
+            try
+            {
+                _deviceType.ToBinaryStream(writer);
+                _deviceAddress.ToBinaryStream(writer);
+                _deviceSerial.ToBinaryStream(writer);
+            }
+            catch (Exception)
+            {
+                throw;
+            }
+        }
         /// <summary>
         /// Parse Binary Stream for GetDeviceInfo_Request
         /// </summary>

@@ -1323,6 +1323,18 @@ namespace Brimeto.Core.Supervisor
 
         #region Serialization
 
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+            try {
+                deviceType.ToBinaryStream(writer);
+                deviceSerial.ToBinaryStream(writer);
+                optionFlags.ToBinaryStream(writer);
+            }
+            catch (Exception) {
+                throw;
+            }
+        }
+
         /// <summary>
         /// Reads the type byte, the serial and the option flags in that fixed order. A reordering
         /// here shifts the serial by one byte and corrupts all three values.
