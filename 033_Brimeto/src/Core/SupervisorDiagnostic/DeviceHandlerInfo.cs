@@ -718,6 +718,27 @@ namespace Brimeto.Core.SupervisorDiagnostic
         }
         #endregion
 
+        #region ToBinaryStream
+        /// <summary>Method used for serialization of issued command into its binary stream</summary> 
+        /// <param name="writer">Serialization component which contains binary stream for Message</param> 
+        public override void ToBinaryStream(System.IO.BinaryWriter writer)
+        {
+            try
+            {
+                // Writes TestMode, DeviceType then DeviceSerial, the order ParseBinaryStream
+                // reads them back.
+                _TestMode.ToBinaryStream(writer);
+                _DeviceType.ToBinaryStream(writer);
+                _DeviceSerial.ToBinaryStream(writer);
+            }
+            catch (System.Exception)
+            {
+                // Re-throw the exception
+                throw;
+            }
+        }
+        #endregion
+
         #endregion
      }
     #endregion
