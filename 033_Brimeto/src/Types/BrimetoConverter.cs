@@ -77,7 +77,7 @@ namespace Brimeto.Types
         /// <returns> An Object that represents the converted value. </returns>
         public override object ConvertFrom(ITypeDescriptorContext context, CultureInfo culture, object value)
         {
-            if (value is string)
+            if (value is string && null != context && null != context.PropertyDescriptor)
                 return ConvertFromString(context.PropertyDescriptor.PropertyType, culture, value);
 
             return base.ConvertFrom(context, culture, value);
@@ -101,9 +101,8 @@ namespace Brimeto.Types
                 // The value's own ToString decides the text shown.
                 return value.ToString();
             }
-            // The value is cast to string in ConvertFromString, so a value that is not a string
-            // throws InvalidCastException.
-            if (IsSupported(destinationType)) return ConvertFromString(destinationType, culture, value);
+            // The value's text form is parsed into the destination type.
+            if (IsSupported(destinationType)) return ConvertFromString(destinationType, culture, null == value ? null : value.ToString());
 
             return base.ConvertTo(context, culture, value, destinationType);
         }
