@@ -91,7 +91,7 @@ namespace Brimeto.Types
 
             // The capacity is exact for full output: 3 bytes with a "0x" prefix and a " "
             // separator give 3*4 + 2*1 = 14 characters.
-            result = new StringBuilder(count * (2 + prefix.Length) + (count - 1) * separator.Length);
+            result = new StringBuilder(Math.Max(0, count * (2 + prefix.Length) + (count - 1) * separator.Length));
             int counter = 0;
             int start = index;
 
@@ -192,8 +192,8 @@ namespace Brimeto.Types
 
             if ((null != hexVals) && (hexVals.Length > 0))
             {
-                // A first token longer than two characters means unseparated text. Then the whole
-                // input is read in pairs: "010fcd" gives {1, 15, 205}. With an odd length, the
+                // A first token longer than two characters means unseparated text. Then the tokens
+                // are joined and read in pairs: "010fcd" gives {1, 15, 205}. With an odd length, the
                 // last character is not read.
                 if (hexVals[0].Length > 2)
                 {
@@ -201,12 +201,13 @@ namespace Brimeto.Types
                     string hexval;
                     int index;
 
-                    int size = input.Length / 2;
+                    string joined = string.Concat(hexVals);
+                    int size = joined.Length / 2;
                     bytearray = new byte[size];
                     index = 0;
                     do
                     {
-                        hexval = input.Substring(index * 2, 2);
+                        hexval = joined.Substring(index * 2, 2);
                         bytearray[index] = Convert.ToByte(hexval, 16);
                         index++;
                     } while (index < size);
