@@ -224,6 +224,10 @@ namespace Brimeto.Types
 
         public void Clear()
         {
+            foreach (T t in theList)
+            {
+                ClearParent(t);
+            }
             theList.Clear();
         }
 
@@ -286,7 +290,7 @@ namespace Brimeto.Types
         {
             get { return theList[index]; }
             // The new item gets this list's parent.
-            set { theList[index] = value; SetParent(value); }
+            set { T old = theList[index]; theList[index] = value; ClearParent(old); SetParent(value); }
         }
 
         #endregion
