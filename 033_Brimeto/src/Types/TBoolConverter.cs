@@ -49,9 +49,17 @@ namespace Brimeto.Types
                 {
                     return (bool)boolValue;
                 }
+                if (destinationType == typeof(TBool))
+                {
+                    return boolValue;
+                }
             }
             if (value is bool)
             {
+                if (destinationType == typeof(TBool))
+                {
+                    return (TBool)(bool)value;
+                }
                 return base.ConvertTo(context, culture, value, destinationType);
             }
             return null;
