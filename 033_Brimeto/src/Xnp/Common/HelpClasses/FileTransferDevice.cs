@@ -150,11 +150,19 @@ namespace Brimeto.Xnp.Common.HelpClasses
                         Log("WriteFileToDevice: - FileWrite_Response: " + requestInfo?.ToString() + "Nr bytes written: " + response.Count?.ToString());
                     }
                     Log("WriteFileToDevice: bytes left to process: " + System.Convert.ToString(totalBytesToProcess));
-                    // The offset advances by the device's reported count, while the remaining
-                    // length below drops by the full chunk size; a short write leaves a gap that
-                    // is not resent.
-                    totalBytesProcessed = (TU32)((int)totalBytesProcessed + (int)response.Count);
-                    totalBytesToProcess -= bytesInIteration;
+                    // The offset and the remaining length both advance by the device's reported
+                    // count; bytes the device did not write are read again and resent.
+                    int bytesWritten = (int)response.Count;
+                    if (bytesWritten <= 0)
+                    {
+                        throw new Exception("WriteFileToDevice: FileWrite_Request wrote no bytes " + requestInfo?.ToString());
+                    }
+                    totalBytesProcessed = (TU32)((int)totalBytesProcessed + bytesWritten);
+                    if (bytesWritten < bytesInIteration)
+                    {
+                        fileReader.BaseStream.Seek(bytesWritten - bytesInIteration, SeekOrigin.Current);
+                    }
+                    totalBytesToProcess -= bytesWritten;
                 }
                 // This method disposes the caller's reader once all chunks are sent; it is not
                 // disposed when a request throws.
