@@ -400,8 +400,9 @@ namespace Brimeto.Xnp.Wrapper
                 // Subscribers are called inside the lock, so a handler that blocks holds up both
                 // sends and later events. Events whose data is not IEventData are counted but
                 // never raised.
-                if (_fiEvent != null && data != null)
-                    _fiEvent(this, headFi, data);
+                var fiEvent = _fiEvent;
+                if (fiEvent != null && data != null)
+                    fiEvent(this, headFi, data);
             }
         }
 

@@ -1167,9 +1167,10 @@ namespace Brimeto.Xnp.Wrapper
 
         protected virtual void OnConnectionStateChanged()
         {
-            if( mConnectionEventHandler != null )
+            var connectionEventHandler = mConnectionEventHandler;
+            if( connectionEventHandler != null )
             {
-                mConnectionEventHandler( this, new XnpConnectionInfo( mConnectionState ) );
+                connectionEventHandler( this, new XnpConnectionInfo( mConnectionState ) );
             }
         }
 
