@@ -47,9 +47,10 @@ namespace Brimeto.Xnp.Wrapper.Reflection
         /// Constructor of <see cref="TypeCollection"/>
         /// </summary>
         public TypeCollection(string name, IEnumerable<DeviceValueType> collection)
-            : base(collection)
+            : base()
         {
             this.name = name;
+            AddRange(collection);
         }
 
         /// <summary>
