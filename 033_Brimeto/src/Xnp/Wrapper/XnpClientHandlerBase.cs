@@ -373,7 +373,14 @@ namespace Brimeto.Xnp.Wrapper
                     mActiveLocalRegistration = false;
                 }
 
-                this.XnpDeleteConnection( this.SupervisorHandler.Address );
+                try
+                {
+                    this.XnpDeleteConnection( this.SupervisorHandler.Address );
+                }
+                catch( Exception )
+                {
+                    // the link is torn down below regardless of the delete result
+                }
             }
 
             mActiveLocalRegistration = false;
