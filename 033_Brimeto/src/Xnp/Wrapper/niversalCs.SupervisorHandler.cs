@@ -133,7 +133,7 @@ namespace Brimeto.Xnp.Wrapper
                 }
 
                 // Wait only for max the remaining timeout
-                if (!stateChangedEvent.WaitOne(stateChangeTimeout))
+                if (!stateChangedEvent.WaitOne(millisecondsTimeout > 0 ? stateChangeTimeout : Timeout.Infinite))
                 {
                     // Timeout
                     return new RequestInfo(RequestStatus.Failed, new GenericError(0, string.Format("Failed to set state (wanted state = {0}, current state = {1}), state change event not received", wantedState, currentState)));
