@@ -853,9 +853,8 @@ namespace DeviceMessages
 
 		public override byte Func_InterfaceId
 		{
-			// This class serializes nothing of its own: resolution, format and vertices are not
-			// written by any method shown in it, unlike the polygonal start request with the same
-			// fields.
+			// Resolution, format and vertices are written by ToBinaryStream below, in the same
+			// order as the polygonal start request with the same fields.
 			get
 			{ return 14; }
 		}
@@ -864,6 +863,20 @@ namespace DeviceMessages
 		{
 			get
 			{ return 5; }
+		}
+
+		public override void ToBinaryStream( System.IO.BinaryWriter writer )
+		{
+ 			try
+			{
+				CalrivoSerializeRoot.WriteEnum(  angularResolution, writer);
+				CalrivoSerializeRoot.WriteEnum(  pointFormat, writer);
+				vertices.ToBinaryStream( writer );
+			}
+			catch (Exception)
+			{
+				throw;
+			}
 		}
 	}
 	#endregion // request

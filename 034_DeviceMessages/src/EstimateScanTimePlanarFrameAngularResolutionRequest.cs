@@ -6,8 +6,7 @@ namespace DeviceMessages
 
 	/// <summary>
 	/// Scan time estimate request. It holds the same fields and defaults as the planar frame scan
-	/// start, but as command 59. No ToBinaryStream or ParseBinaryStream override is shown here, so
-	/// the fields are serialized only by the base class, if at all.
+	/// start, but as command 59, and writes them in the same order.
 	/// </summary>
 	[Request]
 	internal class EstimateScanTimePlanarFrameAngularResolutionRequest : DeviceRequest<EstimateScanTimePlanarFrameAngularResolutionRequest>
@@ -114,6 +113,13 @@ namespace DeviceMessages
 				// Timeout 5, matching the scan start command.
 				return (TU16)(ushort)5;
 			}
+		}
+
+		public override void ToBinaryStream(System.IO.BinaryWriter writer)
+		{
+			CalrivoSerializeRoot.WriteEnum<ScanResolution>(this.resolution, writer);
+			CalrivoSerializeRoot.WriteEnum<PointFormat>(this.pointFormat, writer);
+			this.vertices.ToBinaryStream(writer);
 		}
 	}
 }

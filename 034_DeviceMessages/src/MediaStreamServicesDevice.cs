@@ -1195,6 +1195,14 @@ namespace DeviceMessages
                 return (TU16)0;
             }
         }
+
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+            CalrivoSerializeRoot.WriteEnum<PanoramaResolution2>(resolution, writer);
+            vertices.ToBinaryStream(writer);
+            overlap.ToBinaryStream(writer);
+            CalrivoSerializeRoot.WriteEnum<ExposureMode>(exposureMode, writer);
+        }
     }
 
     /// <summary>
