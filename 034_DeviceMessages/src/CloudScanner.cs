@@ -331,15 +331,15 @@ namespace DeviceMessages
                 else if (frame.FrameType == FrameType.Sector && frame is IFrameRectangular)
                 {
                     IFrameRectangular frameRectangular = (IFrameRectangular)frame;
-                    // The sector may wrap through zero, so the scan starts at the lower-right
-                    // horizontal angle. When the upper-left angle is the smaller one, 2π is added
-                    // so the end lies past the start. Example: lower-right 5.5 rad and upper-left
+                    // The sector may wrap through zero, so the scan starts at the upper-left
+                    // horizontal angle. When the lower-right angle is the smaller one, 2π is added
+                    // so the end lies past the start. Example: upper-left 5.5 rad and lower-right
                     // 0.5 rad give a range of 5.5 to 6.78 rad.
                     this.sensor.Instrument.ConfigureScan(
-                        frameRectangular.LowerRightCorner.HorizontalAngle, frameRectangular.UpperLeftCorner.VerticalAngle,
-                        frameRectangular.UpperLeftCorner.HorizontalAngle < frameRectangular.LowerRightCorner.HorizontalAngle ?
-                        frameRectangular.UpperLeftCorner.HorizontalAngle + 2 * Math.PI :
-                        frameRectangular.UpperLeftCorner.HorizontalAngle, frameRectangular.LowerRightCorner.VerticalAngle,
+                        frameRectangular.UpperLeftCorner.HorizontalAngle, frameRectangular.UpperLeftCorner.VerticalAngle,
+                        frameRectangular.LowerRightCorner.HorizontalAngle < frameRectangular.UpperLeftCorner.HorizontalAngle ?
+                        frameRectangular.LowerRightCorner.HorizontalAngle + 2 * Math.PI :
+                        frameRectangular.LowerRightCorner.HorizontalAngle, frameRectangular.LowerRightCorner.VerticalAngle,
                         scanParameter.PointFormatType, scanParameter.Resolution);
                 }
                 // Recreate parameters as IFrame polygonal using the 'PointsInRegion' method.
