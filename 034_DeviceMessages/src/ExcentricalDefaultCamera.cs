@@ -17,7 +17,7 @@ namespace DeviceMessages
         /// <param name="sensor">Sensor</param>
         /// <param name="cameraId">Camera ID</param>
         public ExcentricalDefaultCamera(InstrumentSensor sensor, CameraInformation cameraId)
-            : base(sensor, cameraId, new PanoramaResolution[1])
+            : base(sensor, cameraId, new PanoramaResolution[0])
         {
             // The serial number comes from aq, unlike the panorama variant, which reads am.
             imagingProperties.Add(new CameraImagePropertySerialNumber(this.sensor.Instrument.InstrumentSerialNumber));
