@@ -110,9 +110,9 @@ namespace DeviceMessages
 			const double errorH = 0.0;
 
 			// Relies on CheckMeasurements having put the smaller vertical angle in face 1. The
-			// error is zero when face 2 reads exactly pi more than face 1. Example: 1.5700 and
-			// 4.7140 rad give (1.5700 - 4.7140 + 3.1416) / 2 = -0.0012 rad.
-			var errorV = (_face1Measurement.VerticalAngle - _face2Measurement.VerticalAngle + Math.PI)/2.0;
+			// error is zero when the two readings sum to exactly 2pi. Example: 1.5700 and
+			// 4.7140 rad give (1.5700 + 4.7140 - 6.2832) / 2 = 0.0004 rad.
+			var errorV = (_face1Measurement.VerticalAngle + _face2Measurement.VerticalAngle - 2.0 * Math.PI)/2.0;
 			
 			yield return new CalibrationResultCollimationError(errorH, errorV);
 		}
