@@ -25,9 +25,9 @@ namespace DeviceMessages
 		protected PanoramaCameraBase(InstrumentSensor sensor, CameraInformation cameraId, IEnumerable<PanoramaResolution> resolutions)
 			: base(sensor, cameraId)
 		{
-			PanoramaResolution[] resolutions2 = resolutions as PanoramaResolution[];
-			// Only a cast array is used; a non-array sequence gives null, which Enumerable.Any
-			// rejects with an exception. A virtual camera from an image strip (non-EVX sensor with
+			PanoramaResolution[] resolutions2 = resolutions as PanoramaResolution[] ?? resolutions.ToArray();
+			// An array is used as is; any other sequence is copied into a new array.
+			// A virtual camera from an image strip (non-EVX sensor with
 			// at least one resolution) gets no panorama object.
 			_isVirtualCameraFromImageStrip = (!sensor.Instrument.IsSensorEVX() && Enumerable.Any(resolutions2));
 			if (!_isVirtualCameraFromImageStrip)
