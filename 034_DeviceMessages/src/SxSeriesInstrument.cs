@@ -94,9 +94,9 @@ namespace DeviceMessages
         SecondarySession.Dispose();
     }
 
-    internal Double MaxRange => distanceMeter.Value06;
+    internal Double MaxRange => distanceMeter.Value07;
 
-    internal Double MinRange => distanceMeter.Value07;
+    internal Double MinRange => distanceMeter.Value06;
 
     /// <summary>
     /// This and BaseOffset are fixed at zero rather than read from the device.
@@ -309,7 +309,7 @@ namespace DeviceMessages
     {
       if (!Supports(DriverFeature.fj))
         if (!Supports(DriverFeature.ew))
-          Supports(DriverFeature.fh);
+          return Supports(DriverFeature.fh);
 
       return true;
     }
