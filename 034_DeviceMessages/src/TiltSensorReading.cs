@@ -157,9 +157,8 @@ namespace DeviceMessages
 			this.rawY = new TS32();
 			this.calculatedTilt = new TiltMeasurement();
 			this.usingMeasuredTilt = new TBool();
-			// The state is given its default value, unlike the other fields, which are each
-			// constructed.
-			this.tiltState = default(TiltSensorState);
+			// The state is constructed, like the other fields.
+			this.tiltState = new TiltSensorState();
 			this.planeTrunnion = new TD64();
 			this.planeSighting = new TD64();
 			this.trunnion = new TD64();
