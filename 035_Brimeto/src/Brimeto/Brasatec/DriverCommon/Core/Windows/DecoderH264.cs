@@ -44,7 +44,8 @@ namespace Brimeto.Brasatec.DriverCommon.Core.Windows
         }
 
         // Memory for our frame data
-        readonly nint _frameBuffer = Marshal.AllocHGlobal(2000000);
+        nint _frameBuffer = Marshal.AllocHGlobal(2000000);
+        int _frameBufferSize = 2000000;
 
         // Handle to decoder - used by decoder DLL
         nint _hDecoder = new IntPtr(0);
@@ -70,6 +71,12 @@ namespace Brimeto.Brasatec.DriverCommon.Core.Windows
             _height = height;
             // Any previous decoder is released before a new handle is written into the same field.
             CloseDecoder();
+            int needed = width * height * 4;
+            if (needed > _frameBufferSize)
+            {
+                _frameBuffer = Marshal.ReAllocHGlobal(_frameBuffer, (nint)needed);
+                _frameBufferSize = needed;
+            }
             int ret = NativeDecoder.InitDecoderWithSize(ref _hDecoder, width, height);
 
             // Only -1 to -4 are treated as failures. Any other return value is accepted as
