@@ -35,7 +35,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.TargetAiming
         public TargetAimingParameterLostTargetFollowTime(double lostTargetFollowTime)
         {
             // Only the value is assigned here; the bounds are not set in this constructor.
-            LostTargetFollowTime = lostTargetFollowTime;
+            _lostTargetFollowTime = lostTargetFollowTime;
         }
 
         /// <summary>
