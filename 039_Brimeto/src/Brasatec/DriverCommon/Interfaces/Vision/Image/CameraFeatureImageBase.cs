@@ -11,6 +11,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Image {
 	/// </summary>
 	public abstract class CameraFeatureImageBase : ICameraFeatureImage {
 		private bool m_Capturing;
+		private readonly object m_CaptureLock = new object();
 
 		public abstract bool IsSupported(CaptureParameterType captureParameterType);
 
@@ -28,15 +29,16 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Image {
 		/// 
 		/// <returns><see cref="ICapture"/></returns>
 		public ICapture CaptureImage() {
-			// A plain bool with no lock: this check and the set below are not atomic, so two
-			// threads can both pass before either marks capturing.
-			if (m_Capturing)
-				throw new SensorBusyException("Capture image already running");
+			// The check and the set happen under one lock, so only one thread can mark capturing.
+			lock (m_CaptureLock) {
+				if (m_Capturing)
+					throw new SensorBusyException("Capture image already running");
+				m_Capturing = true;
+			}
 
 			try {
-				// Set inside try so the finally always clears it, even if the capture throws, and
+				// The finally always clears it, even if the capture throws, and
 				// the feature never stays busy.
-				m_Capturing = true;
 				return CaptureImageInternal();
 			}
 			finally {
@@ -51,11 +53,13 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Vision.Image {
 		public ICapture CaptureImage(IEnumerable<IImageCaptureParameter> captureParameters) {
 			// Both overloads share the same flag, so a default capture and a parameterized capture
 			// also exclude each other.
-			if (m_Capturing)
-				throw new SensorBusyException("Capture image already running");
+			lock (m_CaptureLock) {
+				if (m_Capturing)
+					throw new SensorBusyException("Capture image already running");
+				m_Capturing = true;
+			}
 
 			try {
-				m_Capturing = true;
 				return CaptureImageInternal(captureParameters);
 			}
 			finally {
