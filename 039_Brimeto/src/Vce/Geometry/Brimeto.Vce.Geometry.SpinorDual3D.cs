@@ -52,7 +52,7 @@ namespace Brimeto.Vce.Geometry
         {
             // Tolerant Equals can match objects whose exact doubles differ, so two equal instances
             // are not guaranteed to share a hash code.
-            return base.GetHashCode() + this.f.GetHashCode() +
+            return this.f.GetHashCode() +
                    this.g.GetHashCode() + this.h.GetHashCode() +
                    this.triVector.GetHashCode();
         }
