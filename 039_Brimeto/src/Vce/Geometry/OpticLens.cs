@@ -436,9 +436,13 @@ namespace Brimeto.Vce.Geometry
         /// <snippet path="//Examples/OpticLensExamples.cs" region="Example 4" lang="CS" />
         public override bool Equals(object obj)
         {
-            // Equality compares decentering, each coefficient and the lens type.
+            // Equality compares magnification, decentering, each coefficient and the lens type.
             OpticLens opticLens = obj as OpticLens;
             if (opticLens == null)
+            {
+                return false;
+            }
+            if (magnification != opticLens.magnification)
             {
                 return false;
             }
@@ -475,7 +479,15 @@ namespace Brimeto.Vce.Geometry
         /// <filterpriority>2</filterpriority>
         public override int GetHashCode()
         {
-            return base.GetHashCode() + magnification.GetHashCode() + decentering.GetHashCode() + distortion.GetHashCode() + type.GetHashCode();
+            unchecked
+            {
+                int hash = magnification.GetHashCode() + decentering.GetHashCode() + type.GetHashCode();
+                for (int i = 0; i < distortion.Length; i++)
+                {
+                    hash = hash * 31 + distortion[i].GetHashCode();
+                }
+                return hash;
+            }
         }
 
         #endregion
