@@ -7,12 +7,11 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.InstrumentEdmRange
 		#region IBrasatecInstrumentEdmRange methods
 
 		/// <summary>
-		/// Not virtual, so every derived driver reports the accuracies category, the same one as
-		/// the accuracies base.
+		/// Not virtual, so every derived driver reports the EDM range category.
 		/// </summary>
 		public InterfaceType InterfaceType
 		{
-			get { return InterfaceType.InstrumentAccuracies; }
+			get { return InterfaceType.InstrumentEdmRange; }
 		}
 
 		public abstract IInstrumentEdmRange GetInstrumentEdmRange();
