@@ -61,7 +61,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame
         /// <summary>
         /// Vertical angle covered by the bounding area.
         /// </summary>
-        public double VerticalSpan { get { return VerticalLimitMax; } }
+        public double VerticalSpan { get { return VerticalLimitMax - VerticalLimitMin; } }
 
         #endregion
     }
