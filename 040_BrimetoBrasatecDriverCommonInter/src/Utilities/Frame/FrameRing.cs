@@ -45,9 +45,11 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame
                 return false;
             }
 
-            // A ring has no corners of its own, so base equality plus the type decides.
-            // StartVerticalAngle and StopVerticalAngle are not compared.
-            return this.FrameType == other.FrameType;
+            // A ring has no corners of its own, so base equality plus the type decides,
+            // together with StartVerticalAngle and StopVerticalAngle when the other frame is a ring.
+            var ring = other as IFrameRing;
+            return this.FrameType == other.FrameType
+                && (ring == null || (this.StartVerticalAngle == ring.StartVerticalAngle && this.StopVerticalAngle == ring.StopVerticalAngle));
         }
 
         /// <inheritdoc/>
