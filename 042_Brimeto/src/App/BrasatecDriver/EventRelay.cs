@@ -28,8 +28,8 @@ namespace App.BrasatecDriver
 		{
 			lock (_listeners)
 			{
-				// A listener subscribed twice keeps one handler; the count starts at zero, so two
-				// subscriptions leave it at one and need two unsubscribes.
+				// A listener subscribed twice keeps one handler; the count starts at one, so two
+				// subscriptions leave it at two and need two unsubscribes.
 				if (_listeners.ContainsKey(listener))
 				{
 					_listeners[listener].RefCount++;
@@ -75,7 +75,7 @@ namespace App.BrasatecDriver
 		{
 			private readonly TListener _listener;
 			private readonly Action<ListenerEntry, TEventArgs> _trigger;
-			private int _refCount;
+			private int _refCount = 1;
 
 			public ListenerEntry( TListener proxyListener, Action<ListenerEntry, TEventArgs> trigger )
 			{
