@@ -68,8 +68,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     {
       try
       {
-        _EventQueue.Add(item);
         BlockingCollection<TEventArgs> queue = _EventQueue;
+        queue.Add(item);
         ThreadPool.QueueUserWorkItem(delegate (object state)
         {
           TEventArgs tmpItem;
