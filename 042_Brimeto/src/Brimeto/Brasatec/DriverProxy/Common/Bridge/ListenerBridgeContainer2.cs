@@ -64,10 +64,10 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         {
             try
             {
-                Queue1.Add(item);
                 // The queue instance is captured here so the work item always drains this queue,
                 // even if Queue1 is completed and replaced before the item runs.
                 var queue = Queue1;
+                queue.Add(item);
                 // One work item is queued per added item, and each takes exactly one element. The
                 // lock lets only one delivery for this event type run at a time.
                 ThreadPool.QueueUserWorkItem(delegate
@@ -124,8 +124,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         {
             try
             {
-                Queue2.Add(item);
                 var queue = Queue2;
+                queue.Add(item);
                 ThreadPool.QueueUserWorkItem(delegate
                 {
                     if (queue.IsCompleted)
