@@ -166,9 +166,9 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       this._interfaceDictionary = new Dictionary<Type, IBrasatecInterface>();
       this._interfaceTypeMap = MappingTable<InterfaceTypeMap, InterfaceType, BrasatecInterfaceTypeProxy>.Map;
       this._sensorProxy = this._driverProxy.createSensor();
-      // The native add and remove methods are bound directly here. The other constructor routes
-      // them through the null-checking helpers at the bottom of the class.
-      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>((SensorBase) this, new Action<ProxySensor.ConnectionStateListenerBridge>(this._sensorProxy.addConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this._sensorProxy.removeConnectionStateChangedListener));
+      // The add and remove methods go through the null-checking helpers at the bottom of the
+      // class, as in the other constructor.
+      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>((SensorBase) this, new Action<ProxySensor.ConnectionStateListenerBridge>(this.AddConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this.RemoveConnectionStateChangedListener));
       this._connectLock = new object();
       this._logger = new Logger(driverProxy.getDriverInformation().getLicenseName());
     }
