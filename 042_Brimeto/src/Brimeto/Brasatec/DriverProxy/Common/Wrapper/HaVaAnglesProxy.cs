@@ -123,9 +123,9 @@ if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBras
 
   public HaVaAnglesProxy clone() {
     IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesProxy_clone(swigCPtr);
-    // Wrapped with ownership false, so disposing the clone never deletes its native object; a null
+    // Wrapped with ownership true, so disposing the clone deletes its native object; a null
     // native result yields null rather than a proxy.
-    HaVaAnglesProxy ret = (cPtr == IntPtr.Zero) ? null : new HaVaAnglesProxy(cPtr, false);
+    HaVaAnglesProxy ret = (cPtr == IntPtr.Zero) ? null : new HaVaAnglesProxy(cPtr, true);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
