@@ -100,12 +100,16 @@ public partial class IActiveCalibrationChangedListenerProxy : IDisposable {
   }
 
   private static void SwigDirectorActiveCalibrationTypeChanged(IntPtr intPtr, IntPtr calibrationTypeEvent) {
+    GCHandle gCHandle;
     lock (IActiveCalibrationChangedListenerProxyHandles) {
-      // The indexer throws if the pointer was never registered or already disconnected, and Target
-      // is null once the weak handle's listener is collected.
-      GCHandle gCHandle = IActiveCalibrationChangedListenerProxyHandles[intPtr];
-      ((IActiveCalibrationChangedListenerProxy)gCHandle.Target).activeCalibrationTypeChanged(new CalibrationTypeEventProxy(calibrationTypeEvent, false));;
+      // The pointer may never have been registered or may already be disconnected, and Target
+      // is null once the weak handle's listener is collected; the event is skipped in those cases.
+      // Only the lookup runs under the lock.
+      if (!IActiveCalibrationChangedListenerProxyHandles.TryGetValue(intPtr, out gCHandle)) return;
     }
+    IActiveCalibrationChangedListenerProxy listener = (IActiveCalibrationChangedListenerProxy)gCHandle.Target;
+    if (listener == null) return;
+    listener.activeCalibrationTypeChanged(new CalibrationTypeEventProxy(calibrationTypeEvent, false));;
   }
 
 }
