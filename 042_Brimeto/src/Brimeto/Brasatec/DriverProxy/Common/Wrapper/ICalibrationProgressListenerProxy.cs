@@ -98,8 +98,8 @@ public class ICalibrationProgressListenerProxy : IDisposable {
         break;
       }
     }
-    // True for any match declared in this class or a subclass.
-    bool hasDerivedMethod = methodInfo != null && typeof(ICalibrationProgressListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // True only for a match declared in a subclass.
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(ICalibrationProgressListenerProxy));
     return hasDerivedMethod;
   }
 
@@ -119,11 +119,12 @@ public class ICalibrationProgressListenerProxy : IDisposable {
   private static void SwigDirectorIntentionalNameMangleonCalibrationProgressUpdate(IntPtr intPtr, IntPtr calibrationProgress) {
     GCHandle gchandle;
     lock (swigDelegateMap) {
-      // The indexer throws KeyNotFoundException if the pointer was never registered or was already
-      // removed.
-      gchandle = swigDelegateMap[intPtr];
-      ((ICalibrationProgressListenerProxy)(gchandle.Target)).onCalibrationProgressUpdate(new CalibrationProgressProxy(calibrationProgress, false));
+      // A pointer that was never registered or was already removed is skipped, and so is a
+      // collected listener; only the lookup runs under the lock.
+      if (!swigDelegateMap.TryGetValue(intPtr, out gchandle)) return;
     }
+    ICalibrationProgressListenerProxy target = (ICalibrationProgressListenerProxy)(gchandle.Target);
+    if (target != null) target.onCalibrationProgressUpdate(new CalibrationProgressProxy(calibrationProgress, false));
   }
 }
 
