@@ -95,10 +95,10 @@ public partial class ICalibrationResultsListenerProxy : IDisposable {
   private static void SwigDirectorcalibrationResults(IntPtr intPtr, IntPtr arg0) {
     GCHandle swigWeakPointer;
     lock(SwigDictionaryOfWeakRefs) {
-      swigWeakPointer = SwigDictionaryOfWeakRefs[intPtr];
-      ICalibrationResultsListenerProxy swigDirector = (ICalibrationResultsListenerProxy)swigWeakPointer.Target;
-      swigDirector.calibrationResults(new CalibrationResultsEventProxy(arg0, false));
+      if (!SwigDictionaryOfWeakRefs.TryGetValue(intPtr, out swigWeakPointer)) return;
     }
+    ICalibrationResultsListenerProxy swigDirector = (ICalibrationResultsListenerProxy)swigWeakPointer.Target;
+    if (swigDirector != null) swigDirector.calibrationResults(new CalibrationResultsEventProxy(arg0, false));
   }
 
   public delegate void SwigDelegateICalibrationResultsListenerProxy_0(IntPtr intPtr, IntPtr arg0);

@@ -85,7 +85,7 @@ public class ICalibrationStateChangedListenerProxy : global::System.IDisposable 
     ICalibrationStateChangedListenerProxy self = this;
     swigGCHandle = GCHandle.Alloc(self, GCHandleType.Weak);
     // Registers only when a subclass declares a matching calibrationStateChanged; otherwise
-    // callbacks find no entry in the table.
+    // callbacks find no entry in the table and are skipped.
     if (SwigDerivedClassHasMethod("calibrationStateChanged", default_params_SWIGDIRECTOR_calibrationStateChanged)) lock(swigDirectorWeakRef) {
         swigDirectorWeakRef.Add(swigCPtr.Handle, swigGCHandle);
       }
@@ -115,18 +115,21 @@ public class ICalibrationStateChangedListenerProxy : global::System.IDisposable 
         }
       }
     }
-    // The match must be declared on this type or a subclass, so an unrelated overload with the
-    // same name does not count.
-    return (methodInfo != null && typeof(ICalibrationStateChangedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType));
+    // The match must be declared on a subclass, so neither this type's own method nor an unrelated
+    // overload with the same name counts.
+    return (methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(ICalibrationStateChangedListenerProxy)));
   }
 
   private static void SwigDirectorcalibrationStateChanged(global::System.IntPtr intPtr, global::System.IntPtr arg0) {
     GCHandle swigGCHandle;
     lock(swigDirectorWeakRef) {
-      // Throws KeyNotFoundException if the pointer was never registered or has been disconnected.
-      // The event wrapper does not own its pointer, so native code keeps that memory.
-      swigGCHandle = swigDirectorWeakRef[intPtr];
-      ((ICalibrationStateChangedListenerProxy)swigGCHandle.Target).calibrationStateChanged(new global::Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationStateChangedEventProxy(arg0, false));
+      // Skipped if the pointer was never registered or has been disconnected; only the lookup runs
+      // under the lock. The event wrapper does not own its pointer, so native code keeps that memory.
+      if (!swigDirectorWeakRef.TryGetValue(intPtr, out swigGCHandle)) return;
+    }
+    ICalibrationStateChangedListenerProxy swigTarget = (ICalibrationStateChangedListenerProxy)swigGCHandle.Target;
+    if (swigTarget != null) {
+      swigTarget.calibrationStateChanged(new global::Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationStateChangedEventProxy(arg0, false));
     }
   }
 }

@@ -88,8 +88,8 @@ public partial class ICalibrationStepChangedListenerProxy : global::System.IDisp
     if (SwigDerivedClassHasMethod("calibrationStepChanged", default_params_SWIGDIRECTOR_calibrationStepChanged)) lock(swigDirectorWeakRef) {
         swigDirectorWeakRef.Add(swigCPtr.Handle, swigGCHandle);
       }
-    // Connects even without an override, in which case callbacks for this pointer fail the table
-    // lookup.
+    // Connects even without an override, in which case callbacks for this pointer find no table
+    // entry and are skipped.
     BrimetoBrasatecCommonPINVOKE.ICalibrationStepChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
@@ -102,10 +102,12 @@ public partial class ICalibrationStepChangedListenerProxy : global::System.IDisp
   private static void SwigDirectorcalibrationStepChanged(global::System.IntPtr intPtr, global::System.IntPtr arg0) {
     GCHandle swigGCHandle;
     lock(swigDirectorWeakRef) {
-      // The whole callback runs under the table lock, so a listener that constructs or disposes
-      // another listener on another thread will block that thread until it returns.
-      swigGCHandle = swigDirectorWeakRef[intPtr];
-      ((ICalibrationStepChangedListenerProxy)swigGCHandle.Target).calibrationStepChanged(new global::Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationStepChangedEventProxy(arg0, false));
+      // Only the table lookup runs under the table lock; the callback itself runs outside it.
+      if (!swigDirectorWeakRef.TryGetValue(intPtr, out swigGCHandle)) return;
+    }
+    ICalibrationStepChangedListenerProxy swigTarget = (ICalibrationStepChangedListenerProxy)swigGCHandle.Target;
+    if (swigTarget != null) {
+      swigTarget.calibrationStepChanged(new global::Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationStepChangedEventProxy(arg0, false));
     }
   }
 }
