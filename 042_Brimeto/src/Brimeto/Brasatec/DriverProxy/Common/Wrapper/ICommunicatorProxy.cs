@@ -209,11 +209,10 @@ public partial class ICommunicatorProxy : IDisposable {
         break;
       }
     }
-    // Only methods declared on a subclass count as overrides; the base class's own connect and
-    // other methods are also public instance methods found here, so this check alone would match
-    // them too. The exact parameter types must match, so an overload with different parameters is
-    // not registered.
-    return (methodInfo != null) && typeof(ICommunicatorProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // Only methods declared on a subclass of the class that introduces them count as overrides, so
+    // the base wrappers here and in ISerialCommunicatorProxy do not. The exact parameter types must
+    // match, so an overload with different parameters is not registered.
+    return (methodInfo != null) && methodInfo.DeclaringType.IsSubclassOf(methodInfo.GetBaseDefinition().DeclaringType);
   }
 
   private static bool SwigDirectorconnect(IntPtr intPtr) {

@@ -258,9 +258,9 @@ public class ITCPCommunicatorProxy : ICommunicatorProxy {
     }
     if (methodInfo == null)
       return false;
-    // Only a match declared on this class or a subclass counts; a matching method declared on a
+    // Only a match declared on a subclass counts; a matching method declared on this class or a
     // base type returns false.
-    return typeof(ITCPCommunicatorProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(ITCPCommunicatorProxy));
   }
 
   private static bool SwigDirectorMethodConnect(IntPtr intPtr) {
