@@ -120,21 +120,23 @@ public class IConnectionStateChangedListenerProxy : IDisposable {
             break;
         }
     }
-    // The match counts only if it is declared on this class or a subclass.
-    return methodTypeMethod != null && typeof(IConnectionStateChangedListenerProxy).IsAssignableFrom(methodTypeMethod.DeclaringType);
+    // The match counts only if it is declared on a subclass.
+    return methodTypeMethod != null && methodTypeMethod.DeclaringType.IsSubclassOf(typeof(IConnectionStateChangedListenerProxy));
   }
 
   public delegate void SwigDelegateIConnectionStateChangedListenerProxy_0(IntPtr intPtr, int state);
 
   /// <summary>
-  /// Entry point from native code. The pointer selects the wrapper, and the handler runs while the
-  /// map lock is held, so the handler must not create or dispose listeners.
+  /// Entry point from native code. The pointer selects the wrapper; only the lookup runs under the
+  /// map lock, and an unregistered pointer or a collected wrapper is skipped.
   /// </summary>
   private static void SwigDirectorOnConnectionStateChanged(IntPtr intPtr, int state) {
+    GCHandle gch;
     lock (swigTargets) {
-        GCHandle gch = swigTargets[intPtr];
-        ((IConnectionStateChangedListenerProxy)gch.Target).onConnectionStateChanged((ConnectionStateProxy)state);
+        if (!swigTargets.TryGetValue(intPtr, out gch)) return;
     }
+    IConnectionStateChangedListenerProxy target = (IConnectionStateChangedListenerProxy)gch.Target;
+    if (target != null) target.onConnectionStateChanged((ConnectionStateProxy)state);
   }
 }
 }

@@ -105,12 +105,15 @@ public class IRawMessageListenerProxy : IDisposable {
   public delegate void SwigDelegateIRawMessageListenerProxy_0(IntPtr intPtr, int type, BrimetoBrasatecCommonPINVOKE.ArrayAndSizeBundle data);
 
   private static void SwigDirectorOnRawMessageUpdate(IntPtr intPtr, int type, BrimetoBrasatecCommonPINVOKE.ArrayAndSizeBundle data) {
+    GCHandle gch;
     lock (swigTargets) {
-        GCHandle gch = swigTargets[intPtr];
-        byte[] bytes = new byte[(int)data._size];
-        Marshal.Copy(data._array, bytes, 0, (int)data._size);
-        ((IRawMessageListenerProxy)gch.Target).onRawMessageUpdate(type, bytes);
+        if (!swigTargets.TryGetValue(intPtr, out gch)) return;
     }
+    IRawMessageListenerProxy target = (IRawMessageListenerProxy)gch.Target;
+    if (target == null) return;
+    byte[] bytes = new byte[(int)data._size];
+    Marshal.Copy(data._array, bytes, 0, (int)data._size);
+    target.onRawMessageUpdate(type, bytes);
   }
 }
 }
