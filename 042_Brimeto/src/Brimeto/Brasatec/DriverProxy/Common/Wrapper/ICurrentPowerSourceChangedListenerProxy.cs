@@ -73,7 +73,7 @@ public class ICurrentPowerSourceChangedListenerProxy : IDisposable {
       }
     }
     if (methodInfo != null)
-      return typeof(ICurrentPowerSourceChangedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+      return methodInfo.DeclaringType.IsSubclassOf(typeof(ICurrentPowerSourceChangedListenerProxy));
     return false;
   }
 
@@ -84,11 +84,12 @@ public class ICurrentPowerSourceChangedListenerProxy : IDisposable {
   private static void SwigDirectorOnCurrentPowerSourceChanged(IntPtr intPtr, IntPtr powerSourceEvent) {
     GCHandle gch;
     lock(swigDelegateOwners) {
-      // Throws KeyNotFoundException if the pointer was never registered or was already removed by
-      // Dispose.
-      gch = swigDelegateOwners[intPtr];
-      ((ICurrentPowerSourceChangedListenerProxy)gch.Target).onCurrentPowerSourceChanged(new PowerSourceEventProxy(powerSourceEvent, false));
+      // Skipped if the pointer was never registered or was already removed by Dispose, or if the
+      // listener was collected; only the lookup runs under the lock.
+      if (!swigDelegateOwners.TryGetValue(intPtr, out gch)) return;
     }
+    ICurrentPowerSourceChangedListenerProxy target = (ICurrentPowerSourceChangedListenerProxy)gch.Target;
+    if (target != null) target.onCurrentPowerSourceChanged(new PowerSourceEventProxy(powerSourceEvent, false));
   }
 
 
