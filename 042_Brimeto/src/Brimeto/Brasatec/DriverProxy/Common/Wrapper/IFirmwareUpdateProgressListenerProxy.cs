@@ -118,8 +118,8 @@ public class IFirmwareUpdateProgressListenerProxy : IDisposable {
         break;
       }
     }
-    // The first match wins; only a method declared in this type or a subclass counts.
-    bool hasDerivedMethod = foundMethod != null && typeof(IFirmwareUpdateProgressListenerProxy).IsAssignableFrom(foundMethod.DeclaringType);
+    // The first match wins; only a method declared in a subclass counts.
+    bool hasDerivedMethod = foundMethod != null && foundMethod.DeclaringType.IsSubclassOf(typeof(IFirmwareUpdateProgressListenerProxy));
     return hasDerivedMethod;
   }
 
@@ -130,17 +130,17 @@ public class IFirmwareUpdateProgressListenerProxy : IDisposable {
 
   /// <summary>
   /// Native entry point for progress: looks up the wrapper by native pointer under the map lock and
-  /// forwards the value.
+  /// forwards the value outside it; an unregistered pointer or a collected wrapper is skipped.
   /// </summary>
   private static void SwigDirectorMethodonFirmwareUpdateProgress(IntPtr intPtr, int progress) {
     IFirmwareUpdateProgressListenerProxy obj = null;
+    GCHandle handle;
     lock (swigGCHandleMap)
     {
-      obj = (IFirmwareUpdateProgressListenerProxy)swigGCHandleMap[intPtr].Target;
-      // The override runs while the map lock is held, so a Dispose or new listener on another
-      // thread waits until it returns.
-      obj.onFirmwareUpdateProgress(progress);
+      if (!swigGCHandleMap.TryGetValue(intPtr, out handle)) return;
     }
+    obj = (IFirmwareUpdateProgressListenerProxy)handle.Target;
+    if (obj != null) obj.onFirmwareUpdateProgress(progress);
   }
 
   /// <summary>
