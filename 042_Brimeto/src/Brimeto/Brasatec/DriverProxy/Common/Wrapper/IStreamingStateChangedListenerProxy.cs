@@ -105,17 +105,18 @@ public partial class IStreamingStateChangedListenerProxy : IDisposable {
   }
 
   /// <summary>
-  /// Entry point for native code. It throws KeyNotFoundException if the pointer was never
-  /// registered or has been removed.
+  /// Entry point for native code. It does nothing if the pointer was never registered, has been
+  /// removed, or its listener has already been collected.
   /// </summary>
   private static void SwigDirectorstreamingStateChanged(IntPtr intPtr, IntPtr arg0) {
     GCHandle gcIStreamingStateChangedListenerProxy;
     lock (swigDelegates) {
-      // The call runs under the dictionary lock, so a listener that connects or disconnects
-      // another listener from inside its handler blocks other threads until it returns.
-      gcIStreamingStateChangedListenerProxy = swigDelegates[intPtr];
-      ((IStreamingStateChangedListenerProxy)gcIStreamingStateChangedListenerProxy.Target).streamingStateChanged(new StreamingStateChangedEventProxy(arg0, false));
+      // Only the lookup runs under the dictionary lock; the handler runs outside it.
+      if (!swigDelegates.TryGetValue(intPtr, out gcIStreamingStateChangedListenerProxy)) return;
     }
+    IStreamingStateChangedListenerProxy listener = (IStreamingStateChangedListenerProxy)gcIStreamingStateChangedListenerProxy.Target;
+    if (listener == null) return;
+    listener.streamingStateChanged(new StreamingStateChangedEventProxy(arg0, false));
   }
 
 
