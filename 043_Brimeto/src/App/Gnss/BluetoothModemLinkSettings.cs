@@ -30,11 +30,13 @@ namespace App.Gnss
         }
 
         /// <summary>
-        /// Only the address reaches the proxy; both PIN arguments are ignored.
+        /// Pushes the address and both PINs to the proxy.
         /// </summary>
         public void SetBluetoothAddress(string blueToothAddress, string bluetoothPIN, string modemPIN)
         {
             LinkParameterBluetoothModemSettingsProxy.setBluetoothAddress(blueToothAddress ?? string.Empty);
+            LinkParameterBluetoothModemSettingsProxy.setBluetoothPin(bluetoothPIN ?? string.Empty);
+            LinkParameterBluetoothModemSettingsProxy.setModemPin(modemPIN ?? string.Empty);
         }
 
         public override string BluetoothAddress
