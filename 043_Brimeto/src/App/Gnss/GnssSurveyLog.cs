@@ -205,6 +205,7 @@ namespace App.Gnss
                     // live wrapper; the two fast static variants below likewise share one wrapper.
                     case SurveyLogSessionTypeProxy.SurveyLogSessionType_StaticSingle:
                     case SurveyLogSessionTypeProxy.SurveyLogSessionType_StaticSingleOnController:
+                    case SurveyLogSessionTypeProxy.SurveyLogSessionType_Continue:
                         this.RunningSurveyLogSession = new LiveSurveyLogSession(this.sensor, this, sessionProxy);
                         break;
                     case SurveyLogSessionTypeProxy.SurveyLogSessionType_ScheduledStaticSingle:
