@@ -335,9 +335,8 @@ namespace App.Gnss
             set
             {
                 base.APN = value;
-                // Unlike the other setters, APN is passed to the driver as given, without
-                // replacing null by an empty string.
-                this.LinkParameterInternalInternetSettings.setAPN(value);
+                // As with the other setters, a null APN is passed to the driver as an empty string.
+                this.LinkParameterInternalInternetSettings.setAPN(value ?? string.Empty);
             }
         }
 
