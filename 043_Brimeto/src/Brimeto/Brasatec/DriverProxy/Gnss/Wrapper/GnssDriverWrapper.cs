@@ -143,9 +143,8 @@ public class ITiltValuesListenerProxy : global::System.IDisposable {
       return false;
     }
 
-    // Since the search starts from the runtime type, a method found by name always belongs to this
-    // class or to one derived from it.
-    return typeof(ITiltValuesListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // Only a method declared in a derived class counts, not this class's own declaration.
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(ITiltValuesListenerProxy));
   }
   public delegate void SwigDelegateITiltValuesListenerProxy_0(IntPtr intPtr, IntPtr tiltValueUpdate);
 
@@ -158,10 +157,12 @@ public class ITiltValuesListenerProxy : global::System.IDisposable {
       // The lock is held during the virtual call, so a listener that constructs or disposes
       // another listener on a different thread waits until this callback returns.
       lock (callbackLookupTable){    
-        // This throws KeyNotFoundException if no entry exists for the pointer, for example after
-        // Dispose has removed it.
-        gch = callbackLookupTable[intPtr];
-        ((ITiltValuesListenerProxy)gch.Target).onTiltValuesUpdate( new TiltValuesUpdateProxy(tiltValueUpdate, false));
+        // A pointer without an entry, for example after Dispose has removed it, is skipped.
+        if (!callbackLookupTable.TryGetValue(intPtr, out gch)) return;
+        var target = (ITiltValuesListenerProxy)gch.Target;
+        if (target != null) {
+          target.onTiltValuesUpdate( new TiltValuesUpdateProxy(tiltValueUpdate, false));
+        }
       }
   }
 
