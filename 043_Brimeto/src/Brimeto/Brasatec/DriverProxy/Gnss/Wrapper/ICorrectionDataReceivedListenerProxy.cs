@@ -90,8 +90,8 @@ private void InitCallbackMethods() {
 	// listener's Target becomes null.
 	gcHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 
-  // An entry is added only when a subclass overrides the method. Dispatch on a base instance would
-  // throw because its key is missing.
+  // An entry is added only when a subclass overrides the method. Dispatch on a base instance finds
+  // no key and is skipped.
   if (HasCallbackMethod("onCorrectionDataReceivedUpdate", onCorrectionDataReceivedUpdateMethodTypes))
   {
     lock(directorCallbackDictionary) {
@@ -110,8 +110,8 @@ private void UnRegisterCallbackDictionary() {
 }
 
 /// <summary>
-/// Looks for an instance method with this name and exactly these parameter types. Returning true
-/// for the base declaration is the case the caller's comparison is meant to handle.
+/// Looks for an instance method with this name and exactly these parameter types. Returns true
+/// only when that method is declared in a subclass, not for the base declaration.
 /// </summary>
 private bool HasCallbackMethod(string methodName, Type[] methodTypes) {
   MethodInfo methodInfo = null;
@@ -141,7 +141,7 @@ private bool HasCallbackMethod(string methodName, Type[] methodTypes) {
   if (methodInfo == null)
     return false;
 
-  return (typeof(ICorrectionDataReceivedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType));
+  return methodInfo.DeclaringType.IsSubclassOf(typeof(ICorrectionDataReceivedListenerProxy));
 }
 
 /// <summary>
@@ -151,10 +151,11 @@ private bool HasCallbackMethod(string methodName, Type[] methodTypes) {
 private static void SwigDirectorOnCorrectionDataReceivedUpdate(IntPtr intPtr, IntPtr ntripDataReceivedUpdate) {
 	GCHandle gch = default(GCHandle);
 	lock(directorCallbackDictionary) {
-		// The indexer throws KeyNotFoundException for a pointer that was never registered or has
-		// already been removed.
-		gch = directorCallbackDictionary[intPtr];
-		((ICorrectionDataReceivedListenerProxy)gch.Target).onCorrectionDataReceivedUpdate(new CorrectionDataReceivedUpdateProxy(ntripDataReceivedUpdate, false));
+		// A pointer that was never registered or has already been removed is skipped, as is a
+		// listener that has already been collected.
+		if (!directorCallbackDictionary.TryGetValue(intPtr, out gch)) return;
+		ICorrectionDataReceivedListenerProxy target = (ICorrectionDataReceivedListenerProxy)gch.Target;
+		if (target != null) target.onCorrectionDataReceivedUpdate(new CorrectionDataReceivedUpdateProxy(ntripDataReceivedUpdate, false));
 	}
 }
 
