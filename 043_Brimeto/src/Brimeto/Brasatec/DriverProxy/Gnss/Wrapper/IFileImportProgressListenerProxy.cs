@@ -156,16 +156,24 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
             }
             // The declaring type must derive from this class, so a method of the same name on an
             // unrelated type does not count.
-            return methodInfo != null && typeof(IFileImportProgressListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+            return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IFileImportProgressListenerProxy));
         }
         private static void SwigDirectorOnFileImportProgressUpdate(IntPtr intPtr, IntPtr fileImportProgress)
         {
             lock (IFileImportProgressListenerProxy.swigDirectorHandles)
             {
-                // The indexer throws if no entry exists for the pointer, i.e. the instance was
-                // disposed or never registered.
-                GCHandle gCHandle = IFileImportProgressListenerProxy.swigDirectorHandles[intPtr];
+                // A pointer without an entry, i.e. the instance was disposed or never registered, is
+                // skipped, as is a listener that has already been collected.
+                GCHandle gCHandle;
+                if (!IFileImportProgressListenerProxy.swigDirectorHandles.TryGetValue(intPtr, out gCHandle))
+                {
+                    return;
+                }
                 IFileImportProgressListenerProxy listener = (IFileImportProgressListenerProxy)gCHandle.Target;
+                if (listener == null)
+                {
+                    return;
+                }
                 // The progress wrapper does not own its native object, so disposing it leaves the
                 // caller's data alive.
                 FileImportProgressProxy fileImportProgress2 = new FileImportProgressProxy(fileImportProgress, false);
