@@ -141,12 +141,12 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
       return false;
     }
   
-    // The declaring type must be this class or a subclass of it for the match to count.
-    return typeof(IInertialNavigationImuDataListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // The declaring type must be a subclass of this class for the match to count.
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(IInertialNavigationImuDataListenerProxy));
   }
 
   /// <summary>
-  /// Runs when native code raises an update; the key must be in the lookup or the indexer throws.
+  /// Runs when native code raises an update; a key missing from the lookup is skipped.
   /// </summary>
   private static void SwigDirectorIInertialNavigationImuDataListenerProxy_onImuDataUpdateCb(IntPtr intPtr, IntPtr imuDataUpdate) {
     GCHandle instanceRoot;
@@ -154,8 +154,11 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
     {
       // Weak target may be null if the listener was collected without Dispose. The update wrapper
       // does not own native memory, so it is not freed here.
-      instanceRoot = swigCSharpInstanceLookup[intPtr];
-      (instanceRoot.Target as IInertialNavigationImuDataListenerProxy).onImuDataUpdate(new InertialNavigationImuDataUpdateProxy(imuDataUpdate, false));
+      if (!swigCSharpInstanceLookup.TryGetValue(intPtr, out instanceRoot)) return;
+      IInertialNavigationImuDataListenerProxy instance = instanceRoot.Target as IInertialNavigationImuDataListenerProxy;
+      if (instance != null) {
+        instance.onImuDataUpdate(new InertialNavigationImuDataUpdateProxy(imuDataUpdate, false));
+      }
     }
   }
 
