@@ -132,18 +132,19 @@ public class ILinkErrorListenerProxy : IDisposable {
         }
       }
     }
-    // The match must be declared on this type or a subtype, so a same-named method from elsewhere
+    // The match must be declared on a subtype, so the base method or a same-named method from elsewhere
     // does not count.
-    return methodInfoResult != null && typeof(ILinkErrorListenerProxy).IsAssignableFrom(methodInfoResult.DeclaringType);
+    return methodInfoResult != null && methodInfoResult.DeclaringType.IsSubclassOf(typeof(ILinkErrorListenerProxy));
   }
 
   private static void SwigDirectorOnConnectionLost(IntPtr intPtr) {
     GCHandle gcHandle;
     lock (swigDerivedObjectMap) {
-      // The indexer throws KeyNotFoundException when the pointer was never registered or was
-      // already removed on disposal.
-      gcHandle = swigDerivedObjectMap[intPtr];
-      ((ILinkErrorListenerProxy)gcHandle.Target).onConnectionLost();
+      // A pointer that was never registered or was already removed on disposal is skipped, as is a
+      // listener that has already been collected.
+      if (!swigDerivedObjectMap.TryGetValue(intPtr, out gcHandle)) return;
+      ILinkErrorListenerProxy target = (ILinkErrorListenerProxy)gcHandle.Target;
+      if (target != null) target.onConnectionLost();
     }
   }
 
