@@ -83,7 +83,7 @@ public class IMountPointRequestCallbackProxy : IDisposable {
     GCHandle gch = GCHandle.Alloc(this, GCHandleType.Weak);
     swigDelegatetarget = gch;
     // The handle is mapped only when a derived class overrides the method; without an override no
-    // entry is added and a native call to the dispatcher would find no key.
+    // entry is added and a native call to the dispatcher selects no mount point.
     if (SwigDerivedClassHasMethod("selectMountPointList", swigMethodTypes0)) {
       lock (swigGCHandleMapping) {
         swigGCHandleMapping.Add(swigCPtr.Handle, swigDelegatetarget);
@@ -120,9 +120,9 @@ public class IMountPointRequestCallbackProxy : IDisposable {
         }
       }
     }
-    // The declaring type must be this class or derive from it, so a same-named method from an
-    // unrelated base does not count.
-    return (methodInfo != null && typeof(IMountPointRequestCallbackProxy).IsAssignableFrom(methodInfo.DeclaringType));
+    // The declaring type must derive from this class, so neither this class's own method nor a
+    // same-named method from an unrelated base counts.
+    return (methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IMountPointRequestCallbackProxy)));
   }
 
   /// <summary>
@@ -137,12 +137,14 @@ public class IMountPointRequestCallbackProxy : IDisposable {
     GCHandle moduleHandle;
     string reply;
     lock (swigGCHandleMapping) {
-      // Throws KeyNotFoundException if the native object has no registered entry, for example
-      // after disposal.
-      moduleHandle = swigGCHandleMapping[intPtr];
+      // A native object without a registered entry, for example after disposal, or a collected
+      // wrapper selects no mount point.
+      if (!swigGCHandleMapping.TryGetValue(intPtr, out moduleHandle)) return string.Empty;
+      IMountPointRequestCallbackProxy target = (IMountPointRequestCallbackProxy)moduleHandle.Target;
+      if (target == null) return string.Empty;
       // The list wrapper is built with ownership false, so the native list is not deleted when the
       // wrapper is finalized.
-      reply = ((IMountPointRequestCallbackProxy)moduleHandle.Target).selectMountPointList(new MountPointListProxy(mountPointList, false));
+      reply = target.selectMountPointList(new MountPointListProxy(mountPointList, false));
     }
     return reply;
   }
