@@ -90,7 +90,14 @@ SwigDirectorConnect();
     lock (swigDelegates) {
       // Looks up the wrapper by native pointer; the weak target is null if the wrapper was already
       // collected.
-      INmeaOutputListenerProxy target = (INmeaOutputListenerProxy)((GCHandle)swigDelegates[intPtr]).Target;
+      GCHandle handle;
+      if (!swigDelegates.TryGetValue(intPtr, out handle)) {
+        return;
+      }
+      INmeaOutputListenerProxy target = (INmeaOutputListenerProxy)handle.Target;
+      if (target == null) {
+        return;
+      }
       // The output object is passed as non-owning, so the native side keeps responsibility for
       // freeing it.
       target.onNmeaOutput(new NmeaOutputProxy(nmeaOuput, false));
