@@ -90,7 +90,7 @@ public class IDeleteFilesProgressListenerProxy : IDisposable {
 
   /// <summary>
   /// Scans public and non-public instance methods by name and exact parameter types; the match must
-  /// be declared on this class or a subclass.
+  /// be declared on a subclass.
   /// </summary>
   private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
     MethodInfo methodInfo2 = null;
@@ -113,7 +113,7 @@ public class IDeleteFilesProgressListenerProxy : IDisposable {
         }
       }
     }
-    return methodInfo2 != null && typeof(IDeleteFilesProgressListenerProxy).IsAssignableFrom(methodInfo2.DeclaringType);
+    return methodInfo2 != null && methodInfo2.DeclaringType.IsSubclassOf(typeof(IDeleteFilesProgressListenerProxy));
   }
 
   /// <summary>
@@ -131,8 +131,9 @@ public class IDeleteFilesProgressListenerProxy : IDisposable {
   private static void SwigDirectorupdateDeleteProgress(IntPtr intPtr, IntPtr deleteProgress) {
     GCHandle gch;
     lock(swigInstances) {
-      gch = swigInstances[intPtr];
-      (((IDeleteFilesProgressListenerProxy)gch.Target)).onDeleteProgressUpdate(new DeleteFilesProgressProxy(deleteProgress, false));
+      if (!swigInstances.TryGetValue(intPtr, out gch)) return;
+      IDeleteFilesProgressListenerProxy target = (IDeleteFilesProgressListenerProxy)gch.Target;
+      if (target != null) target.onDeleteProgressUpdate(new DeleteFilesProgressProxy(deleteProgress, false));
     }
   }
 

@@ -106,7 +106,7 @@ public class IDialInStatusListenerProxy : IDisposable {
         }
       }
     }
-    return methodInfo2 != null && typeof(IDialInStatusListenerProxy).IsAssignableFrom(methodInfo2.DeclaringType);
+    return methodInfo2 != null && methodInfo2.DeclaringType.IsSubclassOf(typeof(IDialInStatusListenerProxy));
   }
 
   /// <summary>
@@ -122,8 +122,9 @@ public class IDialInStatusListenerProxy : IDisposable {
   private static void SwigDirectoronUpdate(IntPtr intPtr, IntPtr dialInStatusUpdate) {
     GCHandle gch;
     lock(swigInstances) {
-      gch = swigInstances[intPtr];
-      (((IDialInStatusListenerProxy)gch.Target)).onDialInStatusChanged(new DialInStatusUpdateProxy(dialInStatusUpdate, false));
+      if (!swigInstances.TryGetValue(intPtr, out gch)) return;
+      IDialInStatusListenerProxy target = (IDialInStatusListenerProxy)gch.Target;
+      if (target != null) target.onDialInStatusChanged(new DialInStatusUpdateProxy(dialInStatusUpdate, false));
     }
   }
 

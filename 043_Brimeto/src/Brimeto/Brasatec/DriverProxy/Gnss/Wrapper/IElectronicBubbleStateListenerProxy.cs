@@ -110,7 +110,7 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
     }
     // Matching needs exact parameter types, so an overload with a derived or base parameter type
     // is not detected.
-    bool hasDerivedMethod = methodInfo != null && typeof(IElectronicBubbleStateListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IElectronicBubbleStateListenerProxy));
     return hasDerivedMethod;
   }
 
@@ -118,10 +118,12 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
 
   private static void SwigDirectorEonElectronicBubbleStateUpdate(IntPtr intPtr, IntPtr electronicBubbleStateUpdate) {
     lock(swigDerivedClassHasMethodCache) {
-      // The indexer throws KeyNotFoundException when the native object was never registered or has
-      // been removed.
-      GCHandle rn = swigDerivedClassHasMethodCache[intPtr];
-      ((IElectronicBubbleStateListenerProxy)rn.Target).onElectronicBubbleStateUpdate(new ElectronicBubbleStateUpdateProxy(electronicBubbleStateUpdate, false));
+      // A native object that was never registered or has been removed is skipped, as is a
+      // listener that has already been collected.
+      GCHandle rn;
+      if (!swigDerivedClassHasMethodCache.TryGetValue(intPtr, out rn)) return;
+      IElectronicBubbleStateListenerProxy target = (IElectronicBubbleStateListenerProxy)rn.Target;
+      if (target != null) target.onElectronicBubbleStateUpdate(new ElectronicBubbleStateUpdateProxy(electronicBubbleStateUpdate, false));
     }
   }
 

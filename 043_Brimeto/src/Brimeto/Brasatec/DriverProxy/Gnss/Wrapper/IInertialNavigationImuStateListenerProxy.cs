@@ -132,8 +132,8 @@ public class IInertialNavigationImuStateListenerProxy : IDisposable {
 
     if (methodInfoTemp == (System.Reflection.MethodInfo)null)
       return false;
-    // The found method must be declared on this class or a subclass of it.
-    return typeof(IInertialNavigationImuStateListenerProxy).IsAssignableFrom(methodInfoTemp.DeclaringType);
+    // The found method must be declared on a subclass of this class.
+    return methodInfoTemp.DeclaringType.IsSubclassOf(typeof(IInertialNavigationImuStateListenerProxy));
   }
 
   /// <summary>
@@ -143,9 +143,11 @@ public class IInertialNavigationImuStateListenerProxy : IDisposable {
   private static void SwigDirectorOnImuStateUpdate(IntPtr intPtr, IntPtr imuStateUpdate) {
     var target = default(GCHandle);
     lock (Instances) {
-      // Throws if the pointer was never registered or has already been removed.
-      target = Instances[intPtr];
-      ((IInertialNavigationImuStateListenerProxy)target.Target).onImuStateUpdate(new InertialNavigationImuStateUpdateProxy(imuStateUpdate, false));
+      // A pointer that was never registered or has already been removed is skipped, as is a
+      // listener that has already been collected.
+      if (!Instances.TryGetValue(intPtr, out target)) return;
+      IInertialNavigationImuStateListenerProxy listener = (IInertialNavigationImuStateListenerProxy)target.Target;
+      if (listener != null) listener.onImuStateUpdate(new InertialNavigationImuStateUpdateProxy(imuStateUpdate, false));
     }
   }
 

@@ -67,8 +67,7 @@ public class ILogInfoListenerProxy : IDisposable {
     // A weak handle lets the table find this object without keeping it alive for the collector.
     swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 
-    // Only a subclass override is registered; a lookup for an unregistered pointer would throw in
-    // the dispatcher.
+    // Only a subclass override is registered; the dispatcher skips an unregistered pointer.
     if( MethodOverridden("onLogInfoUpdate", typeOfParam_1) )
     {
       lock( swigCallbacks )
@@ -117,8 +116,8 @@ public class ILogInfoListenerProxy : IDisposable {
       }
     }
     if (methodInfo == null) return false;
-    // Any method of that name and signature found on this type passes, including the base one.
-    return typeof(ILogInfoListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // Only a method of that name and signature declared in a subclass passes, not the base one.
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(ILogInfoListenerProxy));
   }
 
   /// <summary>
@@ -131,8 +130,9 @@ public class ILogInfoListenerProxy : IDisposable {
     {
       // The lock is held during the user override, so overrides that register or dispose listeners
       // on another thread would block.
-      gch = swigCallbacks[intPtr];
-      ((ILogInfoListenerProxy)gch.Target).onLogInfoUpdate(new LogInfoUpdateProxy(logInfoUpdate, false));
+      if (!swigCallbacks.TryGetValue(intPtr, out gch)) return;
+      ILogInfoListenerProxy target = (ILogInfoListenerProxy)gch.Target;
+      if (target != null) target.onLogInfoUpdate(new LogInfoUpdateProxy(logInfoUpdate, false));
     }
   }
 

@@ -136,16 +136,18 @@ public class IPositionListenerProxy : global::System.IDisposable {
       }
       methodIndex++;
     }
-    return (methodBase != null && typeof(IPositionListenerProxy).IsAssignableFrom(methodBase.DeclaringType));
+    return (methodBase != null && methodBase.DeclaringType.IsSubclassOf(typeof(IPositionListenerProxy)));
   }
 
   private static void OnPositionUpdateCallback(global::System.IntPtr intPtr, global::System.IntPtr positioningObservationUpdate) {
     GCHandle gch;
     lock (directorHandles) {
-      // The indexer throws KeyNotFoundException when the address was never registered or has
-      // already been removed.
-      gch = directorHandles[intPtr];
-      ((IPositionListenerProxy)gch.Target).onPositionUpdate(new PositioningObservationUpdateProxy(positioningObservationUpdate, false));
+      // An address that was never registered or has already been removed is skipped.
+      if (!directorHandles.TryGetValue(intPtr, out gch)) return;
+      IPositionListenerProxy target = (IPositionListenerProxy)gch.Target;
+      if (target != null) {
+        target.onPositionUpdate(new PositioningObservationUpdateProxy(positioningObservationUpdate, false));
+      }
     }
   }
 

@@ -139,7 +139,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
       }
     }
     if (bestMethodInfo != (MethodInfo)null) {
-      return typeof(ISatelliteUpdateListenerProxy).IsAssignableFrom(bestMethodInfo.DeclaringType);
+      return bestMethodInfo.DeclaringType.IsSubclassOf(typeof(ISatelliteUpdateListenerProxy));
     }
     return false;
   }
@@ -150,9 +150,10 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
   private static void SwigDirectorOnSatelliteUpdate(IntPtr intPtr, IntPtr satelliteUpdate) {
     lock(swigDirectorMap) {
       GCHandle gch = default(GCHandle);
-      // Throws KeyNotFoundException when the pointer has no registered entry.
-      gch = swigDirectorMap[intPtr];
-      ((ISatelliteUpdateListenerProxy)gch.Target).onSatelliteUpdate(new
+      // A pointer without a registered entry or a collected listener is skipped.
+      if (!swigDirectorMap.TryGetValue(intPtr, out gch)) return;
+      ISatelliteUpdateListenerProxy target = (ISatelliteUpdateListenerProxy)gch.Target;
+      if (target != null) target.onSatelliteUpdate(new
       SatelliteUpdateProxy(satelliteUpdate, false));
     }
   }
