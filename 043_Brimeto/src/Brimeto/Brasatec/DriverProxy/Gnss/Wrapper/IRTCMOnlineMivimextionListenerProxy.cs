@@ -132,24 +132,25 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
       }
       index++;
     }
-    return found != null && typeof (IRTCMOnlineMivimextionListenerProxy).IsAssignableFrom(found.DeclaringType);
+    return found != null && found.DeclaringType.IsSubclassOf(typeof (IRTCMOnlineMivimextionListenerProxy));
   }
 
   private static void OnParametersUpdateCallback(global::System.IntPtr intPtr, global::System.IntPtr parameters) {
     global::System.Runtime.InteropServices.GCHandle handle;
     lock(parametersUpdateHandles) {
-      // The indexer throws KeyNotFoundException for a pointer that is not registered, for example
-      // after Dispose removed it.
-      handle = parametersUpdateHandles[intPtr];
-      ((IRTCMOnlineMivimextionListenerProxy)handle.Target).onDatumRtcmParametersUpdate(new DatumRtcmParametersUpdateProxy(parameters, false));
+      // A pointer that is not registered, for example after Dispose removed it, is skipped.
+      if (!parametersUpdateHandles.TryGetValue(intPtr, out handle)) return;
+      IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
+      if (target != null) target.onDatumRtcmParametersUpdate(new DatumRtcmParametersUpdateProxy(parameters, false));
     }
   }
 
   private static void OnGridResidualsUpdateCallback(global::System.IntPtr intPtr, global::System.IntPtr residuals) {
     global::System.Runtime.InteropServices.GCHandle handle;
     lock(gridResidualsUpdateHandles) {
-      handle = gridResidualsUpdateHandles[intPtr];
-      ((IRTCMOnlineMivimextionListenerProxy)handle.Target).onDatumRtcmGridResidualsUpdate(new DatumRtcmGridResidualsUpdateProxy(residuals, false));
+      if (!gridResidualsUpdateHandles.TryGetValue(intPtr, out handle)) return;
+      IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
+      if (target != null) target.onDatumRtcmGridResidualsUpdate(new DatumRtcmGridResidualsUpdateProxy(residuals, false));
     }
   }
 
