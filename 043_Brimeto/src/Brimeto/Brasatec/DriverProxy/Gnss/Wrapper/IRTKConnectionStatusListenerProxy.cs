@@ -87,10 +87,12 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
   private static void OnConnectionStateChangedCallback(global::System.IntPtr intPtr, global::System.IntPtr ntripConnectionStatusUpdate) {
     global::System.Runtime.InteropServices.GCHandle handle;
     lock(connectionStateChangedHandles) {
-      // An unregistered pointer makes the indexer throw KeyNotFoundException; the update wrapper
+      // An unregistered pointer or an already collected listener is skipped; the update wrapper
       // does not own the native status object.
-      handle = connectionStateChangedHandles[intPtr];
-      ((IRTKConnectionStatusListenerProxy)handle.Target).onConnectionStateChanged(new RTKConnectionStatusUpdateProxy(ntripConnectionStatusUpdate, false));
+      if (!connectionStateChangedHandles.TryGetValue(intPtr, out handle)) return;
+      IRTKConnectionStatusListenerProxy target = handle.Target as IRTKConnectionStatusListenerProxy;
+      if (target == null) return;
+      target.onConnectionStateChanged(new RTKConnectionStatusUpdateProxy(ntripConnectionStatusUpdate, false));
     }
   }
 
