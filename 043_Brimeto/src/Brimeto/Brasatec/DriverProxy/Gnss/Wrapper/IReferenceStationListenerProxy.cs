@@ -132,7 +132,7 @@ public class IReferenceStationListenerProxy : IDisposable {
     if (methodInfo == null)
       return false;
 
-    return (typeof(IReferenceStationListenerProxy).IsAssignableFrom(methodInfo.DeclaringType));
+    return (methodInfo.DeclaringType.IsSubclassOf(typeof(IReferenceStationListenerProxy)));
   }
 
   /// <summary>
@@ -142,8 +142,10 @@ public class IReferenceStationListenerProxy : IDisposable {
   private static void SwigDirectorOnReferenceStationUpdate(IntPtr intPtr, IntPtr referenceStationUpdate) {
     GCHandle gch;
     lock(swigDirectorMethods){
-      gch = swigDirectorMethods[intPtr];
-      ((IReferenceStationListenerProxy)gch.Target).onReferenceStationUpdate(new ReferenceStationUpdateProxy(referenceStationUpdate, false));
+      if (!swigDirectorMethods.TryGetValue(intPtr, out gch)) return;
+      var target = (IReferenceStationListenerProxy)gch.Target;
+      if (target != null)
+        target.onReferenceStationUpdate(new ReferenceStationUpdateProxy(referenceStationUpdate, false));
     }
   }
 
