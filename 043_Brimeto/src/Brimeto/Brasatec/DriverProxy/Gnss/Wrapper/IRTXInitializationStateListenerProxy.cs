@@ -105,9 +105,10 @@ public partial class IRTXInitializationStateListenerProxy : IDisposable {
     GCHandle obj;
     lock (mGCHandleMap)
     {
-      // Throws KeyNotFoundException if no wrapper was registered for this native pointer.
-      obj = mGCHandleMap[intPtr];
-      (obj.Target as IRTXInitializationStateListenerProxy).onRTXInitializationStateUpdate(new RTXInitializationStateUpdateProxy(rtxInitializationStateUpdate, false));
+      // A native pointer without a registered wrapper, or a collected wrapper, is skipped.
+      if (!mGCHandleMap.TryGetValue(intPtr, out obj)) return;
+      IRTXInitializationStateListenerProxy target = obj.Target as IRTXInitializationStateListenerProxy;
+      if (target != null) target.onRTXInitializationStateUpdate(new RTXInitializationStateUpdateProxy(rtxInitializationStateUpdate, false));
     }
   }
 

@@ -108,10 +108,12 @@ public partial class ISurveyStateListenerProxy : IDisposable {
     GCHandle gch;
     System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigObjectTable = ISurveyStateListenerProxy.swigObjectTable;
     lock(swigObjectTable) {
-      // Throws KeyNotFoundException if the address was never registered or was already removed by
-      // Dispose.
-      gch = swigObjectTable[intPtr];
-      ((ISurveyStateListenerProxy)gch.Target).onSurveyStateChanged(new SurveyStateUpdateProxy(surveyStateUpdate, false));
+      // Does nothing if the address was never registered, was already removed by Dispose, or the
+      // listener has already been collected.
+      if (!swigObjectTable.TryGetValue(intPtr, out gch)) return;
+      ISurveyStateListenerProxy target = (ISurveyStateListenerProxy)gch.Target;
+      if (target == null) return;
+      target.onSurveyStateChanged(new SurveyStateUpdateProxy(surveyStateUpdate, false));
     }
   }
 }
