@@ -127,7 +127,7 @@ public class IXFillRTXStateListenerProxy : global::System.IDisposable {
       }
     }
 
-    return ((methodInfo != null) && typeof(IXFillRTXStateListenerProxy).IsAssignableFrom(methodInfo.DeclaringType));
+    return ((methodInfo != null) && methodInfo.DeclaringType.IsSubclassOf(typeof(IXFillRTXStateListenerProxy)));
   }
 
   /// <summary>
@@ -137,15 +137,16 @@ public class IXFillRTXStateListenerProxy : global::System.IDisposable {
   private static RtxStateCallback swigDelegateIXFillRTXStateListenerProxy_0 = new RtxStateCallback(SwigDirectorOnXFillRTXStateChanged);
 
   /// <summary>
-  /// Runs on native callback; the handle must already be in the dictionary, or the indexer throws
-  /// KeyNotFoundException.
+  /// Runs on native callback; a handle missing from the dictionary is skipped.
   /// </summary>
   private static void SwigDirectorOnXFillRTXStateChanged(System.IntPtr intPtr, global::System.IntPtr xfillStateUpdate) {
     lock (SwigGCHandleDictionaryGNSSDriver) {
-    GCHandle gch = SwigGCHandleDictionaryGNSSDriver[intPtr];
+    GCHandle gch;
+    if (!SwigGCHandleDictionaryGNSSDriver.TryGetValue(intPtr, out gch)) return;
 
     //this line throws the exception if the type doesn't match
     IXFillRTXStateListenerProxy cSharpInstance = (IXFillRTXStateListenerProxy)gch.Target;
+    if (cSharpInstance == null) return;
     // The update wrapper is created with ownership false, so disposing it never frees the native
     // update object.
     cSharpInstance.onXFillRTXStateChanged(new XFillRTXStateUpdateProxy(xfillStateUpdate, false));
