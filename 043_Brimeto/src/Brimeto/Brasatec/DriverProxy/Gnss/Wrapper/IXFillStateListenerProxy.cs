@@ -127,7 +127,7 @@ public class IXFillStateListenerProxy : global::System.IDisposable {
       }
     }
 
-    return ((methodInfo != null) && typeof(IXFillStateListenerProxy).IsAssignableFrom(methodInfo.DeclaringType));
+    return ((methodInfo != null) && methodInfo.DeclaringType.IsSubclassOf(typeof(IXFillStateListenerProxy)));
   }
 
   /// <summary>
@@ -137,15 +137,16 @@ public class IXFillStateListenerProxy : global::System.IDisposable {
   private static StateCallback swigDelegateIXFillStateListenerProxy_0 = new StateCallback(SwigDirectorOnXFillStateChanged);
 
   /// <summary>
-  /// Runs on native callback; the handle must already be in the dictionary, or the indexer throws
-  /// KeyNotFoundException.
+  /// Runs on native callback; a handle missing from the dictionary is skipped.
   /// </summary>
   private static void SwigDirectorOnXFillStateChanged(System.IntPtr intPtr, global::System.IntPtr xfillStateUpdate) {
     lock (SwigGCHandleDictionaryGNSSDriver) {
-    GCHandle gch = SwigGCHandleDictionaryGNSSDriver[intPtr];
+    GCHandle gch;
+    if (!SwigGCHandleDictionaryGNSSDriver.TryGetValue(intPtr, out gch)) return;
 
     //this line throws the exception if the type doesn't match
     IXFillStateListenerProxy cSharpInstance = (IXFillStateListenerProxy)gch.Target;
+    if (cSharpInstance == null) return;
     // The update wrapper is created with ownership false, so disposing it never frees the native
     // update object.
     cSharpInstance.onXFillStateChanged(new XFillStateUpdateProxy(xfillStateUpdate, false));
