@@ -76,8 +76,8 @@ public class BluetoothDeviceProxy : IDisposable {
   }
 
   public BluetoothDeviceProxy clone() {
-    // The clone is wrapped without ownership, so disposing it never deletes the native copy.
-    BluetoothDeviceProxy ret = new BluetoothDeviceProxy(NativeBindings.BluetoothDevice_clone(beo), false);
+    // The clone owns its native copy, so disposing it deletes the native copy.
+    BluetoothDeviceProxy ret = new BluetoothDeviceProxy(NativeBindings.BluetoothDevice_clone(beo), true);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }

@@ -99,8 +99,8 @@ public class ReceiverFileInfoProxy : IDisposable {
   }
 
   public ReceiverFileInfoProxy clone() {
-    // The result is wrapped without ownership, so disposing it does not free the native clone.
-    ReceiverFileInfoProxy ret = new ReceiverFileInfoProxy(NativeBindings.ReceiverFileInfoProxy_clone(swigCPtr), false);
+    // The result owns the native clone, so disposing it frees the native clone.
+    ReceiverFileInfoProxy ret = new ReceiverFileInfoProxy(NativeBindings.ReceiverFileInfoProxy_clone(swigCPtr), true);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
