@@ -192,7 +192,7 @@ internal class ScanParameterBridge : IScanParameter, IProxyObjectHolder<IScanPar
 			ResolutionTypeProxy.ResolutionType_PresetAngles => new ResolutionPreset(scanResolution), 
 			ResolutionTypeProxy.ResolutionType_Speed => new SpeedResolution(scanResolution), 
 			ResolutionTypeProxy.ResolutionType_PresetSpeed => new ScanResolutionAdapter(scanResolution), 
-			ResolutionTypeProxy.ResolutionType_TimeBased => new SpatialResolution(scanResolution), 
+			ResolutionTypeProxy.ResolutionType_TimeBased => new TimeBasedResolution(scanResolution), 
 			_ => throw new ArgumentOutOfRangeException(), 
 		};
 	}

@@ -30,7 +30,7 @@ namespace Metadata
 
 		public IScanResolutionProxy ProxyObject { get; }
 
-		protected TimeBasedResolution(IScanResolutionProxy proxyObject)
+		public TimeBasedResolution(IScanResolutionProxy proxyObject)
 		{
 			ProxyObject = proxyObject;
 		}
