@@ -166,9 +166,9 @@ public class IButtonListenerProxy : IDisposable {
         }
       }
     }
-    // The base class's own declaration also passes this test, since a type is assignable from
+    // The base class's own declaration fails this test, since a type is not a subclass of
     // itself.
-    if (methodInfo != null && typeof(IButtonListenerProxy).IsAssignableFrom(methodInfo.DeclaringType))
+    if (methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IButtonListenerProxy)))
       return true;
     else
       return false;
@@ -182,27 +182,29 @@ public class IButtonListenerProxy : IDisposable {
   private static void SwigDirectoronButtonDownImpl0(IntPtr intPtr, int type) {
     GCHandle gch;
     lock(IButtonListenerProxy.swigMethodMap0) {
-      // Throws KeyNotFoundException if the pointer was never registered or has already been
-      // removed.
-      gch = IButtonListenerProxy.swigMethodMap0[intPtr];
-      ((IButtonListenerProxy)gch.Target).onButtonDown((ButtonTypeProxy)type);
+      // Nothing to call if the pointer was never registered or has already been removed.
+      if (!IButtonListenerProxy.swigMethodMap0.TryGetValue(intPtr, out gch)) return;
     }
+    IButtonListenerProxy target = (IButtonListenerProxy)gch.Target;
+    if (target != null) target.onButtonDown((ButtonTypeProxy)type);
   }
 
   private static void SwigDirectoronButtonLongPressedImpl1(IntPtr intPtr, int type) {
     GCHandle gch;
     lock(IButtonListenerProxy.swigMethodMap1) {
-      gch = IButtonListenerProxy.swigMethodMap1[intPtr];
-      ((IButtonListenerProxy)gch.Target).onButtonLongPressed((ButtonTypeProxy)type);
+      if (!IButtonListenerProxy.swigMethodMap1.TryGetValue(intPtr, out gch)) return;
     }
+    IButtonListenerProxy target = (IButtonListenerProxy)gch.Target;
+    if (target != null) target.onButtonLongPressed((ButtonTypeProxy)type);
   }
 
   private static void SwigDirectoronButtonUpImpl2(IntPtr intPtr, int type) {
     GCHandle gch;
     lock(IButtonListenerProxy.swigMethodMap2) {
-      gch = IButtonListenerProxy.swigMethodMap2[intPtr];
-      ((IButtonListenerProxy)gch.Target).onButtonUp((ButtonTypeProxy)type);
+      if (!IButtonListenerProxy.swigMethodMap2.TryGetValue(intPtr, out gch)) return;
     }
+    IButtonListenerProxy target = (IButtonListenerProxy)gch.Target;
+    if (target != null) target.onButtonUp((ButtonTypeProxy)type);
   }
 
 }

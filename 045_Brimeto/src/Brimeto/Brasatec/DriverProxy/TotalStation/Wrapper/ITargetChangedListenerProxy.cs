@@ -131,7 +131,7 @@ public class ITargetChangedListenerProxy : IDisposable {
         }
       }
     }
-    if ((methodInfo != null) && (typeof(ITargetChangedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType)))
+    if ((methodInfo != null) && (methodInfo.DeclaringType.IsSubclassOf(typeof(ITargetChangedListenerProxy))))
       return true;
     else
       return false;
@@ -139,14 +139,13 @@ public class ITargetChangedListenerProxy : IDisposable {
 
   // This method will be called from native code, hence it has to be static.
   private static void SwigDirectorTargetChanged(IntPtr intPtr, IntPtr arg0) {
-    // A missing pointer throws KeyNotFoundException. The handler runs while the table lock is
-    // held, so it must not construct or dispose listeners on another thread and then wait for
-    // them.
+    // A missing pointer does nothing. The handler runs after the table lock is released.
     GCHandle gch;
     lock(swigHandles) {
-      gch = swigHandles[intPtr];
-      ((ITargetChangedListenerProxy)gch.Target).targetChanged(new TargetChangedEventProxy(arg0, false));
+      if (!swigHandles.TryGetValue(intPtr, out gch)) return;
     }
+    ITargetChangedListenerProxy target = (ITargetChangedListenerProxy)gch.Target;
+    if (target != null) target.targetChanged(new TargetChangedEventProxy(arg0, false));
   }
 }
 
