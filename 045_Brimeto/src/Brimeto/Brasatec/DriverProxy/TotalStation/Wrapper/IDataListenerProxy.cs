@@ -126,9 +126,9 @@ public class IDataListenerProxy : System.IDisposable {
     if (methodInfo1 == null) {
       return false;
     } else {
-      // Any match declared in this type or a derived one counts, so callers must tell whether an
-      // override exists apart from the base method.
-      return (typeof(IDataListenerProxy).IsAssignableFrom(methodInfo1.DeclaringType));
+      // Only a match declared in a derived type counts, so the base method alone is not an
+      // override.
+      return methodInfo1.DeclaringType.IsSubclassOf(typeof(IDataListenerProxy));
     }
   }
 
@@ -138,11 +138,12 @@ public class IDataListenerProxy : System.IDisposable {
   private static void SwigDirectorOnDataUpdate(IntPtr intPtr, IntPtr dataUpdate) {
     GCHandle gch;
     lock (swigDelegateMapping) {
-      // Throws KeyNotFoundException if the pointer was never registered or has been removed; the
-      // target may also be null if the weak handle's object was collected.
-      gch = swigDelegateMapping[intPtr];
-      ((IDataListenerProxy)(gch.Target)).onDataUpdate(new DataUpdateProxy(dataUpdate, false));
+      // Nothing to call if the pointer was never registered or has been removed, or if the weak
+      // handle's object was collected.
+      if (!swigDelegateMapping.TryGetValue(intPtr, out gch)) return;
     }
+    IDataListenerProxy target = (IDataListenerProxy)(gch.Target);
+    if (target != null) target.onDataUpdate(new DataUpdateProxy(dataUpdate, false));
   }
 }
 

@@ -104,9 +104,11 @@ public class ITrackingStateChangedListenerProxy : IDisposable {
     lock (swigDelegateTable) {
       // Only the lookup is under the lock; the callback runs outside it, so other callbacks are
       // not blocked meanwhile.
-      swigSelf = (ITrackingStateChangedListenerProxy)swigDelegateTable[intPtr].Target;
+      GCHandle gch;
+      if (!swigDelegateTable.TryGetValue(intPtr, out gch)) return;
+      swigSelf = (ITrackingStateChangedListenerProxy)gch.Target;
     }
-      swigSelf.trackingStateChanged(new TrackingStateChangedEventProxy(arg0, false));
+    if (swigSelf != null) swigSelf.trackingStateChanged(new TrackingStateChangedEventProxy(arg0, false));
   }
 
 }
