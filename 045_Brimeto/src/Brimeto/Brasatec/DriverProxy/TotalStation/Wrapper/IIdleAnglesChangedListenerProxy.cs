@@ -130,8 +130,8 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                     }
                 }
             }
-            // Connects even when no map entry was added, so a callback for this handle would then
-            // fail its dictionary lookup.
+            // Connects even when no map entry was added, so a callback for this handle then finds
+            // no entry and does nothing.
             global::TotalStationCalibration.NativeBindings.CSharp_IIdleAnglesChangedListenerProxy_director_connect(swigCPtr, callbackRef_memberFunction);
         }
 
@@ -180,14 +180,13 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                     }
                 }
             }
-            // Succeeds only if the matching method is declared on this class or a subclass of it.
-            return (swigOriginRef != null) && typeof(IIdleAnglesChangedListenerProxy).IsAssignableFrom(swigOriginRef.DeclaringType);
+            // Succeeds only if the matching method is declared on a subclass of this class.
+            return (swigOriginRef != null) && swigOriginRef.DeclaringType.IsSubclassOf(typeof(IIdleAnglesChangedListenerProxy));
         }
 
         /// <summary>
         /// Entry point for every native notification; intPtr selects the listener in the static
-        /// map. The handler runs while the map lock is held, so it must not wait on a thread that
-        /// registers or disposes a listener.
+        /// map. The handler runs after the map lock is released.
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleAnglesChangedEvent) {
             GCHandle swigMethodOrigin;
@@ -196,14 +195,17 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
-                    swigMethodOrigin = swigGivenMethodOrigin[intPtr];
-                    ((IIdleAnglesChangedListenerProxy)swigMethodOrigin.Target).onIdleAnglesChanged(new IdleAnglesChangedEventProxy(idleAnglesChangedEvent, false));
+                    if (!swigGivenMethodOrigin.TryGetValue(intPtr, out swigMethodOrigin))
+                        return;
                 } finally {
                     if (lockTaken_gDictRef) {
                         Monitor.Exit(gDictRef);
                     }
                 }
             }
+            IIdleAnglesChangedListenerProxy swigTargetRef = swigMethodOrigin.Target as IIdleAnglesChangedListenerProxy;
+            if (swigTargetRef != null)
+                swigTargetRef.onIdleAnglesChanged(new IdleAnglesChangedEventProxy(idleAnglesChangedEvent, false));
         }
 
         public delegate void SwigDelegateIIdleAnglesChangedListenerProxy_0(IntPtr intPtr, IntPtr idleAnglesChangedEvent);

@@ -123,8 +123,8 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         }
 
         /// <summary>
-        /// Looks up the listener for the native pointer and calls its handler while the map lock is
-        /// held; a handle with no entry throws KeyNotFoundException.
+        /// Looks up the listener for the native pointer and calls its handler after the map lock is
+        /// released; a handle with no entry does nothing.
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleDataChangedEvent) {
             GCHandle swigMethodOrigin;
@@ -133,14 +133,17 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
-                    swigMethodOrigin = swigGivenMethodOrigin[intPtr];
-                    ((IIdleDataChangedListenerProxy)swigMethodOrigin.Target).onIdleDataChanged(new IdleDataChangedEventProxy(idleDataChangedEvent, false));
+                    if (!swigGivenMethodOrigin.TryGetValue(intPtr, out swigMethodOrigin))
+                        return;
                 } finally {
                     if (lockTaken_gDictRef) {
                         Monitor.Exit(gDictRef);
                     }
                 }
             }
+            IIdleDataChangedListenerProxy swigTargetRef = swigMethodOrigin.Target as IIdleDataChangedListenerProxy;
+            if (swigTargetRef != null)
+                swigTargetRef.onIdleDataChanged(new IdleDataChangedEventProxy(idleDataChangedEvent, false));
         }
 
         public delegate void SwigDelegateIIdleDataChangedListenerProxy_0(IntPtr intPtr, IntPtr idleDataChangedEvent);
