@@ -139,20 +139,20 @@ public class ISearchObservationsListenerProxy : IDisposable {
       }
     }
 
-    return method != null && typeof(ISearchObservationsListenerProxy).IsAssignableFrom(method.DeclaringType);
+    return method != null && method.DeclaringType.IsSubclassOf(typeof(ISearchObservationsListenerProxy));
   }
 
   /// <summary>
-  /// Entry point for native callbacks; an unregistered pointer throws KeyNotFoundException from the
-  /// dictionary lookup.
+  /// Entry point for native callbacks; an unregistered pointer finds no entry and does nothing.
   /// </summary>
   private static void SwigDirectorObservationSearch(IntPtr intPtr, IntPtr arg0) {
     GCHandle gch;
     var f = listenersByHandle;
     lock (f) {
-      gch = listenersByHandle[intPtr];
-      ((ISearchObservationsListenerProxy) gch.Target).observationSearch(new SearchObservationsEventProxy(arg0, false));
+      if (!listenersByHandle.TryGetValue(intPtr, out gch)) return;
     }
+    ISearchObservationsListenerProxy target = (ISearchObservationsListenerProxy) gch.Target;
+    if (target != null) target.observationSearch(new SearchObservationsEventProxy(arg0, false));
   }
 }
 
