@@ -131,19 +131,20 @@ class ISearchProgressListenerProxy : global::System.IDisposable {
 				}
 			}
 		}
-		return ( derivedMethod != null && typeof(ISearchProgressListenerProxy).IsAssignableFrom(derivedMethod.DeclaringType) );
+		return ( derivedMethod != null && derivedMethod.DeclaringType.IsSubclassOf(typeof(ISearchProgressListenerProxy)) );
 	}
 
 	/// <summary>
 	/// The event wrapper is created without ownership, so disposing it never frees the native
-	/// event. The call runs under the map lock, so disconnect cannot remove the entry midway.
+	/// event. The call runs after the map lock is released.
 	/// </summary>
 	private static void SwigDirectorsearchProgressChanged ( IntPtr intPtr, IntPtr arg0 ) {
 		GCHandle tmpGC;
 		lock ( callbackGCHs_ISearchProgressListenerProxy ) {
-			tmpGC = callbackGCHs_ISearchProgressListenerProxy[intPtr];
-			((ISearchProgressListenerProxy)tmpGC.Target).searchProgressChanged(new SearchProgressEventProxy(arg0, false));
+			if ( !callbackGCHs_ISearchProgressListenerProxy.TryGetValue(intPtr, out tmpGC) ) return;
 		}
+		ISearchProgressListenerProxy target = (ISearchProgressListenerProxy)tmpGC.Target;
+		if ( target != null ) target.searchProgressChanged(new SearchProgressEventProxy(arg0, false));
 	}
 }
 
