@@ -74,7 +74,7 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
     GCHandle directorHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     resolveMethodsHandle = directorHandle;
     // Registration happens only when a derived class overrides the method; otherwise a native
-    // callback for this address finds no entry and the dictionary lookup throws.
+    // callback for this address finds no entry and does nothing.
     if (SwigDerivedClassHasMethod("measurementStateChanged", swigMethodTypes0)) {
       lock (swigMethodContext0) {
         swigMethodContext0.Add(swigCPtr.Handle, resolveMethodsHandle);
@@ -99,11 +99,10 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
   private static void SwigDirectorOnMeasurementStateChanged(IntPtr intPtr, IntPtr arg0) {
     GCHandle resolveMethodsHandle;
     lock(swigMethodContext0) {
-      // The target is invoked while the lock is held, so a listener that disposes itself or
-      // another listener during the callback runs under the same lock.
-      resolveMethodsHandle = swigMethodContext0[intPtr];
-      ((IMeasurementStateChangedListenerProxy)resolveMethodsHandle.Target).measurementStateChanged(new MeasurementStateChangedEventProxy(arg0, false));
+      if (!swigMethodContext0.TryGetValue(intPtr, out resolveMethodsHandle)) return;
     }
+    IMeasurementStateChangedListenerProxy target = (IMeasurementStateChangedListenerProxy)resolveMethodsHandle.Target;
+    if (target != null) target.measurementStateChanged(new MeasurementStateChangedEventProxy(arg0, false));
   }
 
 }

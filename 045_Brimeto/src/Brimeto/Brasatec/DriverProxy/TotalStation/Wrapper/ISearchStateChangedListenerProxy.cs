@@ -82,7 +82,7 @@ private void SwigInit()
   gch = GCHandle.Alloc(this, GCHandleType.Weak);
 
   // Registers only when a subclass overrides searchStateChanged; for a plain instance the lookup
-  // in the callback would not find it.
+  // in the callback finds nothing and the event is skipped.
   if(this.swigMethodExists("searchStateChanged", searchStateChangedSignatureTypes))
   {
     lock(instances)
@@ -121,9 +121,9 @@ private bool swigMethodExists(string methodName, Type[] methodTypes) {
     }
   }
 
-  // The match must be declared on this type or a subclass, so an unrelated method of the same name
-  // does not count.
-  return (method != null) && typeof(ISearchStateChangedListenerProxy).IsAssignableFrom(method.DeclaringType);
+  // The match must be declared on a subclass, so the base method or an unrelated method of the same
+  // name does not count.
+  return (method != null) && method.DeclaringType.IsSubclassOf(typeof(ISearchStateChangedListenerProxy));
 }
 
 
@@ -146,9 +146,10 @@ private static Type[] searchStateChangedSignatureTypes = new Type[] { typeof(Sea
   private static void SwigDirectorsearchStateChanged(IntPtr intPtr, IntPtr arg0) {
     GCHandle gch;
     lock(instances) {
-      gch = instances[intPtr];
-      ((ISearchStateChangedListenerProxy)gch.Target).searchStateChanged(new SearchStateChangedEventProxy(arg0, false));
+      if (!instances.TryGetValue(intPtr, out gch)) return;
     }
+    ISearchStateChangedListenerProxy target = (ISearchStateChangedListenerProxy)gch.Target;
+    if (target != null) target.searchStateChanged(new SearchStateChangedEventProxy(arg0, false));
   }
 
 }

@@ -108,12 +108,13 @@ public class ITrackingObservationsListenerProxy : IDisposable {
 
   private static void SwigDirectorobservationTracked(IntPtr intPtr, IntPtr arg0) {
     ITrackingObservationsListenerProxy swigSelf = null;
+    GCHandle gch;
     lock (swigDelegateTable) {
-      // Throws KeyNotFoundException when the handle was never registered or was removed by
-      // Dispose; the callback then runs while holding the table lock.
-      swigSelf = (ITrackingObservationsListenerProxy)swigDelegateTable[intPtr].Target;
-      swigSelf.observationTracked(new TrackingObservationsEventProxy(arg0, false));
+      // Nothing to call when the handle was never registered or was removed by Dispose.
+      if (!swigDelegateTable.TryGetValue(intPtr, out gch)) return;
+      swigSelf = (ITrackingObservationsListenerProxy)gch.Target;
     }
+    if (swigSelf != null) swigSelf.observationTracked(new TrackingObservationsEventProxy(arg0, false));
   }
 
 }

@@ -102,11 +102,10 @@ public partial class ITurnToStateChangedListenerProxy : IDisposable {
   private static void SwigDirectorturnToStateChanged(IntPtr intPtr, IntPtr turnToStateChangedEvent) {
     GCHandle gch = new GCHandle();
     lock (swigDirectorReferences) {
-      // The call runs while the lock is held, so a handler that creates or disposes a listener on
-      // another thread will wait until it returns.
-      gch = swigDirectorReferences[intPtr];
-      (((ITurnToStateChangedListenerProxy)gch.Target)).turnToStateChanged((new TurnToStateChangedEventProxy(turnToStateChangedEvent, false)));
+      if (!swigDirectorReferences.TryGetValue(intPtr, out gch)) return;
     }
+    ITurnToStateChangedListenerProxy target = (ITurnToStateChangedListenerProxy)gch.Target;
+    if (target != null) target.turnToStateChanged((new TurnToStateChangedEventProxy(turnToStateChangedEvent, false)));
   }
 
   public delegate void StateChangedDelegate(IntPtr intPtr, IntPtr turnToStateChangedEvent);
