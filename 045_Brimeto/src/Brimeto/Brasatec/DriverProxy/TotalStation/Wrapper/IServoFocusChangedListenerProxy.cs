@@ -115,7 +115,7 @@ public class IServoFocusChangedListenerProxy : IDisposable {
         break;
       }
     }
-    return methodInfo != null && typeof(IServoFocusChangedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IServoFocusChangedListenerProxy));
   }
 
   /// <summary>
@@ -123,12 +123,14 @@ public class IServoFocusChangedListenerProxy : IDisposable {
   /// its memory.
   /// </summary>
   private static void SwigDirectorServoFocusChanged(IntPtr intPtr, IntPtr arg0) {
+    GCHandle handle;
     lock(swigDirectorEventMethods) {
-      // The dictionary indexer throws if the pointer has no entry, for example after the listener
-      // is disconnected.
-      GCHandle handle = swigDirectorEventMethods[intPtr];
-      ((IServoFocusChangedListenerProxy)handle.Target).servoFocusChanged(new ServoFocusChangedEventProxy(arg0, false));
+      // Nothing to call if the pointer has no entry, for example after the listener is
+      // disconnected.
+      if (!swigDirectorEventMethods.TryGetValue(intPtr, out handle)) return;
     }
+    IServoFocusChangedListenerProxy target = (IServoFocusChangedListenerProxy)handle.Target;
+    if (target != null) target.servoFocusChanged(new ServoFocusChangedEventProxy(arg0, false));
   }
 
   public delegate void SwigDelegateIServoFocusChangedListenerProxy_0(IntPtr intPtr, IntPtr arg0);

@@ -72,7 +72,7 @@ private void swigDirectorConnect()
   gch = GCHandle.Alloc( this, GCHandleType.Weak );
   var bMethods = GetType().GetMethods( BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Public );
   // Only proxies whose runtime type declares the override are registered; without an entry, a
-  // callback for this pointer would fail the dictionary lookup.
+  // callback for this pointer finds nothing to call.
   if( swigDerivedClassHasMethod( "servoFocusStateChanged", swigMethodTypes0, bMethods ) )
   {
     lock( mapper )
@@ -116,9 +116,9 @@ private void swigDirectorConnect()
         }
       }
     }
-    // The match must come from this class or a subclass, so a same-named method on an unrelated
-    // declaring type is not treated as an override.
-    return methodInfo != null && typeof( IServoFocusStateChangedListenerProxy ).IsAssignableFrom(methodInfo.DeclaringType);
+    // The match must come from a subclass, so neither the base method nor a same-named method on
+    // an unrelated declaring type is treated as an override.
+    return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf( typeof( IServoFocusStateChangedListenerProxy ) );
   }
 
   public delegate void SwigDelegateIServoFocusStateChangedListenerProxy_0(IntPtr intPtr, IntPtr arg0);
@@ -127,11 +127,11 @@ private void swigDirectorConnect()
     GCHandle gch;
     lock( mapper )
     {
-       // Throws KeyNotFoundException if the pointer was never registered or was already removed by
-       // Dispose.
-       gch = mapper[intPtr];
-       ((IServoFocusStateChangedListenerProxy)gch.Target).servoFocusStateChanged( new ServoFocusStateChangedEventProxy(arg0, false) );
+       // Nothing to call if the pointer was never registered or was already removed by Dispose.
+       if( !mapper.TryGetValue( intPtr, out gch ) ) return;
     }
+    IServoFocusStateChangedListenerProxy target = (IServoFocusStateChangedListenerProxy)gch.Target;
+    if( target != null ) target.servoFocusStateChanged( new ServoFocusStateChangedEventProxy(arg0, false) );
      }
 
   private static SwigDelegateIServoFocusStateChangedListenerProxy_0 swigDelegate0 = new SwigDelegateIServoFocusStateChangedListenerProxy_0( swigDirectorservoFocusStateChanged );
