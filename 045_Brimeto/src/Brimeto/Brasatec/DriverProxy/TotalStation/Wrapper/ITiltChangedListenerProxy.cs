@@ -102,16 +102,14 @@ public partial class ITiltChangedListenerProxy : global::System.IDisposable {
 
   // Delegate via dictionary
   private static void SwigDirectorDelegateITiltChangedListenerProxy_0(System.IntPtr intPtr, System.IntPtr tiltChangedEvent) {
-    // The lock is held for the whole callback, so a Dispose on another thread waits until the
-    // dispatch finishes.
+    GCHandle gch;
     lock(dictionarySwigDelegateITiltChangedListenerProxy_0)
     {
-        GCHandle gch;
-        if (dictionarySwigDelegateITiltChangedListenerProxy_0.TryGetValue(intPtr, out gch))
-        {
-            (gch.Target as ITiltChangedListenerProxy).tiltChanged(new TiltChangedEventProxy(tiltChangedEvent, false));
-        }
+        if (!dictionarySwigDelegateITiltChangedListenerProxy_0.TryGetValue(intPtr, out gch))
+            return;
     }
+    var target = gch.Target as ITiltChangedListenerProxy;
+    if (target != null) target.tiltChanged(new TiltChangedEventProxy(tiltChangedEvent, false));
   }
   
 
