@@ -126,17 +126,18 @@ public class ITiltStateChangedListenerProxy : IDisposable {
     if (methodInfo == null)
       return false;
 
-    // The matching method must be declared on this class or a subclass to count.
-    return typeof(ITiltStateChangedListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // The matching method must be declared on a subclass to count.
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(ITiltStateChangedListenerProxy));
   }
 
   private static void tiltStateChangedSwigExplicitITiltStateChangedListenerProxy(IntPtr intPtr, IntPtr tiltStateChangedEvent) {
+    GCHandle gch;
     lock(swigDirectorRefs) {
-      // The indexer throws KeyNotFoundException if no listener was registered under this native
-      // pointer.
-      GCHandle gch = swigDirectorRefs[intPtr];
-      ((ITiltStateChangedListenerProxy)gch.Target).tiltStateChanged(new TiltStateChangedEventProxy(tiltStateChangedEvent, false));
+      // Nothing to call if no listener was registered under this native pointer.
+      if (!swigDirectorRefs.TryGetValue(intPtr, out gch)) return;
     }
+    ITiltStateChangedListenerProxy target = (ITiltStateChangedListenerProxy)gch.Target;
+    if (target != null) target.tiltStateChanged(new TiltStateChangedEventProxy(tiltStateChangedEvent, false));
   }
   /// <summary>
   /// Static, so the delegate passed to native code stays reachable for the life of the process.
