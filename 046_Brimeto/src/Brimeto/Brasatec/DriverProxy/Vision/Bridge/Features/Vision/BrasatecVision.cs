@@ -198,8 +198,8 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
             System.Runtime.InteropServices.GCHandle pinned;
 
             bfh.FileType = 0x4d42; // 'BM'
-            // This stores only the header size, not the full file length.
-            bfh.FileSize = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader));
+            // This stores the full file length: both headers plus the pixel data.
+            bfh.FileSize = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader)) + System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader)) + width * height * 4;
             bfh.Reserved1 = 0;
             bfh.Reserved2 = 0;
             bfh.DataOffset = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader)) + System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader));
