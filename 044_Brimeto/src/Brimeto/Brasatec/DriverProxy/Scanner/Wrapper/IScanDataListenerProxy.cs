@@ -113,9 +113,9 @@ public class IScanDataListenerProxy : IDisposable {
         }
       }
     }
-    // Only a method declared on this class or a subclass counts, which rules out unrelated methods
-    // with the same name and signature.
-    return resultMethod != null && typeof(IScanDataListenerProxy).IsAssignableFrom(resultMethod.DeclaringType);
+    // Only a method declared on a subclass counts, which rules out unrelated methods with the same
+    // name and signature.
+    return resultMethod != null && resultMethod.DeclaringType.IsSubclassOf(typeof(IScanDataListenerProxy));
   }
 
   private static Type[] swigMethodTypes0 = new Type[] { typeof(ScanDataUpdateProxy) };

@@ -86,7 +86,7 @@ public class IScanProgressListenerProxy : IDisposable {
   private void InitializeUnmanagedMemberHandlers() {
     swigSelf = GCHandle.Alloc(this, GCHandleType.Weak);
     // The wrapper is registered for lookup only when the type's onScanProgress with a
-    // ScanProgressUpdateProxy parameter is declared in this class or a subclass.
+    // ScanProgressUpdateProxy parameter is declared in a subclass.
     if (DerivedFromUnmanagedMemberHander("onScanProgress", onScanProgress_methodTypes)) {
       lock (swigDelegateIScanProgressListenerProxYToGch) {
         swigDelegateIScanProgressListenerProxYToGch.Add(swigCPtr.Handle, swigSelf);
@@ -131,7 +131,7 @@ public class IScanProgressListenerProxy : IDisposable {
 
     // Scans the public and non-public instance methods of the runtime type and takes the first
     // whose name and parameter types all match.
-    return ( foundMethod != null && typeof(IScanProgressListenerProxy).IsAssignableFrom(foundMethod.DeclaringType));
+    return ( foundMethod != null && foundMethod.DeclaringType.IsSubclassOf(typeof(IScanProgressListenerProxy)));
   }
 
   private static void SwigDirectorIScanProgressListenerProxy_onScanProgress(IntPtr intPtr, IntPtr scanProgressUpdate) {

@@ -111,8 +111,8 @@ public class IScanStateListenerProxy : IDisposable {
         }
       }
 
-    // Requires the found method to be declared on this type or a subclass.
-    return (methodInfo == null) ? false : typeof(IScanStateListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // Requires the found method to be declared on a subclass.
+    return (methodInfo == null) ? false : methodInfo.DeclaringType.IsSubclassOf(typeof(IScanStateListenerProxy));
   }
 
   public delegate void SwigDelegateIScanStateListenerProxy_0(IntPtr intPtr, IntPtr scanStateUpdate);

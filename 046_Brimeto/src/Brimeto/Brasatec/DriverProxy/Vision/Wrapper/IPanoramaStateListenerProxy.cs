@@ -140,7 +140,7 @@ public class IPanoramaStateListenerProxy : IDisposable {
     }
 
     /* Check if the shared instance has the method. */
-    return methodInfoBaseClass != null && typeof(IPanoramaStateListenerProxy).IsAssignableFrom(methodInfoBaseClass.DeclaringType);
+    return methodInfoBaseClass != null && methodInfoBaseClass.DeclaringType.IsSubclassOf(typeof(IPanoramaStateListenerProxy));
   }
 
   public delegate void StateChangeCallback(IntPtr intPtr, IntPtr panoramaStateUpdate);

@@ -123,7 +123,7 @@ public class IPanoramaStatusListenerProxy : IDisposable {
     }
 
     /* Check if the shared instance has the method. */
-    return methodInfoBaseClass != null && typeof(IPanoramaStatusListenerProxy).IsAssignableFrom(methodInfoBaseClass.DeclaringType);
+    return methodInfoBaseClass != null && methodInfoBaseClass.DeclaringType.IsSubclassOf(typeof(IPanoramaStatusListenerProxy));
   }
 
   public delegate void StatusChangeCallback(IntPtr intPtr, IntPtr panoramaStatusUpdate);
