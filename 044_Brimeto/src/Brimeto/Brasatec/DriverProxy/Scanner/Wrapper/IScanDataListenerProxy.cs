@@ -126,7 +126,7 @@ public class IScanDataListenerProxy : IDisposable {
     lock (swigDelegateTable) {
       // The dictionary indexer throws if the pointer has no entry, for example after disconnect.
       gchandle = swigDelegateTable[intPtr];
-      ((IScanDataListenerProxy)gchandle.Target).onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
+      ((IScanDataListenerProxy)gchandle.Target)?.onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
     }
   }
 

@@ -138,7 +138,7 @@ public class IScanProgressListenerProxy : IDisposable {
     GCHandle swigSelfGch = default(GCHandle);
     lock (swigDelegateIScanProgressListenerProxYToGch) {
       swigSelfGch = swigDelegateIScanProgressListenerProxYToGch[intPtr];
-      ((IScanProgressListenerProxy)swigSelfGch.Target).onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
+      ((IScanProgressListenerProxy)swigSelfGch.Target)?.onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
     }
   }
   /// <summary>

@@ -132,7 +132,7 @@ public class IScanStateListenerProxy : IDisposable {
       // runs under the table lock, so a listener must not dispose or create listeners from inside
       // onScanStateChange.
       gch = swigGCHandleControl[intPtr];
-      ((IScanStateListenerProxy)gch.Target).onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
+      ((IScanStateListenerProxy)gch.Target)?.onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
     }
   }
 

@@ -127,7 +127,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			lock (handleMap)
 			{
 				GCHandle target = handleMap[intPtr];
-				((IFocusChangedListenerProxy)target.Target).focusChanged(new FocusChangedEventProxy(arg0, false));
+				((IFocusChangedListenerProxy)target.Target)?.focusChanged(new FocusChangedEventProxy(arg0, false));
 			}
 		}
 	}

@@ -128,7 +128,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			lock (handleMap)
 			{
 				GCHandle target = handleMap[intPtr];
-				((IFocusModeChangedListenerProxy)target.Target).focusModeChanged(new FocusModeChangedEventProxy(arg0, false));
+				((IFocusModeChangedListenerProxy)target.Target)?.focusModeChanged(new FocusModeChangedEventProxy(arg0, false));
 			}
 		}
 	}

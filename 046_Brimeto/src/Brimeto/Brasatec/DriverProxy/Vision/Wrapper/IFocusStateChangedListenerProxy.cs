@@ -131,7 +131,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			lock (handleMap)
 			{
 				GCHandle target = handleMap[intPtr];
-				((IFocusStateChangedListenerProxy)target.Target).focusStateChanged(new FocusStateChangedEventProxy(arg0, false));
+				((IFocusStateChangedListenerProxy)target.Target)?.focusStateChanged(new FocusStateChangedEventProxy(arg0, false));
 			}
 		}
 	}

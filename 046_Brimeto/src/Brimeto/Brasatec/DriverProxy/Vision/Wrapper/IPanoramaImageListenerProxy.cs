@@ -90,7 +90,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
       // The dispatch stays inside the lock, so a concurrent Dispose cannot remove the entry
       // mid-call. It also means listener code runs while the dictionary is locked.
       target = instances[intPtr];
-      ((IPanoramaImageListenerProxy)target.Target).onPanoramaUpdate(new PanoramaUpdateEventProxy(panoramaUpdate, false));
+      ((IPanoramaImageListenerProxy)target.Target)?.onPanoramaUpdate(new PanoramaUpdateEventProxy(panoramaUpdate, false));
     }
   }
 

@@ -155,7 +155,10 @@ public class IPanoramaStateListenerProxy : IDisposable {
       // The listener is called while the map lock is held, so a handler that disposes another
       // listener waits on this lock.
       swigDelegateGCHandle = swigObjectInstanceMap[intPtr];
-      ((IPanoramaStateListenerProxy)swigDelegateGCHandle.Target).onPanoramaStateChange(new PanoramaStateUpdateEventProxy(panoramaStateUpdate, false));
+      IPanoramaStateListenerProxy listener = (IPanoramaStateListenerProxy)swigDelegateGCHandle.Target;
+      if (listener != null) {
+        listener.onPanoramaStateChange(new PanoramaStateUpdateEventProxy(panoramaStateUpdate, false));
+      }
     }
   }
 

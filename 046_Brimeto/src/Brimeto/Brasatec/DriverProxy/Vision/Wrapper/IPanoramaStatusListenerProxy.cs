@@ -138,7 +138,10 @@ public class IPanoramaStatusListenerProxy : IDisposable {
       // The listener is called while the map lock is held, so a handler that disposes another
       // listener waits on this lock.
       swigDelegateGCHandle = swigObjectInstanceMap[intPtr];
-      ((IPanoramaStatusListenerProxy)swigDelegateGCHandle.Target).onPanoramaStatusChange(new PanoramaStatusUpdateEventProxy(panoramaStatusUpdate, false));
+      IPanoramaStatusListenerProxy listener = (IPanoramaStatusListenerProxy)swigDelegateGCHandle.Target;
+      if (listener != null) {
+        listener.onPanoramaStatusChange(new PanoramaStatusUpdateEventProxy(panoramaStatusUpdate, false));
+      }
     }
   }
 

@@ -109,10 +109,10 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
     GCHandle gcHandle;
     lock (swigMethodCallDelegates)
     {
-      // Throws KeyNotFoundException if the object is not registered, and gcHandle.Target is null
-      // once the weak target is collected.
+      // Throws KeyNotFoundException if the object is not registered; once the weak target is
+      // collected, gcHandle.Target is null and the update is dropped.
       gcHandle = swigMethodCallDelegates[intPtr];
-      ((IVideoStreamingUpdateListenerProxy)gcHandle.Target).videoStreamingUpdate(new VideoStreamingUpdateEventProxy(arg0, false));
+      ((IVideoStreamingUpdateListenerProxy)gcHandle.Target)?.videoStreamingUpdate(new VideoStreamingUpdateEventProxy(arg0, false));
     }
   }
 
