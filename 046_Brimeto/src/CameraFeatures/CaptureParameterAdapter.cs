@@ -58,9 +58,9 @@ namespace CameraFeatures
         {
             get
             {
-                // Fixed: white balance is always reported as an image-capture parameter, whatever
+                // Constant: white balance is always reported as a white balance parameter, whatever
                 // the proxy holds.
-                return CaptureParameterType.ImageCapture;
+                return CaptureParameterType.WhiteBalance;
             }
         }
         
