@@ -33,7 +33,7 @@ typedef struct carpo_object {
     int port;
 } carpo_object;
 
-enum { OBJ_LICENSE = 1, OBJ_DRIVER_MANAGER, OBJ_DRIVER, OBJ_DRIVER_INFORMATION, OBJ_SENSOR, OBJ_VECTOR, OBJ_SETTINGS, OBJ_LISTENER, OBJ_CONNECTION_PARAMETER };
+enum { OBJ_LICENSE = 1, OBJ_DRIVER_MANAGER, OBJ_DRIVER, OBJ_DRIVER_INFORMATION, OBJ_SENSOR, OBJ_VECTOR, OBJ_SETTINGS, OBJ_LISTENER, OBJ_CONNECTION_PARAMETER, OBJ_COMMUNICATOR };
 
 static brasatec_exception_cb brasatec_exception;
 static int common_module_identifier;
@@ -127,6 +127,10 @@ EXPORT carpo_object *CSharp_BrimetoBrasatecCommon_new_IConnectionStateChangedLis
 EXPORT void CSharp_BrimetoBrasatecCommon_IApplicationLicenseProxy_director_connect(carpo_object *self) { (void)self; }
 EXPORT void CSharp_BrimetoBrasatecCommon_IConnectionStateChangedListenerProxy_director_connect(carpo_object *self) { (void)self; }
 
+/* A communicator the application hands to the driver; the stand-in keeps no callbacks of it. */
+EXPORT carpo_object *CSharp_BrimetoBrasatecCommon_new_ICommunicatorProxy(void) { return new_object(OBJ_COMMUNICATOR, NULL); }
+EXPORT void CSharp_BrimetoBrasatecCommon_ICommunicatorProxy_director_connect(carpo_object *self) { (void)self; }
+
 /* A sensor without an instrument never changes its state, so listeners are only accepted. */
 EXPORT void CSharp_BrimetoBrasatecCommon_ISensorProxy_addConnectionStateChangedListener(carpo_object *self, carpo_object *l) { (void)self; (void)l; }
 EXPORT void CSharp_BrimetoBrasatecCommon_ISensorProxy_removeConnectionStateChangedListener(carpo_object *self, carpo_object *l) { (void)self; (void)l; }
@@ -206,6 +210,7 @@ EXPORT void CSharp_BrimetoBrasatecCommon_IDriverProxy_destroySensor(carpo_object
 #define DELETE_FUNCTION(type) EXPORT void CSharp_BrimetoBrasatecCommon_delete_##type(carpo_object *o) { delete_object(o); }
 DELETE_FUNCTION(IApplicationLicenseProxy)
 DELETE_FUNCTION(IConnectionStateChangedListenerProxy)
+DELETE_FUNCTION(ICommunicatorProxy)
 DELETE_FUNCTION(IDriverProxy)
 DELETE_FUNCTION(IDriverInformationProxy)
 DELETE_FUNCTION(ISensorProxy)
