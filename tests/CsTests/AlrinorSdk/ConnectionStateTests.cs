@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Threading;
 using System.Threading.Tasks;
 using Alrinor.Sdk.Common.Public.Enums;
 using Alrinor.Sdk.Common.Public.Exceptions.Bluetooth;
@@ -34,6 +35,11 @@ namespace CsTests.AlrinorSdk
             Assert.False(result.Connected);
             Assert.IsType<BluetoothConnectionException>(result.Exception);
             Assert.Equal(new[] { ConnectionState.Connecting, ConnectionState.Disconnecting, ConnectionState.Disconnected }, states.ToArray());
+            Assert.IsType<DisconnectedState>(channel.ConnectionState);
+
+            // A connect cancelled before it starts also fails and ends disconnected.
+            result = await channel.Connect(new CancellationToken(true));
+            Assert.False(result.Connected);
             Assert.IsType<DisconnectedState>(channel.ConnectionState);
         }
 
