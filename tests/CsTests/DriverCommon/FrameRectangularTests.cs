@@ -31,5 +31,20 @@ namespace CsTests.DriverCommon
 
             Assert.Equal(2 * Math.PI, frame.HorizontalSpan, 9);
         }
+
+        [Fact]
+        public void AFullFrameSpansFromItsLowerToItsUpperLimit()
+        {
+            Assert.Equal(Deg(80), new FrameFull(Deg(40), Deg(120)).VerticalSpan, 9);
+        }
+
+        [Fact]
+        public void RingsWithOtherStartAndStopAnglesDiffer()
+        {
+            var ring = new FrameRing(0, Math.PI) { StartVerticalAngle = Deg(60), StopVerticalAngle = Deg(100) };
+            var other = new FrameRing(0, Math.PI) { StartVerticalAngle = Deg(70), StopVerticalAngle = Deg(110) };
+
+            Assert.False(ring.Equals(other));
+        }
     }
 }
