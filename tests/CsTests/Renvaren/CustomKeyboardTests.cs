@@ -80,5 +80,31 @@ namespace CsTests.Renvaren
                 Assert.Equal("q", box.Text);
             }
         }
+
+        [Fact]
+        public void SavedLayoutLoadsWithItsFractionalSizesUnderAGermanCulture()
+        {
+            var keyboard = new CustomKeyboard();
+            var layout = new Layout { Width = 200, Height = 60 };
+            layout.KeyDescriptors.Add(new KeyDescriptor { Text = "q", KeyText = "q", Font = new Font("Arial", 9.75f), BorderWidth = 1.5f, Bounds = new Rectangle(10, 10, 30, 30) });
+            keyboard.KeyboardLayouts.Add(layout);
+            var xml = new System.Text.StringBuilder();
+            using (var writer = System.Xml.XmlWriter.Create(xml))
+                keyboard.SaveXml(writer);
+            var culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+            try
+            {
+                var loaded = new CustomKeyboard();
+                loaded.LoadXml(System.Xml.XmlReader.Create(new System.IO.StringReader(xml.ToString())));
+                KeyDescriptor key = loaded.KeyboardLayouts[0].KeyDescriptors[0];
+                Assert.Equal(9.75f, key.Font.SizeInPoints);
+                Assert.Equal(1.5f, key.BorderWidth);
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = culture;
+            }
+        }
     }
 }

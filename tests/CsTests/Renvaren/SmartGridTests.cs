@@ -47,6 +47,19 @@ namespace CsTests.Renvaren
             }
         }
 
+        [Fact]
+        public void ClosingAGridWithoutDoubleBufferingKeepsTheSharedBackBufferForTheOthers()
+        {
+            // GEO mobile's point list turns DoubleBuffered off; closing it must not take the
+            // back buffer from the grids (and the keyboard) that still draw through it.
+            using (var open = new SmartGrid())
+            {
+                var closed = new SmartGrid { DoubleBuffered = false };
+                closed.Dispose();
+                Assert.NotNull(global::Renvaren.Drawing.BackBufferManager.GetBackBuffer("BackBuffer"));
+            }
+        }
+
         private static int CountDark(Bitmap bmp, Rectangle r)
         {
             int n = 0;
