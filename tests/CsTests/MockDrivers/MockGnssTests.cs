@@ -1,7 +1,9 @@
 using System;
+using System.Linq;
 using System.Threading;
 using Brimeto.Brasatec.Interfaces.Gnss;
 using Brimeto.Brasatec.Interfaces.Gnss.Positioning;
+using Brimeto.Brasatec.Interfaces.Gnss.Satellites;
 using Xunit;
 
 namespace CsTests.MockDrivers
@@ -36,6 +38,20 @@ namespace CsTests.MockDrivers
                 Assert.InRange(received.Longitude, 0.15 - 0.00034, 0.15 + 0.00034);
                 Assert.InRange(received.Height, 399, 401);
                 positioning.StopPositioning();
+            }
+        }
+
+        [Fact]
+        public void SatelliteMaskTurnsBeiDouTrackingOff()
+        {
+            using (var sensor = MockTotalStationTests.ConnectMockSensor("Brimeto.Brasatec.Driver.MockGnss.Windows.dll"))
+            {
+                var satellites = sensor.GetInterface<IBrasatecSatellites>();
+                var beiDou = (ISatelliteMaskParameterTrackBeiDou)satellites.CreateSatelliteMaskParameter(SatelliteMaskParameterType.TrackBeiDou);
+                beiDou.TrackBeiDou = false;
+                satellites.SetSatelliteMask(new SatelliteMask(new ISatelliteMaskParameter[] { beiDou }));
+
+                Assert.False(satellites.GetSatelliteMask().Parameters.OfType<ISatelliteMaskParameterTrackBeiDou>().Single().TrackBeiDou);
             }
         }
     }

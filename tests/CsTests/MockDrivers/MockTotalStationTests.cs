@@ -8,6 +8,8 @@ using Brimeto.Brasatec.DriverManagement;
 using Brimeto.Brasatec.Interfaces.Servo;
 using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.Interfaces.TotalStation.Observations;
+using Brimeto.Brasatec.Interfaces.TotalStation.Search;
+using Brimeto.Brasatec.Interfaces.TotalStation.Targets;
 using Xunit;
 
 namespace CsTests.MockDrivers
@@ -52,6 +54,24 @@ namespace CsTests.MockDrivers
                 var after = measurement.Measure(new MeasurementSettings(MeasurementType.AngleOnly)).GetObservation<IAngleObservation>().Angles;
                 Assert.Equal(30 * Degree, after.HorizontalAngle, 3);
                 Assert.Equal(80 * Degree, after.VerticalAngle, 3);
+            }
+        }
+
+        [Fact]
+        public void SearchesForAnAdvancedPrismOutsideStandardMode()
+        {
+            using (var sensor = ConnectMockSensor("Brimeto.Brasatec.Driver.MockTotalStation.Windows.dll"))
+            {
+                var targets = sensor.GetInterface<IBrasatecTargets>();
+                var prism = (IPrismAdvancedTarget)targets.CreateTarget(TargetType.PrismAdvanced);
+                prism.WorkingMode = WorkingMode.Tracking;
+                targets.SetTarget(prism);
+                var search = sensor.GetInterface<IBrasatecSearch>();
+                search.Search(search.CreateParameter(SearchParameterType.HorizontalAngle));
+
+                prism.WorkingMode = WorkingMode.SingleShot;
+                search.Search(search.CreateParameter(SearchParameterType.RelativeAngles));
+                Assert.Equal(SearchState.Complete, search.SearchState);
             }
         }
     }
