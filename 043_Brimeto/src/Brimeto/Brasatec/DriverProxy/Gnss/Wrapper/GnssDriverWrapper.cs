@@ -154,15 +154,14 @@ public class ITiltValuesListenerProxy : global::System.IDisposable {
   /// </summary>
   private static void onTiltValuesUpdate(IntPtr intPtr, IntPtr tiltValueUpdate) {
       GCHandle gch;
-      // The lock is held during the virtual call, so a listener that constructs or disposes
-      // another listener on a different thread waits until this callback returns.
+      // Only the lookup runs under the lock; the virtual call runs after it is released.
       lock (callbackLookupTable){    
         // A pointer without an entry, for example after Dispose has removed it, is skipped.
         if (!callbackLookupTable.TryGetValue(intPtr, out gch)) return;
-        var target = (ITiltValuesListenerProxy)gch.Target;
-        if (target != null) {
-          target.onTiltValuesUpdate( new TiltValuesUpdateProxy(tiltValueUpdate, false));
-        }
+      }
+      var target = (ITiltValuesListenerProxy)gch.Target;
+      if (target != null) {
+        target.onTiltValuesUpdate( new TiltValuesUpdateProxy(tiltValueUpdate, false));
       }
   }
 

@@ -154,9 +154,9 @@ private static void SwigDirectorOnCorrectionDataReceivedUpdate(IntPtr intPtr, In
 		// A pointer that was never registered or has already been removed is skipped, as is a
 		// listener that has already been collected.
 		if (!directorCallbackDictionary.TryGetValue(intPtr, out gch)) return;
-		ICorrectionDataReceivedListenerProxy target = (ICorrectionDataReceivedListenerProxy)gch.Target;
-		if (target != null) target.onCorrectionDataReceivedUpdate(new CorrectionDataReceivedUpdateProxy(ntripDataReceivedUpdate, false));
 	}
+	ICorrectionDataReceivedListenerProxy target = (ICorrectionDataReceivedListenerProxy)gch.Target;
+	if (target != null) target.onCorrectionDataReceivedUpdate(new CorrectionDataReceivedUpdateProxy(ntripDataReceivedUpdate, false));
 }
 
     public delegate void SwigDelegateICorrectionDataReceivedListenerProxy_0(IntPtr intPtr, IntPtr ntripDataReceivedUpdate);

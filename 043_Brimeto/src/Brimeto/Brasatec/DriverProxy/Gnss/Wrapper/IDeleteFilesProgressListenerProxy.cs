@@ -132,9 +132,9 @@ public class IDeleteFilesProgressListenerProxy : IDisposable {
     GCHandle gch;
     lock(swigInstances) {
       if (!swigInstances.TryGetValue(intPtr, out gch)) return;
-      IDeleteFilesProgressListenerProxy target = (IDeleteFilesProgressListenerProxy)gch.Target;
-      if (target != null) target.onDeleteProgressUpdate(new DeleteFilesProgressProxy(deleteProgress, false));
     }
+    IDeleteFilesProgressListenerProxy target = (IDeleteFilesProgressListenerProxy)gch.Target;
+    if (target != null) target.onDeleteProgressUpdate(new DeleteFilesProgressProxy(deleteProgress, false));
   }
 
   private static Dictionary<IntPtr, GCHandle> swigInstances = new Dictionary<IntPtr,GCHandle>();

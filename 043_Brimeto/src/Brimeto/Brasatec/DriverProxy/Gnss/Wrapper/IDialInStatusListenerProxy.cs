@@ -123,9 +123,9 @@ public class IDialInStatusListenerProxy : IDisposable {
     GCHandle gch;
     lock(swigInstances) {
       if (!swigInstances.TryGetValue(intPtr, out gch)) return;
-      IDialInStatusListenerProxy target = (IDialInStatusListenerProxy)gch.Target;
-      if (target != null) target.onDialInStatusChanged(new DialInStatusUpdateProxy(dialInStatusUpdate, false));
     }
+    IDialInStatusListenerProxy target = (IDialInStatusListenerProxy)gch.Target;
+    if (target != null) target.onDialInStatusChanged(new DialInStatusUpdateProxy(dialInStatusUpdate, false));
   }
 
   private static Dictionary<IntPtr, GCHandle> swigInstances = new Dictionary<IntPtr,GCHandle>();

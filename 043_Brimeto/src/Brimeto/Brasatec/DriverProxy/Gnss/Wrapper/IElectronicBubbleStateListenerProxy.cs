@@ -117,14 +117,14 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
   public delegate void SwigDelegateIElectronicBubbleStateListenerProxy_0(IntPtr intPtr, IntPtr electronicBubbleStateUpdate);
 
   private static void SwigDirectorEonElectronicBubbleStateUpdate(IntPtr intPtr, IntPtr electronicBubbleStateUpdate) {
+    GCHandle rn;
     lock(swigDerivedClassHasMethodCache) {
       // A native object that was never registered or has been removed is skipped, as is a
       // listener that has already been collected.
-      GCHandle rn;
       if (!swigDerivedClassHasMethodCache.TryGetValue(intPtr, out rn)) return;
-      IElectronicBubbleStateListenerProxy target = (IElectronicBubbleStateListenerProxy)rn.Target;
-      if (target != null) target.onElectronicBubbleStateUpdate(new ElectronicBubbleStateUpdateProxy(electronicBubbleStateUpdate, false));
     }
+    IElectronicBubbleStateListenerProxy target = (IElectronicBubbleStateListenerProxy)rn.Target;
+    if (target != null) target.onElectronicBubbleStateUpdate(new ElectronicBubbleStateUpdateProxy(electronicBubbleStateUpdate, false));
   }
 
   private static SwigDelegateIElectronicBubbleStateListenerProxy_0 swigDelegate0 = new SwigDelegateIElectronicBubbleStateListenerProxy_0(SwigDirectorEonElectronicBubbleStateUpdate);

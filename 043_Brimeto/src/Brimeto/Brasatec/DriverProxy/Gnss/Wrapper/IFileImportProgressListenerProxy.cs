@@ -160,27 +160,27 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         }
         private static void SwigDirectorOnFileImportProgressUpdate(IntPtr intPtr, IntPtr fileImportProgress)
         {
+            GCHandle gCHandle;
             lock (IFileImportProgressListenerProxy.swigDirectorHandles)
             {
                 // A pointer without an entry, i.e. the instance was disposed or never registered, is
                 // skipped, as is a listener that has already been collected.
-                GCHandle gCHandle;
                 if (!IFileImportProgressListenerProxy.swigDirectorHandles.TryGetValue(intPtr, out gCHandle))
                 {
                     return;
                 }
-                IFileImportProgressListenerProxy listener = (IFileImportProgressListenerProxy)gCHandle.Target;
-                if (listener == null)
-                {
-                    return;
-                }
-                // The progress wrapper does not own its native object, so disposing it leaves the
-                // caller's data alive.
-                FileImportProgressProxy fileImportProgress2 = new FileImportProgressProxy(fileImportProgress, false);
-                // The call runs under the table lock, so callbacks are serialized and a concurrent
-                // Dispose waits for them to finish.
-                listener.onFileImportProgressUpdate(fileImportProgress2);
             }
+            IFileImportProgressListenerProxy listener = (IFileImportProgressListenerProxy)gCHandle.Target;
+            if (listener == null)
+            {
+                return;
+            }
+            // The progress wrapper does not own its native object, so disposing it leaves the
+            // caller's data alive.
+            FileImportProgressProxy fileImportProgress2 = new FileImportProgressProxy(fileImportProgress, false);
+            // The call runs after the table lock is released, so a listener constructed or disposed
+            // on another thread does not wait for it.
+            listener.onFileImportProgressUpdate(fileImportProgress2);
         }
         private static IFileImportProgressListenerProxy.SwigDelegateIFileImportProgressListenerProxy_0 swigDelegate0 = new IFileImportProgressListenerProxy.SwigDelegateIFileImportProgressListenerProxy_0(IFileImportProgressListenerProxy.SwigDirectorOnFileImportProgressUpdate);
         private static Type[] swigMethodTypes0 = new Type[]

@@ -155,10 +155,10 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
       // Weak target may be null if the listener was collected without Dispose. The update wrapper
       // does not own native memory, so it is not freed here.
       if (!swigCSharpInstanceLookup.TryGetValue(intPtr, out instanceRoot)) return;
-      IInertialNavigationImuDataListenerProxy instance = instanceRoot.Target as IInertialNavigationImuDataListenerProxy;
-      if (instance != null) {
-        instance.onImuDataUpdate(new InertialNavigationImuDataUpdateProxy(imuDataUpdate, false));
-      }
+    }
+    IInertialNavigationImuDataListenerProxy instance = instanceRoot.Target as IInertialNavigationImuDataListenerProxy;
+    if (instance != null) {
+      instance.onImuDataUpdate(new InertialNavigationImuDataUpdateProxy(imuDataUpdate, false));
     }
   }
 

@@ -146,9 +146,9 @@ public class IInertialNavigationImuStateListenerProxy : IDisposable {
       // A pointer that was never registered or has already been removed is skipped, as is a
       // listener that has already been collected.
       if (!Instances.TryGetValue(intPtr, out target)) return;
-      IInertialNavigationImuStateListenerProxy listener = (IInertialNavigationImuStateListenerProxy)target.Target;
-      if (listener != null) listener.onImuStateUpdate(new InertialNavigationImuStateUpdateProxy(imuStateUpdate, false));
     }
+    IInertialNavigationImuStateListenerProxy listener = (IInertialNavigationImuStateListenerProxy)target.Target;
+    if (listener != null) listener.onImuStateUpdate(new InertialNavigationImuStateUpdateProxy(imuStateUpdate, false));
   }
 
 }

@@ -143,9 +143,9 @@ public class ILinkErrorListenerProxy : IDisposable {
       // A pointer that was never registered or was already removed on disposal is skipped, as is a
       // listener that has already been collected.
       if (!swigDerivedObjectMap.TryGetValue(intPtr, out gcHandle)) return;
-      ILinkErrorListenerProxy target = (ILinkErrorListenerProxy)gcHandle.Target;
-      if (target != null) target.onConnectionLost();
     }
+    ILinkErrorListenerProxy target = (ILinkErrorListenerProxy)gcHandle.Target;
+    if (target != null) target.onConnectionLost();
   }
 
 }

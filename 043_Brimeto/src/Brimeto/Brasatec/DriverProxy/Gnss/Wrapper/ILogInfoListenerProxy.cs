@@ -128,12 +128,11 @@ public class ILogInfoListenerProxy : IDisposable {
     GCHandle gch;
     lock (swigCallbacks)
     {
-      // The lock is held during the user override, so overrides that register or dispose listeners
-      // on another thread would block.
+      // Only the lookup runs under the lock; the user override runs after it is released.
       if (!swigCallbacks.TryGetValue(intPtr, out gch)) return;
-      ILogInfoListenerProxy target = (ILogInfoListenerProxy)gch.Target;
-      if (target != null) target.onLogInfoUpdate(new LogInfoUpdateProxy(logInfoUpdate, false));
     }
+    ILogInfoListenerProxy target = (ILogInfoListenerProxy)gch.Target;
+    if (target != null) target.onLogInfoUpdate(new LogInfoUpdateProxy(logInfoUpdate, false));
   }
 
   public delegate void LogInfoUpdateDelegate(IntPtr intPtr, IntPtr logInfoUpdate);

@@ -140,12 +140,12 @@ public class IMountPointRequestCallbackProxy : IDisposable {
       // A native object without a registered entry, for example after disposal, or a collected
       // wrapper selects no mount point.
       if (!swigGCHandleMapping.TryGetValue(intPtr, out moduleHandle)) return string.Empty;
-      IMountPointRequestCallbackProxy target = (IMountPointRequestCallbackProxy)moduleHandle.Target;
-      if (target == null) return string.Empty;
-      // The list wrapper is built with ownership false, so the native list is not deleted when the
-      // wrapper is finalized.
-      reply = target.selectMountPointList(new MountPointListProxy(mountPointList, false));
     }
+    IMountPointRequestCallbackProxy target = (IMountPointRequestCallbackProxy)moduleHandle.Target;
+    if (target == null) return string.Empty;
+    // The list wrapper is built with ownership false, so the native list is not deleted when the
+    // wrapper is finalized.
+    reply = target.selectMountPointList(new MountPointListProxy(mountPointList, false));
     return reply;
   }
 }

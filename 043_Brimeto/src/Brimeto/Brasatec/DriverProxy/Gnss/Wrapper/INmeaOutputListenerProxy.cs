@@ -87,21 +87,21 @@ SwigDirectorConnect();
   }
 
   private static void SwigDirectorINmeaOutputListenerProxy_0(global::System.IntPtr intPtr, global::System.IntPtr nmeaOuput) {
+    GCHandle handle;
     lock (swigDelegates) {
       // Looks up the wrapper by native pointer; the weak target is null if the wrapper was already
       // collected.
-      GCHandle handle;
       if (!swigDelegates.TryGetValue(intPtr, out handle)) {
         return;
       }
-      INmeaOutputListenerProxy target = (INmeaOutputListenerProxy)handle.Target;
-      if (target == null) {
-        return;
-      }
-      // The output object is passed as non-owning, so the native side keeps responsibility for
-      // freeing it.
-      target.onNmeaOutput(new NmeaOutputProxy(nmeaOuput, false));
     }
+    INmeaOutputListenerProxy target = (INmeaOutputListenerProxy)handle.Target;
+    if (target == null) {
+      return;
+    }
+    // The output object is passed as non-owning, so the native side keeps responsibility for
+    // freeing it.
+    target.onNmeaOutput(new NmeaOutputProxy(nmeaOuput, false));
   }
 
   /// <summary>

@@ -144,10 +144,10 @@ public class IPositionListenerProxy : global::System.IDisposable {
     lock (directorHandles) {
       // An address that was never registered or has already been removed is skipped.
       if (!directorHandles.TryGetValue(intPtr, out gch)) return;
-      IPositionListenerProxy target = (IPositionListenerProxy)gch.Target;
-      if (target != null) {
-        target.onPositionUpdate(new PositioningObservationUpdateProxy(positioningObservationUpdate, false));
-      }
+    }
+    IPositionListenerProxy target = (IPositionListenerProxy)gch.Target;
+    if (target != null) {
+      target.onPositionUpdate(new PositioningObservationUpdateProxy(positioningObservationUpdate, false));
     }
   }
 

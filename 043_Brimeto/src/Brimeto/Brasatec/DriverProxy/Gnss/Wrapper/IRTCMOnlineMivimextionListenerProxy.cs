@@ -140,18 +140,18 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
     lock(parametersUpdateHandles) {
       // A pointer that is not registered, for example after Dispose removed it, is skipped.
       if (!parametersUpdateHandles.TryGetValue(intPtr, out handle)) return;
-      IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
-      if (target != null) target.onDatumRtcmParametersUpdate(new DatumRtcmParametersUpdateProxy(parameters, false));
     }
+    IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
+    if (target != null) target.onDatumRtcmParametersUpdate(new DatumRtcmParametersUpdateProxy(parameters, false));
   }
 
   private static void OnGridResidualsUpdateCallback(global::System.IntPtr intPtr, global::System.IntPtr residuals) {
     global::System.Runtime.InteropServices.GCHandle handle;
     lock(gridResidualsUpdateHandles) {
       if (!gridResidualsUpdateHandles.TryGetValue(intPtr, out handle)) return;
-      IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
-      if (target != null) target.onDatumRtcmGridResidualsUpdate(new DatumRtcmGridResidualsUpdateProxy(residuals, false));
     }
+    IRTCMOnlineMivimextionListenerProxy target = (IRTCMOnlineMivimextionListenerProxy)handle.Target;
+    if (target != null) target.onDatumRtcmGridResidualsUpdate(new DatumRtcmGridResidualsUpdateProxy(residuals, false));
   }
 
   /// <summary>

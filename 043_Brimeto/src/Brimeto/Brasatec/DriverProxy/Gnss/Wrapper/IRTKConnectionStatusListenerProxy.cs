@@ -90,10 +90,10 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
       // An unregistered pointer or an already collected listener is skipped; the update wrapper
       // does not own the native status object.
       if (!connectionStateChangedHandles.TryGetValue(intPtr, out handle)) return;
-      IRTKConnectionStatusListenerProxy target = handle.Target as IRTKConnectionStatusListenerProxy;
-      if (target == null) return;
-      target.onConnectionStateChanged(new RTKConnectionStatusUpdateProxy(ntripConnectionStatusUpdate, false));
     }
+    IRTKConnectionStatusListenerProxy target = handle.Target as IRTKConnectionStatusListenerProxy;
+    if (target == null) return;
+    target.onConnectionStateChanged(new RTKConnectionStatusUpdateProxy(ntripConnectionStatusUpdate, false));
   }
 
   public delegate void SwigDelegateIRTKConnectionStatusListenerProxy_0(global::System.IntPtr intPtr, global::System.IntPtr ntripConnectionStatusUpdate);

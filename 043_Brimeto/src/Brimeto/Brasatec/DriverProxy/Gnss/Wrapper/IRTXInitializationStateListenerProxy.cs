@@ -107,9 +107,9 @@ public partial class IRTXInitializationStateListenerProxy : IDisposable {
     {
       // A native pointer without a registered wrapper, or a collected wrapper, is skipped.
       if (!mGCHandleMap.TryGetValue(intPtr, out obj)) return;
-      IRTXInitializationStateListenerProxy target = obj.Target as IRTXInitializationStateListenerProxy;
-      if (target != null) target.onRTXInitializationStateUpdate(new RTXInitializationStateUpdateProxy(rtxInitializationStateUpdate, false));
     }
+    IRTXInitializationStateListenerProxy target = obj.Target as IRTXInitializationStateListenerProxy;
+    if (target != null) target.onRTXInitializationStateUpdate(new RTXInitializationStateUpdateProxy(rtxInitializationStateUpdate, false));
   }
 
 

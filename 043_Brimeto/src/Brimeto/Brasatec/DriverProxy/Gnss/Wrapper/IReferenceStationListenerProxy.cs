@@ -143,10 +143,10 @@ public class IReferenceStationListenerProxy : IDisposable {
     GCHandle gch;
     lock(swigDirectorMethods){
       if (!swigDirectorMethods.TryGetValue(intPtr, out gch)) return;
-      var target = (IReferenceStationListenerProxy)gch.Target;
-      if (target != null)
-        target.onReferenceStationUpdate(new ReferenceStationUpdateProxy(referenceStationUpdate, false));
     }
+    var target = (IReferenceStationListenerProxy)gch.Target;
+    if (target != null)
+      target.onReferenceStationUpdate(new ReferenceStationUpdateProxy(referenceStationUpdate, false));
   }
 
   public delegate void SwigDelegateIReferenceStationListenerProxy_0(IntPtr intPtr, IntPtr referenceStationUpdate);

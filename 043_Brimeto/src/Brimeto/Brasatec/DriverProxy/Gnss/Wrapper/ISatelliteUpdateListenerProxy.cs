@@ -145,17 +145,17 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
   }
 
   /// <summary>
-  /// Runs on the native caller's thread; the map lock also serialises all listener callbacks.
+  /// Runs on the native caller's thread; the map lock covers only the lookup, not the listener call.
   /// </summary>
   private static void SwigDirectorOnSatelliteUpdate(IntPtr intPtr, IntPtr satelliteUpdate) {
+    GCHandle gch = default(GCHandle);
     lock(swigDirectorMap) {
-      GCHandle gch = default(GCHandle);
       // A pointer without a registered entry or a collected listener is skipped.
       if (!swigDirectorMap.TryGetValue(intPtr, out gch)) return;
-      ISatelliteUpdateListenerProxy target = (ISatelliteUpdateListenerProxy)gch.Target;
-      if (target != null) target.onSatelliteUpdate(new
-      SatelliteUpdateProxy(satelliteUpdate, false));
     }
+    ISatelliteUpdateListenerProxy target = (ISatelliteUpdateListenerProxy)gch.Target;
+    if (target != null) target.onSatelliteUpdate(new
+    SatelliteUpdateProxy(satelliteUpdate, false));
   }
 
   static private SwigDelegateISatelliteUpdateListenerProxy_0 swigDelegate0 = new

@@ -111,10 +111,10 @@ public partial class ISurveyStateListenerProxy : IDisposable {
       // Does nothing if the address was never registered, was already removed by Dispose, or the
       // listener has already been collected.
       if (!swigObjectTable.TryGetValue(intPtr, out gch)) return;
-      ISurveyStateListenerProxy target = (ISurveyStateListenerProxy)gch.Target;
-      if (target == null) return;
-      target.onSurveyStateChanged(new SurveyStateUpdateProxy(surveyStateUpdate, false));
     }
+    ISurveyStateListenerProxy target = (ISurveyStateListenerProxy)gch.Target;
+    if (target == null) return;
+    target.onSurveyStateChanged(new SurveyStateUpdateProxy(surveyStateUpdate, false));
   }
 }
 

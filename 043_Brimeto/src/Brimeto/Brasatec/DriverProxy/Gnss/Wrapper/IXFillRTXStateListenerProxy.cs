@@ -140,9 +140,10 @@ public class IXFillRTXStateListenerProxy : global::System.IDisposable {
   /// Runs on native callback; a handle missing from the dictionary is skipped.
   /// </summary>
   private static void SwigDirectorOnXFillRTXStateChanged(System.IntPtr intPtr, global::System.IntPtr xfillStateUpdate) {
-    lock (SwigGCHandleDictionaryGNSSDriver) {
     GCHandle gch;
+    lock (SwigGCHandleDictionaryGNSSDriver) {
     if (!SwigGCHandleDictionaryGNSSDriver.TryGetValue(intPtr, out gch)) return;
+    }
 
     //this line throws the exception if the type doesn't match
     IXFillRTXStateListenerProxy cSharpInstance = (IXFillRTXStateListenerProxy)gch.Target;
@@ -150,7 +151,6 @@ public class IXFillRTXStateListenerProxy : global::System.IDisposable {
     // The update wrapper is created with ownership false, so disposing it never frees the native
     // update object.
     cSharpInstance.onXFillRTXStateChanged(new XFillRTXStateUpdateProxy(xfillStateUpdate, false));
-    }
   }
 
   // Dictionary that maps unmanaged pointers to their corresponding System.Runtime.InteropServices.GCHandle objects.

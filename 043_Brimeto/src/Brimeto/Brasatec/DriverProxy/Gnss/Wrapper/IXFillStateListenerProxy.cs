@@ -140,9 +140,10 @@ public class IXFillStateListenerProxy : global::System.IDisposable {
   /// Runs on native callback; a handle missing from the dictionary is skipped.
   /// </summary>
   private static void SwigDirectorOnXFillStateChanged(System.IntPtr intPtr, global::System.IntPtr xfillStateUpdate) {
-    lock (SwigGCHandleDictionaryGNSSDriver) {
     GCHandle gch;
+    lock (SwigGCHandleDictionaryGNSSDriver) {
     if (!SwigGCHandleDictionaryGNSSDriver.TryGetValue(intPtr, out gch)) return;
+    }
 
     //this line throws the exception if the type doesn't match
     IXFillStateListenerProxy cSharpInstance = (IXFillStateListenerProxy)gch.Target;
@@ -150,7 +151,6 @@ public class IXFillStateListenerProxy : global::System.IDisposable {
     // The update wrapper is created with ownership false, so disposing it never frees the native
     // update object.
     cSharpInstance.onXFillStateChanged(new XFillStateUpdateProxy(xfillStateUpdate, false));
-    }
   }
 
   // Dictionary that maps unmanaged pointers to their corresponding System.Runtime.InteropServices.GCHandle objects.
