@@ -124,10 +124,10 @@ public class IScanDataListenerProxy : IDisposable {
   private static void SwigDirectorOnScanDataUpdate(IntPtr intPtr, IntPtr scanDataUpdate) {
     System.Runtime.InteropServices.GCHandle gchandle;
     lock (swigDelegateTable) {
-      // The dictionary indexer throws if the pointer has no entry, for example after disconnect.
-      gchandle = swigDelegateTable[intPtr];
-      ((IScanDataListenerProxy)gchandle.Target)?.onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
+      // A pointer without an entry, for example after disconnect, is skipped.
+      if (!swigDelegateTable.TryGetValue(intPtr, out gchandle)) return;
     }
+    ((IScanDataListenerProxy)gchandle.Target)?.onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
   }
 
   /// <summary>

@@ -94,7 +94,7 @@ public class IScanProgressListenerProxy : IDisposable {
     }
     
     // The static delegate is connected even when not registered; a callback for an unregistered
-    // pointer would then fail the dictionary lookup.
+    // pointer then finds no dictionary entry and is skipped.
     NativeScanner.ScanProgressListenerProxyDirectorConnect(swigCPtr, swigDelegateIScanProgressListenerProxy_0);
   }
 
@@ -137,9 +137,9 @@ public class IScanProgressListenerProxy : IDisposable {
   private static void SwigDirectorIScanProgressListenerProxy_onScanProgress(IntPtr intPtr, IntPtr scanProgressUpdate) {
     GCHandle swigSelfGch = default(GCHandle);
     lock (swigDelegateIScanProgressListenerProxYToGch) {
-      swigSelfGch = swigDelegateIScanProgressListenerProxYToGch[intPtr];
-      ((IScanProgressListenerProxy)swigSelfGch.Target)?.onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
+      if (!swigDelegateIScanProgressListenerProxYToGch.TryGetValue(intPtr, out swigSelfGch)) return;
     }
+    ((IScanProgressListenerProxy)swigSelfGch.Target)?.onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
   }
   /// <summary>
   /// Kept in a static field so the delegate handed to native code is not garbage-collected while

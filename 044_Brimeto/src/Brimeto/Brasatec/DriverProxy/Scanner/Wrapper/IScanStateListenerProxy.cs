@@ -128,12 +128,11 @@ public class IScanStateListenerProxy : IDisposable {
   private static void SwigDirectorScanStateChange(IntPtr intPtr, IntPtr scanStateUpdate) {
     GCHandle gch;
     lock (swigGCHandleControl) {
-      // Throws if the native pointer was never registered or was already removed; the callback
-      // runs under the table lock, so a listener must not dispose or create listeners from inside
-      // onScanStateChange.
-      gch = swigGCHandleControl[intPtr];
-      ((IScanStateListenerProxy)gch.Target)?.onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
+      // Skipped if the native pointer was never registered or was already removed; only the
+      // lookup runs under the table lock, and onScanStateChange is called after it is released.
+      if (!swigGCHandleControl.TryGetValue(intPtr, out gch)) return;
     }
+    ((IScanStateListenerProxy)gch.Target)?.onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
   }
 
 }
