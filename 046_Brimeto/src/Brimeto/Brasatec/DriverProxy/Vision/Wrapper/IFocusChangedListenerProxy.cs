@@ -103,7 +103,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			// A weak handle lets the wrapper be collected even though the static map refers to it.
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 			// Only instances that pass this check for the handler method are put in the map;
-			// native calls for any other instance hit a missing key.
+			// native calls for any other instance find no key and are skipped.
 			if (d("focusChanged", IFocusChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
@@ -124,11 +124,12 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		private static void SwigDirectorfocusChanged(IntPtr intPtr, IntPtr arg0)
 		{
+			GCHandle target;
 			lock (handleMap)
 			{
-				GCHandle target = handleMap[intPtr];
-				((IFocusChangedListenerProxy)target.Target)?.focusChanged(new FocusChangedEventProxy(arg0, false));
+				if (!handleMap.TryGetValue(intPtr, out target)) return;
 			}
+			((IFocusChangedListenerProxy)target.Target)?.focusChanged(new FocusChangedEventProxy(arg0, false));
 		}
 	}
 }

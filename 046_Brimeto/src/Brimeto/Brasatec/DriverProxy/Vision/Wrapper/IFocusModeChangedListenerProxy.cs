@@ -102,7 +102,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			// Weak, so registration in the static map does not keep the wrapper alive.
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 			// The map entry is added only when this check for the handler method passes; callbacks
-			// for unregistered pointers throw KeyNotFoundException.
+			// for unregistered pointers are skipped.
 			if (d("focusModeChanged", IFocusModeChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
@@ -123,13 +123,12 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		private static void SwigDirectorfocusModeChanged(IntPtr intPtr, IntPtr arg0)
 		{
-			// The whole handler call runs under the map lock, so a slow handler blocks
-			// registration, removal and other callbacks of this type.
+			GCHandle target;
 			lock (handleMap)
 			{
-				GCHandle target = handleMap[intPtr];
-				((IFocusModeChangedListenerProxy)target.Target)?.focusModeChanged(new FocusModeChangedEventProxy(arg0, false));
+				if (!handleMap.TryGetValue(intPtr, out target)) return;
 			}
+			((IFocusModeChangedListenerProxy)target.Target)?.focusModeChanged(new FocusModeChangedEventProxy(arg0, false));
 		}
 	}
 }

@@ -104,8 +104,8 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		{
 			// A weak handle keeps the map from rooting the wrapper.
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-			// Registration depends on this check; native events for an unregistered pointer fail
-			// at the dictionary lookup.
+			// Registration depends on this check; native events for an unregistered pointer find
+			// no dictionary entry and are skipped.
 			if (d("focusStateChanged", IFocusStateChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
@@ -126,13 +126,12 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		private static void SwigDirectorfocusStateChanged(IntPtr intPtr, IntPtr arg0)
 		{
-			// The lock is held while user handler code runs, serialising all callbacks of this
-			// listener type.
+			GCHandle target;
 			lock (handleMap)
 			{
-				GCHandle target = handleMap[intPtr];
-				((IFocusStateChangedListenerProxy)target.Target)?.focusStateChanged(new FocusStateChangedEventProxy(arg0, false));
+				if (!handleMap.TryGetValue(intPtr, out target)) return;
 			}
+			((IFocusStateChangedListenerProxy)target.Target)?.focusStateChanged(new FocusStateChangedEventProxy(arg0, false));
 		}
 	}
 }

@@ -72,7 +72,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
     // The weak handle lets the listener be collected while native code still holds its address.
     swigGCHandle = System.Runtime.InteropServices.GCHandle.Alloc(this, GCHandleType.Weak);
     // Only subclasses that override onPanoramaUpdate are entered in the dictionary. For others the
-    // dispatcher's lookup throws KeyNotFoundException.
+    // dispatcher's lookup finds nothing and the update is skipped.
     if (SwigDerivedClassHasMethod("onPanoramaUpdate", swigMethodTypes0)) {
       lock (instances) {instances.Add(swigCPtr.Handle, swigGCHandle);}
     }
@@ -87,11 +87,10 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
   static void SwigDirectorOnPanoramaUpdate_PanoramaImageListener_DelegateOverhead(System.IntPtr intPtr, System.IntPtr panoramaUpdate) {
     System.Runtime.InteropServices.GCHandle target = new System.Runtime.InteropServices.GCHandle();
     lock (instances) {
-      // The dispatch stays inside the lock, so a concurrent Dispose cannot remove the entry
-      // mid-call. It also means listener code runs while the dictionary is locked.
-      target = instances[intPtr];
-      ((IPanoramaImageListenerProxy)target.Target)?.onPanoramaUpdate(new PanoramaUpdateEventProxy(panoramaUpdate, false));
+      // Only the lookup runs inside the lock; listener code runs after the dictionary is unlocked.
+      if (!instances.TryGetValue(intPtr, out target)) return;
     }
+    ((IPanoramaImageListenerProxy)target.Target)?.onPanoramaUpdate(new PanoramaUpdateEventProxy(panoramaUpdate, false));
   }
 
   public delegate void SwigDelegateIPanoramaImageListenerProxy_0(System.IntPtr intPtr, System.IntPtr panoramaUpdate);

@@ -95,7 +95,7 @@ public class IPanoramaStateListenerProxy : IDisposable {
     // A weak handle lets the listener be collected; the callback then finds a null Target.
     swigDelegateGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Only registered when a matching onPanoramaStateChange is found. Without an entry, the
-    // callback lookup throws KeyNotFoundException.
+    // callback finds nothing and the event is skipped.
     if (CSharp_has_method("onPanoramaStateChange", methodTypeList_0)) {
       lock(swigObjectInstanceMap) {
         swigObjectInstanceMap.Add(swigCPtr.Handle, swigDelegateGCHandle);
@@ -152,13 +152,12 @@ public class IPanoramaStateListenerProxy : IDisposable {
   private static void D_onPanoramaStateChange(IntPtr intPtr, IntPtr panoramaStateUpdate) {
     GCHandle swigDelegateGCHandle;
     lock(swigObjectInstanceMap) {
-      // The listener is called while the map lock is held, so a handler that disposes another
-      // listener waits on this lock.
-      swigDelegateGCHandle = swigObjectInstanceMap[intPtr];
-      IPanoramaStateListenerProxy listener = (IPanoramaStateListenerProxy)swigDelegateGCHandle.Target;
-      if (listener != null) {
-        listener.onPanoramaStateChange(new PanoramaStateUpdateEventProxy(panoramaStateUpdate, false));
-      }
+      // Only the lookup runs under the map lock; the listener is called after it is released.
+      if (!swigObjectInstanceMap.TryGetValue(intPtr, out swigDelegateGCHandle)) return;
+    }
+    IPanoramaStateListenerProxy listener = (IPanoramaStateListenerProxy)swigDelegateGCHandle.Target;
+    if (listener != null) {
+      listener.onPanoramaStateChange(new PanoramaStateUpdateEventProxy(panoramaStateUpdate, false));
     }
   }
 

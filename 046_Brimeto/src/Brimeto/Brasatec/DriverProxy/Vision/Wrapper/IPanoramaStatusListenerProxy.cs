@@ -82,7 +82,7 @@ public class IPanoramaStatusListenerProxy : IDisposable {
     // A weak handle lets the listener be collected; the callback then finds a null Target.
     swigDelegateGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Only registered when a matching onPanoramaStatusChange is found. Without an entry, the
-    // callback lookup throws KeyNotFoundException.
+    // callback finds nothing and the event is skipped.
     if (CSharp_has_method("onPanoramaStatusChange", methodTypeList_0)) {
       lock(swigObjectInstanceMap) {
         swigObjectInstanceMap.Add(swigCPtr.Handle, swigDelegateGCHandle);
@@ -135,13 +135,12 @@ public class IPanoramaStatusListenerProxy : IDisposable {
   private static void D_onPanoramaStatusChange(IntPtr intPtr, IntPtr panoramaStatusUpdate) {
     GCHandle swigDelegateGCHandle;
     lock(swigObjectInstanceMap) {
-      // The listener is called while the map lock is held, so a handler that disposes another
-      // listener waits on this lock.
-      swigDelegateGCHandle = swigObjectInstanceMap[intPtr];
-      IPanoramaStatusListenerProxy listener = (IPanoramaStatusListenerProxy)swigDelegateGCHandle.Target;
-      if (listener != null) {
-        listener.onPanoramaStatusChange(new PanoramaStatusUpdateEventProxy(panoramaStatusUpdate, false));
-      }
+      // Only the lookup runs under the map lock; the listener is called after it is released.
+      if (!swigObjectInstanceMap.TryGetValue(intPtr, out swigDelegateGCHandle)) return;
+    }
+    IPanoramaStatusListenerProxy listener = (IPanoramaStatusListenerProxy)swigDelegateGCHandle.Target;
+    if (listener != null) {
+      listener.onPanoramaStatusChange(new PanoramaStatusUpdateEventProxy(panoramaStatusUpdate, false));
     }
   }
 

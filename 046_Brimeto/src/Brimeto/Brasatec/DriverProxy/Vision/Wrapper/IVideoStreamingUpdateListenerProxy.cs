@@ -109,11 +109,11 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
     GCHandle gcHandle;
     lock (swigMethodCallDelegates)
     {
-      // Throws KeyNotFoundException if the object is not registered; once the weak target is
+      // Skipped if the object is not registered; once the weak target is
       // collected, gcHandle.Target is null and the update is dropped.
-      gcHandle = swigMethodCallDelegates[intPtr];
-      ((IVideoStreamingUpdateListenerProxy)gcHandle.Target)?.videoStreamingUpdate(new VideoStreamingUpdateEventProxy(arg0, false));
+      if (!swigMethodCallDelegates.TryGetValue(intPtr, out gcHandle)) return;
     }
+    ((IVideoStreamingUpdateListenerProxy)gcHandle.Target)?.videoStreamingUpdate(new VideoStreamingUpdateEventProxy(arg0, false));
   }
 
   // Delegate to enable overriding of the videoStreamingUpdate method
