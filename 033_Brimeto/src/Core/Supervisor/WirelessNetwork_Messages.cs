@@ -722,6 +722,20 @@ namespace Brimeto.Core.Supervisor
             }
         }
 
+        public override void ParseBinaryStream(BinaryReader reader, Int32 count)
+        {
+            try {
+                Globals.UnPack(reader, out detectedCapabilities);
+                Globals.UnPack(reader, out actualCapabilities);
+
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (Exception) {
+                Parsed = ParsedStatus.Failed;
+                throw;
+            }
+        }
+
         #endregion
     }
 
@@ -1308,6 +1322,18 @@ namespace Brimeto.Core.Supervisor
 
 
         #region Serialization
+
+        public override void ToBinaryStream(BinaryWriter writer)
+        {
+            try {
+                deviceType.ToBinaryStream(writer);
+                deviceSerial.ToBinaryStream(writer);
+                optionFlags.ToBinaryStream(writer);
+            }
+            catch (Exception) {
+                throw;
+            }
+        }
 
         /// <summary>
         /// Reads the type byte, the serial and the option flags in that fixed order. A reordering

@@ -373,7 +373,14 @@ namespace Brimeto.Xnp.Wrapper
                     mActiveLocalRegistration = false;
                 }
 
-                this.XnpDeleteConnection( this.SupervisorHandler.Address );
+                try
+                {
+                    this.XnpDeleteConnection( this.SupervisorHandler.Address );
+                }
+                catch( Exception )
+                {
+                    // the link is torn down below regardless of the delete result
+                }
             }
 
             mActiveLocalRegistration = false;
@@ -1167,9 +1174,10 @@ namespace Brimeto.Xnp.Wrapper
 
         protected virtual void OnConnectionStateChanged()
         {
-            if( mConnectionEventHandler != null )
+            var connectionEventHandler = mConnectionEventHandler;
+            if( connectionEventHandler != null )
             {
-                mConnectionEventHandler( this, new XnpConnectionInfo( mConnectionState ) );
+                connectionEventHandler( this, new XnpConnectionInfo( mConnectionState ) );
             }
         }
 

@@ -113,9 +113,9 @@ public class IScanDataListenerProxy : IDisposable {
         }
       }
     }
-    // Only a method declared on this class or a subclass counts, which rules out unrelated methods
-    // with the same name and signature.
-    return resultMethod != null && typeof(IScanDataListenerProxy).IsAssignableFrom(resultMethod.DeclaringType);
+    // Only a method declared on a subclass counts, which rules out unrelated methods with the same
+    // name and signature.
+    return resultMethod != null && resultMethod.DeclaringType.IsSubclassOf(typeof(IScanDataListenerProxy));
   }
 
   private static Type[] swigMethodTypes0 = new Type[] { typeof(ScanDataUpdateProxy) };
@@ -124,10 +124,10 @@ public class IScanDataListenerProxy : IDisposable {
   private static void SwigDirectorOnScanDataUpdate(IntPtr intPtr, IntPtr scanDataUpdate) {
     System.Runtime.InteropServices.GCHandle gchandle;
     lock (swigDelegateTable) {
-      // The dictionary indexer throws if the pointer has no entry, for example after disconnect.
-      gchandle = swigDelegateTable[intPtr];
-      ((IScanDataListenerProxy)gchandle.Target).onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
+      // A pointer without an entry, for example after disconnect, is skipped.
+      if (!swigDelegateTable.TryGetValue(intPtr, out gchandle)) return;
     }
+    ((IScanDataListenerProxy)gchandle.Target)?.onScanDataUpdate(new ScanDataUpdateProxy(scanDataUpdate, false));
   }
 
   /// <summary>

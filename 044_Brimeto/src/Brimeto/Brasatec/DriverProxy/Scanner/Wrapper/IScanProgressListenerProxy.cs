@@ -86,7 +86,7 @@ public class IScanProgressListenerProxy : IDisposable {
   private void InitializeUnmanagedMemberHandlers() {
     swigSelf = GCHandle.Alloc(this, GCHandleType.Weak);
     // The wrapper is registered for lookup only when the type's onScanProgress with a
-    // ScanProgressUpdateProxy parameter is declared in this class or a subclass.
+    // ScanProgressUpdateProxy parameter is declared in a subclass.
     if (DerivedFromUnmanagedMemberHander("onScanProgress", onScanProgress_methodTypes)) {
       lock (swigDelegateIScanProgressListenerProxYToGch) {
         swigDelegateIScanProgressListenerProxYToGch.Add(swigCPtr.Handle, swigSelf);
@@ -94,7 +94,7 @@ public class IScanProgressListenerProxy : IDisposable {
     }
     
     // The static delegate is connected even when not registered; a callback for an unregistered
-    // pointer would then fail the dictionary lookup.
+    // pointer then finds no dictionary entry and is skipped.
     NativeScanner.ScanProgressListenerProxyDirectorConnect(swigCPtr, swigDelegateIScanProgressListenerProxy_0);
   }
 
@@ -131,15 +131,15 @@ public class IScanProgressListenerProxy : IDisposable {
 
     // Scans the public and non-public instance methods of the runtime type and takes the first
     // whose name and parameter types all match.
-    return ( foundMethod != null && typeof(IScanProgressListenerProxy).IsAssignableFrom(foundMethod.DeclaringType));
+    return ( foundMethod != null && foundMethod.DeclaringType.IsSubclassOf(typeof(IScanProgressListenerProxy)));
   }
 
   private static void SwigDirectorIScanProgressListenerProxy_onScanProgress(IntPtr intPtr, IntPtr scanProgressUpdate) {
     GCHandle swigSelfGch = default(GCHandle);
     lock (swigDelegateIScanProgressListenerProxYToGch) {
-      swigSelfGch = swigDelegateIScanProgressListenerProxYToGch[intPtr];
-      ((IScanProgressListenerProxy)swigSelfGch.Target).onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
+      if (!swigDelegateIScanProgressListenerProxYToGch.TryGetValue(intPtr, out swigSelfGch)) return;
     }
+    ((IScanProgressListenerProxy)swigSelfGch.Target)?.onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
   }
   /// <summary>
   /// Kept in a static field so the delegate handed to native code is not garbage-collected while

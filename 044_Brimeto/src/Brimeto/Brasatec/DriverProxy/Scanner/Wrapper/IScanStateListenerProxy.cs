@@ -111,8 +111,8 @@ public class IScanStateListenerProxy : IDisposable {
         }
       }
 
-    // Requires the found method to be declared on this type or a subclass.
-    return (methodInfo == null) ? false : typeof(IScanStateListenerProxy).IsAssignableFrom(methodInfo.DeclaringType);
+    // Requires the found method to be declared on a subclass.
+    return (methodInfo == null) ? false : methodInfo.DeclaringType.IsSubclassOf(typeof(IScanStateListenerProxy));
   }
 
   public delegate void SwigDelegateIScanStateListenerProxy_0(IntPtr intPtr, IntPtr scanStateUpdate);
@@ -128,12 +128,11 @@ public class IScanStateListenerProxy : IDisposable {
   private static void SwigDirectorScanStateChange(IntPtr intPtr, IntPtr scanStateUpdate) {
     GCHandle gch;
     lock (swigGCHandleControl) {
-      // Throws if the native pointer was never registered or was already removed; the callback
-      // runs under the table lock, so a listener must not dispose or create listeners from inside
-      // onScanStateChange.
-      gch = swigGCHandleControl[intPtr];
-      ((IScanStateListenerProxy)gch.Target).onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
+      // Skipped if the native pointer was never registered or was already removed; only the
+      // lookup runs under the table lock, and onScanStateChange is called after it is released.
+      if (!swigGCHandleControl.TryGetValue(intPtr, out gch)) return;
     }
+    ((IScanStateListenerProxy)gch.Target)?.onScanStateChange(new ScanStateUpdateProxy(scanStateUpdate, false));
   }
 
 }
