@@ -37,13 +37,6 @@ namespace TotalStationCalibration
         /// </summary>
         public class PendingException : Brimeto.Brasatec.DriverProxy.Common.Wrapper.WrapperModuleExceptions<NativeBindings>
         {
-            public static bool Succeeded
-            {
-                get
-                {
-                    return HasPendingException;
-                }
-            }
         }
 
         /// <summary>

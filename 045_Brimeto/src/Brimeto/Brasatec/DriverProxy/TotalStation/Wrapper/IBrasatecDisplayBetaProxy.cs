@@ -57,37 +57,37 @@ public class IBrasatecDisplayBetaProxy : Brimeto.Brasatec.DriverProxy.Common.Wra
     // Not owned (false), so disposing the returned listener never deletes the driver's default
     // listener.
     IButtonListenerProxy ret = new IButtonListenerProxy(NativeBindings.CSharp_IBrasatecDisplayBetaProxy_getDefaultButtonListener(swigCPtr), false);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual void setButtonListener(IButtonListenerProxy listener) {
     NativeBindings.CSharp_IBrasatecDisplayBetaProxy_setButtonListener(swigCPtr, IButtonListenerProxy.GetCPtr(listener));
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual DisplayElementTypeVector listSupportedElementTypes() {
     // The returned vector is owned (true) and frees its native copy on Dispose.
     DisplayElementTypeVector ret = new DisplayElementTypeVector(NativeBindings.CSharp_IBrasatecDisplayBetaProxy_listSupportedElementTypes(swigCPtr), true);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual bool isSupported(DisplayElementTypeProxy type) {
     bool ret = NativeBindings.CSharp_IBrasatecDisplayBetaProxy_isSupported__SWIG_0(swigCPtr, (int)type);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual ButtonTypeVector listSupportedButtonTypes() {
     ButtonTypeVector ret = new ButtonTypeVector(NativeBindings.CSharp_IBrasatecDisplayBetaProxy_listSupportedButtonTypes(swigCPtr), true);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual bool isSupported(ButtonTypeProxy type) {
     bool ret = NativeBindings.CSharp_IBrasatecDisplayBetaProxy_isSupported__SWIG_1(swigCPtr, (int)type);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
@@ -98,30 +98,30 @@ public class IBrasatecDisplayBetaProxy : Brimeto.Brasatec.DriverProxy.Common.Wra
     IDisplayElementProxy ret = (cPtr == IntPtr.Zero) ? null : new IDisplayElementProxy(cPtr, true);
     // The pending-exception check runs after wrapping, so an owned element created before a native
     // failure is left for its finalizer.
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual void updateDisplay(DisplayElementVector displayElements) {
     // The vector is passed by pointer; a null vector passes a zero handle to native code.
     NativeBindings.CSharp_IBrasatecDisplayBetaProxy_updateDisplay(swigCPtr, DisplayElementVector.GetCPtr(displayElements));
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual void clearDisplay() {
     NativeBindings.CSharp_IBrasatecDisplayBetaProxy_clearDisplay(swigCPtr);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual bool getIllumination() {
     bool ret = NativeBindings.CSharp_IBrasatecDisplayBetaProxy_getIllumination(swigCPtr);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual void setIllumination(bool on) {
     NativeBindings.CSharp_IBrasatecDisplayBetaProxy_setIllumination(swigCPtr, on);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   /// <summary>
@@ -131,7 +131,7 @@ public class IBrasatecDisplayBetaProxy : Brimeto.Brasatec.DriverProxy.Common.Wra
     IntPtr cPtr = NativeBindings.CSharp_IBrasatecDisplayBetaProxy_getBrasatecDisplayBeta(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
     // Borrowed (false): the instance still belongs to iObj and is not deleted here.
     IBrasatecDisplayBetaProxy ret = (cPtr == IntPtr.Zero) ? null : new IBrasatecDisplayBetaProxy(cPtr, false);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 

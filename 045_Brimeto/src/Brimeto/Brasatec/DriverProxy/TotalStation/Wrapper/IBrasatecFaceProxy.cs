@@ -52,13 +52,13 @@ public class IBrasatecFaceProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.IB
 
   public virtual InstrumentFaceVector listSupportedInstrumentFaces() {
     InstrumentFaceVector ret = new InstrumentFaceVector(NativeBindings.CSharp_IBrasatecFaceProxy_listSupportedInstrumentFaces(swigCPtr), true);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual bool isInstrumentFaceSupported(InstrumentFaceProxy instrumentFace) {
     bool ret = NativeBindings.CSharp_IBrasatecFaceProxy_isInstrumentFaceSupported(swigCPtr, (int)instrumentFace);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
@@ -66,7 +66,7 @@ public class IBrasatecFaceProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.IB
     // The native int is cast straight to the enum, so a value with no matching member passes
     // through unchanged.
     InstrumentFaceProxy ret = (InstrumentFaceProxy)NativeBindings.CSharp_IBrasatecFaceProxy_getFace(swigCPtr);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
@@ -76,7 +76,7 @@ public class IBrasatecFaceProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.IB
   /// </summary>
   public virtual void changeFace() {
     NativeBindings.CSharp_IBrasatecFaceProxy_changeFace(swigCPtr);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   /// <summary>
@@ -86,7 +86,7 @@ public class IBrasatecFaceProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.IB
   public static IBrasatecFaceProxy getBrasatecFace(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy iObj) {
     IntPtr cPtr = NativeBindings.CSharp_IBrasatecFaceProxy_getBrasatecFace(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
     IBrasatecFaceProxy ret = (cPtr == IntPtr.Zero) ? null : new IBrasatecFaceProxy(cPtr, false);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 

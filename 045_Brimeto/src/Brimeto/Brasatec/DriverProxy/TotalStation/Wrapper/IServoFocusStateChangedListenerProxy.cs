@@ -58,11 +58,11 @@ public class IServoFocusStateChangedListenerProxy : IDisposable {
     NativeBindings.CSharp_IServoFocusStateChangedListenerProxy_servoFocusStateChanged(swigCPtr, ServoFocusStateChangedEventProxy.GetHandleRef(arg0));
 // Native exceptions are stored rather than thrown across the boundary and are rethrown here after
 // the call returns.
-if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public IServoFocusStateChangedListenerProxy() : this(NativeBindings.CSharp_new_IServoFocusStateChangedListenerProxy(), true) {
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     swigDirectorConnect();
   }
 private void swigDirectorConnect()

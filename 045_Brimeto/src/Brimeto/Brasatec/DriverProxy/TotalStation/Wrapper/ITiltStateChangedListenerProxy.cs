@@ -64,11 +64,11 @@ public class ITiltStateChangedListenerProxy : IDisposable {
   public virtual void tiltStateChanged(TiltStateChangedEventProxy tiltStateChangedEvent) {
     NativeBindings.CSharp_ITiltStateChangedListenerProxy_tiltStateChanged(swigCPtr, TiltStateChangedEventProxy.GetHandleRef(tiltStateChangedEvent));
     // Rethrows an exception recorded by the native call when the flag is set.
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public ITiltStateChangedListenerProxy() : this(NativeBindings.CSharp_new_ITiltStateChangedListenerProxy(), true) {
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     // Connects only after construction has succeeded, so a failed constructor never registers a
     // callback.
     SwigDirectorConnect();

@@ -55,13 +55,13 @@ public class ITimeObservationProxy : ITSObservationProxy {
   public virtual double getTimeUtc() {
     double ret = NativeBindings.CSharp_ITimeObservationProxy_getTimeUtc(swigCPtr);
     // Rethrows an exception recorded by the native call. Its return value is discarded.
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual long getTickCount() {
     long ret = NativeBindings.CSharp_ITimeObservationProxy_getTickCount(swigCPtr);
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 

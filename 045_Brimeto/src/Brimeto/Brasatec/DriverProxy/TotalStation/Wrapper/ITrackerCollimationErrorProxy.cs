@@ -54,7 +54,7 @@ public class ITrackerCollimationErrorProxy : ICollimationErrorProxy {
     ITrackerCollimationErrorProxy ret = (cPtr == IntPtr.Zero) ? null : new ITrackerCollimationErrorProxy(cPtr, false);
     // Checked after wrapping, so a pending exception is thrown even when a wrapper was already
     // created.
-    if (NativeBindings.PendingException.Succeeded) throw NativeBindings.PendingException.TakePendingException();
+    if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
