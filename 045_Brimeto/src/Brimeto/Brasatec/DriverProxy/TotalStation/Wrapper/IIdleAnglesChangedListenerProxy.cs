@@ -61,7 +61,7 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                             // Runs while swigCPtr still holds the old handle, because that handle
                             // is the key of the map entry; clearing the pointer first would leave
                             // a stale entry.
-                            Swig_MethodOrigin_RemoveMethod();
+                            SwigDirectorDisconnect();
                         }
                         swigCPtr = new HandleRef(null, IntPtr.Zero);
                     }
@@ -100,7 +100,7 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
             // A failure raised inside native construction is turned into a managed exception here,
             // before any callback is registered.
             if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
-            memberRefTo_onIdleAnglesChanged();
+            SwigDirectorConnect();
         }
 
         /// <summary>
@@ -108,20 +108,20 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// if onIdleAnglesChanged is found with the expected signature, then connect the shared
         /// static delegate.
         /// </summary>
-        private void memberRefTo_onIdleAnglesChanged() {
+        private void SwigDirectorConnect() {
             IIdleAnglesChangedListenerProxy swigCPtrRef;
             GCHandle swigMethodOriginHandle = GCHandle.Alloc(this, GCHandleType.Weak);
             swigCPtrRef = this;
             swigCPtrRef.swigGCHandle = swigMethodOriginHandle;
-            if (Swig_MethodOrigin_SearchHierarchy("onIdleAnglesChanged", memberRefToSignature_onIdleAnglesChanged)) {
-                IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            if (SwigDerivedClassHasMethod("onIdleAnglesChanged", swigMethodTypes0)) {
+                IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
                 {
                     bool lockTaken_gDictRef = false;
                     try {
                         Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
                         {
                             // Add throws if the same native handle is already registered.
-                            swigGivenMethodOrigin.Add(swigCPtr.Handle, swigGCHandle);
+                            swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
                         }
                     } finally {
                         if (lockTaken_gDictRef) {
@@ -132,17 +132,17 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
             }
             // Connects even when no map entry was added, so a callback for this handle then finds
             // no entry and does nothing.
-            global::TotalStationCalibration.NativeBindings.CSharp_IIdleAnglesChangedListenerProxy_director_connect(swigCPtr, callbackRef_memberFunction);
+            global::TotalStationCalibration.NativeBindings.CSharp_IIdleAnglesChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
         }
 
-        private void Swig_MethodOrigin_RemoveMethod() {
-            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+        private void SwigDirectorDisconnect() {
+            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
                     {
-                        swigGivenMethodOrigin.Remove(swigCPtr.Handle);
+                        swigMethodMap0.Remove(swigCPtr.Handle);
                     }
                 } finally {
                     if (lockTaken_gDictRef) {
@@ -153,35 +153,35 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         }
 
         // gets the info for a given method delegate, searching the Type hierarchy of self
-        private bool Swig_MethodOrigin_SearchHierarchy(string methodName, Type[] methodTypes) {
+        private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
             // Searches public and non-public instance methods, including inherited public ones, so
             // an override in a subclass is found.
-            MethodInfo[] swigMInfoCopyRef = GetType().GetMethods(BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Public);
-            MethodInfo swigOriginRef = null;
+            MethodInfo[] methodInfos = GetType().GetMethods(BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Public);
+            MethodInfo methodInfo = null;
 
-            for (int swigCountRef = 0; swigCountRef < swigMInfoCopyRef.Length; swigCountRef++) {
-                MethodInfo swigOriginInfoRef = swigMInfoCopyRef[swigCountRef];
-                if (swigOriginInfoRef.Name != methodName)
+            for (int i = 0; i < methodInfos.Length; i++) {
+                MethodInfo candidate = methodInfos[i];
+                if (candidate.Name != methodName)
                     continue;
-                ParameterInfo[] swigParamsRef = swigOriginInfoRef.GetParameters();
-                if (swigParamsRef != null && swigParamsRef.Length == methodTypes.Length) {
-                    bool swigContinueLoopRef = true;
-                    int swigCounter = 0;
-                    while (swigCounter < swigParamsRef.Length) {
-                        if (swigParamsRef[swigCounter].ParameterType != methodTypes[swigCounter]) {
-                            swigContinueLoopRef = false;
+                ParameterInfo[] parameters = candidate.GetParameters();
+                if (parameters != null && parameters.Length == methodTypes.Length) {
+                    bool isMatch = true;
+                    int j = 0;
+                    while (j < parameters.Length) {
+                        if (parameters[j].ParameterType != methodTypes[j]) {
+                            isMatch = false;
                             break;
                         }
-                        swigCounter++;
+                        j++;
                     }
-                    if (swigContinueLoopRef) {
-                        swigOriginRef = swigOriginInfoRef;
+                    if (isMatch) {
+                        methodInfo = candidate;
                         break;
                     }
                 }
             }
             // Succeeds only if the matching method is declared on a subclass of this class.
-            return (swigOriginRef != null) && swigOriginRef.DeclaringType.IsSubclassOf(typeof(IIdleAnglesChangedListenerProxy));
+            return (methodInfo != null) && methodInfo.DeclaringType.IsSubclassOf(typeof(IIdleAnglesChangedListenerProxy));
         }
 
         /// <summary>
@@ -189,13 +189,13 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// map. The handler runs after the map lock is released.
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleAnglesChangedEvent) {
-            GCHandle swigMethodOrigin;
-            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            GCHandle gch;
+            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
-                    if (!swigGivenMethodOrigin.TryGetValue(intPtr, out swigMethodOrigin))
+                    if (!swigMethodMap0.TryGetValue(intPtr, out gch))
                         return;
                 } finally {
                     if (lockTaken_gDictRef) {
@@ -203,9 +203,9 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                     }
                 }
             }
-            IIdleAnglesChangedListenerProxy swigTargetRef = swigMethodOrigin.Target as IIdleAnglesChangedListenerProxy;
-            if (swigTargetRef != null)
-                swigTargetRef.onIdleAnglesChanged(new IdleAnglesChangedEventProxy(idleAnglesChangedEvent, false));
+            IIdleAnglesChangedListenerProxy target = gch.Target as IIdleAnglesChangedListenerProxy;
+            if (target != null)
+                target.onIdleAnglesChanged(new IdleAnglesChangedEventProxy(idleAnglesChangedEvent, false));
         }
 
         public delegate void SwigDelegateIIdleAnglesChangedListenerProxy_0(IntPtr intPtr, IntPtr idleAnglesChangedEvent);
@@ -213,11 +213,11 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// Kept in a static field so the delegate given to native code is never collected while the
         /// driver may still call it.
         /// </summary>
-        private static SwigDelegateIIdleAnglesChangedListenerProxy_0 callbackRef_memberFunction = new SwigDelegateIIdleAnglesChangedListenerProxy_0(SwigDirectorCallBackMethod);
-        private static Type[] memberRefToSignature_onIdleAnglesChanged = new Type[] { typeof(IdleAnglesChangedEventProxy) };
+        private static SwigDelegateIIdleAnglesChangedListenerProxy_0 swigDelegate0 = new SwigDelegateIIdleAnglesChangedListenerProxy_0(SwigDirectorCallBackMethod);
+        private static Type[] swigMethodTypes0 = new Type[] { typeof(IdleAnglesChangedEventProxy) };
         /// <summary>
         /// Shared by all listeners of this type and guarded by locking the dictionary itself.
         /// </summary>
-        private static IDictionary<IntPtr, GCHandle> swigGivenMethodOrigin = new Dictionary<IntPtr, GCHandle>();
+        private static IDictionary<IntPtr, GCHandle> swigMethodMap0 = new Dictionary<IntPtr, GCHandle>();
     }
 }

@@ -45,7 +45,7 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                         global::TotalStationCalibration.NativeBindings.CSharp_delete_IIdleDataChangedListenerProxy(swigCPtr);
                         // Needs the handle still set, since it is the key of the registration in
                         // the static map.
-                        Swig_MethodOrigin_RemoveMethod();
+                        SwigDirectorDisconnect();
                     }
                     swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
                 }
@@ -73,27 +73,27 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         public IIdleDataChangedListenerProxy() : this(global::TotalStationCalibration.NativeBindings.CSharp_new_IIdleDataChangedListenerProxy(), true) {
             // Reports a native construction failure before the callback is wired up.
             if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
-            memberRefTo_onIdleDataChanged();
+            SwigDirectorConnect();
         }
 
         /// <summary>
         /// Stores a weak handle, registers it under the native pointer if onIdleDataChanged is
         /// declared with the expected signature, then connects the shared callback delegate.
         /// </summary>
-        private void memberRefTo_onIdleDataChanged() {
+        private void SwigDirectorConnect() {
             IIdleDataChangedListenerProxy swigCPtrRef;
             GCHandle swigMethodOriginHandle = GCHandle.Alloc(this, GCHandleType.Weak);
             swigCPtrRef = this;
             swigCPtrRef.swigGCHandle = swigMethodOriginHandle;
-            if (Swig_MethodOrigin_SearchHierarchy("onIdleDataChanged", memberRefToSignature_onIdleDataChanged)) {
-                IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            if (SwigDerivedClassHasMethod("onIdleDataChanged", swigMethodTypes0)) {
+                IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
                 {
                     bool lockTaken_gDictRef = false;
                     try {
                         Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
                         {
                             // Throws if this native handle already has an entry.
-                            swigGivenMethodOrigin.Add(swigCPtr.Handle, swigGCHandle);
+                            swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
                         }
                     } finally {
                         if (lockTaken_gDictRef) {
@@ -102,17 +102,17 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                     }
                 }
             }
-            global::TotalStationCalibration.NativeBindings.CSharp_IIdleDataChangedListenerProxy_director_connect(swigCPtr, callbackRef_memberFunction);
+            global::TotalStationCalibration.NativeBindings.CSharp_IIdleDataChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
         }
 
-        private void Swig_MethodOrigin_RemoveMethod() {
-            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+        private void SwigDirectorDisconnect() {
+            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
                     {
-                        swigGivenMethodOrigin.Remove(swigCPtr.Handle);
+                        swigMethodMap0.Remove(swigCPtr.Handle);
                     }
                 } finally {
                     if (lockTaken_gDictRef) {
@@ -127,13 +127,13 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// released; a handle with no entry does nothing.
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleDataChangedEvent) {
-            GCHandle swigMethodOrigin;
-            IDictionary<IntPtr, GCHandle> gDictRef = swigGivenMethodOrigin;
+            GCHandle gch;
+            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
                 bool lockTaken_gDictRef = false;
                 try {
                     Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
-                    if (!swigGivenMethodOrigin.TryGetValue(intPtr, out swigMethodOrigin))
+                    if (!swigMethodMap0.TryGetValue(intPtr, out gch))
                         return;
                 } finally {
                     if (lockTaken_gDictRef) {
@@ -141,9 +141,9 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
                     }
                 }
             }
-            IIdleDataChangedListenerProxy swigTargetRef = swigMethodOrigin.Target as IIdleDataChangedListenerProxy;
-            if (swigTargetRef != null)
-                swigTargetRef.onIdleDataChanged(new IdleDataChangedEventProxy(idleDataChangedEvent, false));
+            IIdleDataChangedListenerProxy target = gch.Target as IIdleDataChangedListenerProxy;
+            if (target != null)
+                target.onIdleDataChanged(new IdleDataChangedEventProxy(idleDataChangedEvent, false));
         }
 
         public delegate void SwigDelegateIIdleDataChangedListenerProxy_0(IntPtr intPtr, IntPtr idleDataChangedEvent);
@@ -151,8 +151,8 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// The static field keeps the callback delegate alive for as long as native code may call
         /// it.
         /// </summary>
-        private static SwigDelegateIIdleDataChangedListenerProxy_0 callbackRef_memberFunction = new SwigDelegateIIdleDataChangedListenerProxy_0(SwigDirectorCallBackMethod);
-        private static Type[] memberRefToSignature_onIdleDataChanged = new Type[] { typeof(IdleDataChangedEventProxy) };
-        private static IDictionary<IntPtr, GCHandle> swigGivenMethodOrigin = new Dictionary<IntPtr, GCHandle>();
+        private static SwigDelegateIIdleDataChangedListenerProxy_0 swigDelegate0 = new SwigDelegateIIdleDataChangedListenerProxy_0(SwigDirectorCallBackMethod);
+        private static Type[] swigMethodTypes0 = new Type[] { typeof(IdleDataChangedEventProxy) };
+        private static IDictionary<IntPtr, GCHandle> swigMethodMap0 = new Dictionary<IntPtr, GCHandle>();
     }
 }
