@@ -109,23 +109,19 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// static delegate.
         /// </summary>
         private void SwigDirectorConnect() {
-            IIdleAnglesChangedListenerProxy swigCPtrRef;
-            GCHandle swigMethodOriginHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-            swigCPtrRef = this;
-            swigCPtrRef.swigGCHandle = swigMethodOriginHandle;
+            swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
             if (SwigDerivedClassHasMethod("onIdleAnglesChanged", swigMethodTypes0)) {
-                IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
                 {
-                    bool lockTaken_gDictRef = false;
+                    bool lockTaken = false;
                     try {
-                        Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                        Monitor.Enter(swigMethodMap0, ref lockTaken);
                         {
                             // Add throws if the same native handle is already registered.
                             swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
                         }
                     } finally {
-                        if (lockTaken_gDictRef) {
-                            Monitor.Exit(gDictRef);
+                        if (lockTaken) {
+                            Monitor.Exit(swigMethodMap0);
                         }
                     }
                 }
@@ -136,17 +132,16 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         }
 
         private void SwigDirectorDisconnect() {
-            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
-                bool lockTaken_gDictRef = false;
+                bool lockTaken = false;
                 try {
-                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    Monitor.Enter(swigMethodMap0, ref lockTaken);
                     {
                         swigMethodMap0.Remove(swigCPtr.Handle);
                     }
                 } finally {
-                    if (lockTaken_gDictRef) {
-                        Monitor.Exit(gDictRef);
+                    if (lockTaken) {
+                        Monitor.Exit(swigMethodMap0);
                     }
                 }
             }
@@ -190,16 +185,15 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleAnglesChangedEvent) {
             GCHandle gch;
-            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
-                bool lockTaken_gDictRef = false;
+                bool lockTaken = false;
                 try {
-                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    Monitor.Enter(swigMethodMap0, ref lockTaken);
                     if (!swigMethodMap0.TryGetValue(intPtr, out gch))
                         return;
                 } finally {
-                    if (lockTaken_gDictRef) {
-                        Monitor.Exit(gDictRef);
+                    if (lockTaken) {
+                        Monitor.Exit(swigMethodMap0);
                     }
                 }
             }

@@ -81,23 +81,19 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// declared with the expected signature, then connects the shared callback delegate.
         /// </summary>
         private void SwigDirectorConnect() {
-            IIdleDataChangedListenerProxy swigCPtrRef;
-            GCHandle swigMethodOriginHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-            swigCPtrRef = this;
-            swigCPtrRef.swigGCHandle = swigMethodOriginHandle;
+            swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
             if (SwigDerivedClassHasMethod("onIdleDataChanged", swigMethodTypes0)) {
-                IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
                 {
-                    bool lockTaken_gDictRef = false;
+                    bool lockTaken = false;
                     try {
-                        Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                        Monitor.Enter(swigMethodMap0, ref lockTaken);
                         {
                             // Throws if this native handle already has an entry.
                             swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
                         }
                     } finally {
-                        if (lockTaken_gDictRef) {
-                            Monitor.Exit(gDictRef);
+                        if (lockTaken) {
+                            Monitor.Exit(swigMethodMap0);
                         }
                     }
                 }
@@ -106,17 +102,16 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         }
 
         private void SwigDirectorDisconnect() {
-            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
-                bool lockTaken_gDictRef = false;
+                bool lockTaken = false;
                 try {
-                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    Monitor.Enter(swigMethodMap0, ref lockTaken);
                     {
                         swigMethodMap0.Remove(swigCPtr.Handle);
                     }
                 } finally {
-                    if (lockTaken_gDictRef) {
-                        Monitor.Exit(gDictRef);
+                    if (lockTaken) {
+                        Monitor.Exit(swigMethodMap0);
                     }
                 }
             }
@@ -128,16 +123,15 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
         /// </summary>
         private static void SwigDirectorCallBackMethod(IntPtr intPtr, IntPtr idleDataChangedEvent) {
             GCHandle gch;
-            IDictionary<IntPtr, GCHandle> gDictRef = swigMethodMap0;
             {
-                bool lockTaken_gDictRef = false;
+                bool lockTaken = false;
                 try {
-                    Monitor.Enter(gDictRef, ref lockTaken_gDictRef);
+                    Monitor.Enter(swigMethodMap0, ref lockTaken);
                     if (!swigMethodMap0.TryGetValue(intPtr, out gch))
                         return;
                 } finally {
-                    if (lockTaken_gDictRef) {
-                        Monitor.Exit(gDictRef);
+                    if (lockTaken) {
+                        Monitor.Exit(swigMethodMap0);
                     }
                 }
             }
