@@ -97,7 +97,7 @@ public class IDataListenerProxy : System.IDisposable {
   }
 
   private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
-    System.Reflection.MethodInfo methodInfo1 = null;
+    System.Reflection.MethodInfo methodInfo = null;
     System.Reflection.MethodInfo[] methodInfoArray = this.GetType().GetMethods(System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance);
 
     // Looks for an instance method named methodName whose parameter types match methodTypes
@@ -115,7 +115,7 @@ public class IDataListenerProxy : System.IDisposable {
               }
             }
             if (sameMethod == true) {
-              methodInfo1 = methodInfoArray[i];
+              methodInfo = methodInfoArray[i];
               break;
             }
           }
@@ -123,12 +123,12 @@ public class IDataListenerProxy : System.IDisposable {
       }
     }
 
-    if (methodInfo1 == null) {
+    if (methodInfo == null) {
       return false;
     } else {
       // Only a match declared in a derived type counts, so the base method alone is not an
       // override.
-      return methodInfo1.DeclaringType.IsSubclassOf(typeof(IDataListenerProxy));
+      return methodInfo.DeclaringType.IsSubclassOf(typeof(IDataListenerProxy));
     }
   }
 

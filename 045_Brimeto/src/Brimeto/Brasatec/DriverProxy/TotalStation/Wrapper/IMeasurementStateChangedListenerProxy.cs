@@ -11,7 +11,7 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
   /// </summary>
   private HandleRef swigCPtr;
   protected bool swigCMemOwn;
-  private GCHandle resolveMethodsHandle;
+  private GCHandle swigGCHandle;
 
   internal IMeasurementStateChangedListenerProxy(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
@@ -34,7 +34,7 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
           NativeBindings.CSharp_delete_IMeasurementStateChangedListenerProxy(swigCPtr);
           // The context entry is removed only when this wrapper owned the native listener;
           // non-owning wrappers never registered one.
-          removeCSharpEventHandlers();
+          SwigDirectorDisconnect();
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -72,20 +72,20 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
     // A weak handle, so the callback table does not keep the listener alive; the listener must
     // stay referenced while the native side can still call it.
     GCHandle directorHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-    resolveMethodsHandle = directorHandle;
+    swigGCHandle = directorHandle;
     // Registration happens only when a derived class overrides the method; otherwise a native
     // callback for this address finds no entry and does nothing.
     if (SwigDerivedClassHasMethod("measurementStateChanged", swigMethodTypes0)) {
-      lock (swigMethodContext0) {
-        swigMethodContext0.Add(swigCPtr.Handle, resolveMethodsHandle);
+      lock (swigMethodMap0) {
+        swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
       }
     }
     NativeBindings.CSharp_IMeasurementStateChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
-  private void removeCSharpEventHandlers() {
-    lock(swigMethodContext0) {
-      swigMethodContext0.Remove(swigCPtr.Handle);
+  private void SwigDirectorDisconnect() {
+    lock(swigMethodMap0) {
+      swigMethodMap0.Remove(swigCPtr.Handle);
     }
   }
 
@@ -95,13 +95,13 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
   /// </summary>
   static SwigDelegateIMeasurementStateChangedListenerProxy_0 swigDelegate0 = new SwigDelegateIMeasurementStateChangedListenerProxy_0(SwigDirectorOnMeasurementStateChanged);
   static Type[] swigMethodTypes0 = new Type[] { typeof(MeasurementStateChangedEventProxy) };
-  static System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigMethodContext0 = new System.Collections.Generic.Dictionary<IntPtr, GCHandle>();
+  static System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigMethodMap0 = new System.Collections.Generic.Dictionary<IntPtr, GCHandle>();
   private static void SwigDirectorOnMeasurementStateChanged(IntPtr intPtr, IntPtr arg0) {
-    GCHandle resolveMethodsHandle;
-    lock(swigMethodContext0) {
-      if (!swigMethodContext0.TryGetValue(intPtr, out resolveMethodsHandle)) return;
+    GCHandle gch;
+    lock(swigMethodMap0) {
+      if (!swigMethodMap0.TryGetValue(intPtr, out gch)) return;
     }
-    IMeasurementStateChangedListenerProxy target = (IMeasurementStateChangedListenerProxy)resolveMethodsHandle.Target;
+    IMeasurementStateChangedListenerProxy target = (IMeasurementStateChangedListenerProxy)gch.Target;
     if (target != null) target.measurementStateChanged(new MeasurementStateChangedEventProxy(arg0, false));
   }
 

@@ -6,7 +6,7 @@ using TotalStationCalibration;
 namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// <summary>
 /// Wraps a native listener and, when a subclass overrides servoFocusStateChanged, routes native
-/// callbacks back to that override through the static mapper.
+/// callbacks back to that override through the static method map.
 /// </summary>
 public class IServoFocusStateChangedListenerProxy : IDisposable {
   private HandleRef swigCPtr;
@@ -33,8 +33,8 @@ public class IServoFocusStateChangedListenerProxy : IDisposable {
         swigCMemOwn = false;
         NativeBindings.CSharp_delete_IServoFocusStateChangedListenerProxy(swigCPtr);
         // Unregistering happens after the native delete, inside the ownership branch, so borrowed
-        // proxies never touch the mapper.
-        swigUnDirector();
+        // proxies never touch the method map.
+        swigDirectorDisconnect();
       }
       swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
@@ -67,26 +67,26 @@ if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.Pe
   }
 private void swigDirectorConnect()
 {
-  // A weak handle keeps the mapper from holding this proxy alive, so the finalizer can still run
-  // and remove the entry.
+  // A weak handle keeps the method map from holding this proxy alive, so the finalizer can still
+  // run and remove the entry.
   gch = GCHandle.Alloc( this, GCHandleType.Weak );
-  var bMethods = GetType().GetMethods( BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Public );
+  var methods = GetType().GetMethods( BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Public );
   // Only proxies whose runtime type declares the override are registered; without an entry, a
   // callback for this pointer finds nothing to call.
-  if( swigDerivedClassHasMethod( "servoFocusStateChanged", swigMethodTypes0, bMethods ) )
+  if( swigDerivedClassHasMethod( "servoFocusStateChanged", swigMethodTypes0, methods ) )
   {
-    lock( mapper )
-      mapper.Add( this.swigCPtr.Handle, gch );
+    lock( swigMethodMap0 )
+      swigMethodMap0.Add( this.swigCPtr.Handle, gch );
   }
   // The static delegate is passed to native code, and keeping it in a static field stops the
   // garbage collector from collecting it while native code holds it.
   NativeBindings.CSharp_IServoFocusStateChangedListenerProxy_director_connect( swigCPtr, swigDelegate0);
 }
 
-  private void swigUnDirector()
+  private void swigDirectorDisconnect()
   {
-    lock( mapper )
-      mapper.Remove( this.swigCPtr.Handle );
+    lock( swigMethodMap0 )
+      swigMethodMap0.Remove( this.swigCPtr.Handle );
   }
 
   private bool swigDerivedClassHasMethod( string methodName, Type[] methodTypes, MethodInfo[] methods )
@@ -125,10 +125,10 @@ private void swigDirectorConnect()
 
   private static void swigDirectorservoFocusStateChanged(IntPtr intPtr, IntPtr arg0) {
     GCHandle gch;
-    lock( mapper )
+    lock( swigMethodMap0 )
     {
        // Nothing to call if the pointer was never registered or was already removed by Dispose.
-       if( !mapper.TryGetValue( intPtr, out gch ) ) return;
+       if( !swigMethodMap0.TryGetValue( intPtr, out gch ) ) return;
     }
     IServoFocusStateChangedListenerProxy target = (IServoFocusStateChangedListenerProxy)gch.Target;
     if( target != null ) target.servoFocusStateChanged( new ServoFocusStateChangedEventProxy(arg0, false) );
@@ -137,7 +137,7 @@ private void swigDirectorConnect()
   private static SwigDelegateIServoFocusStateChangedListenerProxy_0 swigDelegate0 = new SwigDelegateIServoFocusStateChangedListenerProxy_0( swigDirectorservoFocusStateChanged );
   private static Type[] swigMethodTypes0 = new Type[]{ typeof( ServoFocusStateChangedEventProxy ) };
   // mapping of C++ director object pointers to the associated C# proxy objects
-  private static Dictionary<IntPtr, GCHandle> mapper = new Dictionary<IntPtr, GCHandle>();
+  private static Dictionary<IntPtr, GCHandle> swigMethodMap0 = new Dictionary<IntPtr, GCHandle>();
 
 }
 }

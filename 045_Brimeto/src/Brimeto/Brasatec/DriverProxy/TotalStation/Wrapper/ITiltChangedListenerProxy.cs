@@ -15,7 +15,7 @@ public partial class ITiltChangedListenerProxy : global::System.IDisposable {
   /// Weak handle, so being registered in the static dictionary never keeps this listener alive on
   /// its own.
   /// </summary>
-  private GCHandle swigDelegateHandle;
+  private GCHandle swigGCHandle;
 
   internal ITiltChangedListenerProxy(nint cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
@@ -84,28 +84,28 @@ public partial class ITiltChangedListenerProxy : global::System.IDisposable {
   }
 
   private void SwigDirectorConnect() {
-    swigDelegateHandle = GCHandle.Alloc(this, GCHandleType.Weak);
+    swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Only registered when a subclass overrides tiltChanged; otherwise native calls find no entry
     // and go unanswered.
     if (SwigDerivedClassHasMethod("tiltChanged", SwigMethodTypes)) {
-      lock(dictionarySwigDelegateITiltChangedListenerProxy_0)
+      lock(swigMethodMap0)
       {
-          dictionarySwigDelegateITiltChangedListenerProxy_0.Add(swigCPtr.Handle, swigDelegateHandle);
+          swigMethodMap0.Add(swigCPtr.Handle, swigGCHandle);
       }
     }
     // Passes the single static delegate; it is held in a static field so the garbage collector
     // never frees it while native code still calls it.
-    NativeBindings.ITiltChangedListenerProxy_director_connect(swigCPtr, swigDelegateSwigDelegateITiltChangedListenerProxy_0);
+    NativeBindings.ITiltChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
   
 
   // Delegate via dictionary
-  private static void SwigDirectorDelegateITiltChangedListenerProxy_0(System.IntPtr intPtr, System.IntPtr tiltChangedEvent) {
+  private static void SwigDirectortiltChanged(System.IntPtr intPtr, System.IntPtr tiltChangedEvent) {
     GCHandle gch;
-    lock(dictionarySwigDelegateITiltChangedListenerProxy_0)
+    lock(swigMethodMap0)
     {
-        if (!dictionarySwigDelegateITiltChangedListenerProxy_0.TryGetValue(intPtr, out gch))
+        if (!swigMethodMap0.TryGetValue(intPtr, out gch))
             return;
     }
     var target = gch.Target as ITiltChangedListenerProxy;
@@ -114,18 +114,18 @@ public partial class ITiltChangedListenerProxy : global::System.IDisposable {
   
 
   private void SwigDirectorDisconnect() {
-    lock(dictionarySwigDelegateITiltChangedListenerProxy_0)
+    lock(swigMethodMap0)
     {
-        dictionarySwigDelegateITiltChangedListenerProxy_0.Remove(swigCPtr.Handle);
+        swigMethodMap0.Remove(swigCPtr.Handle);
     }
   }
 
-  private static SwigDelegateITiltChangedListenerProxy_0 swigDelegateSwigDelegateITiltChangedListenerProxy_0 = new SwigDelegateITiltChangedListenerProxy_0 (SwigDirectorDelegateITiltChangedListenerProxy_0);
+  private static SwigDelegateITiltChangedListenerProxy_0 swigDelegate0 = new SwigDelegateITiltChangedListenerProxy_0 (SwigDirectortiltChanged);
   /// <summary>
   /// Signature used to look for an override of tiltChanged(TiltChangedEventProxy).
   /// </summary>
   private static Type[] SwigMethodTypes = new Type[] { typeof(TiltChangedEventProxy) };
-  private static global::System.Collections.Generic.Dictionary<global::System.IntPtr, GCHandle> dictionarySwigDelegateITiltChangedListenerProxy_0 = new global::System.Collections.Generic.Dictionary<global::System.IntPtr, GCHandle>();
+  private static global::System.Collections.Generic.Dictionary<global::System.IntPtr, GCHandle> swigMethodMap0 = new global::System.Collections.Generic.Dictionary<global::System.IntPtr, GCHandle>();
   public delegate void SwigDelegateITiltChangedListenerProxy_0(System.IntPtr intPtr, System.IntPtr tiltChangedEvent);
 }
 

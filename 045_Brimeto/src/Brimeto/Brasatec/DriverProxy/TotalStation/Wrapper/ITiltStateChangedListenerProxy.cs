@@ -130,7 +130,7 @@ public class ITiltStateChangedListenerProxy : IDisposable {
     return methodInfo.DeclaringType.IsSubclassOf(typeof(ITiltStateChangedListenerProxy));
   }
 
-  private static void tiltStateChangedSwigExplicitITiltStateChangedListenerProxy(IntPtr intPtr, IntPtr tiltStateChangedEvent) {
+  private static void SwigDirectortiltStateChanged(IntPtr intPtr, IntPtr tiltStateChangedEvent) {
     GCHandle gch;
     lock(swigDirectorRefs) {
       // Nothing to call if no listener was registered under this native pointer.
@@ -142,7 +142,7 @@ public class ITiltStateChangedListenerProxy : IDisposable {
   /// <summary>
   /// Static, so the delegate passed to native code stays reachable for the life of the process.
   /// </summary>
-  private static TiltStateChangedCallback swigDelegate0 = new TiltStateChangedCallback(tiltStateChangedSwigExplicitITiltStateChangedListenerProxy);
+  private static TiltStateChangedCallback swigDelegate0 = new TiltStateChangedCallback(SwigDirectortiltStateChanged);
 
   public delegate void TiltStateChangedCallback(IntPtr intPtr, IntPtr tiltStateChangedEvent);
   private static Type[] swigMethodTypes0 = new Type[]{ typeof(TiltStateChangedEventProxy) };

@@ -28,7 +28,7 @@ public partial class ITurnToStateChangedListenerProxy : IDisposable {
 
   /// <summary>
   /// Only an owning wrapper removes its directory entry; a non-owning wrapper never added one
-  /// through AddReference.
+  /// through SwigDirectorConnect.
   /// </summary>
   public virtual void Dispose() {
     lock(this) {
@@ -36,7 +36,7 @@ public partial class ITurnToStateChangedListenerProxy : IDisposable {
         if(swigCMemOwn) {
           swigCMemOwn = false;
           NativeBindings.CSharp_delete_ITurnToStateChangedListenerProxy(swigCPtr);
-          removeReference();
+          SwigDirectorDisconnect();
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -66,32 +66,32 @@ public partial class ITurnToStateChangedListenerProxy : IDisposable {
   /// </summary>
   public ITurnToStateChangedListenerProxy() : this(NativeBindings.CSharp_new_ITurnToStateChangedListenerProxy(), true) {
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
-    AddReference();
+    SwigDirectorConnect();
   }
 
-  private void AddReference() {
+  private void SwigDirectorConnect() {
     // A weak handle keeps the registry from holding the listener alive, so an undisposed listener
     // can still be collected.
     dictHandle = GCHandle.Alloc(this, System.Runtime.InteropServices.GCHandleType.Weak);
     // The wrapper is registered for callbacks only when the method is found, and the dispatcher
     // looks the pointer up by key, so an unregistered pointer would throw.
-    if (HasMethod("turnToStateChanged", swigMethodTypes0)) {
+    if (SwigDerivedClassHasMethod("turnToStateChanged", swigMethodTypes0)) {
       lock (swigDirectorReferences) {
         swigDirectorReferences.Add(swigCPtr.Handle, dictHandle);
       }
     }
     // The static delegate is passed to native code; holding it in a static field keeps it from
     // being collected while native code may call it.
-    NativeBindings.CSharp_ITurnToStateChangedListenerProxy_director_connect(swigCPtr, swigDirectorturnToStateChanged);
+    NativeBindings.CSharp_ITurnToStateChangedListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
-  private void removeReference() {
+  private void SwigDirectorDisconnect() {
     lock (swigDirectorReferences) {
       swigDirectorReferences.Remove(swigCPtr.Handle);
     }
   }
 
-  private static StateChangedDelegate swigDirectorturnToStateChanged = new StateChangedDelegate(SwigDirectorturnToStateChanged);
+  private static StateChangedDelegate swigDelegate0 = new StateChangedDelegate(SwigDirectorturnToStateChanged);
   private static Type[] swigMethodTypes0 = new Type[] { typeof(TurnToStateChangedEventProxy) };
   private static Dictionary<IntPtr,GCHandle> swigDirectorReferences = new Dictionary<IntPtr,GCHandle>();
 
