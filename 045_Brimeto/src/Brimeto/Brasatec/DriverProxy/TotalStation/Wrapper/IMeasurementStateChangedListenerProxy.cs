@@ -71,8 +71,7 @@ public partial class IMeasurementStateChangedListenerProxy : IDisposable {
   private void SwigDirectorConnect() {
     // A weak handle, so the callback table does not keep the listener alive; the listener must
     // stay referenced while the native side can still call it.
-    GCHandle directorHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-    swigGCHandle = directorHandle;
+    swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Registration happens only when a derived class overrides the method; otherwise a native
     // callback for this address finds no entry and does nothing.
     if (SwigDerivedClassHasMethod("measurementStateChanged", swigMethodTypes0)) {

@@ -85,17 +85,14 @@ public class ISearchObservationsListenerProxy : IDisposable {
   }
 
   private void SwigDirectorConnect() {
-    var me = this;
     // Weak handle so the map does not keep the listener alive; it must stay referenced elsewhere
     // while events are expected.
-    GCHandle gch = GCHandle.Alloc(this, GCHandleType.Weak);
-    me.gcHandle = gch;
+    gcHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 
     // Only registered when a matching observationSearch is found, so the lookup in the static
     // callback depends on this check.
     if (SwigDerivedClassHasMethod("observationSearch", observationSearchParameterTypes)) {
-      var f = listenersByHandle;
-      lock (f) {
+      lock (listenersByHandle) {
         listenersByHandle.Add(swigCPtr.Handle, gcHandle);
       }
     }
@@ -104,8 +101,7 @@ public class ISearchObservationsListenerProxy : IDisposable {
   }
 
   private void RemoveListener() {
-    var f = listenersByHandle;
-    lock (f) {
+    lock (listenersByHandle) {
       listenersByHandle.Remove(swigCPtr.Handle);
     }
   }
@@ -147,8 +143,7 @@ public class ISearchObservationsListenerProxy : IDisposable {
   /// </summary>
   private static void SwigDirectorObservationSearch(IntPtr intPtr, IntPtr arg0) {
     GCHandle gch;
-    var f = listenersByHandle;
-    lock (f) {
+    lock (listenersByHandle) {
       if (!listenersByHandle.TryGetValue(intPtr, out gch)) return;
     }
     ISearchObservationsListenerProxy target = (ISearchObservationsListenerProxy) gch.Target;

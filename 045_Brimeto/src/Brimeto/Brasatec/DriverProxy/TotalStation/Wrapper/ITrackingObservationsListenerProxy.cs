@@ -91,8 +91,7 @@ public class ITrackingObservationsListenerProxy : IDisposable {
     System.Reflection.MethodInfo methodInfo = this.GetType().GetMethod(methodName, System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance, null, methodTypes, null);
     // True only when the override is declared below this class; the base declaration alone gives
     // false.
-    bool hasDerivedMethod = methodInfo.DeclaringType.IsSubclassOf(typeof(ITrackingObservationsListenerProxy));
-    return hasDerivedMethod;
+    return methodInfo.DeclaringType.IsSubclassOf(typeof(ITrackingObservationsListenerProxy));
   }
 
   // Creation if intermediary methods for Swig Directors (calling C# code from C++ ones):
@@ -107,7 +106,7 @@ public class ITrackingObservationsListenerProxy : IDisposable {
 
 
   private static void SwigDirectorobservationTracked(IntPtr intPtr, IntPtr arg0) {
-    ITrackingObservationsListenerProxy swigSelf = null;
+    ITrackingObservationsListenerProxy swigSelf;
     GCHandle gch;
     lock (swigDelegateTable) {
       // Nothing to call when the handle was never registered or was removed by Dispose.

@@ -100,7 +100,7 @@ public partial class ITurnToStateChangedListenerProxy : IDisposable {
   /// its native event.
   /// </summary>
   private static void SwigDirectorturnToStateChanged(IntPtr intPtr, IntPtr turnToStateChangedEvent) {
-    GCHandle gch = new GCHandle();
+    GCHandle gch;
     lock (swigDirectorReferences) {
       if (!swigDirectorReferences.TryGetValue(intPtr, out gch)) return;
     }
