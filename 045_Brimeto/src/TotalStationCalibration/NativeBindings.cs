@@ -4,7 +4,7 @@ namespace TotalStationCalibration
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// The P/Invoke module of the total station wrapper (native library Brimeto.Brasatec.CSWrapped.Scanner):
+    /// The P/Invoke module of the total station wrapper (native library Brimeto.Brasatec.CSWrapped.TotalStation):
     /// one entry per native function, plus the per-thread slot that carries a native error back to
     /// the wrapper, which throws it once the call has returned.
     /// </summary>

@@ -85,8 +85,8 @@ public class IDataListenerProxy : System.IDisposable {
       }
     }
 
-    // The delegate is connected even when no override exists, so the native side presumably checks
-    // the overrides on its own.
+    // The delegate is connected even when no override exists; a callback for a pointer without an
+    // entry then finds nothing to call.
     TotalStationCalibration.NativeBindings.CSharp_IDataListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
