@@ -108,7 +108,7 @@ public class ICalibrationProgressListenerProxy : IDisposable {
   /// Kept in a static field so the delegate handed to native code is never collected while native
   /// code may still call it.
   /// </summary>
-  private static SwigDelegateICalibrationProgressListenerProxy_0 swigDelegate0 = new SwigDelegateICalibrationProgressListenerProxy_0(SwigDirectorIntentionalNameMangleonCalibrationProgressUpdate);
+  private static SwigDelegateICalibrationProgressListenerProxy_0 swigDelegate0 = new SwigDelegateICalibrationProgressListenerProxy_0(SwigDirectoronCalibrationProgressUpdate);
   private static Type[] swigMethodTypes0 = new Type[]{ typeof(CalibrationProgressProxy) };
 
   private static System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigDelegateMap = new System.Collections.Generic.Dictionary<IntPtr, GCHandle>();
@@ -116,7 +116,7 @@ public class ICalibrationProgressListenerProxy : IDisposable {
   /// Looks up the instance by native pointer; the wrapper it passes has cMemoryOwn false, so the
   /// native progress object is not deleted by it.
   /// </summary>
-  private static void SwigDirectorIntentionalNameMangleonCalibrationProgressUpdate(IntPtr intPtr, IntPtr calibrationProgress) {
+  private static void SwigDirectoronCalibrationProgressUpdate(IntPtr intPtr, IntPtr calibrationProgress) {
     GCHandle gchandle;
     lock (swigDelegateMap) {
       // A pointer that was never registered or was already removed is skipped, and so is a
