@@ -80,8 +80,7 @@ public partial class IActiveCalibrationChangedListenerProxy : IDisposable {
   }
 
   private void SwigDirectorConnect() {
-    GCHandle gCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
-    this.gCHandle = gCHandle;
+    this.gCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Only subclasses that override the handler are registered; otherwise the pointer is absent
     // from the map.
     if (SwigDerivedClassHasMethod("activeCalibrationTypeChanged", SwigDelegateIActiveCalibrationChangedListenerProxy_0HandlerTypes)) {
@@ -109,7 +108,7 @@ public partial class IActiveCalibrationChangedListenerProxy : IDisposable {
     }
     IActiveCalibrationChangedListenerProxy listener = (IActiveCalibrationChangedListenerProxy)gCHandle.Target;
     if (listener == null) return;
-    listener.activeCalibrationTypeChanged(new CalibrationTypeEventProxy(calibrationTypeEvent, false));;
+    listener.activeCalibrationTypeChanged(new CalibrationTypeEventProxy(calibrationTypeEvent, false));
   }
 
 }

@@ -82,8 +82,7 @@ public class ICalibrationStateChangedListenerProxy : global::System.IDisposable 
   }
 
   private void SwigDirectorConnect() {
-    ICalibrationStateChangedListenerProxy self = this;
-    swigGCHandle = GCHandle.Alloc(self, GCHandleType.Weak);
+    swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Registers only when a subclass declares a matching calibrationStateChanged; otherwise
     // callbacks find no entry in the table and are skipped.
     if (SwigDerivedClassHasMethod("calibrationStateChanged", default_params_SWIGDIRECTOR_calibrationStateChanged)) lock(swigDirectorWeakRef) {

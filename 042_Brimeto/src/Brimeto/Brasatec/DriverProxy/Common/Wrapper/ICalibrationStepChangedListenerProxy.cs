@@ -82,8 +82,7 @@ public partial class ICalibrationStepChangedListenerProxy : global::System.IDisp
   }
 
   private void SwigDirectorConnect() {
-    ICalibrationStepChangedListenerProxy self = this;
-    swigGCHandle = GCHandle.Alloc(self, GCHandleType.Weak);
+    swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // Add throws on a duplicate pointer, so each native listener may be registered once.
     if (SwigDerivedClassHasMethod("calibrationStepChanged", default_params_SWIGDIRECTOR_calibrationStepChanged)) lock(swigDirectorWeakRef) {
         swigDirectorWeakRef.Add(swigCPtr.Handle, swigGCHandle);

@@ -139,8 +139,7 @@ public class ITCPCommunicatorProxy : ICommunicatorProxy {
   private void SwigDirectorConnect() {
     // The handle is weak, so these maps never keep the object alive; they only let a native
     // callback find the managed object that owns a given native pointer.
-    GCHandle this_handle = GCHandle.Alloc(this, GCHandleType.Weak);
-    this.swigThisHandle = this_handle;
+    this.swigThisHandle = GCHandle.Alloc(this, GCHandleType.Weak);
     // A callback is registered only if reflection finds an override with exactly matching
     // parameter types; Dictionary.Add throws ArgumentException if this native pointer is already
     // registered.
