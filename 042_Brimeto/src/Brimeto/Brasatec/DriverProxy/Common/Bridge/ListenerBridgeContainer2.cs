@@ -72,7 +72,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                 // lock lets only one delivery for this event type run at a time.
                 ThreadPool.QueueUserWorkItem(delegate
                 {
-                    // A queue completed by RemoveAndInvokeAction and already empty has nothing to
+                    // A queue completed by ReleaseListener and already empty has nothing to
                     // deliver, so the work item exits quietly.
                     if (queue.IsCompleted)
                         return;
@@ -80,8 +80,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                     {
                         lock (m_eventArgQueueLocker1)
                         {
-                            var a = queue.Take();
-                            InvokeEvent(a);
+                            var eventArgs = queue.Take();
+                            InvokeEvent(eventArgs);
                         }
                     }
                     catch (Exception exc)
@@ -110,9 +110,9 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             {
                 // GetListener throws when there is no listener. The catch below turns that into a
                 // log entry, so an event that arrives after release is dropped.
-                var x = GetListener();
-                var eh = x?.EventHandler1;
-                eh?.Invoke(this, args);
+                var listener = GetListener();
+                var handler = listener?.EventHandler1;
+                handler?.Invoke(this, args);
             }
             catch (Exception exc)
             {
@@ -134,8 +134,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                     {
                         lock (m_eventArgQueueLocker2)
                         {
-                            var a = queue.Take();
-                            InvokeEvent(a);
+                            var eventArgs = queue.Take();
+                            InvokeEvent(eventArgs);
                         }
                     }
                     catch (Exception exc)
@@ -158,9 +158,9 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         {
             try
             {
-                var x = GetListener();
-                var eh = x?.EventHandler2;
-                eh?.Invoke(this, args);
+                var listener = GetListener();
+                var handler = listener?.EventHandler2;
+                handler?.Invoke(this, args);
             }
             catch (Exception exc)
             {
@@ -170,7 +170,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
 
         public SensorBase Sensor => m_sensorBase;
 
-        void AddAndInvokeConstructor()
+        void CreateListener()
         {
             var i = m_listeners.Count;
             // Runs at most once. With Count 0 the test passes once and i drops to -1, which ends
@@ -183,16 +183,16 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                 var ctor = typeof(TListener).GetConstructor(Type.EmptyTypes);
                 if (ctor == null)
                     throw new ArgumentException("Invalid Listener");
-                var l = (TListener)ctor.Invoke(new object[] { });
+                var listener = (TListener)ctor.Invoke(new object[] { });
                 // The listener gets this container as its queue before m_addAction registers it,
                 // so events it raises can be enqueued straight away.
-                l.EventInvokeQueue = this;
-                m_listeners.Add(l);
-                m_addAction(l);
+                listener.EventInvokeQueue = this;
+                m_listeners.Add(listener);
+                m_addAction(listener);
             }
         }
 
-        void RemoveAndInvokeAction()
+        void ReleaseListener()
         {
             var i = m_listeners.Count;
             // The listener is released only when both handler slots are empty. After that the
@@ -200,11 +200,11 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             // creates a fresh queue.
             if (i > 0)
             {
-                var a = m_listeners[0].EventHandler1;
-                if (a != null)
+                var handler1 = m_listeners[0].EventHandler1;
+                if (handler1 != null)
                     return;
-                var b = m_listeners[0].EventHandler2;
-                if (b != null)
+                var handler2 = m_listeners[0].EventHandler2;
+                if (handler2 != null)
                     return;
                 m_removeAction(m_listeners[0]);
                 m_listeners.Clear();
@@ -232,8 +232,8 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             TListener listener;
             lock (m_listeners)
             {
-                AddAndInvokeConstructor();
-                // Index 0 always exists here because AddAndInvokeConstructor has just created a
+                CreateListener();
+                // Index 0 always exists here because CreateListener has just created a
                 // listener if the list was empty.
                 listener = m_listeners[0];
                 listener.EventHandler1 += eventHandler;
@@ -245,7 +245,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             TListener listener;
             lock (m_listeners)
             {
-                AddAndInvokeConstructor();
+                CreateListener();
                 listener = m_listeners[0];
                 listener.EventHandler2 += eventHandler;
             }
@@ -258,7 +258,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                 if (m_listeners.Count > 0)
                 {
                     m_listeners[0].EventHandler1 -= eventHandler;
-                    RemoveAndInvokeAction();
+                    ReleaseListener();
                 }
             }
         }
@@ -270,7 +270,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
                 if (m_listeners.Count > 0)
                 {
                     m_listeners[0].EventHandler2 -= eventHandler;
-                    RemoveAndInvokeAction();
+                    ReleaseListener();
                 }
             }
         }

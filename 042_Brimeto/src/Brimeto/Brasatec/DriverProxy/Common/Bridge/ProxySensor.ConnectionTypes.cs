@@ -33,7 +33,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     /// Wraps a native connection parameter in the managed class of its type; the result holds the
     /// native proxy, so Connect can hand it back to the driver.
     /// </summary>
-    private IConnectionParameter a(IConnectionParameterProxy proxy)
+    private IConnectionParameter WrapConnectionParameter(IConnectionParameterProxy proxy)
     {
       if (proxy == null)
         return null;

@@ -347,7 +347,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       if (!MappingTable<ProxySensor.ConnectionParameterTypeMap, ConnectionParameterType, ConnectionParameterTypeProxy>.Map.HasValueForKey(connectionParameterType))
         throw new ArgumentException("Unsupported Connection Parameter type", "connectionParameterType");
       ConnectionParameterTypeProxy connectionParameterTypeProxy = MappingTable<ProxySensor.ConnectionParameterTypeMap, ConnectionParameterType, ConnectionParameterTypeProxy>.Map.MapKeyToValue(connectionParameterType);
-      return this.a(this._sensorProxy.createConnectionParameter(connectionParameterTypeProxy));
+      return this.WrapConnectionParameter(this._sensorProxy.createConnectionParameter(connectionParameterTypeProxy));
     }
 
     public override void Connect(ConnectionSettings connectionSettings)
