@@ -114,7 +114,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     {
       try
       {
-        IListenerBridge<TEventArgs> listenerBridge = (IListenerBridge<TEventArgs>)GetListener();
+        IListenerBridge<TEventArgs> listenerBridge = GetListener();
         if (listenerBridge == null)
         {
           return;
@@ -146,7 +146,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         // Handlers are cleared before each listener is removed through the remove action.
         foreach (TListener item in _EventNotifierCollection)
         {
-          IListenerBridge<TEventArgs> listener = (IListenerBridge<TEventArgs>)item;
+          IListenerBridge<TEventArgs> listener = item;
           listener.EventHandler = null;
           this._RemoveAction(item);
         }

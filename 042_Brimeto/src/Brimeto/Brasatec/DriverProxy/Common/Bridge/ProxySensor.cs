@@ -168,7 +168,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       this._sensorProxy = this._driverProxy.createSensor();
       // The add and remove methods go through the null-checking helpers at the bottom of the
       // class, as in the other constructor.
-      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>((SensorBase) this, new Action<ProxySensor.ConnectionStateListenerBridge>(this.AddConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this.RemoveConnectionStateChangedListener));
+      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>(this, new Action<ProxySensor.ConnectionStateListenerBridge>(this.AddConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this.RemoveConnectionStateChangedListener));
       this._connectLock = new object();
       this._logger = new Logger(driverProxy.getDriverInformation().getLicenseName());
     }
@@ -181,7 +181,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       this._interfaceTypeMap = interfaceTypeMap;
       // These go through the helpers, which do nothing once Dispose has set _sensorProxy to null,
       // so unsubscribing after disposal does not call into a destroyed sensor.
-      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>((SensorBase) this, new Action<ProxySensor.ConnectionStateListenerBridge>(this.AddConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this.RemoveConnectionStateChangedListener));
+      this._connectionStateListeners = new ListenerBridgeContainer<ConnectionStateChangedEventArgs, ProxySensor.ConnectionStateListenerBridge>(this, new Action<ProxySensor.ConnectionStateListenerBridge>(this.AddConnectionStateChangedListener), new Action<ProxySensor.ConnectionStateListenerBridge>(this.RemoveConnectionStateChangedListener));
       this._connectLock = new object();
       this._logger = new Logger(driverProxy.getDriverInformation().getLicenseName());
     }
@@ -227,76 +227,75 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         throw new NotConnectedException();
       if (!this.IsSupported<T>())
         return default (T);
-      Dictionary<Type, IBrasatecInterface> dictionary = this._interfaceDictionary;
       // Both the cache check and the insert happen under the dictionary lock, so two threads
       // asking for the same T build only one wrapper and Add cannot throw on a duplicate key.
-      lock (dictionary)
+      lock (this._interfaceDictionary)
       {
         if (!this._interfaceDictionary.ContainsKey(typeof (T)))
         {
           if (typeof (T) == typeof (IBrasatecSensorProperties))
           {
             BrasatecSensorProperties brasatecSensorProperties = new BrasatecSensorProperties(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorProperties));
-            this._interfaceDictionary.Add(typeof (IBrasatecSensorProperties), (IBrasatecInterface) brasatecSensorProperties);
+            this._interfaceDictionary.Add(typeof (IBrasatecSensorProperties), brasatecSensorProperties);
             return (T) (object) brasatecSensorProperties;
           }
           if (typeof (T) == typeof (IBrasatecSensorName))
           {
             SensorNameAccessor sensor = new SensorNameAccessor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSensorName));
-            this._interfaceDictionary.Add(typeof (IBrasatecSensorName), (IBrasatecInterface) sensor);
+            this._interfaceDictionary.Add(typeof (IBrasatecSensorName), sensor);
             return (T) (object) sensor;
           }
           if (typeof (T) == typeof (IBrasatecPower))
           {
             PowerSourceAccessor power = new PowerSourceAccessor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecPower));
-            this._interfaceDictionary.Add(typeof (IBrasatecPower), (IBrasatecInterface) power);
+            this._interfaceDictionary.Add(typeof (IBrasatecPower), power);
             return (T) (object) power;
           }
           if (typeof (T) == typeof (IBrasatecCalibration))
           {
             BrasatecCalibration brasatecCalibration = new BrasatecCalibration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecCalibration));
-            this._interfaceDictionary.Add(typeof (IBrasatecCalibration), (IBrasatecInterface) brasatecCalibration);
+            this._interfaceDictionary.Add(typeof (IBrasatecCalibration), brasatecCalibration);
             return (T) (object) brasatecCalibration;
           }
           if (typeof (T) == typeof (IBrasatecSubscriptions))
           {
             BrasatecSubscriptions brasatecSubscriptions = new BrasatecSubscriptions(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecSubscriptions));
-            this._interfaceDictionary.Add(typeof (IBrasatecSubscriptions), (IBrasatecInterface) brasatecSubscriptions);
+            this._interfaceDictionary.Add(typeof (IBrasatecSubscriptions), brasatecSubscriptions);
             return (T) (object) brasatecSubscriptions;
           }
           if (typeof (T) == typeof (IBrasatecDiagnostics))
           {
             App.BrasatecDriver.BrasatecDiagnostics brasatecDiagnosticsImplementation = new App.BrasatecDriver.BrasatecDiagnostics(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecDiagnostics));
-            this._interfaceDictionary.Add(typeof (IBrasatecDiagnostics), (IBrasatecInterface) brasatecDiagnosticsImplementation);
+            this._interfaceDictionary.Add(typeof (IBrasatecDiagnostics), brasatecDiagnosticsImplementation);
             return (T) (object) brasatecDiagnosticsImplementation;
           }
           if (typeof (T) == typeof (IBrasatecFirmwareUpdateBeta))
           {
             FirmwareUpdater firmwareUpdateImplementation = new FirmwareUpdater(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecFirmwareUpdate));
-            this._interfaceDictionary.Add(typeof (IBrasatecFirmwareUpdateBeta), (IBrasatecInterface) firmwareUpdateImplementation);
+            this._interfaceDictionary.Add(typeof (IBrasatecFirmwareUpdateBeta), firmwareUpdateImplementation);
             return (T) (object) firmwareUpdateImplementation;
           }
           if (typeof (T) == typeof (IBrasatecAuthentication))
           {
             BrasatecAuthenticationAdapter brasatecAuthentication = new BrasatecAuthenticationAdapter(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecAuthentication));
-            this._interfaceDictionary.Add(typeof (IBrasatecAuthentication), (IBrasatecInterface) brasatecAuthentication);
+            this._interfaceDictionary.Add(typeof (IBrasatecAuthentication), brasatecAuthentication);
             return (T) (object) brasatecAuthentication;
           }
           if (typeof (T) == typeof (IBrasatecStartupConfiguration))
           {
             StartupConfiguration2 brasatecStartupConfigurationImpl = new StartupConfiguration2(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecStartupConfiguration));
-            this._interfaceDictionary.Add(typeof (IBrasatecStartupConfiguration), (IBrasatecInterface) brasatecStartupConfigurationImpl);
+            this._interfaceDictionary.Add(typeof (IBrasatecStartupConfiguration), brasatecStartupConfigurationImpl);
             return (T) (object) brasatecStartupConfigurationImpl;
           }
           if (typeof (T) == typeof (IBrasatecWifiConfiguration))
           {
             SensorWifiConfiguration wifiConfigurationImpl = new SensorWifiConfiguration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecWifiConfiguration));
-            this._interfaceDictionary.Add(typeof (IBrasatecWifiConfiguration), (IBrasatecInterface) wifiConfigurationImpl);
+            this._interfaceDictionary.Add(typeof (IBrasatecWifiConfiguration), wifiConfigurationImpl);
             return (T) (object) wifiConfigurationImpl;
           }
           // Caches a null entry for a type with no wrapper so the type checks above are not
           // repeated. The cast in the else branch turns this null into default(T).
-          this._interfaceDictionary.Add(typeof (T), (IBrasatecInterface) null);
+          this._interfaceDictionary.Add(typeof (T), null);
           return default (T);
         }
         else
@@ -336,7 +335,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
         // is null and any member that uses it throws NullReferenceException, apart from the two
         // listener helpers below.
         this._driverProxy.destroySensor(this._sensorProxy);
-        this._sensorProxy = (ISensorProxy) null;
+        this._sensorProxy = null;
       }
     }
 
@@ -357,8 +356,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       // driver.
       lock (this._connectLock)
       {
-        Dictionary<Type, IBrasatecInterface> dictionary = this._interfaceDictionary;
-        lock (dictionary)
+        lock (this._interfaceDictionary)
         {
           // Wrappers from an earlier connection are dropped before connecting, so GetInterface
           // afterwards builds them again against the new session.
@@ -402,8 +400,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
 
     public override void CancelConnect()
     {
-      Dictionary<Type, IBrasatecInterface> dictionary = this._interfaceDictionary;
-      lock (dictionary)
+      lock (this._interfaceDictionary)
       {
         // The cache is cleared before the native cancel, so wrappers handed out earlier are no
         // longer returned once the connection attempt is abandoned.
@@ -416,8 +413,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     {
       lock (this._connectLock)
       {
-        Dictionary<Type, IBrasatecInterface> dictionary = this._interfaceDictionary;
-        lock (dictionary)
+        lock (this._interfaceDictionary)
         {
           this._interfaceDictionary.Clear();
         }
@@ -429,8 +425,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
     {
       lock (this._connectLock)
       {
-        Dictionary<Type, IBrasatecInterface> dictionary = this._interfaceDictionary;
-        lock (dictionary)
+        lock (this._interfaceDictionary)
         {
           this._interfaceDictionary.Clear();
         }

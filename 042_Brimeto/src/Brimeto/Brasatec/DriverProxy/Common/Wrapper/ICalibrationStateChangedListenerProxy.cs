@@ -106,7 +106,7 @@ public class ICalibrationStateChangedListenerProxy : global::System.IDisposable 
         if (parameters != null && parameters.Length == methodTypes.Length) {
           bool found = true;
           for (int j = 0; j < parameters.Length && found; j++) {
-            found = (parameters[j].ParameterType == methodTypes[j]) ? true : false;
+            found = parameters[j].ParameterType == methodTypes[j];
           }
           if (found) {
             methodInfo = methodInfos[i];
