@@ -116,7 +116,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             }
             catch (Exception exc)
             {
-                m_sensorBase.ErrorLog($"EventHandler<{typeof(TEventArgs1).FullName}>", exc, "{typeof(TEventArgs).FullName}");
+                m_sensorBase.ErrorLog($"EventHandler<{typeof(TEventArgs1).FullName}>", exc, $"{typeof(TEventArgs1).FullName}");
             }
         }
 
@@ -164,7 +164,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
             }
             catch (Exception exc)
             {
-                m_sensorBase.ErrorLog($"EventHandler<{typeof(TEventArgs2).FullName}>", exc, $"{{typeof(TEventArgs).FullName}}");
+                m_sensorBase.ErrorLog($"EventHandler<{typeof(TEventArgs2).FullName}>", exc, $"{typeof(TEventArgs2).FullName}");
             }
         }
 
