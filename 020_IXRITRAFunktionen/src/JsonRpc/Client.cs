@@ -127,9 +127,9 @@ namespace IXRITRA.Funktionen.JsonRpc
                 {
                     stream = _client.GetStream();
                 }
-                var bla = StreamJsonRpc.JsonRpc.Attach(stream, ClientTarget);
+                var rpc = StreamJsonRpc.JsonRpc.Attach(stream, ClientTarget);
                 Funktionen.Logger.Information("Attach Interface");
-                T erg = (T)bla.Attach(typeof(T));
+                T erg = (T)rpc.Attach(typeof(T));
                 return erg;
             }
             catch (Exception e)
