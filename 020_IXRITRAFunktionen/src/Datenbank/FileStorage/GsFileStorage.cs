@@ -84,9 +84,9 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 			if (sourceFileName == destFileName) throw new Exception("Quell- und Ziel Datei sind identisch");
 
 			// GetFiles matches by prefix, so only the hit with exactly this name is taken.
-			GsLiteFileInfo sourceFilInfo = GetFiles(sourceFileName).FirstOrDefault(x => x.FullName == sourceFileName);
+			GsLiteFileInfo sourceFileInfo = GetFiles(sourceFileName).FirstOrDefault(x => x.FullName == sourceFileName);
 
-			if (sourceFilInfo == null) throw new Exception("Quell-Datei nicht vorhanden");
+			if (sourceFileInfo == null) throw new Exception("Quell-Datei nicht vorhanden");
 
 			GsLiteFileInfo destFileInfo = GetFiles(destFileName).FirstOrDefault(x => x.FullName == destFileName);
 
@@ -103,10 +103,10 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 
 			// The source is read whole into memory before upload, so large files need that much
 			// RAM.
-			using (MemoryStream stream = new MemoryStream(sourceFilInfo.ToArray()))
+			using (MemoryStream stream = new MemoryStream(sourceFileInfo.ToArray()))
 			{
 				// The source metadata is reused, so the copy keeps the source timestamps.
-				FileStorage.Upload(destFileName, destFileName, stream, sourceFilInfo.LiteFileInfo.Metadata);
+				FileStorage.Upload(destFileName, destFileName, stream, sourceFileInfo.LiteFileInfo.Metadata);
 			}
 		}
 
@@ -128,15 +128,15 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 			doc.Add("LastWriteTimeUtc", FileInfo.LastWriteTimeUtc);
 			doc.Add("LastAccessTimeUtc", FileInfo.LastAccessTimeUtc);
 
-			LiteFileInfo<string> liteFleInfo = null;
+			LiteFileInfo<string> liteFileInfo = null;
 
 			using (var bin = FileInfo.OpenRead())
 			{
 				// The stored file name is the local name, not the database path.
-				liteFleInfo = FileStorage.Upload(DbDateiname, FileInfo.Name, bin, doc);
+				liteFileInfo = FileStorage.Upload(DbDateiname, FileInfo.Name, bin, doc);
 			}
 
-			return new GsLiteFileInfo(this, liteFleInfo);
+			return new GsLiteFileInfo(this, liteFileInfo);
 		}
 
 		public GsLiteFileInfo Upload(string DbDateiname, byte[] data)
@@ -159,16 +159,16 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 			doc.Add("LastWriteTimeUtc", DateTime.Now.ToUniversalTime());
 			doc.Add("LastAccessTimeUtc", DateTime.Now.ToUniversalTime());
 
-			LiteFileInfo<string> liteFleInfo = null;
+			LiteFileInfo<string> liteFileInfo = null;
 
 
 
 			// Rewinds so a stream that was just written is uploaded from its start.
 			data.Position = 0;
-			liteFleInfo = FileStorage.Upload(DbDateiname, DbDateiname, data, doc);
+			liteFileInfo = FileStorage.Upload(DbDateiname, DbDateiname, data, doc);
 
 
-			return new GsLiteFileInfo(this, liteFleInfo);
+			return new GsLiteFileInfo(this, liteFileInfo);
 		}
 
 		public async Task<GsLiteFileInfo> UploadAsync(string DbDateiname, MemoryStream data)
