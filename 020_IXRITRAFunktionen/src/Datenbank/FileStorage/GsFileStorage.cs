@@ -27,13 +27,13 @@ namespace IXRITRA.Funktionen.Datenbank.FileStorage
 			// Each timestamp is set only if its key is in the metadata, so files uploaded without
 			// it leave the property null.
 			if (this.LiteFileInfo.Metadata.TryGetValue("CreationTimeUtc", out val))
-				CreationTimeUtc = (val as BsonValue).AsDateTime;
+				CreationTimeUtc = val.AsDateTime;
 
 			if (this.LiteFileInfo.Metadata.TryGetValue("LastWriteTimeUtc", out val))
-				LastWriteTimeUtc = (val as BsonValue).AsDateTime;
+				LastWriteTimeUtc = val.AsDateTime;
 
 			if (this.LiteFileInfo.Metadata.TryGetValue("LastAccessTimeUtc", out val))
-				LastAccessTimeUtc = (val as BsonValue).AsDateTime;
+				LastAccessTimeUtc = val.AsDateTime;
 		}
 
 		public DateTime? CreationTimeUtc { get; private set; }
