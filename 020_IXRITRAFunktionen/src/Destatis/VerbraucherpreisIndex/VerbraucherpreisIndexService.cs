@@ -91,8 +91,6 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
 
         private Licensing.License GetLokaleDatendatei()
         {
-            var path = LokaleDatei();
-
             Licensing.License VPIFile = null;
             var b = System.IO.File.ReadAllBytes(LokaleDatei());
             using (MemoryStream ms = new MemoryStream(b))
