@@ -13,11 +13,11 @@ namespace IXRITRA.Funktionen.Geokodierer
     /// </summary>
     public class GoogleGeokodierer : IGsGeocoder
     {
-        private string Parameter { get; set; } = null;
+        private string ApiKey { get; set; } = null;
 
         public GoogleGeokodierer(string APIKey)
         {
-            Parameter = APIKey;
+            ApiKey = APIKey;
         }
 
         public List<GeokoderErgebnis> GetData(string Ortsname, string Straße = "", string Hausnummer = "", string Land = "DEU")
@@ -25,7 +25,7 @@ namespace IXRITRA.Funktionen.Geokodierer
             List<GeokoderErgebnis> lstErg = new List<GeokoderErgebnis>();
 
             // Without a key, no request is made and the list stays empty.
-            if (string.IsNullOrWhiteSpace(Parameter))
+            if (string.IsNullOrWhiteSpace(ApiKey))
             {
                 return lstErg;
             }
@@ -58,7 +58,7 @@ namespace IXRITRA.Funktionen.Geokodierer
             // Encoded so that spaces and umlauts survive in the query string.
             strAdresse = HttpUtility.UrlEncode(strAdresse);
 
-            var bkey = Parameter;
+            var bkey = ApiKey;
 
             var url = "https://maps.googleapis.com/maps/api/geocode/json?address=" + strAdresse + "&sensor=false&language=de&key=" + bkey;
 
