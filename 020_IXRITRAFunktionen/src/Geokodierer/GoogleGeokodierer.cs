@@ -58,9 +58,7 @@ namespace IXRITRA.Funktionen.Geokodierer
             // Encoded so that spaces and umlauts survive in the query string.
             strAdresse = HttpUtility.UrlEncode(strAdresse);
 
-            var bkey = ApiKey;
-
-            var url = "https://maps.googleapis.com/maps/api/geocode/json?address=" + strAdresse + "&sensor=false&language=de&key=" + bkey;
+            var url = "https://maps.googleapis.com/maps/api/geocode/json?address=" + strAdresse + "&sensor=false&language=de&key=" + ApiKey;
 
             using (var wc = new WebClient())
             {
