@@ -4229,7 +4229,7 @@ namespace Renvaren.Controls.SmartGrid
                         m_bLayoutChanged |= (m_drawState == DrawState.Scrolled);
                         if (m_bLayoutChanged)
                         {
-                            CountTopmostRowIndex2();
+                            CountTopmostRowIndex();
                         }
                     }
 
@@ -4625,7 +4625,7 @@ namespace Renvaren.Controls.SmartGrid
             
             if (m_bCountTopMostRowIndex)
             {
-                CountTopmostRowIndex2();
+                CountTopmostRowIndex();
             }
 
             if ((this.AutoSizeRowsMode & AutoSizeRowsMode.DisplayedCellsExceptHeaderRow) == AutoSizeRowsMode.DisplayedCellsExceptHeaderRow)
@@ -4699,7 +4699,7 @@ namespace Renvaren.Controls.SmartGrid
         /// plain arithmetic. With delay load, the lookup is bounded by ExpectedRows. The result is
         /// -1 when no row lies below the docked ones.
         /// </summary>
-        private void CountTopmostRowIndex2()
+        private void CountTopmostRowIndex()
         {
             int cDockedRows = DockedRows;
             TopmostRowIndexInternal = -1;
