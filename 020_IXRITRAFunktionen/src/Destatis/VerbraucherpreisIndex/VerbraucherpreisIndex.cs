@@ -13,18 +13,18 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
     {
         public List<VerbraucherpreisItem> Items { get; set; } = new List<VerbraucherpreisItem>();
         
-        private byte[] _b; 
+        private byte[] _csvBytes; 
         public string GetCsv()
         {
-            // Only valid on an instance created by Laden. Otherwise _b is null.
-            return System.Text.Encoding.UTF8.GetString(_b, 0, _b.Length);
+            // Only valid on an instance created by Laden. Otherwise _csvBytes is null.
+            return System.Text.Encoding.UTF8.GetString(_csvBytes, 0, _csvBytes.Length);
 
         }
 
         public static VerbraucherpreisIndex Laden(byte[] b)
         {
             VerbraucherpreisIndex VI = new VerbraucherpreisIndex();
-            VI._b = b;
+            VI._csvBytes = b;
             string content = System.Text.Encoding.UTF8.GetString(b, 0, b.Length);
             using (System.IO.StringReader reader = new System.IO.StringReader(content))
             {

@@ -25,12 +25,12 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
         /// <summary>
         /// One WebClient serves every request. Calls on one instance must not overlap.
         /// </summary>
-        WebClient c;
+        WebClient webClient;
         private Serilog.ILogger logger = SerilogExtension.Logger;
         private XmlSerializer serializer = new XmlSerializer(typeof(Licensing.License));
         public VerbraucherpreisIndexService(string Datenpfad)
         {
-            c = new WebClient();
+            webClient = new WebClient();
             this.Datenpfad = Datenpfad;
         }
 
@@ -41,7 +41,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
 
         public DateTime GetOnlineVersionsstand()
         {
-            var strProduktbilanz = c.DownloadString(URIVersionsStand);
+            var strProduktbilanz = webClient.DownloadString(URIVersionsStand);
             var json = JObject.Parse(strProduktbilanz);
             foreach (var eintrag in json["items"])
             {
@@ -62,7 +62,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
         private string GetDownloadUrl()
         {
 
-            var strProduktbilanz = c.DownloadString(URIVersionsStand);
+            var strProduktbilanz = webClient.DownloadString(URIVersionsStand);
             var json = JObject.Parse(strProduktbilanz);
             foreach (var eintrag in json["items"])
             {
@@ -80,7 +80,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
         {
             var url = GetDownloadUrl();
             // The download is License XML, not the CSV itself.
-            var b = c.DownloadData(url);
+            var b = webClient.DownloadData(url);
             Licensing.License VPIFile = null;
             using (MemoryStream ms = new MemoryStream(b))
             {
