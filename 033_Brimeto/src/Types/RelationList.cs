@@ -111,23 +111,23 @@ namespace Brimeto.Types
             }
         }
 
-        internal delegate void InsertModifyer(object sender, object item);
+        internal delegate void InsertModifier(object sender, object item);
         internal delegate void Refreshed(object sender, object item);
 
-        public virtual void Add(T item, InsertModifyer modifyer)
+        public virtual void Add(T item, InsertModifier modifier)
         {
             // The item is stored and gets its parent before the modifier runs, so the modifier
             // sees it in place.
             theList.Add(item);
             SetParent(item);
 
-            if (null != modifyer)
+            if (null != modifier)
             {
-                modifyer(this, item);
+                modifier(this, item);
             }
         }
 
-        public virtual void AddRange(IEnumerable<T> collection, InsertModifyer modifyer)
+        public virtual void AddRange(IEnumerable<T> collection, InsertModifier modifier)
         {
             // The collection is enumerated twice, once by AddRange and once by the loop. It must
             // give the same items both times, or parents and list contents will differ.
@@ -136,24 +136,24 @@ namespace Brimeto.Types
             foreach (T t in collection)
             {
                 SetParent(t);
-                if (null != modifyer)
+                if (null != modifier)
                 {
-                    modifyer(this, t);
+                    modifier(this, t);
                 }
             }
         }
 
-        public virtual void Insert(int index, T item, InsertModifyer modifyer)
+        public virtual void Insert(int index, T item, InsertModifier modifier)
         {
             theList.Insert(index, item);
             SetParent(item);
-            if (null != modifyer)
+            if (null != modifier)
             {
-                modifyer(this, item);
+                modifier(this, item);
             }
         }
 
-        public virtual void InsertRange(int index, IEnumerable<T> collection, InsertModifyer modifyer)
+        public virtual void InsertRange(int index, IEnumerable<T> collection, InsertModifier modifier)
         {
             // As in AddRange, the collection is enumerated twice and must give the same items both
             // times.
@@ -161,9 +161,9 @@ namespace Brimeto.Types
             foreach (T t in collection)
             {
                 SetParent(t);
-                if (null != modifyer)
+                if (null != modifier)
                 {
-                    modifyer(this, t);
+                    modifier(this, t);
                 }
             }
         }
@@ -209,7 +209,7 @@ namespace Brimeto.Types
 
         #endregion
 
-        #region Imlementation of IList<T>
+        #region Implementation of IList<T>
         /// <summary>
         /// Adds an item to the List<T>.
         /// 

@@ -184,7 +184,7 @@ namespace Brimeto.Core.Supervisor
         /// <summary>
         ///  (TArray)
 		/// </summary>
-        private TArray<DeviceInfo> _universalBaseStations;
+        private TArray<DeviceInfo> _devices;
         /// <summary>
         /// Function ID of this command
         /// </summary>
@@ -196,7 +196,7 @@ namespace Brimeto.Core.Supervisor
         {
             // An empty list is the starting value, so a response built with this constructor
             // serializes as zero devices rather than failing on a null field.
-            _universalBaseStations = new TArray<DeviceInfo>();
+            _devices = new TArray<DeviceInfo>();
         }
         /// <summary>
         ///  Standard constructor. Takes all parameters.
@@ -205,7 +205,7 @@ namespace Brimeto.Core.Supervisor
         {
             // The given array is stored as it is. Devices returns it through the cast in the
             // getter.
-            _universalBaseStations = devices;
+            _devices = devices;
         }
         /// <summary>
         /// Device information
@@ -214,10 +214,10 @@ namespace Brimeto.Core.Supervisor
         {
             // The getter and setter convert between TArray and a plain array through explicit
             // casts. The field stays a TArray, so serialization always goes through TArray.
-            get { return (DeviceInfo[])_universalBaseStations; }
+            get { return (DeviceInfo[])_devices; }
             // Assigning through Devices replaces the whole list. Nothing is merged with the
             // entries already held.
-            set { this._universalBaseStations = (TArray<DeviceInfo>)value; }
+            set { this._devices = (TArray<DeviceInfo>)value; }
         }
 
         /// <summary>
@@ -283,7 +283,7 @@ namespace Brimeto.Core.Supervisor
             {
                 // The device list is the entire payload of this response. An empty array still
                 // writes whatever TArray emits for zero entries.
-                _universalBaseStations.ToBinaryStream(writer);
+                _devices.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -302,7 +302,7 @@ namespace Brimeto.Core.Supervisor
             {
             	// The whole device list is read as one TArray. Its own encoding decides how many
             	// DeviceInfo entries follow.
-            	Globals.UnPack(reader, out _universalBaseStations);
+            	Globals.UnPack(reader, out _devices);
                 Parsed = ParsedStatus.Complete;
             }
             catch (Exception)

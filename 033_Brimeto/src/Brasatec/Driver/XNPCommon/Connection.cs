@@ -1037,7 +1037,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
 
             // A link drop is only recorded here and not signalled. It is evaluated after the wait
             // ends or times out.
-            Brimeto.Xnp.Wrapper.XnpConnectionEventHandler connectioEventHandler = (sender, info) =>
+            Brimeto.Xnp.Wrapper.XnpConnectionEventHandler connectionEventHandler = (sender, info) =>
             {
                 if (info.ConnectionState == XnpConnectionState.LinkDown)
                 {
@@ -1045,7 +1045,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                 }
             };
             deviceHandler.FiEvent += xnpFiEventHandler;
-            this.xnpClient.ConnectionEvent += connectioEventHandler;
+            this.xnpClient.ConnectionEvent += connectionEventHandler;
             try
             {
                 Brimeto.Types.Devices.IResponseData responseData;
@@ -1073,7 +1073,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             finally
             {
                 deviceHandler.FiEvent -= xnpFiEventHandler;
-                this.xnpClient.ConnectionEvent -= connectioEventHandler;
+                this.xnpClient.ConnectionEvent -= connectionEventHandler;
             }
 
             // The wait can end with no event captured when the link went down. That case is

@@ -59,7 +59,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             this.externalPower = new ExternalPower("External", ExternalPowerState.Unknown);
 
             // subscribe to battery updates
-            this.xnpInstrument.BatteryUpdated += this.MSM_BatteryUpdated;
+            this.xnpInstrument.BatteryUpdated += this.XnpInstrument_BatteryUpdated;
 
             // set the default power source
             this.CurrentPowerSource = this.primaryInternalBattery;
@@ -70,7 +70,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
         /// </summary>
         /// <param name="sender">The source of the event.</param>
         /// <param name="e">The <see cref="T:Brimeto.Brasatec.DriverCommon.BatteryStatusUpdateEventArgs"/> instance containing the event data.</param>
-        private void MSM_BatteryUpdated(object sender, BatteryStatusUpdateEventArgs e)
+        private void XnpInstrument_BatteryUpdated(object sender, BatteryStatusUpdateEventArgs e)
         {
             // backup battery details
             if (e.Status.BackupBatteryFlag != Flag.NoBattery)
@@ -199,7 +199,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
         {
             // Detaches the handler attached in the constructor, so the instrument stops calling
             // into this instance once it is cleaned.
-            this.xnpInstrument.BatteryUpdated -= this.MSM_BatteryUpdated;
+            this.xnpInstrument.BatteryUpdated -= this.XnpInstrument_BatteryUpdated;
         }
     }
 }
