@@ -59,7 +59,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             this._driverAssembly = assembly;
             this._instrument = welvotroInstrument;
             instrumentName = welvotroInstrument.Name();
-            ////  setup Xnp client
+            //  setup Xnp client
             xnpClient = new Brimeto.Xnp.Wrapper.XnpClientHandlerUser(string.Format("{0} BRASATEC driver", instrumentName), DefaultSessionTimeoutSeconds);
             xnpClient.ConnectionEvent += this.HandleConnectionEvent;
             xnpClient.SetTrafficCallback(new Brimeto.Xnp.Wrapper.XnpTrafficCallback(this.TrafficT));
@@ -237,7 +237,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                 pin = linkInfo.Pin;
                 puk = linkInfo.Puk;
 
-                ///  throw program exception before starting long operations!
+                //  throw program exception before starting long operations!
                 callback.ThrowIfCanceled();
 
 
@@ -258,12 +258,12 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                         // throws, so the generic mapping below is not reached in that case.
                         if (result.ErrorInfo.ErrorCode == 28)
                         {
-                            ///  Access denied -> map to access exception, with important information!
+                            //  Access denied -> map to access exception, with important information!
                             this.ProcessAccessDenied(pin, puk);
                         }
                     }
 
-                    ///  Throw the respective exception type based on the error that happened.
+                    //  Throw the respective exception type based on the error that happened.
                     throw this._instrument.MapToException(result.Status, result.ErrorInfo, RootCauses);
                 }
 
@@ -435,8 +435,8 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
         /// </summary>
         internal void LoadCapabilitiesEx()
         {
-            ///  Here we determine which capabilities the sensor offers to us.
-            ///  Depending on the capabilities, BRASATEC can ask for specific features.
+            //  Here we determine which capabilities the sensor offers to us.
+            //  Depending on the capabilities, BRASATEC can ask for specific features.
 
             var getCapabilitiesRequest = new Brimeto.Core.Supervisor.GetCapabilitiesV2_Request();
             Brimeto.Core.Supervisor.GetCapabilitiesV2_Response getCapabilitiesResponse;
@@ -452,7 +452,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             this.ActualCapabilities = getCapabilitiesResponse.ActualCapabilities;
 
             // Main Capabilities ----------------------------------
-            ///  Get all instrument capabilities that the instrument has and are valid.
+            //  Get all instrument capabilities that the instrument has and are valid.
             var getCapabilitiesExRequest = new Brimeto.Core.Supervisor.GetCapabilitiesEx_Request(
                     (Brimeto.Types.TBool)true,
                     Brimeto.Core.CommonTypes.CapabilityType.Main,
