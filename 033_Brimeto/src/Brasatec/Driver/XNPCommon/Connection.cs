@@ -489,7 +489,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
 
             // Determine broken capabilities.
             var capabilitiesV2 = getCapabilitiesExResponse.Caps
-                .Where(cap => cap.Id == (Brimeto.Types.TU16)(ushort)7016);
+                .Where(cap => cap.Id == (Brimeto.Types.TU16)(ushort)Brimeto.Core.CoreCommon.CapabilityId.MainOperationalSummary);
             // Only capability 7016 in the valid main list is examined. Each NotOk status triggers
             // one root cause query for that status type, and results from all queries are merged
             // into the shared lists.
@@ -519,7 +519,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                 .ToArray<Brimeto.Core.CommonTypes.CapabilityV2>();
             // update properties
             this.BrokenCapabilities = detectedCapabilities
-                .Where(cap => cap.Id != (Brimeto.Types.TU16)(ushort)7017)
+                .Where(cap => cap.Id != (Brimeto.Types.TU16)(ushort)Brimeto.Core.CoreCommon.CapabilityId.MainWiFi)
                 .ToArray();
             // The root causes are formatted with the invariant culture so the numbers read the
             // same on every machine. RootCauses is replaced on every load and is then passed into
