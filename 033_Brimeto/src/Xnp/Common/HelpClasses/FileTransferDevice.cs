@@ -114,7 +114,7 @@ namespace Brimeto.Xnp.Common.HelpClasses
 
             long totalBytesToProcess = fileReader.BaseStream.Length; //bytes to upload
 
-            TU32 totalBytesProcessed = (TU32)0;
+            TU32 totalBytesProcessed = 0;
             // Uploads go in chunks of at most 60000 bytes; a 150000 byte file is sent as 60000,
             // 60000 and 30000.
             const int maxIterationBytes = 60000;
@@ -179,9 +179,9 @@ namespace Brimeto.Xnp.Common.HelpClasses
         public void ReadFileFromDevice(FileArea fileArea, string fileName, BinaryWriter fileWriter)
         {
             // Download offset; each request starts where the previous data ended.
-            TU32 totalBytes = (TU32)0;
+            TU32 totalBytes = 0;
             // Chunk size asked per request, not the size of the file.
-            TU32 fileSize = (TU32) 60000;
+            TU32 fileSize = 60000;
             TU32 fileSizeRead;
             do
             {

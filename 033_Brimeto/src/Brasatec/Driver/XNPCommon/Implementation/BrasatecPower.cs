@@ -75,9 +75,9 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             // backup battery details
             if (e.Status.BackupBatteryFlag != Flag.NoBattery)
             {
-                ((BatteryPowerSource)this.backupInternalBattery).Level = (int)e.Status.BackupBatteryLifePercent;
-                ((BatteryPowerSource)this.backupInternalBattery).State = GetPowerSourceState(e.Status.BackupBatteryFlag);
-                ((BatteryPowerSource)this.backupInternalBattery).ChargingState = GetBatteryChargingState(e.Status.BackupBatteryFlag);
+                this.backupInternalBattery.Level = (int)e.Status.BackupBatteryLifePercent;
+                this.backupInternalBattery.State = GetPowerSourceState(e.Status.BackupBatteryFlag);
+                this.backupInternalBattery.ChargingState = GetBatteryChargingState(e.Status.BackupBatteryFlag);
                 // A zero voltage reading does not make the backup the active source, but its
                 // level, state and charging state above are still updated.
                 if (e.Status.BackupBatteryVoltage > 0)
@@ -92,9 +92,9 @@ namespace Brimeto.Brasatec.Driver.XNPCommon.Implementation
             // main battery details
             if (e.Status.BatteryFlag != Flag.NoBattery)
             {
-                ((BatteryPowerSource)this.primaryInternalBattery).Level = (int)e.Status.BatteryLifePercent;
-                ((BatteryPowerSource)this.primaryInternalBattery).State = GetPowerSourceState(e.Status.BatteryFlag);
-                ((BatteryPowerSource)this.primaryInternalBattery).ChargingState = GetBatteryChargingState(e.Status.BatteryFlag);
+                this.primaryInternalBattery.Level = (int)e.Status.BatteryLifePercent;
+                this.primaryInternalBattery.State = GetPowerSourceState(e.Status.BatteryFlag);
+                this.primaryInternalBattery.ChargingState = GetBatteryChargingState(e.Status.BatteryFlag);
                 // A negative current or average current is taken to mean the main battery is
                 // discharging, and that overrides a backup selection made above in the same
                 // report.
