@@ -2,6 +2,7 @@ using System;
 using System.Net;
 using System.Threading;
 using System.Threading.Tasks;
+using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Communication;
 using Alrinor.Sdk.Common.Internal.Communication.Response.RawResponse;
 using Alrinor.Sdk.Common.Internal.Device;
@@ -60,7 +61,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
         {
             await _connectionVerifier.VerifyBeforeConnecting(_deviceInfo);
             
-            _tcpClient = _tcpClientFactory.Create(new IPEndPoint(_ipAddress, 22222));
+            _tcpClient = _tcpClientFactory.Create(new IPEndPoint(_ipAddress, AlrinorSdkConstants.DefaultDistoPort));
 
             _messageHandler = _messageHandlerFactory.CreateWifi(OnDataReceived, OnError);
             _commandExecutor = _commandExecutorFactory.Create(_tcpClient, OnDataReceived, OnError, _messageHandler);
@@ -75,7 +76,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
             _tcpConnectionWatcher.ConnectionStateChanged += TcpConnectionWatcherOnConnectionFailed;
             _tcpConnectionWatcher.StartWatching();
 
-            _eventTcpClient = _tcpClientFactory.Create(new IPEndPoint(_ipAddress, 22223));
+            _eventTcpClient = _tcpClientFactory.Create(new IPEndPoint(_ipAddress, AlrinorSdkConstants.DefaultDistoEventPort));
             _tcpEventsListener = _tcpListenerFactory.Create("Event ", _eventTcpClient, _messageHandler, OnError);
             await _tcpEventsListener.Connect();
         }

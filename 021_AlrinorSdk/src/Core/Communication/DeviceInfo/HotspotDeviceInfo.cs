@@ -1,3 +1,4 @@
+using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Factories;
 using Alrinor.Sdk.Common.Internal.Device.Abstractions;
 using Alrinor.Sdk.Common.Public.Device;
@@ -22,7 +23,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceInfo
         /// </summary>
         public string Ip
         {
-            get { return "192.168.87.81"; }
+            get { return AlrinorSdkConstants.DefaultDistoIpAddress; }
         }
     }
 }

@@ -3,6 +3,7 @@ using System.Net;
 using System.Net.Sockets;
 using System.Threading;
 using System.Threading.Tasks;
+using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Discovery.Abstractions;
 using Alrinor.Sdk.Common.Internal.Factories;
 
@@ -33,7 +34,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
                 // broadcast are not missed.
                 RunThread(udpClient, timeout, ctSource.Token, callback);
 
-                var endpoint = new IPEndPoint(broadcastAddress, 22222);
+                var endpoint = new IPEndPoint(broadcastAddress, AlrinorSdkConstants.DefaultDistoPort);
                 // Replies come back to port 22222, the same port the client is bound to.
                 var bytesSent = udpClient.Send(message, message.Length, endpoint);
                 Logger.Debug($"Discovery packet broadcasted to {broadcastAddress} on port {endpoint.Port}");

@@ -1,6 +1,7 @@
 using System.Net;
 using System.Net.Sockets;
 using System.Runtime.CompilerServices;
+using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Discovery.Abstractions;
 using Alrinor.Sdk.Common.Internal.Factories;
 
@@ -31,8 +32,8 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
             udpClient.Client.ReceiveTimeout = 2000;
             // Binding to every interface on 22222 lets the client receive replies sent to that
             // port.
-            udpClient.Client.Bind(new IPEndPoint(IPAddress.Any, 22222));
-            Logger.Debug($"Created UdpClient on port {22222}");
+            udpClient.Client.Bind(new IPEndPoint(IPAddress.Any, AlrinorSdkConstants.DefaultDistoPort));
+            Logger.Debug($"Created UdpClient on port {AlrinorSdkConstants.DefaultDistoPort}");
             return udpClient;
         }
     }
