@@ -194,9 +194,7 @@ namespace Alrinor.Sdk.Core.Device
                 ? AlrinorSdkConstants.DefaultCommandTimeout
                 : timeout;
 
-            var correctCt = ct == default(CancellationToken) ? CancellationToken.None : ct;
-
-            await DeviceChannel.SendCommand(commandName, payload, correctTimeout, correctCt);
+            await DeviceChannel.SendCommand(commandName, payload, correctTimeout, ct);
         }
 
         /// <summary>

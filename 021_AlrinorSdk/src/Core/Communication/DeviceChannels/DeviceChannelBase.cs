@@ -77,10 +77,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
             return await Task.Run(async () =>
             {
-                // Only token is replaced here; Task.Run is not given the caller's token, so this body always runs.
-                if (token == default(CancellationToken))
-                    token = CancellationToken.None;
-
+                // Task.Run is not given the caller's token, so this body always runs.
                 try
                 {
                     // Subscribed before the availability check so a radio change during connecting
