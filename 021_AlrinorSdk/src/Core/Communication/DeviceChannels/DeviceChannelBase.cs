@@ -127,9 +127,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
                 ? $"sending command with payload of length {payload.Length}"
                 : $"sending command with payload {payload.ToUtf8String()}");
 
-            var task = SendCommandInternal(commandName, payload, timeout, ct);
-
-            return task;
+            return SendCommandInternal(commandName, payload, timeout, ct);
         }
 
         protected abstract Task SendCommandInternal(string commandName, byte[] payload, TimeSpan timeout, CancellationToken ct);
@@ -140,8 +138,7 @@ namespace Alrinor.Sdk.Core.Communication.DeviceChannels
 
         public Task Disconnect()
         {
-            var task = Disconnect(false);
-            return task;
+            return Disconnect(false);
         }
 
         // ReSharper disable once UnusedMember.Global

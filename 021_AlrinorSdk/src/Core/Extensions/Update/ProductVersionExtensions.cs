@@ -38,13 +38,11 @@ namespace Alrinor.Sdk.Core.Extensions.Update
 
         private static async Task<UpdateFailReason> ValidateFile(string path, ProductVersion newVersion)
         {
-            UpdateFailReason reason;
             var fileInfo = new FileInfo(path);
 
             if (fileInfo.Length != newVersion.FileSize)
             {
-                reason = UpdateFailReason.WrongFileSize;
-                return reason;
+                return UpdateFailReason.WrongFileSize;
             }
 
             using (var fileStream = fileInfo.OpenRead())
@@ -58,14 +56,12 @@ namespace Alrinor.Sdk.Core.Extensions.Update
 
                     if (hashString != newVersion.Md5Chksum)
                     {
-                        reason = UpdateFailReason.WrongMD5;
-                        return reason;
+                        return UpdateFailReason.WrongMD5;
                     }
                 }
             }
 
-            reason = UpdateFailReason.None;
-            return reason;
+            return UpdateFailReason.None;
         }
 
         private static Task<DirectoryInfo> Unzip(string path, string destination)

@@ -63,8 +63,7 @@ namespace Alrinor.Sdk.Common.Internal.Communication.Response
         {
             var message = other as BluetoothMessage;
 
-            var specific = message;
-            return (message != null) && this.Equals(specific);
+            return (message != null) && this.Equals(message);
         }
 
         public override bool Equals(object obj)
