@@ -64,9 +64,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
         // unchecked lets the multiplication by 397 wrap around on overflow instead of throwing.
-        hashCode = (hashCode*397) ^ BatteryVoltage.GetHashCode();
+        var hashCode = BatteryVoltage.GetHashCode();
         // The enum is cast to its integer value so it can be mixed into the hash.
         hashCode = (hashCode*397) ^ (int) BatteryStatus;
         return hashCode;

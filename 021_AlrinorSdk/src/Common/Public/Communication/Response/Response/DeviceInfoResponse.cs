@@ -200,8 +200,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
-        hashCode = (hashCode*397) ^ (Ip != null ? Ip.GetHashCode() : 0);
+        var hashCode = Ip != null ? Ip.GetHashCode() : 0;
         hashCode = (hashCode*397) ^ (SerialNumber != null ? SerialNumber.GetHashCode() : 0);
         // A null DeviceType is skipped, not mixed in as 0. This changes how many multiply steps
         // the later fields go through.

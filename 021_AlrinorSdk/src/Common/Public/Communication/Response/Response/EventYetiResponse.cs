@@ -60,9 +60,8 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
         // A null Event hashes as 0.
-        hashCode = (hashCode*397) ^ (Event != null ? Event.GetHashCode() : 0);
+        var hashCode = Event != null ? Event.GetHashCode() : 0;
         return hashCode;
       }
     }

@@ -175,8 +175,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
-        hashCode = (hashCode*397) ^ (Horizontal != null ? Horizontal.GetHashCode() : 0);
+        var hashCode = Horizontal != null ? Horizontal.GetHashCode() : 0;
         hashCode = (hashCode*397) ^ (Vertical != null ? Vertical.GetHashCode() : 0);
         hashCode = (hashCode*397) ^ (HorizontalNotCorrected != null ? HorizontalNotCorrected.GetHashCode() : 0);
         hashCode = (hashCode*397) ^ (VerticalNotCorrected != null ? VerticalNotCorrected.GetHashCode() : 0);

@@ -46,8 +46,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
-        hashCode = (hashCode*397) ^ Pitch.GetHashCode();
+        var hashCode = Pitch.GetHashCode();
         hashCode = (hashCode*397) ^ Roll.GetHashCode();
         hashCode = (hashCode*397) ^ Status.GetHashCode();
         hashCode = (hashCode*397) ^ TimeStampAndFlags.GetHashCode();

@@ -49,8 +49,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
     {
       unchecked
       {
-        var hashCode = 0;
-        hashCode = (hashCode*397) ^ Q0.GetHashCode();
+        var hashCode = Q0.GetHashCode();
         hashCode = (hashCode*397) ^ Q1.GetHashCode();
         hashCode = (hashCode*397) ^ Q2.GetHashCode();
         hashCode = (hashCode*397) ^ Q3.GetHashCode();

@@ -86,8 +86,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
       {
         // Starts from zero. Each step multiplies by 397, wrapping under
         // unchecked, then XORs the next reading; a null reading hashes to 0.
-        var hashCode = 0;
-        hashCode = (hashCode * 397) ^ BleTemp.GetHashCode();
+        var hashCode = BleTemp.GetHashCode();
         hashCode = (hashCode * 397) ^ EdmTemp.GetHashCode();
         hashCode = (hashCode * 397) ^ HzTemp.GetHashCode();
         hashCode = (hashCode * 397) ^ VTemp.GetHashCode();

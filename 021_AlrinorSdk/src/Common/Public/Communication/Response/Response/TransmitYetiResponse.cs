@@ -63,8 +63,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
       unchecked
       {
         // Uses only the transmit hash, matching Equals; null transmit adds 0.
-        var hashCode = 0;
-        hashCode = (hashCode * 397) ^ (Transmit != null ? Transmit.GetHashCode() : 0);
+        var hashCode = Transmit != null ? Transmit.GetHashCode() : 0;
         return hashCode;
       }
     }

@@ -117,8 +117,7 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Response
             {
                 // Seeds with zero, then folds each field in order with *397 and
                 // XOR. Changing the order changes the hash values but not equality.
-                var hashCode = 0;
-                hashCode = (hashCode * 397) ^ (UpdateBlockSize != null ? UpdateBlockSize.GetHashCode() : 0);
+                var hashCode = UpdateBlockSize != null ? UpdateBlockSize.GetHashCode() : 0;
                 hashCode = (hashCode * 397) ^ UpdateFlagSuccessful.GetHashCode();
                 hashCode = (hashCode * 397) ^ WriteSuccessful.GetHashCode();
                 hashCode = (hashCode * 397) ^ CheckSumSuccessful.GetHashCode();
