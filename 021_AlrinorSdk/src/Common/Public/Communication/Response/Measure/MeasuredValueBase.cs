@@ -24,7 +24,6 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Measure
         /// -1 marks "not computed yet". The getter caches any non-negative result.
         /// </summary>
         private double _convertedValue = -1;
-        private readonly short _unitEnum;
 
         /// <summary>
         /// Gets the measured value by specified measurement unit.
@@ -40,7 +39,6 @@ namespace Alrinor.Sdk.Common.Public.Communication.Response.Measure
         protected MeasuredValueBase(double value, short unitEnum)
         {
             OriginalValue = value;
-            _unitEnum = unitEnum;
         }
 
         /// <summary>
