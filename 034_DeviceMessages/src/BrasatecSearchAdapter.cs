@@ -144,7 +144,7 @@ namespace DeviceMessages
                     try
                     {
                         this.sensor.CommandBegin("Search");
-                        this.sensor.Instrument.cz(horizontalAngle, verticalAngle);
+                        this.sensor.Instrument.SearchRelative(horizontalAngle, verticalAngle);
                         this.SearchState = SearchState.Active;
                     }
                     catch (Exception ex)
@@ -166,7 +166,7 @@ namespace DeviceMessages
         {
             // Checks the connection before sending the cancel command.
             this.sensor.CheckConnected();
-            this.sensor.Instrument.da();
+            this.sensor.Instrument.StopSearch();
         }
 
         /// <summary>
@@ -182,7 +182,7 @@ namespace DeviceMessages
                     {
                         if (this.SearchState == SearchState.Established)
                         {
-                            this.sensor.Instrument.da();
+                            this.sensor.Instrument.StopSearch();
                         }
                     }
                 }

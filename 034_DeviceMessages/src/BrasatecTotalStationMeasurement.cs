@@ -149,7 +149,7 @@ namespace DeviceMessages
 
         /// <summary>
         /// When the instrument reports that no measurement is running while the state is still
-        /// Active, df is called on the instrument. Other reports are ignored.
+        /// Active, ReleaseMeasurement is called on the instrument. Other reports are ignored.
         /// </summary>
         public void UpdateMeasurementRunning(bool measurementRunning)
         {
@@ -157,7 +157,7 @@ namespace DeviceMessages
             {
                 if (MeasurementState == MeasurementState.Active)
                 {
-                    _sensor.Instrument.df();
+                    _sensor.Instrument.ReleaseMeasurement();
                 }
             }
         }

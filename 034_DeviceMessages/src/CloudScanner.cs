@@ -354,7 +354,7 @@ namespace DeviceMessages
                 else if (frame.FrameType == FrameType.Planar && frame is IFramePlanar)
                 {
                     IFramePlanar framePlanar = (IFramePlanar)frame;
-                    this.sensor.Instrument.gf(
+                    this.sensor.Instrument.SetPlanarScanVertices(
                         framePlanar.VertexList,
                         scanParameter.PointFormatType, scanParameter.Resolution);
                 }

@@ -29,9 +29,9 @@ namespace DeviceMessages
         {
             get
             {
-                // The image resolution depends on what the instrument reports. When h() is true
+                // The image resolution depends on what the instrument reports. When IsCamera1Available() is true
                 // the camera offers 8 MP, otherwise 5 MP. Only one resolution is ever offered.
-                if (sensor.Instrument.h())
+                if (sensor.Instrument.IsCamera1Available())
                 {
                     yield return Resolution.EightMP3296x2472;
                 }

@@ -303,7 +303,7 @@ namespace DeviceMessages
 		private IEnumerable<FileInfo> ReadFileEntries(string version, FileArea area, string fileName)
 		{
 			UpdateInfoList resp = new UpdateInfoList();
-			this.fy(resp, version, area, fileName);
+			this.ReadUpdateInfoList(resp, version, area, fileName);
 			return resp.UpdateInfos;
 		}
 

@@ -202,18 +202,18 @@ namespace DeviceMessages
             ResetInstrument2();
         }
 
-        internal void df()
+        internal void ReleaseMeasurement()
         {
             SignalReset();
         }
 
         // Searching.
-        internal void cz(double horizontalRange, double verticalRange)
+        internal void SearchRelative(double horizontalRange, double verticalRange)
         {
             SetSearchWindow(horizontalRange, verticalRange);
         }
 
-        internal void da()
+        internal void StopSearch()
         {
             Stop();
         }
@@ -320,7 +320,7 @@ namespace DeviceMessages
         /// <summary>
         /// Starts a scan of a planar frame given by its vertices.
         /// </summary>
-        internal void gf(IEnumerable<HaVaAngles> vertices, PointFormatType pointFormat, IScanResolution resolution)
+        internal void SetPlanarScanVertices(IEnumerable<HaVaAngles> vertices, PointFormatType pointFormat, IScanResolution resolution)
         {
             this.pointFormat = pointFormat;
             TArray<DualAxisValue> polygon = new TArray<DualAxisValue>(vertices.Select(v => new DualAxisValue((TD64)v.HorizontalAngle, (TD64)v.VerticalAngle)).ToArray());
@@ -347,7 +347,7 @@ namespace DeviceMessages
         /// <summary>
         /// Reads the update entries that a device file lists.
         /// </summary>
-        private void fy(UpdateInfoList list, string version, FileArea area, string fileName)
+        private void ReadUpdateInfoList(UpdateInfoList list, string version, FileArea area, string fileName)
         {
             ReadListFile(list, version, area, fileName);
         }
@@ -399,7 +399,7 @@ namespace DeviceMessages
             return IfCamera2Available();
         }
 
-        internal bool h()
+        internal bool IsCamera1Available()
         {
             return IfCamera1Available();
         }
