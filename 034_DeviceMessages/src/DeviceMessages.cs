@@ -1514,7 +1514,7 @@ namespace DeviceMessages
         
         #region Field Declarations
         
-        private ge newStatus;
+        private FwBankStatusDescr newStatus;
         
         private Brimeto.Types.TU8 bank;
 
@@ -1528,15 +1528,15 @@ namespace DeviceMessages
             : 
                 base()
         {
-			// The default status is the ge value whose underlying number is zero, written as 0U.
-			// The cast compiles only if ge's underlying type accepts an unsigned constant.
-			this.newStatus = ((ge)0U);
+			// The default status is the FwBankStatusDescr value whose underlying number is zero, written as 0U.
+			// The cast compiles only if FwBankStatusDescr's underlying type accepts an unsigned constant.
+			this.newStatus = ((FwBankStatusDescr)0U);
 			
 			this.bank = new Brimeto.Types.TU8();
         }
         
         public SetFwBankStatusRequest(
-            ge newStatus, 
+            FwBankStatusDescr newStatus, 
             Brimeto.Types.TU8 bank) 
 			: 
                 base()
@@ -1550,7 +1550,7 @@ namespace DeviceMessages
 
         #region Property's
         
-        public ge NewStatus
+        public FwBankStatusDescr NewStatus
         {
             get
             {
@@ -1627,7 +1627,7 @@ namespace DeviceMessages
         {
             try
             {
-				Brimeto.Types.Devices.CalrivoSerializeRoot.WriteEnum<ge>(this.newStatus, writer);
+				Brimeto.Types.Devices.CalrivoSerializeRoot.WriteEnum<FwBankStatusDescr>(this.newStatus, writer);
                 
                 this.bank.ToBinaryStream(writer);
             }
@@ -1643,7 +1643,7 @@ namespace DeviceMessages
             {
 				// The status must be read before the bank so that it matches the write order in
 				// ToBinaryStream.
-				this.newStatus = ((ge)Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<ge>(reader));
+				this.newStatus = ((FwBankStatusDescr)Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<FwBankStatusDescr>(reader));
                 
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TU8>(reader, out this.bank);
 

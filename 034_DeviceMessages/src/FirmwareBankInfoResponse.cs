@@ -18,15 +18,15 @@ namespace DeviceMessages
 	{
 		private TU32 magicId;
 
-		private gc magicIdDescr;
+		private FwBankMagicIdDescr magicIdDescr;
 
 		private TU32 status;
 
-		private ge statusDescr;
+		private FwBankStatusDescr statusDescr;
 
 		private TU32 crc;
 
-		private gd crcDescr;
+		private FwBankCrcDescr crcDescr;
 
 		private TU32 loadAddress;
 
@@ -54,7 +54,7 @@ namespace DeviceMessages
 			}
 		}
 
-		public gc MagicIdDescr
+		public FwBankMagicIdDescr MagicIdDescr
 		{
 			get
 			{
@@ -78,7 +78,7 @@ namespace DeviceMessages
 			}
 		}
 
-		public ge StatusDescr
+		public FwBankStatusDescr StatusDescr
 		{
 			get
 			{
@@ -102,7 +102,7 @@ namespace DeviceMessages
 			}
 		}
 
-		public gd CrcDescr
+		public FwBankCrcDescr CrcDescr
 		{
 			get
 			{
@@ -200,13 +200,13 @@ namespace DeviceMessages
 		public FirmwareBankInfoResponse()
 		{
 			magicId = new TU32();
-			// The magic id description starts as gc.a, while the status and crc descriptions start
+			// The magic id description starts as FwBankMagicIdDescr.a, while the status and crc descriptions start
 			// at their enum defaults.
-			magicIdDescr = gc.a;
+			magicIdDescr = FwBankMagicIdDescr.a;
 			status = new TU32();
-			statusDescr = default(ge);
+			statusDescr = default(FwBankStatusDescr);
 			crc = new TU32();
-			crcDescr = default(gd);
+			crcDescr = default(FwBankCrcDescr);
 			loadAddress = new TU32();
 			imageSize = new TU32();
 			reserved0 = new TU32();
@@ -215,7 +215,7 @@ namespace DeviceMessages
 			reserved3 = new TU32();
 		}
 
-		public FirmwareBankInfoResponse(TU32 magicId, gc magicIdDescr, TU32 status, ge statusDescr, TU32 crc, gd crcDescr, TU32 loadAddress, TU32 imageSize, TU32 reserved0, TU32 reserved1, TU32 reserved2, TU32 reserved3)
+		public FirmwareBankInfoResponse(TU32 magicId, FwBankMagicIdDescr magicIdDescr, TU32 status, FwBankStatusDescr statusDescr, TU32 crc, FwBankCrcDescr crcDescr, TU32 loadAddress, TU32 imageSize, TU32 reserved0, TU32 reserved1, TU32 reserved2, TU32 reserved3)
 		{
 			this.magicId = magicId;
 			this.magicIdDescr = magicIdDescr;
@@ -242,11 +242,11 @@ namespace DeviceMessages
 				magicId.ToBinaryStream(writer);
 				// Enums go through CalrivoSerializeRoot.WriteEnum, not through a ToBinaryStream
 				// method on the field.
-				CalrivoSerializeRoot.WriteEnum<gc>(magicIdDescr, writer);
+				CalrivoSerializeRoot.WriteEnum<FwBankMagicIdDescr>(magicIdDescr, writer);
 				status.ToBinaryStream(writer);
-				CalrivoSerializeRoot.WriteEnum<ge>(statusDescr, writer);
+				CalrivoSerializeRoot.WriteEnum<FwBankStatusDescr>(statusDescr, writer);
 				crc.ToBinaryStream(writer);
-				CalrivoSerializeRoot.WriteEnum<gd>(crcDescr, writer);
+				CalrivoSerializeRoot.WriteEnum<FwBankCrcDescr>(crcDescr, writer);
 				loadAddress.ToBinaryStream(writer);
 				imageSize.ToBinaryStream(writer);
 				// The reserved words are still written so that the body keeps its full length.

@@ -59,8 +59,8 @@ namespace DeviceMessages
         fj = 6,
         ew = 7,
         fh = 8,
-        ex = 9,
-        fm = 10,
+        Camera1 = 9,
+        Camera2 = 10,
     }
 
     internal enum ExposureMode : byte
@@ -260,7 +260,7 @@ namespace DeviceMessages
     internal enum ScanState2 : byte
     {
         a = 0,
-        b = 1,
+        Paused = 1,
     }
 
     internal enum SearchResult : byte
@@ -281,17 +281,17 @@ namespace DeviceMessages
 
     internal enum TaskHandle : byte
     {
-        a = 0,
+        Tracking = 0,
         e = 1,
-        d = 2,
-        g = 3,
-        f = 4,
-        c = 5,
-        b = 6,
+        Joystick = 2,
+        TurnTo = 3,
+        Measurement = 4,
+        Scan = 5,
+        Tilt = 6,
         h = 7,
         i = 8,
-        k = 9,
-        j = 10,
+        Search = 9,
+        Panorama = 10,
         m = 11,
     }
 
@@ -315,17 +315,17 @@ namespace DeviceMessages
         Standard = 1,
     }
 
-    internal enum gc : byte
+    internal enum FwBankMagicIdDescr : byte
     {
         a = 0,
     }
 
-    internal enum gd : byte
+    internal enum FwBankCrcDescr : byte
     {
 
     }
 
-    internal enum ge : byte
+    internal enum FwBankStatusDescr : byte
     {
 
     }

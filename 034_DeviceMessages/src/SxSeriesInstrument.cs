@@ -316,12 +316,12 @@ namespace DeviceMessages
 
     internal Boolean IfCamera1Available()
     {
-      return Supports(DriverFeature.ex);
+      return Supports(DriverFeature.Camera1);
     }
 
     internal Boolean IfCamera2Available()
     {
-      return Supports(DriverFeature.fm);
+      return Supports(DriverFeature.Camera2);
     }
 
     /// <summary>
@@ -347,29 +347,29 @@ namespace DeviceMessages
       overlay.FirstFlag = false;
       overlay.SecondFlag = false;
       overlay.FourthFlag = QueryCameraSupport(response, TaskHandle.e);
-      overlay.NinthFlag = QueryCameraSupport(response, TaskHandle.d);
-      overlay.EighthFlag = QueryCameraSupport(response, TaskHandle.g);
-      overlay.SeventhFlag = QueryCameraSupport(response, TaskHandle.f);
-      overlay.FifthFlag = QueryCameraSupport(response, TaskHandle.c);
-      overlay.ThirdFlag = QueryCameraSupport(response, TaskHandle.b);
+      overlay.NinthFlag = QueryCameraSupport(response, TaskHandle.Joystick);
+      overlay.EighthFlag = QueryCameraSupport(response, TaskHandle.TurnTo);
+      overlay.SeventhFlag = QueryCameraSupport(response, TaskHandle.Measurement);
+      overlay.FifthFlag = QueryCameraSupport(response, TaskHandle.Scan);
+      overlay.ThirdFlag = QueryCameraSupport(response, TaskHandle.Tilt);
       overlay.TenthFlag = QueryCameraSupport(response, TaskHandle.h);
       overlay.EleventhFlag = QueryCameraSupport(response, TaskHandle.i);
-      overlay.ThirteenthFlag = QueryCameraSupport(response, TaskHandle.k);
-      overlay.TwelfthFlag = QueryCameraSupport(response, TaskHandle.j);
+      overlay.ThirteenthFlag = QueryCameraSupport(response, TaskHandle.Search);
+      overlay.TwelfthFlag = QueryCameraSupport(response, TaskHandle.Panorama);
       overlay.FourteenthFlag = QueryCameraSupport(response, TaskHandle.m);
 
-      // The scan state is queried only when neither task c nor task j is running; otherwise
+      // The scan state is queried only when neither the Scan nor the Panorama task is running; otherwise
       // SixthFlag keeps its default.
       if (!overlay.FifthFlag && !overlay.TwelfthFlag)
       {
         SendRequestForResponse(new GetScanStateRequest(), out GetScanStateResponse scanState);
 
-        overlay.SixthFlag = scanState.State == ScanState2.b;
+        overlay.SixthFlag = scanState.State == ScanState2.Paused;
       }
 
-      // Tracking is read only while task a runs, so FirstFlag and SecondFlag stay false otherwise.
+      // Tracking is read only while the Tracking task runs, so FirstFlag and SecondFlag stay false otherwise.
       // Both also need IsActive, and they are exclusive because each needs a different mode.
-      if (QueryCameraSupport(response, TaskHandle.a))
+      if (QueryCameraSupport(response, TaskHandle.Tracking))
       {
         SendRequestForResponse(new GetActiveTrackingRequest2(), out GetActiveTrackingResponse2 tracking);
 
