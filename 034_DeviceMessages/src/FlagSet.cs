@@ -7,29 +7,29 @@ internal class FlagSet
 {
     public bool FirstFlag;
 
-    public bool SecondFlag;
+    public bool TrackingRunning;
 
-    public bool ThirdFlag;
+    public bool TiltRunning;
 
     public bool FourthFlag;
 
-    public bool FifthFlag;
+    public bool Scanning;
 
-    public bool SixthFlag;
+    public bool ScanPaused;
 
-    public bool SeventhFlag;
+    public bool MeasurementRunning;
 
-    public bool EighthFlag;
+    public bool TurnToRunning;
 
-    public bool NinthFlag;
+    public bool JoystickRunning;
 
     public bool TenthFlag;
 
     public bool EleventhFlag;
 
-    public bool TwelfthFlag;
+    public bool PanoramaRunning;
 
-    public bool ThirteenthFlag;
+    public bool SearchRunning;
 
     public bool FourteenthFlag;
 }

@@ -33,14 +33,14 @@ namespace DeviceMessages
 
                 // This only runs when the flag is clear and the state is still the default. In
                 // that case the value passed is always false.
-                if (measurement != null && !flags.SeventhFlag && measurement.MeasurementState == default(MeasurementState))
-                    measurement.UpdateMeasurementRunning(flags.SeventhFlag);
+                if (measurement != null && !flags.MeasurementRunning && measurement.MeasurementState == default(MeasurementState))
+                    measurement.UpdateMeasurementRunning(flags.MeasurementRunning);
 
                 if (joystick != null)
-                    joystick.UpdateTurningState(flags.NinthFlag);
+                    joystick.UpdateTurningState(flags.JoystickRunning);
 
                 if (turnTo != null)
-                    turnTo.UpdateTurnToState(flags.EighthFlag);
+                    turnTo.UpdateTurnToState(flags.TurnToRunning);
 
                 // The resets must run before InjectStates so the adapter picks up the cleared
                 // states. They only run when a calibration adapter exists.
@@ -57,13 +57,13 @@ namespace DeviceMessages
                 }
 
                 if (search != null)
-                    search.SyncSearchState(flags.ThirteenthFlag);
+                    search.SyncSearchState(flags.SearchRunning);
             }
             else
             {
-                if (flags.NinthFlag)
+                if (flags.JoystickRunning)
                     this.HaltAndWait();
-                if (flags.EighthFlag)
+                if (flags.TurnToRunning)
                     this.StopMeasurement();
                 if (flags.FourthFlag)
                     this.StartMeasurement();
@@ -71,27 +71,27 @@ namespace DeviceMessages
 
             LevelTiltSensor tiltSensor = instrumentHost.GetInterfaceInternal<LevelTiltSensor>();
             if (tiltSensor != null)
-                tiltSensor.SyncStreamingState(flags.ThirdFlag);
+                tiltSensor.SyncStreamingState(flags.TiltRunning);
 
             SensorTracker tracker = instrumentHost.GetInterfaceInternal<SensorTracker>();
             if (tracker != null)
-                tracker.UpdateTrackingState(flags.SecondFlag);
+                tracker.UpdateTrackingState(flags.TrackingRunning);
 
             CloudScanner scanner = instrumentHost.GetInterfaceInternal<CloudScanner>();
             if (scanner != null)
             {
-                // If both the fifth and sixth flags are set, the scanner ends in Paused, because
+                // If both the Scanning and ScanPaused flags are set, the scanner ends in Paused, because
                 // that check comes second.
-                if (flags.FifthFlag && scanner.ScanningState != ScanState.Scanning)
+                if (flags.Scanning && scanner.ScanningState != ScanState.Scanning)
                     scanner.SetScanState(ScanState.Scanning);
 
-                if (flags.SixthFlag && scanner.ScanningState != ScanState.Paused)
+                if (flags.ScanPaused && scanner.ScanningState != ScanState.Paused)
                     scanner.SetScanState(ScanState.Paused);
 
                 // After a lost link, the scan headers are read before the interruption is
                 // reported, so data collected before the drop is kept. Without a lost link, the
                 // local state is simply reset to its default.
-                if (!flags.FifthFlag && scanner.ScanningState == ScanState.Scanning)
+                if (!flags.Scanning && scanner.ScanningState == ScanState.Scanning)
                 {
                     if (fromLinkDown)
                     {
@@ -119,10 +119,10 @@ namespace DeviceMessages
 
                 // The running state is set with the default camera value rather than a specific
                 // camera.
-                if (flags.TwelfthFlag && !panoramaRunning)
+                if (flags.PanoramaRunning && !panoramaRunning)
                     lookup.Cameras.SetPanoramaState(default(CameraInformation), PanoramaState.Running);
 
-                if (!flags.TwelfthFlag && panoramaRunning)
+                if (!flags.PanoramaRunning && panoramaRunning)
                 {
                     // As with scanning, files are retrieved before the error is reported after a
                     // lost link. Otherwise every panoramic camera is reset to the default panorama

@@ -345,36 +345,36 @@ namespace DeviceMessages
       FlagSet overlay = new FlagSet();
 
       overlay.FirstFlag = false;
-      overlay.SecondFlag = false;
+      overlay.TrackingRunning = false;
       overlay.FourthFlag = QueryCameraSupport(response, TaskHandle.e);
-      overlay.NinthFlag = QueryCameraSupport(response, TaskHandle.Joystick);
-      overlay.EighthFlag = QueryCameraSupport(response, TaskHandle.TurnTo);
-      overlay.SeventhFlag = QueryCameraSupport(response, TaskHandle.Measurement);
-      overlay.FifthFlag = QueryCameraSupport(response, TaskHandle.Scan);
-      overlay.ThirdFlag = QueryCameraSupport(response, TaskHandle.Tilt);
+      overlay.JoystickRunning = QueryCameraSupport(response, TaskHandle.Joystick);
+      overlay.TurnToRunning = QueryCameraSupport(response, TaskHandle.TurnTo);
+      overlay.MeasurementRunning = QueryCameraSupport(response, TaskHandle.Measurement);
+      overlay.Scanning = QueryCameraSupport(response, TaskHandle.Scan);
+      overlay.TiltRunning = QueryCameraSupport(response, TaskHandle.Tilt);
       overlay.TenthFlag = QueryCameraSupport(response, TaskHandle.h);
       overlay.EleventhFlag = QueryCameraSupport(response, TaskHandle.i);
-      overlay.ThirteenthFlag = QueryCameraSupport(response, TaskHandle.Search);
-      overlay.TwelfthFlag = QueryCameraSupport(response, TaskHandle.Panorama);
+      overlay.SearchRunning = QueryCameraSupport(response, TaskHandle.Search);
+      overlay.PanoramaRunning = QueryCameraSupport(response, TaskHandle.Panorama);
       overlay.FourteenthFlag = QueryCameraSupport(response, TaskHandle.m);
 
       // The scan state is queried only when neither the Scan nor the Panorama task is running; otherwise
-      // SixthFlag keeps its default.
-      if (!overlay.FifthFlag && !overlay.TwelfthFlag)
+      // ScanPaused keeps its default.
+      if (!overlay.Scanning && !overlay.PanoramaRunning)
       {
         SendRequestForResponse(new GetScanStateRequest(), out GetScanStateResponse scanState);
 
-        overlay.SixthFlag = scanState.State == ScanState2.Paused;
+        overlay.ScanPaused = scanState.State == ScanState2.Paused;
       }
 
-      // Tracking is read only while the Tracking task runs, so FirstFlag and SecondFlag stay false otherwise.
+      // Tracking is read only while the Tracking task runs, so FirstFlag and TrackingRunning stay false otherwise.
       // Both also need IsActive, and they are exclusive because each needs a different mode.
       if (QueryCameraSupport(response, TaskHandle.Tracking))
       {
         SendRequestForResponse(new GetActiveTrackingRequest2(), out GetActiveTrackingResponse2 tracking);
 
         overlay.FirstFlag = (bool) tracking.IsActive && tracking.Mode == TrackingMode2.a;
-        overlay.SecondFlag = (bool) tracking.IsActive && tracking.Mode == TrackingMode2.c;
+        overlay.TrackingRunning = (bool) tracking.IsActive && tracking.Mode == TrackingMode2.c;
       }
 
       return overlay;
