@@ -27,7 +27,7 @@ namespace App.Scanning
 
         private const int MaxPointsPerPacket = 10000;
         private const double TargetPointsPerSecond = 40000;
-        private const double TwoPie = Math.PI * 2;
+        private const double TwoPi = Math.PI * 2;
 
         #endregion
 
@@ -36,10 +36,10 @@ namespace App.Scanning
         private readonly MockSensor _sensor;
         private readonly AutoResetEvent _threadEvent = new AutoResetEvent(false);
         private readonly Stopwatch _timer;
-        private double _a1;
-        private double _a2;
-        private double _b1;
-        private double _b2;
+        private double _maxHorizontalAngle;
+        private double _minVerticalAngle;
+        private double _minHorizontalAngle;
+        private double _maxVerticalAngle;
         private double _incH;
         private double _incV;
         private double _objectDistance = 150.0;
@@ -316,12 +316,12 @@ namespace App.Scanning
 
         private void ResetParameters()
         {
-            _b1 = 0;
+            _minHorizontalAngle = 0;
             _incH = 0;
-            _a1 = 0;
-            _a2 = 0;
+            _maxHorizontalAngle = 0;
+            _minVerticalAngle = 0;
             _incV = 0;
-            _b2 = 0;
+            _maxVerticalAngle = 0;
             _pointFormatType = PointFormatType.Default;
             _scanFrameType = default(FrameType);
             _totalExpectedPoints = 0;
@@ -339,14 +339,14 @@ namespace App.Scanning
                 throw new ArgumentOutOfRangeException("scanParameter", "Invalid scan frame.");
             }
 
-            _b1 = Math.Min(range.UpperLeftCorner.HorizontalAngle, range.LowerRightCorner.HorizontalAngle);
-            _b2 = Math.Max(range.UpperLeftCorner.VerticalAngle, range.LowerRightCorner.VerticalAngle);
+            _minHorizontalAngle = Math.Min(range.UpperLeftCorner.HorizontalAngle, range.LowerRightCorner.HorizontalAngle);
+            _maxVerticalAngle = Math.Max(range.UpperLeftCorner.VerticalAngle, range.LowerRightCorner.VerticalAngle);
 
-            _a1 = Math.Max(range.UpperLeftCorner.HorizontalAngle, range.LowerRightCorner.HorizontalAngle);
-            _a2 = Math.Min(range.UpperLeftCorner.VerticalAngle, range.LowerRightCorner.VerticalAngle);
+            _maxHorizontalAngle = Math.Max(range.UpperLeftCorner.HorizontalAngle, range.LowerRightCorner.HorizontalAngle);
+            _minVerticalAngle = Math.Min(range.UpperLeftCorner.VerticalAngle, range.LowerRightCorner.VerticalAngle);
 
             // The check allows a span up to a full turn (2π), although the message mentions pi.
-            if (_a1 - _b1 > TwoPie)
+            if (_maxHorizontalAngle - _minHorizontalAngle > TwoPi)
             {
                 throw new ArgumentOutOfRangeException("scanParameter", "Horizontal span bigger than pi.");
             }
@@ -357,9 +357,9 @@ namespace App.Scanning
             // and 5 rad give a sweep from 5 to 1+2π ≈ 7.28.
             if (_scanFrameType == FrameType.Long)
             {
-                var tempDouble = _b1;
-                _b1 = _a1;
-                _a1 = tempDouble + TwoPie;
+                var tempDouble = _minHorizontalAngle;
+                _minHorizontalAngle = _maxHorizontalAngle;
+                _maxHorizontalAngle = tempDouble + TwoPi;
             }
 
             _incH = 0;
@@ -406,7 +406,7 @@ namespace App.Scanning
 
             // The truncated column count times the truncated row count matches how many points the
             // loops generate.
-            _totalExpectedPoints = (int)((_a1 - _b1) / _incH) * (int)((_b2 - _a2) / _incV);
+            _totalExpectedPoints = (int)((_maxHorizontalAngle - _minHorizontalAngle) / _incH) * (int)((_maxVerticalAngle - _minVerticalAngle) / _incV);
             _estimateTaskTime = TimeSpan.FromSeconds(_totalExpectedPoints / TargetPointsPerSecond);
         }
 
@@ -434,12 +434,12 @@ namespace App.Scanning
 
             var pointDone = 0;
 
-            // The outer loop walks horizontal angles from _b1 up to _a1 and the inner loop walks
-            // vertical angles from _a2 up to _b2. Each step is one increment, and the last whole
+            // The outer loop walks horizontal angles from _minHorizontalAngle up to _maxHorizontalAngle and the inner loop walks
+            // vertical angles from _minVerticalAngle up to _maxVerticalAngle. Each step is one increment, and the last whole
             // increment ends at or before the upper bound.
-            for (var i = _b1; i <= _a1 - _incH; i += _incH)
+            for (var i = _minHorizontalAngle; i <= _maxHorizontalAngle - _incH; i += _incH)
             {
-                for (var j = _a2; j <= _b2 - _incV; j += _incV)
+                for (var j = _minVerticalAngle; j <= _maxVerticalAngle - _incV; j += _incV)
                 {
                     var intensity = (byte)(i * j * 1000 % 255);
                     var d = _objectDistance * Math.Sin(j);
@@ -493,10 +493,10 @@ namespace App.Scanning
                     if (suspendRequested)
                     {
                         // Resuming continues from this horizontal angle, so the vertical column
-                        // that was cut short is scanned again from _a2 on resume.
+                        // that was cut short is scanned again from _minVerticalAngle on resume.
                         // _pointDonePreviously keeps counting, so the progress fraction can go
                         // past 1, and it is then clamped.
-                        _b1 = i;
+                        _minHorizontalAngle = i;
 
                         _timer.Stop();
 
