@@ -28,10 +28,10 @@ namespace Brimeto.Brasatec.Driver.MockBase
         private double _hAngleStep;
         private double _vAngleStep;
         
-        private bool __isBusy;
+        private bool _isBusy;
 
-        private EventHandler __instrumentTimerTicks;
-        private EventHandler<TiltChangedEventArgs> __tiltChanged;
+        private EventHandler _instrumentTimerTicks;
+        private EventHandler<TiltChangedEventArgs> _tiltChanged;
 
         /// <summary>
         /// Initializes the simulator with randomized idle angles, distance and tilt offsets
@@ -68,26 +68,26 @@ namespace Brimeto.Brasatec.Driver.MockBase
             add
             {
                 EventHandler prevHandler;
-                EventHandler currHandler = __instrumentTimerTicks;
+                EventHandler currHandler = _instrumentTimerTicks;
                 do
                 {
                     prevHandler = currHandler;
                     EventHandler newHandler = (EventHandler)Delegate.Combine(prevHandler, value);
                     // The loop compares references with casts to object because delegate equality
                     // compares invocation lists, not identity.
-                    currHandler = System.Threading.Interlocked.CompareExchange(ref __instrumentTimerTicks, newHandler, prevHandler);
+                    currHandler = System.Threading.Interlocked.CompareExchange(ref _instrumentTimerTicks, newHandler, prevHandler);
                 }
                 while ((object)currHandler != (object)prevHandler);
             }
             remove
             {
                 EventHandler prevHandler;
-                EventHandler currHandler = __instrumentTimerTicks;
+                EventHandler currHandler = _instrumentTimerTicks;
                 do
                 {
                     prevHandler = currHandler;
                     EventHandler newHandler = (EventHandler)Delegate.Remove(prevHandler, value);
-                    currHandler = System.Threading.Interlocked.CompareExchange(ref __instrumentTimerTicks, newHandler, prevHandler);
+                    currHandler = System.Threading.Interlocked.CompareExchange(ref _instrumentTimerTicks, newHandler, prevHandler);
                 }
                 while ((object)currHandler != (object)prevHandler);
             }
@@ -105,7 +105,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
         /// <summary><c>true</c> when the mock simulator is busy performing work; otherwise, <c>false</c>.</summary>
         public bool IsBusy
         {
-            get { return __isBusy; }
+            get { return _isBusy; }
             // The event is signalled before the flag is stored, so a waiter can wake while IsBusy
             // still reads true.
             set
@@ -117,7 +117,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
                     isBusyEnabledEvent.Set();
                 }
 
-                __isBusy = value;
+                _isBusy = value;
             }
         }
 
@@ -128,24 +128,24 @@ namespace Brimeto.Brasatec.Driver.MockBase
             add
             {
                 EventHandler<TiltChangedEventArgs> prevHandler;
-                EventHandler<TiltChangedEventArgs> currHandler = __tiltChanged;
+                EventHandler<TiltChangedEventArgs> currHandler = _tiltChanged;
                 do
                 {
                     prevHandler = currHandler;
                     EventHandler<TiltChangedEventArgs> newHandler = (EventHandler<TiltChangedEventArgs>)Delegate.Combine(prevHandler, value);
-                    currHandler = System.Threading.Interlocked.CompareExchange(ref __tiltChanged, newHandler, prevHandler);
+                    currHandler = System.Threading.Interlocked.CompareExchange(ref _tiltChanged, newHandler, prevHandler);
                 }
                 while ((object)currHandler != (object)prevHandler);
             }
             remove
             {
                 EventHandler<TiltChangedEventArgs> prevHandler;
-                EventHandler<TiltChangedEventArgs> currHandler = __tiltChanged;
+                EventHandler<TiltChangedEventArgs> currHandler = _tiltChanged;
                 do
                 {
                     prevHandler = currHandler;
                     EventHandler<TiltChangedEventArgs> newHandler = (EventHandler<TiltChangedEventArgs>)Delegate.Remove(prevHandler, value);
-                    currHandler = System.Threading.Interlocked.CompareExchange(ref __tiltChanged, newHandler, prevHandler);
+                    currHandler = System.Threading.Interlocked.CompareExchange(ref _tiltChanged, newHandler, prevHandler);
                 }
                 while ((object)currHandler != (object)prevHandler);
             }
@@ -510,7 +510,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
         protected virtual void OnInstrumentTimerTicks()
         {
             // raise the event for the main application to receive
-            EventHandler handle = __instrumentTimerTicks;
+            EventHandler handle = _instrumentTimerTicks;
             // The handler is copied to a local first, so a concurrent unsubscribe cannot turn it
             // null between the check and the call.
             if (handle != null) { handle(this, EventArgs.Empty); }
@@ -520,7 +520,7 @@ namespace Brimeto.Brasatec.Driver.MockBase
 
 
             // Raise Randomize the Tilt no more than 0.0001 Degrees
-            EventHandler<TiltChangedEventArgs> tiltHandle = __tiltChanged;
+            EventHandler<TiltChangedEventArgs> tiltHandle = _tiltChanged;
             if (tiltHandle != null)
                 tiltHandle(this, new TiltChangedEventArgs(GetTilt()));
         }

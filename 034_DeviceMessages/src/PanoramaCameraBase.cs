@@ -25,14 +25,14 @@ namespace DeviceMessages
 		protected PanoramaCameraBase(InstrumentSensor sensor, CameraInformation cameraId, IEnumerable<PanoramaResolution> resolutions)
 			: base(sensor, cameraId)
 		{
-			PanoramaResolution[] resolutions2 = resolutions as PanoramaResolution[] ?? resolutions.ToArray();
+			PanoramaResolution[] resolutionArray = resolutions as PanoramaResolution[] ?? resolutions.ToArray();
 			// An array is used as is; any other sequence is copied into a new array.
 			// A virtual camera from an image strip (non-EVX sensor with
 			// at least one resolution) gets no panorama object.
-			_isVirtualCameraFromImageStrip = (!sensor.Instrument.IsSensorEVX() && Enumerable.Any(resolutions2));
+			_isVirtualCameraFromImageStrip = (!sensor.Instrument.IsSensorEVX() && Enumerable.Any(resolutionArray));
 			if (!_isVirtualCameraFromImageStrip)
 			{
-				_panorama = new PanoramaCapture(sensor, this, resolutions2);
+				_panorama = new PanoramaCapture(sensor, this, resolutionArray);
 			}
 		}
 

@@ -107,7 +107,7 @@ namespace Brimeto.Brasatec.Components.Controller
             ManualResetEvent _waitForReadThread = new ManualResetEvent(false);
             void ReadThread()
             {
-                Byte[] bytesreceived = new Byte[1024];
+                Byte[] receiveBuffer = new Byte[1024];
                 while(_connected)
                 {
                     try
@@ -120,12 +120,12 @@ namespace Brimeto.Brasatec.Components.Controller
                         // With no bytes waiting, the loop polls again without blocking.
                         if (available != 0)
                         {
-                            int bytesRead = _tcpClient.Client.Receive(bytesreceived, 0, available, SocketFlags.None);
+                            int bytesRead = _tcpClient.Client.Receive(receiveBuffer, 0, available, SocketFlags.None);
                             // Forwards data only while the survey is still collecting base data.
                             // Any other state ends the loop.
                             if(RtkSurvey.SurveyState == SurveyState.CollectingBaseData)
                             {
-                                LinkParameter.InputCorrectionData(bytesreceived, (uint)bytesRead);
+                                LinkParameter.InputCorrectionData(receiveBuffer, (uint)bytesRead);
                             }
                             else
                             {
