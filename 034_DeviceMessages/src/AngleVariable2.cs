@@ -82,7 +82,7 @@ namespace DeviceMessages
 			if (obj.GetType() == typeof(AngleVariable2))
 			{
 				AngleVariable2 other = (AngleVariable2)obj;
-				if (!((object)this.angle).Equals((object)other.angle))
+				if (!this.angle.Equals((object)other.angle))
 				{
 					return false;
 				}

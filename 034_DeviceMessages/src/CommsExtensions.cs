@@ -80,7 +80,7 @@ namespace DeviceMessages
         {
             // Zero is returned as the default timeout for every message here; what zero means is
             // decided by the caller.
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -209,7 +209,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -306,7 +306,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -393,7 +393,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -495,7 +495,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -610,7 +610,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -703,7 +703,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -785,7 +785,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 
@@ -883,7 +883,7 @@ namespace DeviceMessages
 
         public override TU16 DefaultTimeOut
         {
-            get { return (TU16)(ushort)0; }
+            get { return (TU16)0; }
         }
 
 

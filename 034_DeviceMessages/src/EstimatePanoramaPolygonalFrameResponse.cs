@@ -38,7 +38,7 @@ namespace DeviceMessages
         public override byte Func_InterfaceId =>
             0x31;
         public override TU16 DefaultTimeOut =>
-            (TU16)(ushort)0;
+            (TU16)0;
         public CaptureProgressValue Estimation
         {
             get => 

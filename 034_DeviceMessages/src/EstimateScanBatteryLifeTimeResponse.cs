@@ -78,7 +78,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return (TU16)(ushort)0;
+				return (TU16)0;
 			}
 		}
 

@@ -111,7 +111,7 @@ namespace DeviceMessages
 			get
 			{
 				// Timeout 5, matching the scan start command.
-				return (TU16)(ushort)5;
+				return (TU16)5;
 			}
 		}
 

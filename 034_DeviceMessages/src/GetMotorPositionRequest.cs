@@ -56,7 +56,7 @@ namespace DeviceMessages
     {
       get
       {
-        return (TU16)(ushort)2;
+        return (TU16)2;
       }
     }
     #endregion

@@ -58,7 +58,7 @@ namespace DeviceMessages
     {
       get
       {
-        return (TU16)(ushort)10;
+        return (TU16)10;
       }
     }
     #endregion

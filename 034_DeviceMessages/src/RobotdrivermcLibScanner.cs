@@ -633,11 +633,11 @@ namespace DeviceMessages
             ColoredPoint other = (ColoredPoint)obj;
             // Both sub-objects are compared through their own Equals overrides, so two points are
             // equal only when all three coordinates and all three colour channels match.
-            if (!((object)this.location).Equals((object)other.location))
+            if (!this.location.Equals((object)other.location))
             {
                 return false;
             }
-            if (!((object)this.color).Equals((object)other.color))
+            if (!this.color.Equals((object)other.color))
             {
                 return false;
             }

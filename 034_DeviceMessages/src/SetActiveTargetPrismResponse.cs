@@ -47,7 +47,7 @@ namespace DeviceMessages {
     /// </summary>
     public override TU16 DefaultTimeOut {
       get {
-        return (TU16)(ushort)(5);
+        return (TU16)5;
       }
     }
 

@@ -119,7 +119,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return (TU16)(ushort)5;
+				return (TU16)5;
 			}
 		}
 

@@ -80,7 +80,7 @@ namespace DeviceMessages
 			get
 			{
 				// Uses the same timeout of 5 as the request for this command.
-				return (TU16)(ushort)5;
+				return (TU16)5;
 			}
 		}
 

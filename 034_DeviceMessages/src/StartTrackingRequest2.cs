@@ -83,7 +83,7 @@ namespace DeviceMessages {
     /// </summary>
     public override TU16 DefaultTimeOut {
       get {
-        return (TU16)(ushort)(0);
+        return (TU16)0;
       }
     }
 

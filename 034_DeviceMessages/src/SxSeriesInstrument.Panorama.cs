@@ -75,7 +75,7 @@ namespace DeviceMessages
             commandCaptureParameters.Brightness = (TS16)(short)((short)commandCaptureParameters.Brightness * 2);
 
             ICaptureParameterSharpness sharpness = captureParameters.OfType<ICaptureParameterSharpness>().SingleOrDefault();
-            commandCaptureParameters.Sharpness = sharpness == null ? (TU16)(ushort)0 : (TU16)(ushort)sharpness.SharpnessModifier;
+            commandCaptureParameters.Sharpness = sharpness == null ? (TU16)0 : (TU16)(ushort)sharpness.SharpnessModifier;
 
             ICaptureParameterWhiteBalance whiteBalance = captureParameters.OfType<ICaptureParameterWhiteBalance>().SingleOrDefault();
             // A missing white balance parameter falls back to automatic.

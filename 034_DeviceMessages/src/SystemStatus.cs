@@ -118,19 +118,19 @@ namespace DeviceMessages
 			if (obj.GetType() == typeof(SystemStatus))
 			{
 				SystemStatus other = (SystemStatus)obj;
-				if (!((object)this.time).Equals((object)other.time))
+				if (!this.time.Equals((object)other.time))
 				{
 					return false;
 				}
-				if (!((object)this.cpuLoad).Equals((object)other.cpuLoad))
+				if (!this.cpuLoad.Equals((object)other.cpuLoad))
 				{
 					return false;
 				}
-				if (!((object)this.usedMemory).Equals((object)other.usedMemory))
+				if (!this.usedMemory.Equals((object)other.usedMemory))
 				{
 					return false;
 				}
-				if (!((object)this.totalMemory).Equals((object)other.totalMemory))
+				if (!this.totalMemory.Equals((object)other.totalMemory))
 				{
 					return false;
 				}

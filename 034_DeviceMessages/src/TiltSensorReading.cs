@@ -197,15 +197,15 @@ namespace DeviceMessages
 			if (obj.GetType() == typeof(TiltSensorReading))
 			{
 				TiltSensorReading other = (TiltSensorReading)obj;
-				if (!((object)this.rawX).Equals((object)other.rawX))
+				if (!this.rawX.Equals((object)other.rawX))
 				{
 					return false;
 				}
-				if (!((object)this.rawY).Equals((object)other.rawY))
+				if (!this.rawY.Equals((object)other.rawY))
 				{
 					return false;
 				}
-				if (!((object)this.calculatedTilt).Equals((object)other.calculatedTilt))
+				if (!this.calculatedTilt.Equals((object)other.calculatedTilt))
 				{
 					return false;
 				}
@@ -217,19 +217,19 @@ namespace DeviceMessages
 				{
 					return false;
 				}
-				if (!((object)this.planeTrunnion).Equals((object)other.planeTrunnion))
+				if (!this.planeTrunnion.Equals((object)other.planeTrunnion))
 				{
 					return false;
 				}
-				if (!((object)this.planeSighting).Equals((object)other.planeSighting))
+				if (!this.planeSighting.Equals((object)other.planeSighting))
 				{
 					return false;
 				}
-				if (!((object)this.trunnion).Equals((object)other.trunnion))
+				if (!this.trunnion.Equals((object)other.trunnion))
 				{
 					return false;
 				}
-				if (!((object)this.sighting).Equals((object)other.sighting))
+				if (!this.sighting.Equals((object)other.sighting))
 				{
 					return false;
 				}

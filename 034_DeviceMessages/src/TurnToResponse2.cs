@@ -47,7 +47,7 @@ namespace DeviceMessages {
 
     public override TU16 DefaultTimeOut {
       get {
-        return (TU16)(ushort)(0);
+        return (TU16)0;
       }
     }
 
