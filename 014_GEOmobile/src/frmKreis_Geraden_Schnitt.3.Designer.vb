@@ -1,4 +1,0 @@
-Partial Class frmKreis_Geraden_Schnitt
-    Inherits MideVo_Controls.Form
-
-End Class
