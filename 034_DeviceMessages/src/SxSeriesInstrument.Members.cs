@@ -76,22 +76,22 @@ namespace DeviceMessages
 
         // The vertical angle limits of a turn: face 1 from the zenith to its position limit, face 2
         // from its position limit to a full circle (InstrumentLimitsResponse, read by GetCapabilities).
-        internal double ah
+        internal double MinLimitVerticalAngle
         {
             get { return 0.0; }
         }
 
-        internal double ag
+        internal double MaxLimitVerticalAngle
         {
             get { return distanceMeter.Value02; }
         }
 
-        internal double aj
+        internal double MinLimitVerticalAngleF2
         {
             get { return distanceMeter.Value03; }
         }
 
-        internal double ai
+        internal double MaxLimitVerticalAngleF2
         {
             get { return 2.0 * Math.PI; }
         }
@@ -155,17 +155,17 @@ namespace DeviceMessages
         }
 
         // Turning (servo).
-        internal void n()
+        internal void StopTurning()
         {
             Halt();
         }
 
-        internal void by(SphericalAngles angles)
+        internal void TurnTo(SphericalAngles angles)
         {
             SetSphericalAngles(angles);
         }
 
-        internal void bz(double verticalAngle)
+        internal void TurnToVerticalAngle(double verticalAngle)
         {
             SetVerticalAngle(verticalAngle);
         }
@@ -173,7 +173,7 @@ namespace DeviceMessages
         /// <summary>
         /// Turns to the horizontal angle, keeping the current vertical angle.
         /// </summary>
-        internal void ca(double horizontalAngle)
+        internal void TurnToHorizontalAngle(double horizontalAngle)
         {
             AngularPosition current = GetLatestAngleData();
             SetSphericalAngles(new SphericalAngles(horizontalAngle, (double)current.VerticalAngle));

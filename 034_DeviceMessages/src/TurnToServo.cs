@@ -63,7 +63,7 @@ namespace DeviceMessages
     {
       // The connection check runs before the cancel is sent to the instrument.
       this.sensor.CheckConnected();
-      this.sensor.Instrument.n();
+      this.sensor.Instrument.StopTurning();
     }
 
     private void DoTurnTo(ITurnToParameter parameter)
@@ -77,13 +77,13 @@ namespace DeviceMessages
         switch (parameter.Type)
         {
           case TurnToParameterType.Angle:
-            this.sensor.Instrument.by(((ITurnToParameterAngle) parameter).Angles);
+            this.sensor.Instrument.TurnTo(((ITurnToParameterAngle) parameter).Angles);
             break;
           case TurnToParameterType.HorizontalAngle:
-            this.sensor.Instrument.ca(((ITurnToParameterHorizontalAngle) parameter).HorizontalAngle);
+            this.sensor.Instrument.TurnToHorizontalAngle(((ITurnToParameterHorizontalAngle) parameter).HorizontalAngle);
             break;
           case TurnToParameterType.VerticalAngle:
-            this.sensor.Instrument.bz(((ITurnToParameterVerticalAngle) parameter).VerticalAngle);
+            this.sensor.Instrument.TurnToVerticalAngle(((ITurnToParameterVerticalAngle) parameter).VerticalAngle);
             break;
           default:
             throw new ArgumentException("Unsupported ITurnToParameter.", "parameter");
@@ -128,11 +128,11 @@ namespace DeviceMessages
         case TurnToParameterType.Angle:
           // Angle and vertical-angle parameters take the instrument's four angle limits, read at
           // creation; a horizontal-angle parameter takes none.
-          return new TurnToParameterAngle(this.sensor.Instrument.ah, this.sensor.Instrument.ag, this.sensor.Instrument.aj, this.sensor.Instrument.ai);
+          return new TurnToParameterAngle(this.sensor.Instrument.MinLimitVerticalAngle, this.sensor.Instrument.MaxLimitVerticalAngle, this.sensor.Instrument.MinLimitVerticalAngleF2, this.sensor.Instrument.MaxLimitVerticalAngleF2);
         case TurnToParameterType.HorizontalAngle:
           return new TurnToParameterHorizontalAngle();
         case TurnToParameterType.VerticalAngle:
-          return new TurnToParameterVerticalAngle(this.sensor.Instrument.ah, this.sensor.Instrument.ag, this.sensor.Instrument.aj, this.sensor.Instrument.ai);
+          return new TurnToParameterVerticalAngle(this.sensor.Instrument.MinLimitVerticalAngle, this.sensor.Instrument.MaxLimitVerticalAngle, this.sensor.Instrument.MinLimitVerticalAngleF2, this.sensor.Instrument.MaxLimitVerticalAngleF2);
         default:
           throw new ArgumentException("Unknown parameter type.", "turnToParameterType");
       }
