@@ -57,9 +57,9 @@ namespace DeviceMessages
                 case MeasurementParameterType.Distance:
                     // The first value comes from the instrument. The last two are passed as 0.0001
                     // and 0.1.
-                    return new MeasurementParameterDistancePrecision(_sensor.Instrument.dd(), 0.0001, 0.1);
+                    return new MeasurementParameterDistancePrecision(_sensor.Instrument.GetLastStdDevDistance(), 0.0001, 0.1);
                 case MeasurementParameterType.Directions:
-                    return new MeasurementParameterDirectionalPrecision(_sensor.Instrument.de(), 0d, 0.1);
+                    return new MeasurementParameterDirectionalPrecision(_sensor.Instrument.GetLastStdDevDirection(), 0d, 0.1);
                 default:
                     throw new ArgumentException("Unsupported measurement parameter type.", "measurementParameterType");
             }
@@ -73,7 +73,7 @@ namespace DeviceMessages
             // The state is set before the instrument call so that Measure, on return, sees
             // Canceled and throws instead of returning a result.
             MeasurementState = MeasurementState.Canceled;
-            _sensor.Instrument.o();
+            _sensor.Instrument.CancelMeasurement();
         }
 
         public override IObservationContainer Measure(MeasurementSettings measurementSettings)
@@ -122,7 +122,7 @@ namespace DeviceMessages
                 // Marked Active only after all checks pass, so a rejected request never leaves the
                 // state Active.
                 MeasurementState = MeasurementState.Active;
-                var result = _sensor.Instrument.dg(measurementSettings.MeasurementType ==
+                var result = _sensor.Instrument.Measure(measurementSettings.MeasurementType ==
                     MeasurementType.Prism, distanceSD, directionSD);
 
                 // A cancel that arrives during the instrument call turns whatever result it

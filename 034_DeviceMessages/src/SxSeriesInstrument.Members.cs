@@ -180,24 +180,24 @@ namespace DeviceMessages
         }
 
         // Measuring.
-        internal IObservationContainer dg(bool prism, double stdDevDistance, double stdDevDirection)
+        internal IObservationContainer Measure(bool prism, double stdDevDistance, double stdDevDirection)
         {
             // The target (prism or direct reflex) is set on the instrument beforehand; a measurement
             // always takes angles and the distance to it.
             return MeasureObservations(true, stdDevDistance, stdDevDirection);
         }
 
-        internal double dd()
+        internal double GetLastStdDevDistance()
         {
             return GetStdDevDistance();
         }
 
-        internal double de()
+        internal double GetLastStdDevDirection()
         {
             return GetStdDevDirection();
         }
 
-        internal void o()
+        internal void CancelMeasurement()
         {
             ResetInstrument2();
         }
