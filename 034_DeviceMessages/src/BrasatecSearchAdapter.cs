@@ -172,7 +172,7 @@ namespace DeviceMessages
         /// <summary>
         /// Reconciles the instrument with the adapter state: if the instrument reports a running
         /// search while the state is Established, it sends the cancel command; if it reports none
-        /// while the state is Active, it sends db.
+        /// while the state is Active, it calls SendStopSearch.
         /// </summary>
         public void SyncSearchState(bool searchRunning)
         {
@@ -191,7 +191,7 @@ namespace DeviceMessages
                     {
                         if (this.SearchState == SearchState.Active)
                         {
-                            this.sensor.Instrument.db();
+                            this.sensor.Instrument.SendStopSearch();
                         }
                     }
                 }

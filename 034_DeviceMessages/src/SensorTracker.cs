@@ -53,7 +53,7 @@ namespace DeviceMessages
 			{
 				if (((ILaserPointerAdvancedTarget)target).OperationMode != LaserPointerOperationMode.PointOnly)
 				{
-					instrumentSensor.Instrument.cn(target);
+					instrumentSensor.Instrument.ReapplyTarget(target);
 				}
 			}
 		}
@@ -75,12 +75,12 @@ namespace DeviceMessages
 
 			// Any running tracking is stopped first, so a new start always begins from a stopped
 			// instrument.
-			instrumentSensor.Instrument.dw();
+			instrumentSensor.Instrument.EndTracking();
 			instrumentSensor.CommandBegin("StartTracking");
 			try
 			{
 				TrackingState = TrackingState.Starting;
-				instrumentSensor.Instrument.du(ToOutputRate(speed));
+				instrumentSensor.Instrument.BeginTracking(ToOutputRate(speed));
 				// The laser pointer is reapplied after the rate change, and also after stopping,
 				// except in PointOnly mode.
 				ApplyLaserPointerMode();
@@ -119,7 +119,7 @@ namespace DeviceMessages
 			try
 			{
 				TrackingState = TrackingState.Stopping;
-				instrumentSensor.Instrument.dw();
+				instrumentSensor.Instrument.EndTracking();
 				ApplyLaserPointerMode();
 				TrackingState = TrackingState.Stopped;
 			}
@@ -131,7 +131,7 @@ namespace DeviceMessages
 				((SensorBase)instrumentSensor).LogAndThrowException(Logger.GetMethodName("StopTracking"), ex, "", "");
 			}
 
-			instrumentSensor.Instrument.dt();
+			instrumentSensor.Instrument.ReleaseTracking();
 		}
 
 		internal void UpdateTrackingState(bool tracking)

@@ -218,28 +218,28 @@ namespace DeviceMessages
             Stop();
         }
 
-        internal void db()
+        internal void SendStopSearch()
         {
             Stop();
         }
 
         // Tracking.
-        internal void du(OutputRate rate)
+        internal void BeginTracking(OutputRate rate)
         {
             StartTrackingAtRate(rate);
         }
 
-        internal void dw()
+        internal void EndTracking()
         {
             StopTracking();
         }
 
-        internal void dt()
+        internal void ReleaseTracking()
         {
             SignalReset();
         }
 
-        internal void cn(ITarget target)
+        internal void ReapplyTarget(ITarget target)
         {
             ApplyTarget(target);
         }
