@@ -22,7 +22,7 @@ namespace DeviceMessages
             {
                 // Throws if the sensor is not connected, before the instrument value is read.
                 _sensor.CheckConnected();
-                return _sensor.Instrument.b_;
+                return _sensor.Instrument.CarrierWaveLength;
             }
         }
 
@@ -31,7 +31,7 @@ namespace DeviceMessages
             get
             {
                 _sensor.CheckConnected();
-                return _sensor.Instrument.c_;
+                return _sensor.Instrument.GroupRefractionIndex;
             }
         }
     }

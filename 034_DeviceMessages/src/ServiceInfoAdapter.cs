@@ -17,7 +17,7 @@ namespace DeviceMessages
 
         /// <summary>
         /// Lazy iterator: the connection is checked on first enumeration, and the next service date
-        /// is included only when p() returns true.
+        /// is included only when HasServiceDate() returns true.
         /// </summary>
         protected override IEnumerable<IServiceInfo> ServiceInfos
         {
@@ -25,12 +25,12 @@ namespace DeviceMessages
             {
                 {
                     this.sensor.CheckConnected();
-                    if (this.sensor.Instrument.p())
+                    if (this.sensor.Instrument.HasServiceDate())
                     {
                         NextServiceDateInfo nextServiceDateInfo;
                         nextServiceDateInfo = new NextServiceDateInfo();
                         {
-                            nextServiceDateInfo.Value = this.sensor.Instrument.q();
+                            nextServiceDateInfo.Value = this.sensor.Instrument.GetNextServiceDate();
                             yield return nextServiceDateInfo;
                         }
                     }
@@ -39,7 +39,7 @@ namespace DeviceMessages
                     ServiceRequiredInfo serviceRequiredInfo;
                     serviceRequiredInfo = new ServiceRequiredInfo();
                     {
-                        serviceRequiredInfo.Value = this.sensor.Instrument.r();
+                        serviceRequiredInfo.Value = this.sensor.Instrument.IsServiceDue();
                         yield return serviceRequiredInfo;
                     }
                 }

@@ -58,7 +58,7 @@ namespace DeviceMessages
                     // The cached state is updated before the instrument call, so if the instrument
                     // call throws, GetStatusLightConfiguration still reports the new state.
                     currentLightState = configuration.LightState;
-                    instrumentSensor.Instrument.fk(configuration.LightState);
+                    instrumentSensor.Instrument.SetStatusLightState(configuration.LightState);
                 }
             }
             catch (Exception ex)

@@ -245,18 +245,18 @@ namespace DeviceMessages
         }
 
         // Status light.
-        internal void fk(Brimeto.Brasatec.Interfaces.StatusLight.StatusLightState state)
+        internal void SetStatusLightState(Brimeto.Brasatec.Interfaces.StatusLight.StatusLightState state)
         {
             SetStatusLight(state);
         }
 
         // Service information.
-        internal bool p()
+        internal bool HasServiceDate()
         {
             return Connection.SensorServiceDate != null;
         }
 
-        internal DateTime q()
+        internal DateTime GetNextServiceDate()
         {
             return GetSensorServiceTime();
         }
@@ -264,13 +264,13 @@ namespace DeviceMessages
         /// <summary>
         /// A service is due once the next service date has passed.
         /// </summary>
-        internal bool r()
+        internal bool IsServiceDue()
         {
-            return p() && GetSensorServiceTime() <= DateTime.UtcNow;
+            return HasServiceDate() && GetSensorServiceTime() <= DateTime.UtcNow;
         }
 
         // EDM carrier (PPM correction).
-        internal double b_
+        internal double CarrierWaveLength
         {
             get
             {
@@ -280,7 +280,7 @@ namespace DeviceMessages
             }
         }
 
-        internal double c_
+        internal double GroupRefractionIndex
         {
             get
             {
