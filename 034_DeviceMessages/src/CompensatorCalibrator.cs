@@ -19,7 +19,7 @@ namespace DeviceMessages {
             // The only step is automatic: it asks the instrument to take a measurement, and
             // canceling calls the instrument's cancel action.
             var step = new CalibrationStepAutomatic(AutomaticAction.MeasurementTake, this.TakeMeasurement);
-            step.SetCancelAction(this.sensor.Instrument.af);
+            step.SetCancelAction(this.sensor.Instrument.StopTiltCalibration);
             base.Step1Calibrate = step;
             this.runner = new CalibrationRunner(this.OnCalibrationStepChanged, new ICalibrationStep[] {this.Step1Calibrate});
         }
@@ -109,7 +109,7 @@ namespace DeviceMessages {
         }
 
         private void TakeMeasurement(IEnumerable<ICalibrationParameter> p) {
-            sensor.Instrument.ae();
+            sensor.Instrument.CalibrateTiltOffset();
         }
     }
 }

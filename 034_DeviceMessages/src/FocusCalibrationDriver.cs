@@ -41,10 +41,10 @@ namespace DeviceMessages {
 			});
 		}
 		/// <summary>
-		/// The value comes from the instrument through bl; no scaling is applied here.
+		/// The value comes from the instrument through CalculateLaserFocusOffset; no scaling is applied here.
 		/// </summary>
 		private void ReadFocusOffset(out double offset) {
-			this.sensor.Instrument.bl(out offset);
+			this.sensor.Instrument.CalculateLaserFocusOffset(out offset);
 		}
 		private System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationResult> GetResults(System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationParameter> calibrationParameters) {
 			// Reports both offsets as stored, so the result step shows what the apply step will
@@ -53,7 +53,7 @@ namespace DeviceMessages {
 		}
 		private void ApplyResults(System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationParameter> calibrationParameters) {
 			// Writes face 1 first, then face 2, from the values captured by the measure steps.
-			this.sensor.Instrument.bm(this.face1Offset, this.face2Offset);
+			this.sensor.Instrument.SetLaserFocusOffsets(this.face1Offset, this.face2Offset);
 		}
 		public override System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.CalibrationParameterType> ListSupportedParameterTypes() {
 			// No parameters are supported, so CreateParameter always throws.
@@ -115,7 +115,7 @@ namespace DeviceMessages {
 		}
 		private void ChangeFace(System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationParameter> p) {
 			// Turns the telescope to the second face before the second manual focus step.
-			this.sensor.Instrument.bw();
+			this.sensor.Instrument.ChangeFace();
 		}
 		private void MeasureOnFace2(System.Collections.Generic.IEnumerable<Brimeto.Brasatec.Interfaces.Calibration.ICalibrationParameter> p) {
 			this.ReadFocusOffset(out this.face2Offset);

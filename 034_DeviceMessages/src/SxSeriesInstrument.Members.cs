@@ -291,28 +291,28 @@ namespace DeviceMessages
         }
 
         // Compensator (tilt) calibration.
-        internal void ae()
+        internal void CalibrateTiltOffset()
         {
             RequestSensorWarmup();
         }
 
-        internal void af()
+        internal void StopTiltCalibration()
         {
             ResetCalibration();
         }
 
         // Laser focus calibration.
-        internal void bl(out double offset)
+        internal void CalculateLaserFocusOffset(out double offset)
         {
             GetStepperOffset(out offset);
         }
 
-        internal void bm(double offsetFace1, double offsetFace2)
+        internal void SetLaserFocusOffsets(double offsetFace1, double offsetFace2)
         {
             SetStoredFaceOffsets(offsetFace1, offsetFace2);
         }
 
-        internal void bw()
+        internal void ChangeFace()
         {
             WaitForCompletion();
         }
