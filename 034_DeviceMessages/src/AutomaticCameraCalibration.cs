@@ -88,25 +88,25 @@ namespace DeviceMessages
 
 			// Only cameras the instrument reports are offered, in the fixed order telescope,
 			// primary, overview, plummet.
-			if (this.sensor.Instrument.am
+			if (this.sensor.Instrument.HasCamera
 				    (CameraInformation.TelescopeCamera))
 			{
 				this.availableCameras.Add(CameraInformation.TelescopeCamera);
 			}
 
-			if (this.sensor.Instrument.am
+			if (this.sensor.Instrument.HasCamera
 				    (CameraInformation.PrimaryCamera))
 			{
 				this.availableCameras.Add(CameraInformation.PrimaryCamera);
 			}
 
-			if (this.sensor.Instrument.am
+			if (this.sensor.Instrument.HasCamera
 				    (CameraInformation.OverviewCamera))
 			{
 				this.availableCameras.Add(CameraInformation.OverviewCamera);
 			}
 
-			if (this.sensor.Instrument.am
+			if (this.sensor.Instrument.HasCamera
 				    (CameraInformation.PlummetCamera))
 			{
 				this.availableCameras.Add(CameraInformation.PlummetCamera);
@@ -123,7 +123,7 @@ namespace DeviceMessages
 
 			// Cancelling the measure step is passed on to the instrument so a running measurement
 			// can be stopped.
-			measureStep.SetCancelAction(this.sensor.Instrument.aq);
+			measureStep.SetCancelAction(this.sensor.Instrument.StopPositioning);
 
 			Step2Measure = measureStep;
 
@@ -169,7 +169,7 @@ namespace DeviceMessages
 
 			// Fills the four measured values that the result and apply steps later reuse, so
 			// Measure must run before GetResults and ApplyResults.
-			sensor.Instrument.an
+			sensor.Instrument.MeasureCameraPositions
 			(selectedCamera, out measuredValue1, out measuredValue2, out measuredValue3, out measuredValue4, ignoreWarning, slopeDistanceMin);
 		}
 
@@ -182,7 +182,7 @@ namespace DeviceMessages
 			// then use values measured with another camera.
 			ReadParameters(calibrationParameters);
 
-			sensor.Instrument.av(
+			sensor.Instrument.CalculateCollimationError(
 				selectedCamera,
 				measuredValue1,
 				measuredValue2,
@@ -251,7 +251,7 @@ namespace DeviceMessages
 
 			// Writes the measured values for the selected camera to the instrument; this is the
 			// step that stores the calibration.
-			sensor.Instrument.ay(selectedCamera, measuredValue1, measuredValue2, measuredValue3, measuredValue4);
+			sensor.Instrument.StoreCameraCorrection(selectedCamera, measuredValue1, measuredValue2, measuredValue3, measuredValue4);
 		}
 
 		/// <summary>

@@ -384,7 +384,7 @@ namespace DeviceMessages
             get { return Connection.SensorDataSerial; }
         }
 
-        internal bool am(CameraInformation cameraInfo)
+        internal bool HasCamera(CameraInformation cameraInfo)
         {
             return IsCameraSupported(cameraInfo);
         }
@@ -409,22 +409,22 @@ namespace DeviceMessages
             return IfUsingCam2Generic();
         }
 
-        internal void aq()
+        internal void StopPositioning()
         {
             StopMeasurement();
         }
 
-        internal void an(CameraInformation cameraInfo, out double measurementFace1Value1, out double measurementFace1Value2, out double measurementFace2Value1, out double measurementFace2Value2, bool ignoreWarning, double requiredDistance)
+        internal void MeasureCameraPositions(CameraInformation cameraInfo, out double measurementFace1Value1, out double measurementFace1Value2, out double measurementFace2Value1, out double measurementFace2Value2, bool ignoreWarning, double requiredDistance)
         {
             CalibrateCamera(cameraInfo, out measurementFace1Value1, out measurementFace1Value2, out measurementFace2Value1, out measurementFace2Value2, ignoreWarning, requiredDistance);
         }
 
-        internal void av(CameraInformation cameraInfo, double measurementFace1Value1, double measurementFace1Value2, double measurementFace2Value1, double measurementFace2Value2, out Point2D error)
+        internal void CalculateCollimationError(CameraInformation cameraInfo, double measurementFace1Value1, double measurementFace1Value2, double measurementFace2Value1, double measurementFace2Value2, out Point2D error)
         {
             ReadCameraOffsets(cameraInfo, measurementFace1Value1, measurementFace1Value2, measurementFace2Value1, measurementFace2Value2, out error);
         }
 
-        internal void ay(CameraInformation cameraInfo, double measurementFace1Value1, double measurementFace1Value2, double measurementFace2Value1, double measurementFace2Value2)
+        internal void StoreCameraCorrection(CameraInformation cameraInfo, double measurementFace1Value1, double measurementFace1Value2, double measurementFace2Value1, double measurementFace2Value2)
         {
             AddCollimationCorrection(cameraInfo, measurementFace1Value1, measurementFace1Value2, measurementFace2Value1, measurementFace2Value2);
         }
