@@ -55,7 +55,7 @@ internal class CameraImageFeature : CameraFeatureImageBase
             }
 
             Stream image =
-                _sensor.Instrument.eh(array.OfType<ICaptureParameter>().ToArray(), _camera.CameraInfo, out CameraImageSettings format);
+                _sensor.Instrument.CaptureStillImage(array.OfType<ICaptureParameter>().ToArray(), _camera.CameraInfo, out CameraImageSettings format);
             // The zoom step from the instrument is passed as the image width.
             int imageWidth = _sensor.Instrument.GetZoomStep(_camera.CameraInfo);
             return new StillImageCapture(0, image, whiteBalance, format, _camera.Properties, imageWidth, 0);

@@ -17,7 +17,7 @@ namespace DeviceMessages
         public override double GetPressure()
         {
             _sensor.CheckConnected();
-            return _sensor.Instrument.y();
+            return _sensor.Instrument.GetAirPressure();
         }
     }
 }

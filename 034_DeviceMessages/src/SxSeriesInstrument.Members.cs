@@ -139,7 +139,7 @@ namespace DeviceMessages
         /// <summary>
         /// The air pressure (hPa) of the last instrument status.
         /// </summary>
-        internal double y()
+        internal double GetAirPressure()
         {
             return GetTiltX();
         }
@@ -475,7 +475,7 @@ namespace DeviceMessages
         /// Takes a still image with the capture parameters and returns it, rewound, with the
         /// settings it was taken with; the camera's own settings are restored afterwards.
         /// </summary>
-        internal System.IO.Stream eh(ICaptureParameter[] captureParameters, CameraInformation cameraInfo, out CameraImageSettings imageSettings)
+        internal System.IO.Stream CaptureStillImage(ICaptureParameter[] captureParameters, CameraInformation cameraInfo, out CameraImageSettings imageSettings)
         {
             CameraController camera = GetCamera(cameraInfo);
             ImageSettings capture = BuildCaptureParameters(captureParameters, ToCameraSlot(cameraInfo));
