@@ -14,16 +14,16 @@ namespace App.Gnss
         public static extern IntPtr @and(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aba")]
-        public static extern IntPtr aba(HandleRef jarg1);
+        public static extern IntPtr new_SurveyLogConfigurationProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_abb")]
-        public static extern IntPtr abb(HandleRef jarg1);
+        public static extern IntPtr SurveyLogConfigurationProxy_getAntennaHeightConfiguration(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_abc")]
-        public static extern void abc(HandleRef jarg1, HandleRef jarg2);
+        public static extern void SurveyLogConfigurationProxy_setAntennaHeightConfiguration(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_abd")]
-        public static extern void abd(HandleRef jarg1);
+        public static extern void delete_SurveyLogConfigurationProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_AdvancedBaseData_getAntennaId")]
         public static extern int AdvancedBaseData_getAntennaId(HandleRef jarg1);
@@ -32,166 +32,166 @@ namespace App.Gnss
         public static extern string AdvancedBaseData_getCode(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahh")]
-        public static extern void ahh(HandleRef jarg1);
+        public static extern void delete_IScheduledStaticSingleSurveyLogSessionProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahi")]
-        public static extern void ahi(HandleRef jarg1);
+        public static extern void delete_IBrasatecDataLogSurveyProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahj")]
-        public static extern int ahj(HandleRef jarg1);
+        public static extern int IBrasatecDataLogSurveyProxy_getCurrentSurveyMotionState(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahk")]
-        public static extern IntPtr ahk(HandleRef jarg1);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_getRunningSurveyLogSession(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahl")]
-        public static extern IntPtr ahl(HandleRef jarg1);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_getCurrentLogSettings(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahm")]
-        public static extern double ahm(HandleRef jarg1);
+        public static extern double IBrasatecDataLogSurveyProxy_getLogInterval(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahn")]
-        public static extern bool ahn(HandleRef jarg1);
+        public static extern bool IBrasatecDataLogSurveyProxy_isLoggingActive(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aho")]
-        public static extern IntPtr aho(HandleRef jarg1, HandleRef jarg2);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_startSurvey(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahp")]
-        public static extern void ahp(HandleRef jarg1);
+        public static extern void IBrasatecDataLogSurveyProxy_endSurvey(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahq")]
-        public static extern IntPtr ahq(HandleRef jarg1);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_listSupportedSessionTypes(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahr")]
-        public static extern bool ahr(HandleRef jarg1, int jarg2);
+        public static extern bool IBrasatecDataLogSurveyProxy_isSupported__SWIG_0(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahs")]
-        public static extern IntPtr ahs(HandleRef jarg1, int jarg2);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_listSupportedSurveyLogParameters(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aht")]
-        public static extern bool aht(HandleRef jarg1, int jarg2, int jarg3);
+        public static extern bool IBrasatecDataLogSurveyProxy_isSupported__SWIG_1(HandleRef jarg1, int jarg2, int jarg3);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahu")]
-        public static extern IntPtr ahu(HandleRef jarg1, int jarg2);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_createLogParameter(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ahv")]
-        public static extern IntPtr ahv(HandleRef jarg1);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_getBrasatecDataLogSurvey(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aji")]
-        public static extern void aji(HandleRef jarg1);
+        public static extern void delete_ISatelliteProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajj")]
-        public static extern double ajj(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getAzimuth(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajk")]
-        public static extern double ajk(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getElevation(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajl")]
-        public static extern bool ajl(HandleRef jarg1);
+        public static extern bool ISatelliteProxy_getEnabled(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajm")]
-        public static extern int ajm(HandleRef jarg1);
+        public static extern int ISatelliteProxy_getNumber(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajn")]
-        public static extern int ajn(HandleRef jarg1);
+        public static extern int ISatelliteProxy_getSatelliteType(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajo")]
-        public static extern bool ajo(HandleRef jarg1);
+        public static extern bool ISatelliteProxy_getUsed(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajp")]
-        public static extern double ajp(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getSNR1(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajq")]
-        public static extern double ajq(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getSNR2(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajr")]
-        public static extern char ajr(HandleRef jarg1);
+        public static extern char ISatelliteProxy_getSatelliteTypeChar(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajs")]
-        public static extern double ajs(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getSNR2C(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ajt")]
-        public static extern double ajt(HandleRef jarg1);
+        public static extern double ISatelliteProxy_getSNR5(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aju")]
-        public static extern IntPtr aju(HandleRef jarg1);
+        public static extern IntPtr ISatelliteProxy_clone(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aka")]
-        public static extern IntPtr aka(HandleRef jarg1);
+        public static extern IntPtr new_SatelliteUpdateProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_akb")]
-        public static extern void akb(HandleRef jarg1);
+        public static extern void delete_SatelliteUpdateProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_akc")]
-        public static extern IntPtr akc(HandleRef jarg1);
+        public static extern IntPtr SatelliteUpdateProxy_getSatelliteContainer(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_akd")]
-        public static extern void akd(HandleRef jarg1);
+        public static extern void delete_ISatelliteUpdateListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ake")]
-        public static extern void ake(HandleRef jarg1, HandleRef jarg2);
+        public static extern void ISatelliteUpdateListenerProxy_onSatelliteUpdate(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_akf")]
-        public static extern IntPtr akf();
+        public static extern IntPtr new_ISatelliteUpdateListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_akg")]
-        public static extern void akg(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.ISatelliteUpdateListenerProxy.SwigDelegateISatelliteUpdateListenerProxy_0 jarg2);
+        public static extern void ISatelliteUpdateListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.ISatelliteUpdateListenerProxy.SwigDelegateISatelliteUpdateListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_al")]
-        public static extern void al(HandleRef jarg1);
+        public static extern void delete_IBrasatecAntennaProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_am")]
-        public static extern IntPtr am(HandleRef jarg1);
+        public static extern IntPtr IBrasatecAntennaProxy_listSupportedAntennaTypes(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_amz")]
-        public static extern IntPtr amz(HandleRef jarg1);
+        public static extern IntPtr new_SessionListContainerProxy__SWIG_0(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_an")]
-        public static extern bool an(HandleRef jarg1, int jarg2);
+        public static extern bool IBrasatecAntennaProxy_isSupported(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ana")]
-        public static extern IntPtr ana();
+        public static extern IntPtr new_SessionListContainerProxy__SWIG_1();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anb")]
-        public static extern void anb(HandleRef jarg1);
+        public static extern void delete_SessionListContainerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anc")]
-        public static extern IntPtr anc(HandleRef jarg1);
+        public static extern IntPtr SessionListContainerProxy_getSessionInfo(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ane")]
-        public static extern void ane(HandleRef jarg1);
+        public static extern void SessionListContainerProxy_clearList(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anf")]
-        public static extern void anf(HandleRef jarg1, HandleRef jarg2);
+        public static extern void SessionListContainerProxy_addLogInfo(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ank")]
-        public static extern void ank(HandleRef jarg1);
+        public static extern void delete_IRadioConfigurationGnssProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anl")]
-        public static extern int anl(HandleRef jarg1);
+        public static extern int IRadioConfigurationGnssProxy_getRadioProtocol(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anm")]
-        public static extern IntPtr anm(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getAirLinkSpeed(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ann")]
-        public static extern IntPtr ann(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getForwardErrorCorrection(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ano")]
-        public static extern IntPtr ano(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getOutputPower(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anp")]
-        public static extern IntPtr anp(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getSatel(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anq")]
-        public static extern IntPtr anq(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getScrambler(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anr")]
-        public static extern IntPtr anr(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getSensitivity(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ans")]
-        public static extern IntPtr ans(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTransparent(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ant")]
-        public static extern IntPtr ant(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTransparentFST(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_AntennaHeightConfiguration_getAntennaHeight")]
         public static extern double AntennaHeightConfiguration_getAntennaHeight(HandleRef jarg1);
@@ -212,118 +212,118 @@ namespace App.Gnss
         public static extern uint AntennaTypeVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anu")]
-        public static extern IntPtr anu(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTrimMark2(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anv")]
-        public static extern IntPtr anv(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTrimMark3(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anw")]
-        public static extern IntPtr anw(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTrimTalk450s(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anx")]
-        public static extern IntPtr anx(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationGnssProxy_getTT450s_hw(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_any")]
-        public static extern void any(HandleRef jarg1);
+        public static extern void delete_IRadioConfigurationAirLinkSpeedProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_anz")]
-        public static extern IntPtr anz(HandleRef jarg1);
+        public static extern IntPtr IRadioConfigurationAirLinkSpeedProxy_listSupportedSpeedRates(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ao")]
-        public static extern IntPtr ao(HandleRef jarg1, int jarg2);
+        public static extern IntPtr IBrasatecAntennaProxy_getAntenna(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aoa")]
-        public static extern bool aoa(HandleRef jarg1, int jarg2);
+        public static extern bool IRadioConfigurationAirLinkSpeedProxy_isSpeedRateSupported(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aob")]
-        public static extern int aob(HandleRef jarg1);
+        public static extern int IRadioConfigurationAirLinkSpeedProxy_getSpeed(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aoc")]
-        public static extern void aoc(HandleRef jarg1, int jarg2);
+        public static extern void IRadioConfigurationAirLinkSpeedProxy_setSpeed(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aos")]
-        public static extern void aos(HandleRef jarg1);
+        public static extern void delete_IRadioConfigurationForwardErrorCorrectionProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aot")]
-        public static extern bool aot(HandleRef jarg1);
+        public static extern bool IRadioConfigurationForwardErrorCorrectionProxy_getErrorCorrectionOn(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aou")]
-        public static extern void aou(HandleRef jarg1, bool jarg2);
+        public static extern void IRadioConfigurationForwardErrorCorrectionProxy_setErrorCorrectionOn(HandleRef jarg1, bool jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ap")]
-        public static extern void ap(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IBrasatecAntennaProxy_setAntenna(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aq")]
-        public static extern IntPtr aq(HandleRef jarg1);
+        public static extern IntPtr IBrasatecAntennaProxy_getBrasatecAntenna(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ast")]
-        public static extern uint ast(HandleRef jarg1);
+        public static extern uint IRadioChannelVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_asu")]
-        public static extern IntPtr asu(HandleRef jarg1, int jarg2);
+        public static extern IntPtr IRadioChannelVector_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_asv")]
-        public static extern IntPtr asv();
+        public static extern IntPtr new_IRadioChannelVector();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_asw")]
-        public static extern void asw(HandleRef jarg1);
+        public static extern void delete_IRadioChannelVector(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_atr")]
-        public static extern uint atr(HandleRef jarg1);
+        public static extern uint StringVectorGNSS_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ats")]
-        public static extern string ats(HandleRef jarg1, int jarg2);
+        public static extern string StringVectorGNSS_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_att")]
-        public static extern IntPtr att();
+        public static extern IntPtr new_StringVectorGNSS();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_atu")]
-        public static extern void atu(HandleRef jarg1);
+        public static extern void delete_StringVectorGNSS(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_atz")]
-        public static extern uint atz(HandleRef jarg1);
+        public static extern uint SatelliteTypeVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aua")]
-        public static extern int aua(HandleRef jarg1, int jarg2);
+        public static extern int SatelliteTypeVector_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aub")]
-        public static extern IntPtr aub();
+        public static extern IntPtr new_SatelliteTypeVector();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_auc")]
-        public static extern void auc(HandleRef jarg1);
+        public static extern void delete_SatelliteTypeVector(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aud")]
-        public static extern uint aud(HandleRef jarg1);
+        public static extern uint ISatelliteVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aue")]
-        public static extern IntPtr aue(HandleRef jarg1, int jarg2);
+        public static extern IntPtr ISatelliteVector_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_auf")]
-        public static extern IntPtr auf();
+        public static extern IntPtr new_ISatelliteVector();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_aug")]
-        public static extern void aug(HandleRef jarg1);
+        public static extern void delete_ISatelliteVector(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_awm")]
-        public static extern IntPtr awm(IntPtr jarg1);
+        public static extern IntPtr IBrasatecAntennaProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_awx")]
-        public static extern IntPtr awx(IntPtr jarg1);
+        public static extern IntPtr ISatellitesObservationProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_awy")]
-        public static extern IntPtr awy(IntPtr jarg1);
+        public static extern IntPtr ISolutionTypeObservationProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_bav")]
-        public static extern IntPtr bav(IntPtr jarg1);
+        public static extern IntPtr IScheduledStaticSingleSurveyLogSessionProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_baw")]
-        public static extern IntPtr baw(IntPtr jarg1);
+        public static extern IntPtr IBrasatecDataLogSurveyProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_bbh")]
-        public static extern IntPtr bbh(IntPtr jarg1);
+        public static extern IntPtr IRadioConfigurationAirLinkSpeedProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_bbp")]
-        public static extern IntPtr bbp(IntPtr jarg1);
+        public static extern IntPtr IRadioConfigurationForwardErrorCorrectionProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_BluetoothDevice_clone")]
         public static extern IntPtr BluetoothDevice_clone(HandleRef jarg1);
@@ -407,16 +407,16 @@ namespace App.Gnss
         public static extern IntPtr DatumRtcmParametersUpdateProxy_getDatumRTCMParameters(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_db")]
-        public static extern void db(HandleRef jarg1);
+        public static extern void delete_ISatellitesObservationProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_dc")]
-        public static extern int dc(HandleRef jarg1);
+        public static extern int ISatellitesObservationProxy_getNumberOfSatellites(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_dd")]
-        public static extern void dd(HandleRef jarg1);
+        public static extern void delete_ISolutionTypeObservationProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_de")]
-        public static extern int de(HandleRef jarg1);
+        public static extern int ISolutionTypeObservationProxy_getSolutionType(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_delete_AdvancedBaseData")]
         public static extern void delete_AdvancedBaseData(HandleRef jarg1);
@@ -3716,16 +3716,16 @@ namespace App.Gnss
         public static extern void IXFillStateListenerProxy_StateChangedCallback(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IXFillStateListenerProxy.StateCallback jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_jv")]
-        public static extern void jv(HandleRef jarg1);
+        public static extern void delete_IRTKConnectionStatusListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_jw")]
-        public static extern void jw(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IRTKConnectionStatusListenerProxy_onConnectionStateChanged(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_jx")]
-        public static extern IntPtr jx();
+        public static extern IntPtr new_IRTKConnectionStatusListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_jy")]
-        public static extern void jy(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTKConnectionStatusListenerProxy.SwigDelegateIRTKConnectionStatusListenerProxy_0 jarg2);
+        public static extern void IRTKConnectionStatusListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTKConnectionStatusListenerProxy.SwigDelegateIRTKConnectionStatusListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_LinkParameterTypeVector_getitem")]
         public static extern int LinkParameterTypeVector_getitem(HandleRef jarg1, int jarg2);
@@ -4301,19 +4301,19 @@ namespace App.Gnss
         public static extern IntPtr TiltValuesUpdateProxy_getTiltValues(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_va")]
-        public static extern void va(HandleRef jarg1);
+        public static extern void delete_IRTCMOnlineMivimextionListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_vb")]
-        public static extern void vb(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IRTCMOnlineMivimextionListenerProxy_onDatumRtcmParametersUpdate(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_vc")]
-        public static extern void vc(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IRTCMOnlineMivimextionListenerProxy_onDatumRtcmGridResidualsUpdate(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_vd")]
-        public static extern IntPtr vd();
+        public static extern IntPtr new_IRTCMOnlineMivimextionListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_ve")]
-        public static extern void ve(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTCMOnlineMivimextionListenerProxy.SwigDelegateIRTCMOnlineMivimextionListenerProxy_0 jarg2, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTCMOnlineMivimextionListenerProxy.SwigDelegateIRTCMOnlineMivimextionListenerProxy_1 jarg3);
+        public static extern void IRTCMOnlineMivimextionListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTCMOnlineMivimextionListenerProxy.SwigDelegateIRTCMOnlineMivimextionListenerProxy_0 jarg2, global::Brimeto.Brasatec.DriverProxy.Gnss.Wrapper.IRTCMOnlineMivimextionListenerProxy.SwigDelegateIRTCMOnlineMivimextionListenerProxy_1 jarg3);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.GNSS.dll", EntryPoint="CSharp_BrimetoBrasatecGnss_XFillRTXStateUpdateProxy_getState")]
         public static extern int XFillRTXStateUpdateProxy_getState(HandleRef jarg1);

@@ -37,7 +37,7 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
           // The flag is cleared before the native calls, so a repeated or re-entrant Dispose skips
           // the release and unregister steps.
           swigCMemOwn = false;
-          global::App.Gnss.NativeBindings.va(swigCPtr);
+          global::App.Gnss.NativeBindings.delete_IRTCMOnlineMivimextionListenerProxy(swigCPtr);
           CallbackOff__0();
         }
         // After disposal the handle is zero, so every disposed instance compares equal and hashes
@@ -59,18 +59,18 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
   }
 
   public virtual void onDatumRtcmParametersUpdate(DatumRtcmParametersUpdateProxy parameters) {
-    global::App.Gnss.NativeBindings.vb(swigCPtr, DatumRtcmParametersUpdateProxy.GetHandleRef(parameters));
+    global::App.Gnss.NativeBindings.IRTCMOnlineMivimextionListenerProxy_onDatumRtcmParametersUpdate(swigCPtr, DatumRtcmParametersUpdateProxy.GetHandleRef(parameters));
     // Native errors are stored and rethrown here, so they surface as managed exceptions on the
     // calling thread.
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual void onDatumRtcmGridResidualsUpdate(DatumRtcmGridResidualsUpdateProxy residuals) {
-    global::App.Gnss.NativeBindings.vc(swigCPtr, DatumRtcmGridResidualsUpdateProxy.GetHandleRef(residuals));
+    global::App.Gnss.NativeBindings.IRTCMOnlineMivimextionListenerProxy_onDatumRtcmGridResidualsUpdate(swigCPtr, DatumRtcmGridResidualsUpdateProxy.GetHandleRef(residuals));
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
   }
 
-  public IRTCMOnlineMivimextionListenerProxy() : this(global::App.Gnss.NativeBindings.vd(), true) {
+  public IRTCMOnlineMivimextionListenerProxy() : this(global::App.Gnss.NativeBindings.new_IRTCMOnlineMivimextionListenerProxy(), true) {
     // This check runs before registration, so a failed native construction never adds this object
     // to the callback tables.
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -92,7 +92,7 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
         gridResidualsUpdateHandles.Add(swigCPtr.Handle, selfHandle);
       }
     }
-    global::App.Gnss.NativeBindings.ve(swigCPtr, parametersUpdateDelegate, gridResidualsUpdateDelegate);
+    global::App.Gnss.NativeBindings.IRTCMOnlineMivimextionListenerProxy_director_connect(swigCPtr, parametersUpdateDelegate, gridResidualsUpdateDelegate);
   }
 
   private void CallbackOff__0() {

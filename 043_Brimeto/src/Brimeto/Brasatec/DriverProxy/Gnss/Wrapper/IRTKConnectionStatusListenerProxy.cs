@@ -32,7 +32,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
           // The flag is cleared first, so a second Dispose call does not release or unregister the
           // native object again.
           swigCMemOwn = false;
-          global::App.Gnss.NativeBindings.jv(swigCPtr);
+          global::App.Gnss.NativeBindings.delete_IRTKConnectionStatusListenerProxy(swigCPtr);
           CallbackOff__0();
         }
         swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
@@ -50,7 +50,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
   }
 
   public virtual void onConnectionStateChanged(RTKConnectionStatusUpdateProxy ntripConnectionStatusUpdate) {
-    global::App.Gnss.NativeBindings.jw(swigCPtr, RTKConnectionStatusUpdateProxy.GetCPtr(ntripConnectionStatusUpdate));
+    global::App.Gnss.NativeBindings.IRTKConnectionStatusListenerProxy_onConnectionStateChanged(swigCPtr, RTKConnectionStatusUpdateProxy.GetCPtr(ntripConnectionStatusUpdate));
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
   }
 
@@ -58,7 +58,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
   /// Construction checks the pending native error before registering, so a failed construction
   /// leaves no table entry.
   /// </summary>
-  public IRTKConnectionStatusListenerProxy() : this(global::App.Gnss.NativeBindings.jx(), true) {
+  public IRTKConnectionStatusListenerProxy() : this(global::App.Gnss.NativeBindings.new_IRTKConnectionStatusListenerProxy(), true) {
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
     CallbackOn__0();
   }
@@ -75,7 +75,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
     }
     // One static delegate is shared by every instance; the native pointer passed back selects the
     // instance.
-    global::App.Gnss.NativeBindings.jy(swigCPtr, connectionStateChangedDelegate);
+    global::App.Gnss.NativeBindings.IRTKConnectionStatusListenerProxy_director_connect(swigCPtr, connectionStateChangedDelegate);
   }
 
   private void CallbackOff__0() {

@@ -46,7 +46,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.asw(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IRadioChannelVector(swigCPtr);
                     }
 
                     swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
@@ -162,7 +162,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public uint size()
         {
             uint ret;
-            ret = global::App.Gnss.NativeBindings.ast(swigCPtr);
+            ret = global::App.Gnss.NativeBindings.IRadioChannelVector_size(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             
@@ -172,7 +172,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public IRadioChannelProxy getitem(int index)
         {
             IRadioChannelProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.asu(swigCPtr, index);
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioChannelVector_getitem(swigCPtr, index);
             // Items are created with ownership false because the vector still holds the native
             // objects; disposing an item never frees them.
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioChannelProxy(cPtr, false);
@@ -185,7 +185,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// <summary>
         /// A vector created from managed code owns its native storage and frees it on Dispose.
         /// </summary>
-        public IRadioChannelVector() : this(global::App.Gnss.NativeBindings.asv(), true)
+        public IRadioChannelVector() : this(global::App.Gnss.NativeBindings.new_IRadioChannelVector(), true)
         {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();

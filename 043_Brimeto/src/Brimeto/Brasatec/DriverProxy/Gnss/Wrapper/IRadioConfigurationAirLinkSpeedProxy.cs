@@ -16,7 +16,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// because the base needs a pointer of its own type. Both wrappers share one ownership
         /// flag.
         /// </summary>
-        internal IRadioConfigurationAirLinkSpeedProxy(global::System.IntPtr cPtr, bool cMemoryOwn) : base(global::App.Gnss.NativeBindings.bbh(cPtr), cMemoryOwn)
+        internal IRadioConfigurationAirLinkSpeedProxy(global::System.IntPtr cPtr, bool cMemoryOwn) : base(global::App.Gnss.NativeBindings.IRadioConfigurationAirLinkSpeedProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new global::System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -43,7 +43,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.any(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IRadioConfigurationAirLinkSpeedProxy(swigCPtr);
                     }
 
                     swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
@@ -76,7 +76,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             IntVectorGNSS ret;
             // The returned speed list owns its native memory and should be disposed by the caller.
-            ret = new IntVectorGNSS(global::App.Gnss.NativeBindings.anz(swigCPtr), true);
+            ret = new IntVectorGNSS(global::App.Gnss.NativeBindings.IRadioConfigurationAirLinkSpeedProxy_listSupportedSpeedRates(swigCPtr), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             
@@ -86,7 +86,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public virtual bool isSpeedRateSupported(int speed)
         {
             bool ret;
-            ret = global::App.Gnss.NativeBindings.aoa(swigCPtr, speed);
+            ret = global::App.Gnss.NativeBindings.IRadioConfigurationAirLinkSpeedProxy_isSpeedRateSupported(swigCPtr, speed);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             
@@ -96,7 +96,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public virtual int getSpeed()
         {
             int ret;
-            ret = global::App.Gnss.NativeBindings.aob(swigCPtr);
+            ret = global::App.Gnss.NativeBindings.IRadioConfigurationAirLinkSpeedProxy_getSpeed(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             
@@ -107,7 +107,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             // Whether an unsupported speed is rejected is decided natively; isSpeedRateSupported
             // can be checked first.
-            global::App.Gnss.NativeBindings.aoc(swigCPtr, speed);
+            global::App.Gnss.NativeBindings.IRadioConfigurationAirLinkSpeedProxy_setSpeed(swigCPtr, speed);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
         }

@@ -14,7 +14,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// As with the other derived proxies, the pointer is converted for the base class and the
         /// ownership flag is shared.
         /// </summary>
-        internal IRadioConfigurationForwardErrorCorrectionProxy(global::System.IntPtr cPtr, bool cMemoryOwn) : base(global::App.Gnss.NativeBindings.bbp(cPtr), cMemoryOwn)
+        internal IRadioConfigurationForwardErrorCorrectionProxy(global::System.IntPtr cPtr, bool cMemoryOwn) : base(global::App.Gnss.NativeBindings.IRadioConfigurationForwardErrorCorrectionProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new global::System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -40,7 +40,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.aos(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IRadioConfigurationForwardErrorCorrectionProxy(swigCPtr);
                     }
 
                     swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
@@ -70,7 +70,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public virtual bool getErrorCorrectionOn()
         {
             bool ret;
-            ret = global::App.Gnss.NativeBindings.aot(swigCPtr);
+            ret = global::App.Gnss.NativeBindings.IRadioConfigurationForwardErrorCorrectionProxy_getErrorCorrectionOn(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             
@@ -81,7 +81,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             // The flag is sent straight to the driver. A native failure surfaces only as the
             // pending exception thrown right after.
-            global::App.Gnss.NativeBindings.aou(swigCPtr, errorCorrection);
+            global::App.Gnss.NativeBindings.IRadioConfigurationForwardErrorCorrectionProxy_setErrorCorrectionOn(swigCPtr, errorCorrection);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
         }

@@ -43,7 +43,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.ank(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IRadioConfigurationGnssProxy(swigCPtr);
                     }
 
                     swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
@@ -72,7 +72,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
             RadioProtocolTypeProxy ret;
             // The raw int is cast without validation, so a value the driver adds later appears as
             // an unnamed enum value.
-            int protocol = global::App.Gnss.NativeBindings.anl(swigCPtr);
+            int protocol = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getRadioProtocol(swigCPtr);
             ret = (RadioProtocolTypeProxy)protocol;
             // The exception is checked after the cast; the cast cannot fail, so the ordering is
             // harmless.
@@ -86,7 +86,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             IRadioConfigurationAirLinkSpeedProxy ret;
             // A null argument becomes a zero handle and is handed to the driver unchanged.
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anm(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getAirLinkSpeed(IRadioConfigurationGnssProxy.GetHandle(iObj));
             // A zero result means the configuration does not support this view, and null is
             // returned. The view does not own memory and must not outlive iObj.
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationAirLinkSpeedProxy(cPtr, false);
@@ -101,7 +101,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
             IRadioConfigurationForwardErrorCorrectionProxy ret;
             // Same pattern for every getter: a zero pointer gives null, and any other pointer
             // gives a non-owning wrapper.
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.ann(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getForwardErrorCorrection(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationForwardErrorCorrectionProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -112,7 +112,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationOutputPowerProxy getOutputPower(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationOutputPowerProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.ano(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getOutputPower(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationOutputPowerProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -123,7 +123,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationSatelProxy getSatel(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationSatelProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anp(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getSatel(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationSatelProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -134,7 +134,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationScramblerProxy getScrambler(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationScramblerProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anq(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getScrambler(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationScramblerProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -145,7 +145,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationSensitivityProxy getSensitivity(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationSensitivityProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anr(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getSensitivity(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationSensitivityProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -158,7 +158,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
             IRadioConfigurationBrimetoProxy ret;
             // The method name and the returned type differ; the native call decides which view is
             // returned.
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.ans(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTransparent(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationBrimetoProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -169,7 +169,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationTransparentFSTProxy getTransparentFST(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationTransparentFSTProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.ant(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTransparentFST(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationTransparentFSTProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -180,7 +180,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationTrimMark2Proxy getTrimMark2(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationTrimMark2Proxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anu(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTrimMark2(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationTrimMark2Proxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -191,7 +191,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationTrimMark3Proxy getTrimMark3(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationTrimMark3Proxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anv(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTrimMark3(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationTrimMark3Proxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -202,7 +202,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationTrimTalk450SProxy getTrimTalk450s(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationTrimTalk450SProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anw(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTrimTalk450s(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationTrimTalk450SProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -213,7 +213,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public static IRadioConfigurationTT450S_HWProxy getTT450s_hw(IRadioConfigurationGnssProxy iObj)
         {
             IRadioConfigurationTT450S_HWProxy ret;
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.anx(IRadioConfigurationGnssProxy.GetHandle(iObj));
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.IRadioConfigurationGnssProxy_getTT450s_hw(IRadioConfigurationGnssProxy.GetHandle(iObj));
             ret = (cPtr == global::System.IntPtr.Zero) ? null : new IRadioConfigurationTT450S_HWProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();

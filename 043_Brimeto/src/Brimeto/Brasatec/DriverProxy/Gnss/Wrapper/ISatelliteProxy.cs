@@ -44,7 +44,7 @@ public class ISatelliteProxy : IDisposable {
           // Ownership is cleared before the native free so a second pass can never free the same
           // object twice.
           swigCMemOwn = false;
-          NativeBindings.aji(swigCPtr);
+          NativeBindings.delete_ISatelliteProxy(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -76,7 +76,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getAzimuth() {
-    double ret = NativeBindings.ajj(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getAzimuth(swigCPtr);
 
     // Native errors are parked and rethrown here after the call returns, so the returned value is
     // discarded when one is pending.
@@ -86,7 +86,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getElevation() {
-    double ret = NativeBindings.ajk(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getElevation(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -94,7 +94,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual bool getEnabled() {
-    bool ret = NativeBindings.ajl(swigCPtr);
+    bool ret = NativeBindings.ISatelliteProxy_getEnabled(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -102,7 +102,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual int getNumber() {
-    int ret = NativeBindings.ajm(swigCPtr);
+    int ret = NativeBindings.ISatelliteProxy_getNumber(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -110,7 +110,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual SatelliteTypeProxy getSatelliteType() {
-    int ret = NativeBindings.ajn(swigCPtr);
+    int ret = NativeBindings.ISatelliteProxy_getSatelliteType(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -120,7 +120,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual bool getUsed() {
-    bool ret = NativeBindings.ajo(swigCPtr);
+    bool ret = NativeBindings.ISatelliteProxy_getUsed(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -128,7 +128,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getSNR1() {
-    double ret = NativeBindings.ajp(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getSNR1(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -136,7 +136,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getSNR2() {
-    double ret = NativeBindings.ajq(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getSNR2(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -144,7 +144,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual char getSatelliteTypeChar() {
-    char ret = NativeBindings.ajr(swigCPtr);
+    char ret = NativeBindings.ISatelliteProxy_getSatelliteTypeChar(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -152,7 +152,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getSNR2C() {
-    double ret = NativeBindings.ajs(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getSNR2C(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -160,7 +160,7 @@ public class ISatelliteProxy : IDisposable {
   }
 
   public virtual double getSNR5() {
-    double ret = NativeBindings.ajt(swigCPtr);
+    double ret = NativeBindings.ISatelliteProxy_getSNR5(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -172,7 +172,7 @@ public class ISatelliteProxy : IDisposable {
   /// object.
   /// </summary>
   public virtual ISatelliteProxy clone() {
-    ISatelliteProxy ret = new ISatelliteProxy(NativeBindings.aju(swigCPtr),
+    ISatelliteProxy ret = new ISatelliteProxy(NativeBindings.ISatelliteProxy_clone(swigCPtr),
     true);
 
     if (NativeBindings.PendingException.HasPendingException) throw

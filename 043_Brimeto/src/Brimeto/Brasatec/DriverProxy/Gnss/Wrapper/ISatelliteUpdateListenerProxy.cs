@@ -42,7 +42,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
         if (swigCMemOwn) {
           swigCMemOwn = false;
           // The native listener is freed before its map entry is removed.
-          NativeBindings.akd(swigCPtr);
+          NativeBindings.delete_ISatelliteUpdateListenerProxy(swigCPtr);
           SwigDirectorDisconnect();
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
@@ -70,7 +70,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
   }
 
   public virtual void onSatelliteUpdate(SatelliteUpdateProxy satelliteUpdate) {
-    NativeBindings.ake(swigCPtr, SatelliteUpdateProxy.GetHandleRef(satelliteUpdate));
+    NativeBindings.ISatelliteUpdateListenerProxy_onSatelliteUpdate(swigCPtr, SatelliteUpdateProxy.GetHandleRef(satelliteUpdate));
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -80,7 +80,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
   /// Only this public constructor connects the director; wrappers made from an existing pointer
   /// never receive callbacks.
   /// </summary>
-  public ISatelliteUpdateListenerProxy() : this(NativeBindings.akf(), true) {
+  public ISatelliteUpdateListenerProxy() : this(NativeBindings.new_ISatelliteUpdateListenerProxy(), true) {
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     SwigDirectorConnect();
   }
@@ -98,7 +98,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
     }
     // The callback delegate lives in a static field so the garbage collector cannot collect it
     // while native code holds it.
-    NativeBindings.akg(swigCPtr, swigDelegate0);
+    NativeBindings.ISatelliteUpdateListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
 
   private void SwigDirectorDisconnect() {

@@ -38,7 +38,7 @@ public class ISatelliteVector : IEnumerable<ISatelliteProxy> , System.Collection
       if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.aug(swigCPtr);
+          NativeBindings.delete_ISatelliteVector(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -128,7 +128,7 @@ public class ISatelliteVector : IEnumerable<ISatelliteProxy> , System.Collection
   }
 
   public uint size() {
-    uint ret = NativeBindings.aud(swigCPtr);
+    uint ret = NativeBindings.ISatelliteVector_size(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();
@@ -137,7 +137,7 @@ public class ISatelliteVector : IEnumerable<ISatelliteProxy> , System.Collection
 
   public ISatelliteProxy getitem(int index) {
     // A null native pointer becomes null in the result rather than a wrapper over address zero.
-    IntPtr cPtr = NativeBindings.aue(swigCPtr, index);
+    IntPtr cPtr = NativeBindings.ISatelliteVector_getitem(swigCPtr, index);
     ISatelliteProxy ret = (cPtr == IntPtr.Zero) ? null : new
     ISatelliteProxy(cPtr, false);
     if (NativeBindings.PendingException.HasPendingException) throw
@@ -149,7 +149,7 @@ public class ISatelliteVector : IEnumerable<ISatelliteProxy> , System.Collection
   /// The vector created here is owned and freed by this wrapper.
   /// </summary>
   public ISatelliteVector() : this(
-  NativeBindings.auf(), true) {
+  NativeBindings.new_ISatelliteVector(), true) {
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 }

@@ -12,7 +12,7 @@ public class ISatellitesObservationProxy : IGNSSObservationProxy
   private HandleRef swigCPtr;
 
   internal ISatellitesObservationProxy(IntPtr cPtr, bool cMemoryOwn)
-  : base(NativeBindings.awx(cPtr), cMemoryOwn) {
+  : base(NativeBindings.ISatellitesObservationProxy_SWIGUpcast(cPtr), cMemoryOwn) {
     swigCPtr = new HandleRef(this, cPtr);
   }
 
@@ -41,7 +41,7 @@ public class ISatellitesObservationProxy : IGNSSObservationProxy
       if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.db(swigCPtr);
+          NativeBindings.delete_ISatellitesObservationProxy(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -70,7 +70,7 @@ public class ISatellitesObservationProxy : IGNSSObservationProxy
   }
 
   public virtual int getNumberOfSatellites() {
-    int ret = NativeBindings.dc(swigCPtr);
+    int ret = NativeBindings.ISatellitesObservationProxy_getNumberOfSatellites(swigCPtr);
 
     if (NativeBindings.PendingException.HasPendingException) throw
     NativeBindings.PendingException.TakePendingException();

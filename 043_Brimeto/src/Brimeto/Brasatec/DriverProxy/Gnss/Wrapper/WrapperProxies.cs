@@ -38,7 +38,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                     // forgets its handle.
                     if (swigCMemOwn) {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.auc(this.swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_SatelliteTypeVector(this.swigCPtr);
                     }
 
                     // The handle is zeroed after release, so a second Dispose skips the block and
@@ -92,7 +92,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         }
 
         public uint size() {
-            uint ret = global::App.Gnss.NativeBindings.atz(swigCPtr);
+            uint ret = global::App.Gnss.NativeBindings.SatelliteTypeVector_size(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -100,7 +100,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         }
 
         public SatelliteTypeProxy getitem(int index) {
-            int ret = global::App.Gnss.NativeBindings.aua(swigCPtr, index);
+            int ret = global::App.Gnss.NativeBindings.SatelliteTypeVector_getitem(swigCPtr, index);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -112,7 +112,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         /// <summary>
         /// The no-argument constructor allocates a new, empty native vector and owns it.
         /// </summary>
-        public SatelliteTypeVector() : this(global::App.Gnss.NativeBindings.aub(), true) {
+        public SatelliteTypeVector() : this(global::App.Gnss.NativeBindings.new_SatelliteTypeVector(), true) {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -231,7 +231,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                         // The flag is cleared before the native free, so a free that throws cannot
                         // be retried by the finalizer.
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.akb(this.swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_SatelliteUpdateProxy(this.swigCPtr);
                     }
 
                     this.swigCPtr = new global::System.Runtime.InteropServices.HandleRef(
@@ -271,7 +271,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         }
 
         public SatelliteUpdateProxy(SatelliteContainerProxy container)
-            : this(global::App.Gnss.NativeBindings.aka(
+            : this(global::App.Gnss.NativeBindings.new_SatelliteUpdateProxy(
                   SatelliteContainerProxy.GetCPtr(container)), true) {
             // Native calls report failure by setting a pending exception rather than returning an
             // error. It is checked right after the call and rethrown here, so a native error
@@ -286,7 +286,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
             // The returned container is borrowed from this update, so the wrapper is created with
             // cMemoryOwn false. Disposing it never frees native memory, and it must not be used
             // after this update is disposed.
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.akc(swigCPtr);
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.SatelliteUpdateProxy_getSatelliteContainer(swigCPtr);
             // A zero pointer from native code is mapped to null instead of a wrapper around a zero
             // handle.
             SatelliteContainerProxy ret = cPtr ==
@@ -334,7 +334,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                 if (this.swigCPtr.Handle != global::System.IntPtr.Zero) {
                     if (swigCMemOwn) {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.anb(this.swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_SessionListContainerProxy(this.swigCPtr);
                     }
 
                     this.swigCPtr = new global::System.Runtime.InteropServices.HandleRef(
@@ -371,14 +371,14 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         /// by the caller.
         /// </summary>
         public SessionListContainerProxy(LogInfoContainerVector sessionInfoList)
-            : this(global::App.Gnss.NativeBindings.amz(
+            : this(global::App.Gnss.NativeBindings.new_SessionListContainerProxy__SWIG_0(
                   LogInfoContainerVector.GetCPtr(sessionInfoList)), true) {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
         }
 
-        public SessionListContainerProxy() : this(global::App.Gnss.NativeBindings.ana(), true) {
+        public SessionListContainerProxy() : this(global::App.Gnss.NativeBindings.new_SessionListContainerProxy__SWIG_1(), true) {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -388,7 +388,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
             // The list comes back with ownership, so the caller receives a separate object that it
             // should dispose. It is independent of later changes made through clearList or
             // addLogInfo here.
-            LogInfoContainerVector ret = new LogInfoContainerVector(global::App.Gnss.NativeBindings.anc(swigCPtr), true);
+            LogInfoContainerVector ret = new LogInfoContainerVector(global::App.Gnss.NativeBindings.SessionListContainerProxy_getSessionInfo(swigCPtr), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -403,7 +403,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         }
 
         public void clearList() {
-            global::App.Gnss.NativeBindings.ane(swigCPtr);
+            global::App.Gnss.NativeBindings.SessionListContainerProxy_clearList(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -412,7 +412,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         public void addLogInfo(LogInfoContainerProxy logInfo) {
             // The log info is passed by handle. Whether it is copied or referenced is decided
             // natively, so the caller keeps ownership of its own wrapper.
-            global::App.Gnss.NativeBindings.anf(swigCPtr, LogInfoContainerProxy.GetCPtr(logInfo));
+            global::App.Gnss.NativeBindings.SessionListContainerProxy_addLogInfo(swigCPtr, LogInfoContainerProxy.GetCPtr(logInfo));
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -448,7 +448,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                 if (this.swigCPtr.Handle != global::System.IntPtr.Zero) {
                     if (swigCMemOwn) {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.atu(this.swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_StringVectorGNSS(this.swigCPtr);
                     }
 
                     this.swigCPtr = new global::System.Runtime.InteropServices.HandleRef(
@@ -497,7 +497,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         /// <summary> Gets the size of the list data set.</summary>
         /// <returns> size of the list.</returns>
         public uint size() {
-            uint ret = global::App.Gnss.NativeBindings.atr(swigCPtr);
+            uint ret = global::App.Gnss.NativeBindings.StringVectorGNSS_size(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -512,14 +512,14 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         public string getitem(int index) {
             // Native strings are marshalled into a new managed string on every call, so the
             // enumerator's cached copy is not affected by later native changes.
-            string ret = global::App.Gnss.NativeBindings.ats(swigCPtr, index);
+            string ret = global::App.Gnss.NativeBindings.StringVectorGNSS_getitem(swigCPtr, index);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
             return ret;
         }
 
-        public StringVectorGNSS() : this(global::App.Gnss.NativeBindings.att(), true) {
+        public StringVectorGNSS() : this(global::App.Gnss.NativeBindings.new_StringVectorGNSS(), true) {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }
@@ -630,7 +630,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                 if (this.swigCPtr.Handle != global::System.IntPtr.Zero) {
                     if (swigCMemOwn) {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.abd(this.swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_SurveyLogConfigurationProxy(this.swigCPtr);
                     }
 
                     this.swigCPtr = new global::System.Runtime.InteropServices.HandleRef(
@@ -668,7 +668,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
         /// The caller's wrapper is not taken over.
         /// </summary>
         public SurveyLogConfigurationProxy(AntennaHeightConfigurationProxy antennaHeightConfiguration)
-            : this(global::App.Gnss.NativeBindings.aba(
+            : this(global::App.Gnss.NativeBindings.new_SurveyLogConfigurationProxy(
                   AntennaHeightConfigurationProxy.GetHandle(
                       antennaHeightConfiguration)), true) {
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
@@ -680,7 +680,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
             // The result is a borrowed view into this configuration, created with cMemoryOwn
             // false. It becomes invalid once this object is disposed, and changes made through
             // setAntennaHeightConfiguration may affect it.
-            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.abb(swigCPtr);
+            global::System.IntPtr cPtr = global::App.Gnss.NativeBindings.SurveyLogConfigurationProxy_getAntennaHeightConfiguration(swigCPtr);
             AntennaHeightConfigurationProxy ret =
                 cPtr ==
                 global::System.IntPtr.Zero
@@ -698,7 +698,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
             AntennaHeightConfigurationProxy antennaHeightConfiguration) {
             // A null argument reaches native code as a zero handle, and any native rejection of it
             // comes back as the pending exception below.
-            global::App.Gnss.NativeBindings.abc(swigCPtr, AntennaHeightConfigurationProxy.GetHandle(antennaHeightConfiguration));
+            global::App.Gnss.NativeBindings.SurveyLogConfigurationProxy_setAntennaHeightConfiguration(swigCPtr, AntennaHeightConfigurationProxy.GetHandle(antennaHeightConfiguration));
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) {
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             }

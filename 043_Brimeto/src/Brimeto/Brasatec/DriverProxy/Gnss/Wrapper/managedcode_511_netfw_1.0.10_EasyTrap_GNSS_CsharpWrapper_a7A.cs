@@ -10,7 +10,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// base, where swigCMemOwn lives.
         /// </summary>
         internal IScheduledStaticSingleSurveyLogSessionProxy(System.IntPtr cPtr, bool cMemoryOwn)
-            : base(global::App.Gnss.NativeBindings.bav(cPtr), cMemoryOwn)
+            : base(global::App.Gnss.NativeBindings.IScheduledStaticSingleSurveyLogSessionProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -51,7 +51,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.ahh(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IScheduledStaticSingleSurveyLogSessionProxy(swigCPtr);
                     }
                     swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
                 }
@@ -100,7 +100,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// pointer for its own calls.
         /// </summary>
         internal ISolutionTypeObservationProxy(System.IntPtr cPtr, bool cMemoryOwn)
-            : base(global::App.Gnss.NativeBindings.awy(cPtr), cMemoryOwn)
+            : base(global::App.Gnss.NativeBindings.ISolutionTypeObservationProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -130,7 +130,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.dd(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_ISolutionTypeObservationProxy(swigCPtr);
                     }
                     swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
                 }
@@ -160,7 +160,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             // Native errors are not thrown across the boundary. They are stored and rethrown here
             // after the call, so this check must follow every native call.
-            int returnValue = global::App.Gnss.NativeBindings.de(swigCPtr);
+            int returnValue = global::App.Gnss.NativeBindings.ISolutionTypeObservationProxy_getSolutionType(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             // The native int is cast without range checking. A value outside the enum's members
@@ -181,7 +181,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// pointer for its own calls.
         /// </summary>
         internal IBrasatecAntennaProxy(System.IntPtr cPtr, bool cMemoryOwn)
-            : base(global::App.Gnss.NativeBindings.awm(cPtr), cMemoryOwn)
+            : base(global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -211,7 +211,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.al(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IBrasatecAntennaProxy(swigCPtr);
                     }
                     swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
                 }
@@ -244,7 +244,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual AntennaTypeVector listSupportedAntennaTypes()
         {
-            AntennaTypeVector returnValue = new AntennaTypeVector(global::App.Gnss.NativeBindings.am(swigCPtr), true);
+            AntennaTypeVector returnValue = new AntennaTypeVector(global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_listSupportedAntennaTypes(swigCPtr), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -254,7 +254,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         {
             // The enum is passed as its underlying int, so both sides must share the same
             // numbering.
-            bool returnValue = global::App.Gnss.NativeBindings.an(swigCPtr, (int)type);
+            bool returnValue = global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_isSupported(swigCPtr, (int)type);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -265,7 +265,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
             // Unlike the lookups that return non-owning wrappers, this one has no zero check, so
             // an owning IAntennaProxy is always returned, even when the native call yields no
             // object.
-            IAntennaProxy returnValue = new IAntennaProxy(global::App.Gnss.NativeBindings.ao(swigCPtr, (int)type), true);
+            IAntennaProxy returnValue = new IAntennaProxy(global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_getAntenna(swigCPtr, (int)type), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -274,7 +274,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         public virtual void setAntenna(IAntennaProxy antenna)
         {
             // A null antenna is passed as a zero handle. The native side decides how to treat it.
-            global::App.Gnss.NativeBindings.ap(swigCPtr, IAntennaProxy.GetHandleRef(antenna));
+            global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_setAntenna(swigCPtr, IAntennaProxy.GetHandleRef(antenna));
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
         }
@@ -286,7 +286,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public static IBrasatecAntennaProxy getBrasatecAntenna(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy iObj)
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.aq(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecAntennaProxy_getBrasatecAntenna(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
             IBrasatecAntennaProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new IBrasatecAntennaProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -306,7 +306,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// pointer for its own calls.
         /// </summary>
         internal IBrasatecDataLogSurveyProxy(System.IntPtr cPtr, bool cMemoryOwn)
-            : base(global::App.Gnss.NativeBindings.baw(cPtr), cMemoryOwn)
+            : base(global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_SWIGUpcast(cPtr), cMemoryOwn)
         {
             swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
         }
@@ -336,7 +336,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
                     if (swigCMemOwn)
                     {
                         swigCMemOwn = false;
-                        global::App.Gnss.NativeBindings.ahi(swigCPtr);
+                        global::App.Gnss.NativeBindings.delete_IBrasatecDataLogSurveyProxy(swigCPtr);
                     }
                     swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
                 }
@@ -364,7 +364,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
 
         public virtual SurveyMotionStateProxy getCurrentSurveyMotionState()
         {
-            int returnValue = global::App.Gnss.NativeBindings.ahj(swigCPtr);
+            int returnValue = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_getCurrentSurveyMotionState(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return ((SurveyMotionStateProxy)returnValue);
@@ -376,7 +376,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual ISurveyLogSessionProxy getRunningSurveyLogSession()
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.ahk(swigCPtr);
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_getRunningSurveyLogSession(swigCPtr);
             ISurveyLogSessionProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new ISurveyLogSessionProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -389,7 +389,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual LogSettingsProxy getCurrentLogSettings()
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.ahl(swigCPtr);
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_getCurrentLogSettings(swigCPtr);
             LogSettingsProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new LogSettingsProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -401,7 +401,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual double getLogInterval()
         {
-            double returnValue = global::App.Gnss.NativeBindings.ahm(swigCPtr);
+            double returnValue = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_getLogInterval(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -409,7 +409,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
 
         public virtual bool isLoggingActive()
         {
-            bool returnValue = global::App.Gnss.NativeBindings.ahn(swigCPtr);
+            bool returnValue = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_isLoggingActive(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -421,7 +421,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual ISurveyLogSessionProxy startSurvey(LogSettingsProxy logSettings)
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.aho(swigCPtr, LogSettingsProxy.GetCPtr(logSettings));
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_startSurvey(swigCPtr, LogSettingsProxy.GetCPtr(logSettings));
             ISurveyLogSessionProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new ISurveyLogSessionProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -434,7 +434,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual void endSurvey()
         {
-            global::App.Gnss.NativeBindings.ahp(swigCPtr);
+            global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_endSurvey(swigCPtr);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
         }
@@ -444,7 +444,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual SurveyLogSessionTypeVector listSupportedSessionTypes()
         {
-            SurveyLogSessionTypeVector returnValue = new SurveyLogSessionTypeVector(global::App.Gnss.NativeBindings.ahq(swigCPtr), true);
+            SurveyLogSessionTypeVector returnValue = new SurveyLogSessionTypeVector(global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_listSupportedSessionTypes(swigCPtr), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -456,7 +456,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual bool isSupported(SurveyLogSessionTypeProxy surveyLogSessionType)
         {
-            bool returnValue = global::App.Gnss.NativeBindings.ahr(swigCPtr, (int)surveyLogSessionType);
+            bool returnValue = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_isSupported__SWIG_0(swigCPtr, (int)surveyLogSessionType);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -467,7 +467,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual LogParameterTypeVector listSupportedSurveyLogParameters(SurveyLogSessionTypeProxy surveyLogSessionType)
         {
-            LogParameterTypeVector returnValue = new LogParameterTypeVector(global::App.Gnss.NativeBindings.ahs(swigCPtr, (int)surveyLogSessionType), true);
+            LogParameterTypeVector returnValue = new LogParameterTypeVector(global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_listSupportedSurveyLogParameters(swigCPtr, (int)surveyLogSessionType), true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -475,7 +475,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
 
         public virtual bool isSupported(SurveyLogSessionTypeProxy surveyLogSessionType, LogParameterTypeProxy logParameterType)
         {
-            bool returnValue = global::App.Gnss.NativeBindings.aht(swigCPtr, (int)surveyLogSessionType, (int)logParameterType);
+            bool returnValue = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_isSupported__SWIG_1(swigCPtr, (int)surveyLogSessionType, (int)logParameterType);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
             return returnValue;
@@ -487,7 +487,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public virtual ILogParameterProxy createLogParameter(LogParameterTypeProxy logParameterType)
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.ahu(swigCPtr, (int)logParameterType);
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_createLogParameter(swigCPtr, (int)logParameterType);
             ILogParameterProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new ILogParameterProxy(cPtr, true);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
@@ -501,7 +501,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper
         /// </summary>
         public static IBrasatecDataLogSurveyProxy getBrasatecDataLogSurvey(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy iObj)
         {
-            System.IntPtr cPtr = global::App.Gnss.NativeBindings.ahv(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
+            System.IntPtr cPtr = global::App.Gnss.NativeBindings.IBrasatecDataLogSurveyProxy_getBrasatecDataLogSurvey(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IBrasatecInterfaceProxy.getCPtr(iObj));
             IBrasatecDataLogSurveyProxy returnValue = (cPtr == System.IntPtr.Zero) ? null : new IBrasatecDataLogSurveyProxy(cPtr, false);
             if (global::App.Gnss.NativeBindings.PendingException.HasPendingException)
                 throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
