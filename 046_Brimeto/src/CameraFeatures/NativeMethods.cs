@@ -88,28 +88,28 @@ namespace CameraFeatures
         public static extern IntPtr ICameraFeatureImageProxy_captureImage(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ah")]
-        public static extern uint ah(HandleRef jarg1);
+        public static extern uint PanoramaExposureModeVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ai")]
-        public static extern int ai(HandleRef jarg1, int jarg2);
+        public static extern int PanoramaExposureModeVector_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_aj")]
-        public static extern IntPtr aj();
+        public static extern IntPtr new_PanoramaExposureModeVector();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ak")]
-        public static extern void ak(HandleRef jarg1);
+        public static extern void delete_PanoramaExposureModeVector(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_al")]
-        public static extern uint al(HandleRef jarg1);
+        public static extern uint PanoramaResolutionVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_am")]
-        public static extern int am(HandleRef jarg1, int jarg2);
+        public static extern int PanoramaResolutionVector_getitem(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_an")]
-        public static extern IntPtr an();
+        public static extern IntPtr new_PanoramaResolutionVector();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ao")]
-        public static extern void ao(HandleRef jarg1);
+        public static extern void delete_PanoramaResolutionVector(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_CameraInformationVector_getitem")]
         public static extern int CameraInformationVector_getitem(HandleRef jarg1, int jarg2);
@@ -352,40 +352,40 @@ namespace CameraFeatures
         public static extern void DIRECTOR_DISPOSE_IPanoramaImageListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dk")]
-        public static extern void dk(HandleRef jarg1);
+        public static extern void delete_IFocusStateChangedListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dl")]
-        public static extern void dl(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IFocusStateChangedListenerProxy_focusStateChanged(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dm")]
-        public static extern IntPtr dm();
+        public static extern IntPtr new_IFocusStateChangedListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dn")]
-        public static extern void dn(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusStateChangedListenerProxy.SwigDelegateIFocusStateChangedListenerProxy_0 jarg2);
+        public static extern void IFocusStateChangedListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusStateChangedListenerProxy.SwigDelegateIFocusStateChangedListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ds")]
-        public static extern void ds(HandleRef jarg1);
+        public static extern void delete_IFocusModeChangedListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dt")]
-        public static extern void dt(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IFocusModeChangedListenerProxy_focusModeChanged(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_du")]
-        public static extern IntPtr du();
+        public static extern IntPtr new_IFocusModeChangedListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dv")]
-        public static extern void dv(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusModeChangedListenerProxy.SwigDelegateIFocusModeChangedListenerProxy_0 jarg2);
+        public static extern void IFocusModeChangedListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusModeChangedListenerProxy.SwigDelegateIFocusModeChangedListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_dz")]
-        public static extern void dz(HandleRef jarg1);
+        public static extern void delete_IFocusChangedListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ea")]
-        public static extern void ea(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IFocusChangedListenerProxy_focusChanged(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_eb")]
-        public static extern IntPtr eb();
+        public static extern IntPtr new_IFocusChangedListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ec")]
-        public static extern void ec(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusChangedListenerProxy.SwigDelegateIFocusChangedListenerProxy_0 jarg2);
+        public static extern void IFocusChangedListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IFocusChangedListenerProxy.SwigDelegateIFocusChangedListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ExtrinsicCameraRelativeToTelescopeProperty_getCameraPositionX")]
         public static extern double ExtrinsicCameraRelativeToTelescopeProperty_getCameraPositionX(HandleRef jarg1);
@@ -478,16 +478,16 @@ namespace CameraFeatures
         public static extern uint FrameTypeVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_hy")]
-        public static extern IntPtr hy(HandleRef jarg1);
+        public static extern IntPtr new_PanoramaStatusUpdateEventProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_hz")]
-        public static extern void hz(HandleRef jarg1);
+        public static extern void delete_PanoramaStatusUpdateEventProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ia")]
-        public static extern IntPtr ia(HandleRef jarg1);
+        public static extern IntPtr PanoramaStatusUpdateEventProxy_getEstimate(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ib")]
-        public static extern IntPtr ib(int jarg1);
+        public static extern IntPtr new_PanoramaStateUpdateEventProxy(int jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_IBrasatecVisionProxy_CreateFrameDecoder")]
         public static extern IntPtr IBrasatecVisionProxy_CreateFrameDecoder(HandleRef jarg1, int jarg2);
@@ -508,7 +508,7 @@ namespace CameraFeatures
         public static extern IntPtr IBrasatecVisionProxy_SWIGUpcast(IntPtr jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ic")]
-        public static extern void ic(HandleRef jarg1);
+        public static extern void delete_PanoramaStateUpdateEventProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ICameraCalibrationAutomaticProxy_getCameraCalibrationAutomatic")]
         public static extern IntPtr ICameraCalibrationAutomaticProxy_getCameraCalibrationAutomatic(HandleRef jarg1);
@@ -1039,7 +1039,7 @@ namespace CameraFeatures
         public static extern void ICaptureParameterWhiteBalance_setWhiteBalanceType(HandleRef jarg1, int jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_id")]
-        public static extern int id(HandleRef jarg1);
+        public static extern int PanoramaStateUpdateEventProxy_getState(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_IExposure_getExposureType")]
         public static extern int IExposure_getExposureType(HandleRef jarg1);
@@ -1360,16 +1360,16 @@ namespace CameraFeatures
         public static extern uint IVideoCaptureParameterVector_size(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_iy")]
-        public static extern void iy(HandleRef jarg1);
+        public static extern void delete_IVideoStreamingUpdateListenerProxy(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_iz")]
-        public static extern void iz(HandleRef jarg1, HandleRef jarg2);
+        public static extern void IVideoStreamingUpdateListenerProxy_videoStreamingUpdate(HandleRef jarg1, HandleRef jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_ja")]
-        public static extern IntPtr ja();
+        public static extern IntPtr new_IVideoStreamingUpdateListenerProxy();
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_jb")]
-        public static extern void jb(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IVideoStreamingUpdateListenerProxy.SwigDelegateIVideoStreamingUpdateListenerProxy_0 jarg2);
+        public static extern void IVideoStreamingUpdateListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IVideoStreamingUpdateListenerProxy.SwigDelegateIVideoStreamingUpdateListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_new_CameraInformationVector")]
         public static extern IntPtr new_CameraInformationVector();

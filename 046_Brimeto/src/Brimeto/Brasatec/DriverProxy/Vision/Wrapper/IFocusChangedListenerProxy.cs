@@ -58,7 +58,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 					if (this.swigCMemOwn)
 					{
 						this.swigCMemOwn = false;
-						NativeMethods.dz(this.swigCPtr);
+						NativeMethods.delete_IFocusChangedListenerProxy(this.swigCPtr);
 						this.RemoveHandle();
 					}
 					this.swigCPtr = new HandleRef(null, IntPtr.Zero);
@@ -81,7 +81,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		public virtual void focusChanged(FocusChangedEventProxy arg0)
 		{
-			NativeMethods.ea(this.swigCPtr, FocusChangedEventProxy.GetHandle(arg0));
+			NativeMethods.IFocusChangedListenerProxy_focusChanged(this.swigCPtr, FocusChangedEventProxy.GetHandle(arg0));
 			if (NativeMethods.ErrorState.c)
 			{
 				throw NativeMethods.ErrorState.b();
@@ -89,7 +89,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		}
 
 		public IFocusChangedListenerProxy()
-			: this(NativeMethods.eb(), true)
+			: this(NativeMethods.new_IFocusChangedListenerProxy(), true)
 		{
 			if (NativeMethods.ErrorState.c)
 			{
@@ -111,7 +111,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 					handleMap.Add(this.swigCPtr.Handle, this.swigGCHandle);
 				}
 			}
-			NativeMethods.ec(this.swigCPtr, swigDelegate0);
+			NativeMethods.IFocusChangedListenerProxy_director_connect(this.swigCPtr, swigDelegate0);
 		}
 
 		private void RemoveHandle()

@@ -57,7 +57,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 					if (this.swigCMemOwn)
 					{
 						this.swigCMemOwn = false;
-						NativeMethods.ds(this.swigCPtr);
+						NativeMethods.delete_IFocusModeChangedListenerProxy(this.swigCPtr);
 						this.RemoveHandle();
 					}
 					this.swigCPtr = new HandleRef(null, IntPtr.Zero);
@@ -80,7 +80,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		public virtual void focusModeChanged(FocusModeChangedEventProxy arg0)
 		{
-			NativeMethods.dt(this.swigCPtr, FocusModeChangedEventProxy.GetHandle(arg0));
+			NativeMethods.IFocusModeChangedListenerProxy_focusModeChanged(this.swigCPtr, FocusModeChangedEventProxy.GetHandle(arg0));
 			if (NativeMethods.ErrorState.c)
 			{
 				throw NativeMethods.ErrorState.b();
@@ -88,7 +88,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		}
 
         public IFocusModeChangedListenerProxy()
-            : this(NativeMethods.du(), true)
+            : this(NativeMethods.new_IFocusModeChangedListenerProxy(), true)
         {
             if (NativeMethods.ErrorState.c)
             {
@@ -110,7 +110,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 					handleMap.Add(this.swigCPtr.Handle, this.swigGCHandle);
 				}
 			}
-			NativeMethods.dv(this.swigCPtr, swigDelegate0);
+			NativeMethods.IFocusModeChangedListenerProxy_director_connect(this.swigCPtr, swigDelegate0);
 		}
 
 		private void RemoveHandle()

@@ -60,7 +60,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 						// The flag is reset before freeing so a second pass cannot release the
 						// same native object.
 						this.swigCMemOwn = false;
-						NativeMethods.dk(this.swigCPtr);
+						NativeMethods.delete_IFocusStateChangedListenerProxy(this.swigCPtr);
 						this.RemoveHandle();
 					}
 					this.swigCPtr = new HandleRef(null, IntPtr.Zero);
@@ -83,7 +83,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 
 		public virtual void focusStateChanged(FocusStateChangedEventProxy arg0)
 		{
-			NativeMethods.dl(this.swigCPtr, FocusStateChangedEventProxy.GetHandle(arg0));
+			NativeMethods.IFocusStateChangedListenerProxy_focusStateChanged(this.swigCPtr, FocusStateChangedEventProxy.GetHandle(arg0));
 			if (NativeMethods.ErrorState.c)
 			{
 				throw NativeMethods.ErrorState.b();
@@ -91,7 +91,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		}
 
         public IFocusStateChangedListenerProxy()
-            : this(NativeMethods.dm(), true)
+            : this(NativeMethods.new_IFocusStateChangedListenerProxy(), true)
         {
             if (NativeMethods.ErrorState.c)
             {
@@ -113,7 +113,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 					handleMap.Add(this.swigCPtr.Handle, this.swigGCHandle);
 				}
 			}
-			NativeMethods.dn(this.swigCPtr, swigDelegate0);
+			NativeMethods.IFocusStateChangedListenerProxy_director_connect(this.swigCPtr, swigDelegate0);
 		}
 
 		private void RemoveHandle()

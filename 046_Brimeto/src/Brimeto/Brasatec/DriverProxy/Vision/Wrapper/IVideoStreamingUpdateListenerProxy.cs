@@ -35,7 +35,7 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
           // Cleared before the native delete so that a second Dispose, or the finalizer, cannot
           // free the same object twice.
           swigCMemOwn = false;
-          global::CameraFeatures.NativeMethods.iy(swigCPtr);
+          global::CameraFeatures.NativeMethods.delete_IVideoStreamingUpdateListenerProxy(swigCPtr);
           SwigDirectorDisconnect();
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
@@ -59,7 +59,7 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
   }
 
   public virtual void videoStreamingUpdate(VideoStreamingUpdateEventProxy arg0) {
-    global::CameraFeatures.NativeMethods.iz(swigCPtr, VideoStreamingUpdateEventProxy.getCPtr(arg0));
+    global::CameraFeatures.NativeMethods.IVideoStreamingUpdateListenerProxy_videoStreamingUpdate(swigCPtr, VideoStreamingUpdateEventProxy.getCPtr(arg0));
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -68,7 +68,7 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
     }
   }
 
-  public IVideoStreamingUpdateListenerProxy() : this(global::CameraFeatures.NativeMethods.ja(), true) {
+  public IVideoStreamingUpdateListenerProxy() : this(global::CameraFeatures.NativeMethods.new_IVideoStreamingUpdateListenerProxy(), true) {
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -94,7 +94,7 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
     }
     // The static delegate field keeps the callback delegate alive for as long as native code may
     // call it.
-    global::CameraFeatures.NativeMethods.jb(swigCPtr, swigDelegate0);
+    global::CameraFeatures.NativeMethods.IVideoStreamingUpdateListenerProxy_director_connect(swigCPtr, swigDelegate0);
   }
   
   private void SwigDirectorDisconnect()

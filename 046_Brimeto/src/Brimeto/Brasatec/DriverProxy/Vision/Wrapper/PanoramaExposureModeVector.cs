@@ -31,7 +31,7 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
         // Flag cleared first so that repeated Dispose calls free the native vector at most once.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          global::CameraFeatures.NativeMethods.ak(swigCPtr);
+          global::CameraFeatures.NativeMethods.delete_PanoramaExposureModeVector(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -61,7 +61,7 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
   }
 
   public uint size() {
-    uint ret = global::CameraFeatures.NativeMethods.ah(swigCPtr);
+    uint ret = global::CameraFeatures.NativeMethods.PanoramaExposureModeVector_size(swigCPtr);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -74,7 +74,7 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
   public PanoramaExposureModeProxy getitem(int index) {
     // Index range is checked by native code; an error sets the pending state that is rethrown
     // below.
-    int ret = global::CameraFeatures.NativeMethods.ai(swigCPtr, index);
+    int ret = global::CameraFeatures.NativeMethods.PanoramaExposureModeVector_getitem(swigCPtr, index);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -85,7 +85,7 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
     return (PanoramaExposureModeProxy)ret;
   }
 
-  public PanoramaExposureModeVector() : this(global::CameraFeatures.NativeMethods.aj(), true) {
+  public PanoramaExposureModeVector() : this(global::CameraFeatures.NativeMethods.new_PanoramaExposureModeVector(), true) {
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception

@@ -31,7 +31,7 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
         // Flag cleared first so that repeated Dispose calls free the native vector at most once.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          global::CameraFeatures.NativeMethods.ao(swigCPtr);
+          global::CameraFeatures.NativeMethods.delete_PanoramaResolutionVector(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -61,7 +61,7 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
   }
 
   public uint size() {
-    uint ret = global::CameraFeatures.NativeMethods.al(swigCPtr);
+    uint ret = global::CameraFeatures.NativeMethods.PanoramaResolutionVector_size(swigCPtr);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -74,7 +74,7 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
   public PanoramaResolutionProxy getitem(int index) {
     // Index range is checked by native code; an error sets the pending state that is rethrown
     // below.
-    int ret = global::CameraFeatures.NativeMethods.am(swigCPtr, index);
+    int ret = global::CameraFeatures.NativeMethods.PanoramaResolutionVector_getitem(swigCPtr, index);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -85,7 +85,7 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
     return (PanoramaResolutionProxy)ret;
   }
 
-  public PanoramaResolutionVector() : this(global::CameraFeatures.NativeMethods.an(), true) {
+  public PanoramaResolutionVector() : this(global::CameraFeatures.NativeMethods.new_PanoramaResolutionVector(), true) {
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception

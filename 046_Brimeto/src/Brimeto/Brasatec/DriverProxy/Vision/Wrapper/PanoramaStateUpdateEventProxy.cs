@@ -28,7 +28,7 @@ public class PanoramaStateUpdateEventProxy : IDisposable {
         // at most once.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          global::CameraFeatures.NativeMethods.ic(swigCPtr);
+          global::CameraFeatures.NativeMethods.delete_PanoramaStateUpdateEventProxy(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -49,7 +49,7 @@ public class PanoramaStateUpdateEventProxy : IDisposable {
   /// <summary>
   /// The native event is created from the enum's int value, and this proxy owns it.
   /// </summary>
-  public PanoramaStateUpdateEventProxy(PanoramaStateProxy panoramaState) : this(global::CameraFeatures.NativeMethods.ib((int)panoramaState), true) {
+  public PanoramaStateUpdateEventProxy(PanoramaStateProxy panoramaState) : this(global::CameraFeatures.NativeMethods.new_PanoramaStateUpdateEventProxy((int)panoramaState), true) {
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -57,7 +57,7 @@ public class PanoramaStateUpdateEventProxy : IDisposable {
     }
   }
   public PanoramaStateProxy getState() {
-    int ret = global::CameraFeatures.NativeMethods.id(swigCPtr);
+    int ret = global::CameraFeatures.NativeMethods.PanoramaStateUpdateEventProxy_getState(swigCPtr);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception

@@ -28,7 +28,7 @@ public class PanoramaStatusUpdateEventProxy : IDisposable {
         // at most once.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          global::CameraFeatures.NativeMethods.hz(swigCPtr);
+          global::CameraFeatures.NativeMethods.delete_PanoramaStatusUpdateEventProxy(swigCPtr);
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -48,7 +48,7 @@ public class PanoramaStatusUpdateEventProxy : IDisposable {
   /// <summary>
   /// A null estimate is passed to native code as a zero pointer.
   /// </summary>
-  public PanoramaStatusUpdateEventProxy(IPanoramaEstimateProxy estimate) : this(global::CameraFeatures.NativeMethods.hy(IPanoramaEstimateProxy.getCPtr(estimate)), true) {
+  public PanoramaStatusUpdateEventProxy(IPanoramaEstimateProxy estimate) : this(global::CameraFeatures.NativeMethods.new_PanoramaStatusUpdateEventProxy(IPanoramaEstimateProxy.getCPtr(estimate)), true) {
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
@@ -58,7 +58,7 @@ public class PanoramaStatusUpdateEventProxy : IDisposable {
   public IPanoramaEstimateProxy getEstimate() {
     // The returned estimate does not own its native object, so it must not be used after this
     // event is disposed.
-    IPanoramaEstimateProxy ret = new IPanoramaEstimateProxy(global::CameraFeatures.NativeMethods.ia(swigCPtr), false);
+    IPanoramaEstimateProxy ret = new IPanoramaEstimateProxy(global::CameraFeatures.NativeMethods.PanoramaStatusUpdateEventProxy_getEstimate(swigCPtr), false);
     if (global::CameraFeatures.NativeMethods.ErrorState.c)
     {
       // Let's re-throw our pending exception
