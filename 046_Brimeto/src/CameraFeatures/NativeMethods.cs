@@ -45,19 +45,6 @@ namespace CameraFeatures
                 }
             }
 
-            public static bool c
-            {
-                get
-                {
-                    return Pending;
-                }
-            }
-
-            public static Exception b()
-            {
-                return Retrieve();
-            }
-
             public static Exception Retrieve()
             {
                 return TakePendingException();

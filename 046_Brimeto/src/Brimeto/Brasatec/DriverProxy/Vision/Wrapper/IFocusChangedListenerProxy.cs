@@ -82,18 +82,18 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		public virtual void focusChanged(FocusChangedEventProxy arg0)
 		{
 			NativeMethods.IFocusChangedListenerProxy_focusChanged(this.swigCPtr, FocusChangedEventProxy.GetHandle(arg0));
-			if (NativeMethods.ErrorState.c)
+			if (NativeMethods.ErrorState.Pending)
 			{
-				throw NativeMethods.ErrorState.b();
+				throw NativeMethods.ErrorState.Retrieve();
 			}
 		}
 
 		public IFocusChangedListenerProxy()
 			: this(NativeMethods.new_IFocusChangedListenerProxy(), true)
 		{
-			if (NativeMethods.ErrorState.c)
+			if (NativeMethods.ErrorState.Pending)
 			{
-				throw NativeMethods.ErrorState.b();
+				throw NativeMethods.ErrorState.Retrieve();
 			}
 			this.SwigDirectorConnect();
 		}

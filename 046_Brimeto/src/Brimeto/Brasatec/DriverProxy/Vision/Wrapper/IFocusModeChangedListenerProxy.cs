@@ -81,18 +81,18 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		public virtual void focusModeChanged(FocusModeChangedEventProxy arg0)
 		{
 			NativeMethods.IFocusModeChangedListenerProxy_focusModeChanged(this.swigCPtr, FocusModeChangedEventProxy.GetHandle(arg0));
-			if (NativeMethods.ErrorState.c)
+			if (NativeMethods.ErrorState.Pending)
 			{
-				throw NativeMethods.ErrorState.b();
+				throw NativeMethods.ErrorState.Retrieve();
 			}
 		}
 
         public IFocusModeChangedListenerProxy()
             : this(NativeMethods.new_IFocusModeChangedListenerProxy(), true)
         {
-            if (NativeMethods.ErrorState.c)
+            if (NativeMethods.ErrorState.Pending)
             {
-                throw NativeMethods.ErrorState.b();
+                throw NativeMethods.ErrorState.Retrieve();
             }
             this.SwigDirectorConnect();
         }

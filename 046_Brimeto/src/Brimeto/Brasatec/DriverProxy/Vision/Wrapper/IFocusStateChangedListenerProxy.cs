@@ -84,18 +84,18 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 		public virtual void focusStateChanged(FocusStateChangedEventProxy arg0)
 		{
 			NativeMethods.IFocusStateChangedListenerProxy_focusStateChanged(this.swigCPtr, FocusStateChangedEventProxy.GetHandle(arg0));
-			if (NativeMethods.ErrorState.c)
+			if (NativeMethods.ErrorState.Pending)
 			{
-				throw NativeMethods.ErrorState.b();
+				throw NativeMethods.ErrorState.Retrieve();
 			}
 		}
 
         public IFocusStateChangedListenerProxy()
             : this(NativeMethods.new_IFocusStateChangedListenerProxy(), true)
         {
-            if (NativeMethods.ErrorState.c)
+            if (NativeMethods.ErrorState.Pending)
             {
-                throw NativeMethods.ErrorState.b();
+                throw NativeMethods.ErrorState.Retrieve();
             }
             this.SwigDirectorConnect();
         }

@@ -60,19 +60,19 @@ public partial class IVideoStreamingUpdateListenerProxy : IDisposable {
 
   public virtual void videoStreamingUpdate(VideoStreamingUpdateEventProxy arg0) {
     global::CameraFeatures.NativeMethods.IVideoStreamingUpdateListenerProxy_videoStreamingUpdate(swigCPtr, VideoStreamingUpdateEventProxy.getCPtr(arg0));
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
   }
 
   public IVideoStreamingUpdateListenerProxy() : this(global::CameraFeatures.NativeMethods.new_IVideoStreamingUpdateListenerProxy(), true) {
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     SetupCallbacks();
   }

@@ -62,11 +62,11 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
 
   public uint size() {
     uint ret = global::CameraFeatures.NativeMethods.PanoramaExposureModeVector_size(swigCPtr);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     return ret;
   }
@@ -75,21 +75,21 @@ public class PanoramaExposureModeVector : global::System.Collections.Generic.IEn
     // Index range is checked by native code; an error sets the pending state that is rethrown
     // below.
     int ret = global::CameraFeatures.NativeMethods.PanoramaExposureModeVector_getitem(swigCPtr, index);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     // The native int is cast to the enum without a range check.
     return (PanoramaExposureModeProxy)ret;
   }
 
   public PanoramaExposureModeVector() : this(global::CameraFeatures.NativeMethods.new_PanoramaExposureModeVector(), true) {
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
   }
 

@@ -62,11 +62,11 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
 
   public uint size() {
     uint ret = global::CameraFeatures.NativeMethods.PanoramaResolutionVector_size(swigCPtr);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     return ret;
   }
@@ -75,21 +75,21 @@ public class PanoramaResolutionVector : global::System.Collections.Generic.IEnum
     // Index range is checked by native code; an error sets the pending state that is rethrown
     // below.
     int ret = global::CameraFeatures.NativeMethods.PanoramaResolutionVector_getitem(swigCPtr, index);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     // The native int is cast to the enum without a range check.
     return (PanoramaResolutionProxy)ret;
   }
 
   public PanoramaResolutionVector() : this(global::CameraFeatures.NativeMethods.new_PanoramaResolutionVector(), true) {
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
   }
 

@@ -50,19 +50,19 @@ public class PanoramaStateUpdateEventProxy : IDisposable {
   /// The native event is created from the enum's int value, and this proxy owns it.
   /// </summary>
   public PanoramaStateUpdateEventProxy(PanoramaStateProxy panoramaState) : this(global::CameraFeatures.NativeMethods.new_PanoramaStateUpdateEventProxy((int)panoramaState), true) {
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
   }
   public PanoramaStateProxy getState() {
     int ret = global::CameraFeatures.NativeMethods.PanoramaStateUpdateEventProxy_getState(swigCPtr);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     // The native int is cast to the enum without a range check.
     return (PanoramaStateProxy)ret;

@@ -49,21 +49,21 @@ public class PanoramaStatusUpdateEventProxy : IDisposable {
   /// A null estimate is passed to native code as a zero pointer.
   /// </summary>
   public PanoramaStatusUpdateEventProxy(IPanoramaEstimateProxy estimate) : this(global::CameraFeatures.NativeMethods.new_PanoramaStatusUpdateEventProxy(IPanoramaEstimateProxy.getCPtr(estimate)), true) {
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
   }
   public IPanoramaEstimateProxy getEstimate() {
     // The returned estimate does not own its native object, so it must not be used after this
     // event is disposed.
     IPanoramaEstimateProxy ret = new IPanoramaEstimateProxy(global::CameraFeatures.NativeMethods.PanoramaStatusUpdateEventProxy_getEstimate(swigCPtr), false);
-    if (global::CameraFeatures.NativeMethods.ErrorState.c)
+    if (global::CameraFeatures.NativeMethods.ErrorState.Pending)
     {
       // Let's re-throw our pending exception
       
-      throw global::CameraFeatures.NativeMethods.ErrorState.b();
+      throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     }
     return ret;
   }
