@@ -104,7 +104,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 			// Only instances that pass this check for the handler method are put in the map;
 			// native calls for any other instance find no key and are skipped.
-			if (d("focusChanged", IFocusChangedListenerProxy.swigMethodTypes0))
+			if (SwigDerivedClassHasMethod("focusChanged", IFocusChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
 				{

@@ -103,7 +103,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 			// The map entry is added only when this check for the handler method passes; callbacks
 			// for unregistered pointers are skipped.
-			if (d("focusModeChanged", IFocusModeChangedListenerProxy.swigMethodTypes0))
+			if (SwigDerivedClassHasMethod("focusModeChanged", IFocusModeChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
 				{

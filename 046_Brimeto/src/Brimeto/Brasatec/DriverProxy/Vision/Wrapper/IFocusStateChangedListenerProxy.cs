@@ -106,7 +106,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Wrapper
 			this.swigGCHandle = GCHandle.Alloc(this, GCHandleType.Weak);
 			// Registration depends on this check; native events for an unregistered pointer find
 			// no dictionary entry and are skipped.
-			if (d("focusStateChanged", IFocusStateChangedListenerProxy.swigMethodTypes0))
+			if (SwigDerivedClassHasMethod("focusStateChanged", IFocusStateChangedListenerProxy.swigMethodTypes0))
 			{
 				lock (handleMap)
 				{

@@ -8,7 +8,7 @@ using System.Reflection;
     /// True when this instance's class overrides the named handler, so the native side calls back
     /// only into wrappers that handle the event.
     /// </summary>
-    private bool d(string methodName, Type[] methodTypes) {
+    private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
       MethodInfo methodInfo = this.GetType().GetMethod(methodName, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance, null, methodTypes, null);
       return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IFocusChangedListenerProxy));
     }
@@ -19,7 +19,7 @@ using System.Reflection;
     /// True when this instance's class overrides the named handler, so the native side calls back
     /// only into wrappers that handle the event.
     /// </summary>
-    private bool d(string methodName, Type[] methodTypes) {
+    private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
       MethodInfo methodInfo = this.GetType().GetMethod(methodName, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance, null, methodTypes, null);
       return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IFocusModeChangedListenerProxy));
     }
@@ -30,7 +30,7 @@ using System.Reflection;
     /// True when this instance's class overrides the named handler, so the native side calls back
     /// only into wrappers that handle the event.
     /// </summary>
-    private bool d(string methodName, Type[] methodTypes) {
+    private bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes) {
       MethodInfo methodInfo = this.GetType().GetMethod(methodName, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance, null, methodTypes, null);
       return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IFocusStateChangedListenerProxy));
     }
