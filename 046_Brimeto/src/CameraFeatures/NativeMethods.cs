@@ -1311,7 +1311,7 @@ namespace CameraFeatures
         public static extern IntPtr IPanoramaEstimateProxy_getTimeEstimate(HandleRef jarg1);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_IPanoramaImageListenerProxy_director_connect_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead")]
-        public static extern void IPanoramaImageListenerProxy_director_connect_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IPanoramaImageListenerProxy.SwigDelegateIPanoramaImageListenerProxy_0 jarg2);
+        public static extern void IPanoramaImageListenerProxy_director_connect(HandleRef jarg1, global::Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IPanoramaImageListenerProxy.SwigDelegateIPanoramaImageListenerProxy_0 jarg2);
 
         [DllImport("Brimeto.Brasatec.CSWrapped.Vision.dll", EntryPoint="CSharp_BrimetoBrasatecVision_IPanoramaImageListenerProxy_onPanoramaUpdate")]
         public static extern void IPanoramaImageListenerProxy_onPanoramaUpdate(HandleRef jarg1, HandleRef jarg2);

@@ -38,7 +38,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
           global::CameraFeatures.NativeMethods.DIRECTOR_DISPOSE_IPanoramaImageListenerProxy(swigCPtr);
           // The dictionary entry is removed only after the director is disposed. Native callbacks
           // arriving after this point would miss the lookup in the static dispatcher.
-          Unregister_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead();
+          SwigDirectorDisconnect();
         }
         swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
@@ -60,7 +60,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
     if (global::CameraFeatures.NativeMethods.ErrorState.Pending) throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
     // Registration runs after the native object exists, because it keys the dictionary by the new
     // handle and connects the callback to it.
-    Register_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead();
+    SwigDirectorConnect();
   }
 
   public virtual void onPanoramaUpdate(PanoramaUpdateEventProxy panoramaUpdate) {
@@ -68,7 +68,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
     if (global::CameraFeatures.NativeMethods.ErrorState.Pending) throw global::CameraFeatures.NativeMethods.ErrorState.Retrieve();
   }
 
-  private void Register_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead() {
+  private void SwigDirectorConnect() {
     // The weak handle lets the listener be collected while native code still holds its address.
     swigGCHandle = System.Runtime.InteropServices.GCHandle.Alloc(this, GCHandleType.Weak);
     // Only subclasses that override onPanoramaUpdate are entered in the dictionary. For others the
@@ -76,15 +76,15 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
     if (SwigDerivedClassHasMethod("onPanoramaUpdate", swigMethodTypes0)) {
       lock (instances) {instances.Add(swigCPtr.Handle, swigGCHandle);}
     }
-    global::CameraFeatures.NativeMethods.IPanoramaImageListenerProxy_director_connect_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead(swigCPtr, SwigDelegateIPanoramaImageListenerProxy_0Instance);
+    global::CameraFeatures.NativeMethods.IPanoramaImageListenerProxy_director_connect(swigCPtr, SwigDelegateIPanoramaImageListenerProxy_0Instance);
   }
 
-  private void Unregister_onPanoramaUpdate_PanoramaImageListener_DelegateOverhead() {
+  private void SwigDirectorDisconnect() {
     lock (instances) {instances.Remove(swigCPtr.Handle);}
   }
 
   private
-  static void SwigDirectorOnPanoramaUpdate_PanoramaImageListener_DelegateOverhead(System.IntPtr intPtr, System.IntPtr panoramaUpdate) {
+  static void SwigDirectoronPanoramaUpdate(System.IntPtr intPtr, System.IntPtr panoramaUpdate) {
     System.Runtime.InteropServices.GCHandle target = new System.Runtime.InteropServices.GCHandle();
     lock (instances) {
       // Only the lookup runs inside the lock; listener code runs after the dictionary is unlocked.
@@ -99,7 +99,7 @@ public partial class IPanoramaImageListenerProxy : IDisposable {
   /// Held in a static field so the delegate passed to native code is never collected while the
   /// callback may still fire.
   /// </summary>
-  private static SwigDelegateIPanoramaImageListenerProxy_0 SwigDelegateIPanoramaImageListenerProxy_0Instance = new SwigDelegateIPanoramaImageListenerProxy_0(SwigDirectorOnPanoramaUpdate_PanoramaImageListener_DelegateOverhead);
+  private static SwigDelegateIPanoramaImageListenerProxy_0 SwigDelegateIPanoramaImageListenerProxy_0Instance = new SwigDelegateIPanoramaImageListenerProxy_0(SwigDirectoronPanoramaUpdate);
   private static Type[] swigMethodTypes0 = new Type[] { typeof(PanoramaUpdateEventProxy) };
   private System.Runtime.InteropServices.GCHandle swigGCHandle;
   static Dictionary<IntPtr, System.Runtime.InteropServices.GCHandle> instances = new Dictionary<IntPtr, System.Runtime.InteropServices.GCHandle>();
