@@ -115,7 +115,7 @@ public class IPanoramaStateListenerProxy : IDisposable {
   /// must derive from this class.
   /// </summary>
   private bool CSharp_has_method(string methodName, System.Type[] methodTypes) {
-    System.Reflection.MethodInfo methodInfoBaseClass = null;
+    System.Reflection.MethodInfo methodInfo = null;
     System.Reflection.MethodInfo[] methods = GetType().GetMethods(System.Reflection.BindingFlags.Public |
               System.Reflection.BindingFlags.NonPublic |
               System.Reflection.BindingFlags.Instance);
@@ -132,7 +132,7 @@ public class IPanoramaStateListenerProxy : IDisposable {
             }
           }
           if (found) {
-            methodInfoBaseClass = methods[i];
+            methodInfo = methods[i];
             break;
           }
         }
@@ -140,7 +140,7 @@ public class IPanoramaStateListenerProxy : IDisposable {
     }
 
     /* Check if the shared instance has the method. */
-    return methodInfoBaseClass != null && methodInfoBaseClass.DeclaringType.IsSubclassOf(typeof(IPanoramaStateListenerProxy));
+    return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IPanoramaStateListenerProxy));
   }
 
   public delegate void StateChangeCallback(IntPtr intPtr, IntPtr panoramaStateUpdate);

@@ -98,7 +98,7 @@ public class IPanoramaStatusListenerProxy : IDisposable {
   }
 
   private bool CSharp_has_method(string methodName, System.Type[] methodTypes) {
-    System.Reflection.MethodInfo methodInfoBaseClass = null;
+    System.Reflection.MethodInfo methodInfo = null;
     System.Reflection.MethodInfo[] methods = GetType().GetMethods(System.Reflection.BindingFlags.Public |
               System.Reflection.BindingFlags.NonPublic |
               System.Reflection.BindingFlags.Instance);
@@ -115,7 +115,7 @@ public class IPanoramaStatusListenerProxy : IDisposable {
             }
           }
           if (found) {
-            methodInfoBaseClass = methods[i];
+            methodInfo = methods[i];
             break;
           }
         }
@@ -123,7 +123,7 @@ public class IPanoramaStatusListenerProxy : IDisposable {
     }
 
     /* Check if the shared instance has the method. */
-    return methodInfoBaseClass != null && methodInfoBaseClass.DeclaringType.IsSubclassOf(typeof(IPanoramaStatusListenerProxy));
+    return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IPanoramaStatusListenerProxy));
   }
 
   public delegate void StatusChangeCallback(IntPtr intPtr, IntPtr panoramaStatusUpdate);
