@@ -457,8 +457,7 @@ namespace Brimeto.Vce.Geometry
             }
             for (int i = 0; i < distortion.Length; i++)
             {
-                // LensDistortion returns a fresh copy of the other array on every access.
-                if (distortion[i] != opticLens.LensDistortion[i])
+                if (distortion[i] != opticLens.distortion[i])
                 {
                     return false;
                 }
