@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Runtime.InteropServices;
 using CameraFeatures;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge;
@@ -159,7 +160,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
         /// Pack=1 gives the 14-byte on-disk layout that the BMP format expects, with no padding
         /// after FileType.
         /// </summary>
-        [System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential, Pack = 1)]
+        [StructLayout(LayoutKind.Sequential, Pack = 1)]
         private struct BitmapFileHeader
         {
             public short FileType;
@@ -169,7 +170,7 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
             public int DataOffset;
         }
 
-        [System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential, Pack=1)]
+        [StructLayout(LayoutKind.Sequential, Pack=1)]
         private struct BitmapInfoHeader
         {
             public int HeaderSize;  
@@ -195,16 +196,16 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
             var bih = new BitmapInfoHeader();
 
             byte[] bfhbits, bihbits, combined;
-            System.Runtime.InteropServices.GCHandle pinned;
+            GCHandle pinned;
 
             bfh.FileType = 0x4d42; // 'BM'
             // This stores the full file length: both headers plus the pixel data.
-            bfh.FileSize = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader)) + System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader)) + width * height * 4;
+            bfh.FileSize = Marshal.SizeOf(typeof(BitmapFileHeader)) + Marshal.SizeOf(typeof(BitmapInfoHeader)) + width * height * 4;
             bfh.Reserved1 = 0;
             bfh.Reserved2 = 0;
-            bfh.DataOffset = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader)) + System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader));
+            bfh.DataOffset = Marshal.SizeOf(typeof(BitmapFileHeader)) + Marshal.SizeOf(typeof(BitmapInfoHeader));
 
-            bih.HeaderSize = System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader));
+            bih.HeaderSize = Marshal.SizeOf(typeof(BitmapInfoHeader));
             bih.Width = width;
             // A negative height marks the rows as top-down, matching the order in which the
             // decoder writes them.
@@ -220,15 +221,15 @@ namespace Brimeto.Brasatec.DriverProxy.Vision.Bridge.Features.Vision
             bih.ColorsUsed = 0;
             bih.ColorsImportant = 0;
 
-            bfhbits = new byte[System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapFileHeader))];
-            pinned = System.Runtime.InteropServices.GCHandle.Alloc(bfhbits, System.Runtime.InteropServices.GCHandleType.Pinned);
+            bfhbits = new byte[Marshal.SizeOf(typeof(BitmapFileHeader))];
+            pinned = GCHandle.Alloc(bfhbits, GCHandleType.Pinned);
             // The handle stays pinned while the struct is written, and is freed right after.
-            System.Runtime.InteropServices.Marshal.StructureToPtr(bfh, pinned.AddrOfPinnedObject(), true);
+            Marshal.StructureToPtr(bfh, pinned.AddrOfPinnedObject(), true);
             pinned.Free();
 
-            bihbits = new byte[System.Runtime.InteropServices.Marshal.SizeOf(typeof(BitmapInfoHeader))];
-            pinned = System.Runtime.InteropServices.GCHandle.Alloc(bihbits, System.Runtime.InteropServices.GCHandleType.Pinned);
-            System.Runtime.InteropServices.Marshal.StructureToPtr(bih, pinned.AddrOfPinnedObject(), true);
+            bihbits = new byte[Marshal.SizeOf(typeof(BitmapInfoHeader))];
+            pinned = GCHandle.Alloc(bihbits, GCHandleType.Pinned);
+            Marshal.StructureToPtr(bih, pinned.AddrOfPinnedObject(), true);
             pinned.Free();
 
             combined = new byte[bfhbits.Length + bihbits.Length + bih.ImageSize];
