@@ -87,9 +87,9 @@ public class IScanProgressListenerProxy : IDisposable {
     swigSelf = GCHandle.Alloc(this, GCHandleType.Weak);
     // The wrapper is registered for lookup only when the type's onScanProgress with a
     // ScanProgressUpdateProxy parameter is declared in a subclass.
-    if (DerivedFromUnmanagedMemberHander("onScanProgress", onScanProgress_methodTypes)) {
-      lock (swigDelegateIScanProgressListenerProxYToGch) {
-        swigDelegateIScanProgressListenerProxYToGch.Add(swigCPtr.Handle, swigSelf);
+    if (SwigDerivedClassHasMethod("onScanProgress", onScanProgress_methodTypes)) {
+      lock (swigDelegateIScanProgressListenerProxyToGch) {
+        swigDelegateIScanProgressListenerProxyToGch.Add(swigCPtr.Handle, swigSelf);
       }
     }
     
@@ -99,12 +99,12 @@ public class IScanProgressListenerProxy : IDisposable {
   }
 
   private void Release() {
-    lock (swigDelegateIScanProgressListenerProxYToGch) {
-      swigDelegateIScanProgressListenerProxYToGch.Remove(swigCPtr.Handle);
+    lock (swigDelegateIScanProgressListenerProxyToGch) {
+      swigDelegateIScanProgressListenerProxyToGch.Remove(swigCPtr.Handle);
     }
   }
 
-  bool DerivedFromUnmanagedMemberHander(string methodName, Type[] methodTypes)
+  bool SwigDerivedClassHasMethod(string methodName, Type[] methodTypes)
   {
     MethodInfo[] methods = this.GetType().GetMethods(BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic);
     MethodInfo foundMethod = null;
@@ -136,8 +136,8 @@ public class IScanProgressListenerProxy : IDisposable {
 
   private static void SwigDirectorIScanProgressListenerProxy_onScanProgress(IntPtr intPtr, IntPtr scanProgressUpdate) {
     GCHandle swigSelfGch = default(GCHandle);
-    lock (swigDelegateIScanProgressListenerProxYToGch) {
-      if (!swigDelegateIScanProgressListenerProxYToGch.TryGetValue(intPtr, out swigSelfGch)) return;
+    lock (swigDelegateIScanProgressListenerProxyToGch) {
+      if (!swigDelegateIScanProgressListenerProxyToGch.TryGetValue(intPtr, out swigSelfGch)) return;
     }
     ((IScanProgressListenerProxy)swigSelfGch.Target)?.onScanProgress(new ScanProgressUpdateProxy(scanProgressUpdate, false));
   }
@@ -147,7 +147,7 @@ public class IScanProgressListenerProxy : IDisposable {
   /// </summary>
   private static NativeScanProgressCallback swigDelegateIScanProgressListenerProxy_0 = new NativeScanProgressCallback(SwigDirectorIScanProgressListenerProxy_onScanProgress);
   private static Type[] onScanProgress_methodTypes = new Type[] { typeof(ScanProgressUpdateProxy) };
-  private static Dictionary<System.IntPtr, GCHandle> swigDelegateIScanProgressListenerProxYToGch = new Dictionary<System.IntPtr, GCHandle>();
+  private static Dictionary<System.IntPtr, GCHandle> swigDelegateIScanProgressListenerProxyToGch = new Dictionary<System.IntPtr, GCHandle>();
 }
 
 }
