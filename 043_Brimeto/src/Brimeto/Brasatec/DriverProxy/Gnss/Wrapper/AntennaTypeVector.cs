@@ -11,16 +11,16 @@ using global::App.Gnss;
 /// Bluetooth device vector.
 /// </summary>
 public class AntennaTypeVector : IEnumerable<AntennaTypeProxy>, IEnumerable {
-  private HandleRef bem;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal AntennaTypeVector(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    bem = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetHandleRef(AntennaTypeVector obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bem;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~AntennaTypeVector() {
@@ -33,12 +33,12 @@ public class AntennaTypeVector : IEnumerable<AntennaTypeProxy>, IEnumerable {
   /// </summary>
   public virtual void Dispose() {
     lock(this) {
-      if (bem.Handle != IntPtr.Zero) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.delete_AntennaTypeVector(bem);
+          NativeBindings.delete_AntennaTypeVector(swigCPtr);
         }
-        bem = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       GC.SuppressFinalize(this);
     }
@@ -125,7 +125,7 @@ public class AntennaTypeVector : IEnumerable<AntennaTypeProxy>, IEnumerable {
   }
 
   public uint size() {
-    uint ret = NativeBindings.AntennaTypeVector_size(bem);
+    uint ret = NativeBindings.AntennaTypeVector_size(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -133,7 +133,7 @@ public class AntennaTypeVector : IEnumerable<AntennaTypeProxy>, IEnumerable {
   public AntennaTypeProxy getitem(int index) {
     // Unlike the Bluetooth vector, the native call returns the value directly and it is cast, so
     // no pointer wrapping or ownership flag is involved.
-    AntennaTypeProxy ret = (AntennaTypeProxy)NativeBindings.AntennaTypeVector_getitem(bem, index);
+    AntennaTypeProxy ret = (AntennaTypeProxy)NativeBindings.AntennaTypeVector_getitem(swigCPtr, index);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }

@@ -8,16 +8,16 @@ using global::App.Gnss;
 /// Wraps a native container holding a list of Bluetooth devices.
 /// </summary>
 public class BluetoothDeviceListContainerProxy : IDisposable {
-  private HandleRef ben;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal BluetoothDeviceListContainerProxy(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    ben = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetHandleRef(BluetoothDeviceListContainerProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.ben;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~BluetoothDeviceListContainerProxy() {
@@ -26,12 +26,12 @@ public class BluetoothDeviceListContainerProxy : IDisposable {
 
   public virtual void Dispose() {
     lock(this) {
-      if (ben.Handle != IntPtr.Zero) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.delete_BluetoothDeviceListContainer(ben);
+          NativeBindings.delete_BluetoothDeviceListContainer(swigCPtr);
         }
-        ben = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       GC.SuppressFinalize(this);
     }
@@ -40,13 +40,13 @@ public class BluetoothDeviceListContainerProxy : IDisposable {
   public override bool Equals(object obj) {
     bool equal = false;
     if(obj is BluetoothDeviceListContainerProxy) {
-      equal = (((BluetoothDeviceListContainerProxy)obj).ben.Handle == this.ben.Handle);
+      equal = (((BluetoothDeviceListContainerProxy)obj).swigCPtr.Handle == this.swigCPtr.Handle);
     }
     return equal;
   }
 
   public override int GetHashCode() {
-    return (int)ben.Handle.ToInt64();
+    return (int)swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -66,7 +66,7 @@ public class BluetoothDeviceListContainerProxy : IDisposable {
   /// separately. Changes made to it are separate from the container.
   /// </summary>
   public virtual BluetoothDeviceVector getList() {
-    BluetoothDeviceVector ret = new BluetoothDeviceVector(NativeBindings.BluetoothDeviceListContainer_getList(ben), true);
+    BluetoothDeviceVector ret = new BluetoothDeviceVector(NativeBindings.BluetoothDeviceListContainer_getList(swigCPtr), true);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -79,12 +79,12 @@ public class BluetoothDeviceListContainerProxy : IDisposable {
   /// The device is passed by handle; a null device passes a zero handle.
   /// </summary>
   public void addBluetoothDevice(BluetoothDeviceProxy BluetoothDevice) {
-    NativeBindings.BluetoothDeviceListContainer_addBluetoothDevice(ben, BluetoothDeviceProxy.GetHandleRef(BluetoothDevice));
+    NativeBindings.BluetoothDeviceListContainer_addBluetoothDevice(swigCPtr, BluetoothDeviceProxy.GetHandleRef(BluetoothDevice));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void clearBluetoothDeviceList() {
-    NativeBindings.BluetoothDeviceListContainer_clearBluetoothDeviceList(ben);
+    NativeBindings.BluetoothDeviceListContainer_clearBluetoothDeviceList(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 

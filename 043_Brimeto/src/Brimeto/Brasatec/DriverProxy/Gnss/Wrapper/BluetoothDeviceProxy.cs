@@ -8,16 +8,16 @@ using global::App.Gnss;
 /// Wraps a native Bluetooth device holding a name and address.
 /// </summary>
 public class BluetoothDeviceProxy : IDisposable {
-  private HandleRef beo;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal BluetoothDeviceProxy(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    beo = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetHandleRef(BluetoothDeviceProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.beo;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~BluetoothDeviceProxy() {
@@ -26,12 +26,12 @@ public class BluetoothDeviceProxy : IDisposable {
 
   public virtual void Dispose() {
     lock(this) {
-      if (beo.Handle != IntPtr.Zero) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.delete_BluetoothDevice(beo);
+          NativeBindings.delete_BluetoothDevice(swigCPtr);
         }
-        beo = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       GC.SuppressFinalize(this);
     }
@@ -43,13 +43,13 @@ public class BluetoothDeviceProxy : IDisposable {
   public override bool Equals(object obj) {
     bool equal = false;
     if(obj is BluetoothDeviceProxy) {
-      equal = (((BluetoothDeviceProxy)obj).beo.Handle == this.beo.Handle);
+      equal = (((BluetoothDeviceProxy)obj).swigCPtr.Handle == this.swigCPtr.Handle);
     }
     return equal;
   }
 
   public override int GetHashCode() {
-    return (int)beo.Handle.ToInt64();
+    return (int)swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -64,20 +64,20 @@ public class BluetoothDeviceProxy : IDisposable {
   }
 
   public string getName() {
-    string ret = NativeBindings.BluetoothDevice_getName(beo);
+    string ret = NativeBindings.BluetoothDevice_getName(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public string getAddress() {
-    string ret = NativeBindings.BluetoothDevice_getAddress(beo);
+    string ret = NativeBindings.BluetoothDevice_getAddress(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public BluetoothDeviceProxy clone() {
     // The clone owns its native copy, so disposing it deletes the native copy.
-    BluetoothDeviceProxy ret = new BluetoothDeviceProxy(NativeBindings.BluetoothDevice_clone(beo), true);
+    BluetoothDeviceProxy ret = new BluetoothDeviceProxy(NativeBindings.BluetoothDevice_clone(swigCPtr), true);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }

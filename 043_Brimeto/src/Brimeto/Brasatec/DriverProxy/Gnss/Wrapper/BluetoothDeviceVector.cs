@@ -11,12 +11,12 @@ using global::App.Gnss;
 /// swigCMemOwn decides whether Dispose deletes it.
 /// </summary>
 public class BluetoothDeviceVector : IEnumerable<BluetoothDeviceProxy>, IEnumerable {
-  private HandleRef bep;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal BluetoothDeviceVector(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    bep = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   /// <summary>
@@ -24,7 +24,7 @@ public class BluetoothDeviceVector : IEnumerable<BluetoothDeviceProxy>, IEnumera
   /// managed null reference.
   /// </summary>
   internal static HandleRef GetHandleRef(BluetoothDeviceVector obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bep;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~BluetoothDeviceVector() {
@@ -37,14 +37,14 @@ public class BluetoothDeviceVector : IEnumerable<BluetoothDeviceProxy>, IEnumera
   /// </summary>
   public virtual void Dispose() {
     lock(this) {
-      if (bep.Handle != IntPtr.Zero) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           // Clearing ownership before the delete keeps a second Dispose, for example from the
           // finalizer, from deleting the same memory again.
           swigCMemOwn = false;
-          NativeBindings.delete_BluetoothDeviceVector(bep);
+          NativeBindings.delete_BluetoothDeviceVector(swigCPtr);
         }
-        bep = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       // Called even when the handle is already zero, so an explicitly disposed object is never
       // finalized.
@@ -134,13 +134,13 @@ public class BluetoothDeviceVector : IEnumerable<BluetoothDeviceProxy>, IEnumera
   }
 
   public uint size() {
-    uint ret = NativeBindings.BluetoothDeviceVector_size(bep);
+    uint ret = NativeBindings.BluetoothDeviceVector_size(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public BluetoothDeviceProxy getitem(int index) {
-    IntPtr cPtr = NativeBindings.BluetoothDeviceVector_getitem(bep, index);
+    IntPtr cPtr = NativeBindings.BluetoothDeviceVector_getitem(swigCPtr, index);
     // Items are returned without ownership; they point into the vector's storage and must not
     // outlive it.
     BluetoothDeviceProxy ret = (cPtr == IntPtr.Zero) ? null : new BluetoothDeviceProxy(cPtr, false);

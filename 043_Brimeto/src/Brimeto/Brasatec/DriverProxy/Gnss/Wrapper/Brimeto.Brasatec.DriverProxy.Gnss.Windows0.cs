@@ -4,13 +4,13 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
   /// type.
   /// </summary>
   public class ILinkParameterInternalBluetoothSettingsProxy : ILinkParameterProxy {
-    private System.Runtime.InteropServices.HandleRef bip;
+    private System.Runtime.InteropServices.HandleRef swigCPtr;
     internal ILinkParameterInternalBluetoothSettingsProxy(System.IntPtr cPtr, bool cMemoryOwn) : base(App.Gnss.NativeBindings.ILinkParameterInternalBluetoothSettingsProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-      bip = new System.Runtime.InteropServices.HandleRef(this, cPtr);
+      swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
     }
     
     internal static System.Runtime.InteropServices.HandleRef GetHandle(ILinkParameterInternalBluetoothSettingsProxy obj) {
-      return ((((object)obj) == null) ? new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero) : obj.bip);
+      return ((((object)obj) == null) ? new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr);
     }
     
     ~ILinkParameterInternalBluetoothSettingsProxy() {
@@ -20,13 +20,13 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
     public override void Dispose() {
       // Locked so finalizer and explicit disposal cannot race on the delete.
       lock(this) {
-        if (bip.Handle != System.IntPtr.Zero) {
+        if (swigCPtr.Handle != System.IntPtr.Zero) {
           if (swigCMemOwn) {
             // Cleared first so a second Dispose skips the native delete.
             swigCMemOwn = false;
-            App.Gnss.NativeBindings.delete_ILinkParameterInternalBluetoothSettingsProxy(bip);
+            App.Gnss.NativeBindings.delete_ILinkParameterInternalBluetoothSettingsProxy(swigCPtr);
           }
-          bip = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
+          swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
         }
         System.GC.SuppressFinalize(this);
         base.Dispose();
@@ -36,13 +36,13 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
     public override bool Equals(object obj) {
       bool equal = false;
       if (obj is ILinkParameterInternalBluetoothSettingsProxy)
-        equal = (((ILinkParameterInternalBluetoothSettingsProxy)obj).bip.Handle == bip.Handle);
+        equal = (((ILinkParameterInternalBluetoothSettingsProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       return equal;
     }
     
     public override int GetHashCode() {
       // Hash follows the native pointer, matching Equals; it changes to zero after disposal.
-      return (int)bip.Handle.ToInt64();
+      return (int)swigCPtr.Handle.ToInt64();
     }
 
   }

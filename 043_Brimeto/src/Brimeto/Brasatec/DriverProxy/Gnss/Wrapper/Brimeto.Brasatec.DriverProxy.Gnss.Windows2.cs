@@ -3,13 +3,13 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
   /// Wraps native modem settings, which carry only the modem PIN.
   /// </summary>
   public class ILinkParameterInternalModemSettingsProxy : ILinkParameterProxy {
-    private System.Runtime.InteropServices.HandleRef bir;
+    private System.Runtime.InteropServices.HandleRef swigCPtr;
     internal ILinkParameterInternalModemSettingsProxy(System.IntPtr cPtr, bool cMemoryOwn) : base(App.Gnss.NativeBindings.ILinkParameterInternalModemSettingsProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-      bir = new System.Runtime.InteropServices.HandleRef(this, cPtr);
+      swigCPtr = new System.Runtime.InteropServices.HandleRef(this, cPtr);
     }
     
     internal static System.Runtime.InteropServices.HandleRef GetHandle(ILinkParameterInternalModemSettingsProxy obj) {
-      return ((((object)obj) == null) ? new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero) : obj.bir);
+      return ((((object)obj) == null) ? new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr);
     }
     
     ~ILinkParameterInternalModemSettingsProxy() {
@@ -19,13 +19,13 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
     public override void Dispose() {
       // Serialises disposal so finalizer and caller cannot both delete.
       lock(this) {
-        if (bir.Handle != System.IntPtr.Zero) {
+        if (swigCPtr.Handle != System.IntPtr.Zero) {
           if (swigCMemOwn) {
             swigCMemOwn = false;
-            App.Gnss.NativeBindings.delete_ILinkParameterInternalModemSettingsProxy(bir);
+            App.Gnss.NativeBindings.delete_ILinkParameterInternalModemSettingsProxy(swigCPtr);
           }
           // Zeroed regardless of ownership so the wrapper is marked disposed.
-          bir = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
+          swigCPtr = new System.Runtime.InteropServices.HandleRef(null, System.IntPtr.Zero);
         }
         System.GC.SuppressFinalize(this);
         base.Dispose();
@@ -35,25 +35,25 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
     public override bool Equals(object obj) {
       bool equal = false;
       if (obj is ILinkParameterInternalModemSettingsProxy)
-        equal = (((ILinkParameterInternalModemSettingsProxy)obj).bir.Handle == bir.Handle);
+        equal = (((ILinkParameterInternalModemSettingsProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       return equal;
     }
     
     public override int GetHashCode() {
       // Pointer-based hash, truncated on 64-bit, consistent with Equals.
-      return (int)bir.Handle.ToInt64();
+      return (int)swigCPtr.Handle.ToInt64();
     }
     
     
     public virtual string getPin() {
-      string ret = App.Gnss.NativeBindings.ILinkParameterInternalModemSettingsProxy_getPin(bir);
+      string ret = App.Gnss.NativeBindings.ILinkParameterInternalModemSettingsProxy_getPin(swigCPtr);
       // Rethrows any exception the native getter left pending.
       if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
       return ret;
     }
     
     public virtual void setPin(string pin) {
-      App.Gnss.NativeBindings.ILinkParameterInternalModemSettingsProxy_setPin(bir, pin);
+      App.Gnss.NativeBindings.ILinkParameterInternalModemSettingsProxy_setPin(swigCPtr, pin);
       if (App.Gnss.NativeBindings.PendingException.HasPendingException) throw App.Gnss.NativeBindings.PendingException.TakePendingException();
     }
 

@@ -8,16 +8,16 @@ using global::App.Gnss;
 /// Wraps native calibration age data: the last calibration value and an age limit.
 /// </summary>
 public class CalibrationAgeInformationProxy : IDisposable {
-  private HandleRef beq;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal CalibrationAgeInformationProxy(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    beq = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetHandleRef(CalibrationAgeInformationProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.beq;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~CalibrationAgeInformationProxy() {
@@ -26,12 +26,12 @@ public class CalibrationAgeInformationProxy : IDisposable {
 
   public virtual void Dispose() {
     lock(this) {
-      if (beq.Handle != IntPtr.Zero) {
+      if (swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeBindings.delete_CalibrationAgeInformation(beq);
+          NativeBindings.delete_CalibrationAgeInformation(swigCPtr);
         }
-        beq = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       GC.SuppressFinalize(this);
     }
@@ -44,14 +44,14 @@ public class CalibrationAgeInformationProxy : IDisposable {
   public override bool Equals(object obj) {
     bool equal = false;
     if(obj is CalibrationAgeInformationProxy) {
-      equal = (((CalibrationAgeInformationProxy)obj).beq.Handle == this.beq.Handle);
+      equal = (((CalibrationAgeInformationProxy)obj).swigCPtr.Handle == this.swigCPtr.Handle);
     }
     return equal;
   }
 
   public override int GetHashCode() {
     // On 64-bit the address is truncated to 32 bits, so distinct objects can share a hash code.
-    return (int)beq.Handle.ToInt64();
+    return (int)swigCPtr.Handle.ToInt64();
   }
 
   public CalibrationAgeInformationProxy(long lastCalibration, int calibrationAgeLimit) : this(NativeBindings.new_CalibrationAgeInformation(lastCalibration, calibrationAgeLimit), true) {
@@ -67,13 +67,13 @@ public class CalibrationAgeInformationProxy : IDisposable {
   }
 
   public long getLastCalibration() {
-    long ret = NativeBindings.CalibrationAgeInformation_getLastCalibration(beq);
+    long ret = NativeBindings.CalibrationAgeInformation_getLastCalibration(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public int getCalibrationAgeLimit() {
-    int ret = NativeBindings.CalibrationAgeInformation_getCalibrationAgeLimit(beq);
+    int ret = NativeBindings.CalibrationAgeInformation_getCalibrationAgeLimit(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
