@@ -66,15 +66,15 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
   }
 
   private void SwigDirectorConnect() {
-    // A weak handle keeps the cache from holding the wrapper alive; an undisposed, collected
+    // A weak handle keeps the table from holding the wrapper alive; an undisposed, collected
     // listener leaves a stale entry.
     swigDirectorRef = GCHandle.Alloc(this, GCHandleType.Weak);
     // Only subclasses that declare an override are registered; the rest get no managed callback
     // entry.
     if (SwigDerivedClassHasMethod("onElectronicBubbleStateUpdate", swigMethodTypes0)) {
-      lock(swigDerivedClassHasMethodCache) {
+      lock(swigInstanceHandles) {
         // Dictionary.Add throws if another wrapper already registered the same native address.
-        swigDerivedClassHasMethodCache.Add(swigCPtr.Handle, swigDirectorRef);
+        swigInstanceHandles.Add(swigCPtr.Handle, swigDirectorRef);
       }
     }
     // The static delegate field keeps the callback alive for as long as the type is loaded, so
@@ -83,8 +83,8 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
   }
 
   private void SwigDirectorDisconnect() {
-    lock(swigDerivedClassHasMethodCache) {
-      swigDerivedClassHasMethodCache.Remove(swigCPtr.Handle);
+    lock(swigInstanceHandles) {
+      swigInstanceHandles.Remove(swigCPtr.Handle);
     }
   }
 
@@ -116,22 +116,22 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
 
   public delegate void SwigDelegateIElectronicBubbleStateListenerProxy_0(IntPtr intPtr, IntPtr electronicBubbleStateUpdate);
 
-  private static void SwigDirectorEonElectronicBubbleStateUpdate(IntPtr intPtr, IntPtr electronicBubbleStateUpdate) {
-    GCHandle rn;
-    lock(swigDerivedClassHasMethodCache) {
+  private static void SwigDirectoronElectronicBubbleStateUpdate(IntPtr intPtr, IntPtr electronicBubbleStateUpdate) {
+    GCHandle handle;
+    lock(swigInstanceHandles) {
       // A native object that was never registered or has been removed is skipped, as is a
       // listener that has already been collected.
-      if (!swigDerivedClassHasMethodCache.TryGetValue(intPtr, out rn)) return;
+      if (!swigInstanceHandles.TryGetValue(intPtr, out handle)) return;
     }
-    IElectronicBubbleStateListenerProxy target = (IElectronicBubbleStateListenerProxy)rn.Target;
+    IElectronicBubbleStateListenerProxy target = (IElectronicBubbleStateListenerProxy)handle.Target;
     if (target != null) target.onElectronicBubbleStateUpdate(new ElectronicBubbleStateUpdateProxy(electronicBubbleStateUpdate, false));
   }
 
-  private static SwigDelegateIElectronicBubbleStateListenerProxy_0 swigDelegate0 = new SwigDelegateIElectronicBubbleStateListenerProxy_0(SwigDirectorEonElectronicBubbleStateUpdate);
+  private static SwigDelegateIElectronicBubbleStateListenerProxy_0 swigDelegate0 = new SwigDelegateIElectronicBubbleStateListenerProxy_0(SwigDirectoronElectronicBubbleStateUpdate);
 
   private static Type[] swigMethodTypes0 = new Type[] { typeof(ElectronicBubbleStateUpdateProxy) };
 
-  private static System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigDerivedClassHasMethodCache = new System.Collections.Generic.Dictionary<IntPtr, GCHandle>();
+  private static System.Collections.Generic.Dictionary<IntPtr, GCHandle> swigInstanceHandles = new System.Collections.Generic.Dictionary<IntPtr, GCHandle>();
 
 }
 

@@ -15,7 +15,7 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
   /// <summary>
   /// Weak handle, so the lookup table does not keep the listener alive.
   /// </summary>
-  private GCHandle swigCSharpWeekRef;
+  private GCHandle swigCSharpWeakRef;
 
   internal IInertialNavigationImuDataListenerProxy(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
@@ -91,13 +91,13 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
 
   private void register() {
       GCHandle instanceWeakRef = GCHandle.Alloc(this, GCHandleType.Weak);
-      this.swigCSharpWeekRef = instanceWeakRef;
+      this.swigCSharpWeakRef = instanceWeakRef;
       // Only instances whose type overrides onImuDataUpdate are added to the lookup, so callbacks
       // for others find no entry.
       if (this.MethodIsOverridden("onImuDataUpdate", SwigMethodTypes0)) {
         lock(IInertialNavigationImuDataListenerProxy.swigCSharpInstanceLookup)
         {
-          IInertialNavigationImuDataListenerProxy.swigCSharpInstanceLookup.Add(this.swigCPtr.Handle, this.swigCSharpWeekRef);
+          IInertialNavigationImuDataListenerProxy.swigCSharpInstanceLookup.Add(this.swigCPtr.Handle, this.swigCSharpWeakRef);
         }
       }
       NativeBindings.IInertialNavigationImuDataListenerProxy_director_callback_set(swigCPtr, SwigDelegateIInertialNavigationImuDataListenerProxy_0Cb);
