@@ -110,8 +110,7 @@ public class IElectronicBubbleStateListenerProxy : IDisposable {
     }
     // Matching needs exact parameter types, so an overload with a derived or base parameter type
     // is not detected.
-    bool hasDerivedMethod = methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IElectronicBubbleStateListenerProxy));
-    return hasDerivedMethod;
+    return methodInfo != null && methodInfo.DeclaringType.IsSubclassOf(typeof(IElectronicBubbleStateListenerProxy));
   }
 
   public delegate void SwigDelegateIElectronicBubbleStateListenerProxy_0(IntPtr intPtr, IntPtr electronicBubbleStateUpdate);

@@ -90,8 +90,7 @@ public class IInertialNavigationImuDataListenerProxy : IDisposable {
   }
 
   private void register() {
-      GCHandle instanceWeakRef = GCHandle.Alloc(this, GCHandleType.Weak);
-      this.swigCSharpWeakRef = instanceWeakRef;
+      this.swigCSharpWeakRef = GCHandle.Alloc(this, GCHandleType.Weak);
       // Only instances whose type overrides onImuDataUpdate are added to the lookup, so callbacks
       // for others find no entry.
       if (this.MethodIsOverridden("onImuDataUpdate", SwigMethodTypes0)) {

@@ -130,7 +130,7 @@ public class IInertialNavigationImuStateListenerProxy : IDisposable {
       }
     }
 
-    if (methodInfoTemp == (System.Reflection.MethodInfo)null)
+    if (methodInfoTemp == null)
       return false;
     // The found method must be declared on a subclass of this class.
     return methodInfoTemp.DeclaringType.IsSubclassOf(typeof(IInertialNavigationImuStateListenerProxy));

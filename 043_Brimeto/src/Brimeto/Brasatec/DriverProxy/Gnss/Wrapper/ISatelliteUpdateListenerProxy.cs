@@ -138,7 +138,7 @@ public class ISatelliteUpdateListenerProxy : IDisposable {
         break;
       }
     }
-    if (bestMethodInfo != (MethodInfo)null) {
+    if (bestMethodInfo != null) {
       return bestMethodInfo.DeclaringType.IsSubclassOf(typeof(ISatelliteUpdateListenerProxy));
     }
     return false;
