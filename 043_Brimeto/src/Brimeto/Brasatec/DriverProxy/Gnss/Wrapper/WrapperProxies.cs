@@ -170,8 +170,8 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
                 // enumeration are still visited. For a size of 3, the indexes visited are 0, 1 and
                 // 2, and the fourth call returns false.
                 int tmpSize = this.collectionRef.Count;
-                bool tmpMove = (currentIndex + 1) < (tmpSize) ? true : false;
-                if ((tmpMove) == true) {
+                bool tmpMove = (currentIndex + 1) < (tmpSize);
+                if (tmpMove) {
                     currentIndex = currentIndex + 1;
                     // The element is fetched once here and cached. Current then returns the cached
                     // value without another native call.
@@ -574,8 +574,8 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Wrapper {
             /// <returns> boolean true if it was able to access next element</returns>
             public bool MoveNext() {
                 int tmpSize = this.collectionRef.Count;
-                bool tmpMove = (currentIndex + 1) < (tmpSize) ? true : false;
-                if ((tmpMove) == true) {
+                bool tmpMove = (currentIndex + 1) < (tmpSize);
+                if (tmpMove) {
                     currentIndex = currentIndex + 1;
                     // Each step makes one native call for the size and one for the element.
                     currentObject = this.collectionRef[currentIndex];

@@ -116,7 +116,7 @@ public class FrameRateVector : System.Collections.Generic.IEnumerable<FrameRateP
       // a snapshot.
       int size = collectionRef.Count;
 
-      bool moveOkay = (currentIndex + 1 < size) ? true : false;
+      bool moveOkay = (currentIndex + 1 < size);
 
       if (moveOkay) {
         currentIndex++;

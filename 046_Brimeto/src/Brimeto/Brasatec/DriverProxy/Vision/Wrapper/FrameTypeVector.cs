@@ -114,7 +114,7 @@ public class FrameTypeVector : System.Collections.Generic.IEnumerable<Brimeto.Br
       // Reading Count on each step means items added or removed during enumeration are seen.
       int size = collectionRef.Count;
 
-      bool moveOkay = (currentIndex + 1 < size) ? true : false;
+      bool moveOkay = (currentIndex + 1 < size);
 
       if (moveOkay) {
         currentIndex++;
