@@ -38,7 +38,7 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
           // the release and unregister steps.
           swigCMemOwn = false;
           global::App.Gnss.NativeBindings.delete_IRTCMOnlineMivimextionListenerProxy(swigCPtr);
-          CallbackOff__0();
+          SwigDirectorDisconnect();
         }
         // After disposal the handle is zero, so every disposed instance compares equal and hashes
         // to 0.
@@ -74,10 +74,10 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
     // This check runs before registration, so a failed native construction never adds this object
     // to the callback tables.
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
-    CallbackOn__0();
+    SwigDirectorConnect();
   }
 
-  private void CallbackOn__0() {
+  private void SwigDirectorConnect() {
     IRTCMOnlineMivimextionListenerProxy self = this;
     self.selfHandle = global::System.Runtime.InteropServices.GCHandle.Alloc(this, global::System.Runtime.InteropServices.GCHandleType.Weak);
     if (SwigDerivedClassHasMethod("onDatumRtcmParametersUpdate", parametersUpdateTypes)) {
@@ -95,7 +95,7 @@ public class IRTCMOnlineMivimextionListenerProxy : global::System.IDisposable {
     global::App.Gnss.NativeBindings.IRTCMOnlineMivimextionListenerProxy_director_connect(swigCPtr, parametersUpdateDelegate, gridResidualsUpdateDelegate);
   }
 
-  private void CallbackOff__0() {
+  private void SwigDirectorDisconnect() {
     lock(parametersUpdateHandles) {
       parametersUpdateHandles.Remove(swigCPtr.Handle);
     }

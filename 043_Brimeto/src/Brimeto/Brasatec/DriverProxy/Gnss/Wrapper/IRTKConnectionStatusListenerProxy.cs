@@ -33,7 +33,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
           // native object again.
           swigCMemOwn = false;
           global::App.Gnss.NativeBindings.delete_IRTKConnectionStatusListenerProxy(swigCPtr);
-          CallbackOff__0();
+          SwigDirectorDisconnect();
         }
         swigCPtr = new global::System.Runtime.InteropServices.HandleRef(null, global::System.IntPtr.Zero);
       }
@@ -60,10 +60,10 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
   /// </summary>
   public IRTKConnectionStatusListenerProxy() : this(global::App.Gnss.NativeBindings.new_IRTKConnectionStatusListenerProxy(), true) {
     if (global::App.Gnss.NativeBindings.PendingException.HasPendingException) throw global::App.Gnss.NativeBindings.PendingException.TakePendingException();
-    CallbackOn__0();
+    SwigDirectorConnect();
   }
 
-  private void CallbackOn__0() {
+  private void SwigDirectorConnect() {
     IRTKConnectionStatusListenerProxy self = this;
     // The weak handle lets this listener be collected even while native code can still call back
     // into it.
@@ -78,7 +78,7 @@ public partial class IRTKConnectionStatusListenerProxy : global::System.IDisposa
     global::App.Gnss.NativeBindings.IRTKConnectionStatusListenerProxy_director_connect(swigCPtr, connectionStateChangedDelegate);
   }
 
-  private void CallbackOff__0() {
+  private void SwigDirectorDisconnect() {
     lock(connectionStateChangedHandles) {
       connectionStateChangedHandles.Remove(swigCPtr.Handle);
     }
