@@ -164,10 +164,10 @@ Namespace GEOmobile
         Private Function Ausgelieferte_Parameter() As String
             Dim Ordner = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             If File.Exists(Path.Combine(Ordner.FullName, "Parameter", "HST.xml")) Then Return Path.Combine(Ordner.FullName, "Parameter")
-            Do While Ordner IsNot Nothing AndAlso Not Directory.Exists(Path.Combine(Ordner.FullName, "014_GEOmobile", "src", "Parameter"))
+            Do While Ordner IsNot Nothing AndAlso Not Directory.Exists(Path.Combine(Ordner.FullName, "GEOmobile", "Parameter"))
                 Ordner = Ordner.Parent
             Loop
-            Return Path.Combine(Ordner.FullName, "014_GEOmobile", "src", "Parameter")
+            Return Path.Combine(Ordner.FullName, "GEOmobile", "Parameter")
         End Function
 
         ''' <summary>The next form of type T that shows runs the script (which closes it).</summary>
