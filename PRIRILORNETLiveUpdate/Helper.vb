@@ -2,8 +2,8 @@ Imports System.Xml
 
 Friend Module Helper
     ''' <summary>
-    ''' Returns False only when the user declines to continue. An exception is shown in a message
-    ''' box and still returns True.
+    ''' Returns False when the user declines to continue. An exception is shown in a message
+    ''' box and also returns False.
     ''' </summary>
     Function SchließeLaufendesPririlor(Optional AutoUpdate As Boolean = True)
         Try
@@ -125,6 +125,7 @@ Friend Module Helper
             End While
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return False
         End Try
         Return True
     End Function
