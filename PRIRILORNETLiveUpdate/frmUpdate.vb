@@ -244,10 +244,10 @@ Public Class frmUpdate
         If Not System.IO.File.Exists(IO.Path.Combine(CurDir(), "fs.ini")) Then
             'Unterverzeichnis prüfen:
             FileExistPririlor = False
-            If System.IO.File.Exists(IO.Path.Combine(IO.Path.Combine(CurDir(), "..."), "fs.ini")) Then
+            If System.IO.File.Exists(IO.Path.Combine(IO.Path.Combine(CurDir(), ".."), "fs.ini")) Then
                 FileExistPririlor = True
                 'Verzeichnis setzen, damit Upadte im Pririlor Netzwerk laufen kann:
-                Directory.SetCurrentDirectory(IO.Path.Combine(CurDir(), "..."))
+                Directory.SetCurrentDirectory(IO.Path.Combine(CurDir(), ".."))
             End If
         Else
             'Prüfung OK:
@@ -309,6 +309,10 @@ Public Class frmUpdate
 
         End If
 
+        For i As Integer = 0 To My.Application.CommandLineArgs.Count - 1
+            If My.Application.CommandLineArgs.Item(i).ToLower = "autors" Then AutoUpdate = True
+        Next
+
         URL = "https://www.updates.example/dl/glu5/LiveUpdate/GwNet/"
         If UpdateTyp = UpdateTyp.Sonderupdate Then
             URL = "https://www.updates.example/dl/glu5/LiveUpdate/GwNetSonderupdate/"
@@ -351,10 +355,6 @@ Public Class frmUpdate
             downloader.Proxy = WebRequest.DefaultWebProxy()
         End If
 
-        For i As Integer = 0 To My.Application.CommandLineArgs.Count - 1
-            If My.Application.CommandLineArgs.Item(i).ToLower = "autors" Then AutoUpdate = True
-        Next
-
         Dim AnzahlUpdates As Integer = 0
 
         If Not Directory.Exists("Programm") Then
@@ -384,7 +384,7 @@ Public Class frmUpdate
 
                             'Parameter anhängen:
                             For i As Integer = 0 To My.Application.CommandLineArgs.Count - 1
-                                If Not param.ToLower.StartsWith("/dir=") Then
+                                If Not My.Application.CommandLineArgs.Item(i).ToLower.StartsWith("/dir=") Then
                                     param &= " " & My.Application.CommandLineArgs.Item(i)
                                 End If
                             Next
