@@ -19,8 +19,9 @@ Public Class UserControl1
         Dim oImageAttributes As New System.Drawing.Imaging.ImageAttributes
         ' Stretches the logo into the middle half of the width at full height, e.g. width 320,
         ' height 45 gives x 80, width 160, height 45.
+        Using oLogo As System.Drawing.Image = My.Resources.NorbeTia_Logo
         e.Graphics.DrawImage( _
-            My.Resources.NorbeTia_Logo, _
+            oLogo, _
             New System.Drawing.Rectangle( _
                 CType(Bounds.Width / 4, Integer), _
                 CType(0, Integer), _
@@ -28,10 +29,11 @@ Public Class UserControl1
                 CType(Bounds.Height, Integer) _
                 ), _
             0, 0, _
-            My.Resources.NorbeTia_Logo.Width, _
-            My.Resources.NorbeTia_Logo.Height, _
+            oLogo.Width, _
+            oLogo.Height, _
             Drawing.GraphicsUnit.Pixel, _
             oImageAttributes)
+        End Using
     End Sub
 
     Private Sub NorbeTia_starten()
