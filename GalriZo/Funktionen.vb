@@ -438,10 +438,13 @@ Public Class Funktionen
     Dim Datum As Date = Now
     Try
       Dim TempDatei As String = Path.GetTempFileName()
-      If DownloadFile("http://www.vendor.example/dl/GwNet/datum.php", TempDatei) Then
-        Datum = CDate(File.ReadAllText(TempDatei))
-      End If
-      File.Delete(TempDatei)
+      Try
+        If DownloadFile("http://www.vendor.example/dl/GwNet/datum.php", TempDatei) Then
+          Datum = CDate(File.ReadAllText(TempDatei))
+        End If
+      Finally
+        File.Delete(TempDatei)
+      End Try
     Catch ex As Exception
 
     End Try
@@ -774,7 +777,7 @@ Public Class Funktionen
                                    ByVal ZielOrdner As String,
                                    Optional Filter As String = "")
 
-    Using _FileStream As New FileStream(ZipDatei, FileMode.Open)
+    Using _FileStream As New FileStream(ZipDatei, FileMode.Open, FileAccess.Read)
       ' The OEM code page decodes names of entries that lack the UTF-8 flag, so umlauts in such
       ' names come out as the current system would show them.
       Using archive As New ZipArchive(_FileStream, ZipArchiveMode.Read, False, System.Text.Encoding.GetEncoding(System.Globalization.CultureInfo.CurrentCulture.TextInfo.OEMCodePage))
@@ -890,12 +893,17 @@ Public Class Funktionen
         ' build. If that fails, the default view is read instead. CreateSubKey creates the key
         ' even on a read, and a missing value returns DefaultWert.
         If Environment.Is64BitProcess Then
-          Return CStr(Microsoft.Win32.RegistryKey.OpenBaseKey(Microsoft.Win32.RegistryHive.CurrentUser, Microsoft.Win32.RegistryView.Registry32).CreateSubKey(Pfad).GetValue(Feldname, DefaultWert))
+          Using _BaseKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenBaseKey(Microsoft.Win32.RegistryHive.CurrentUser, Microsoft.Win32.RegistryView.Registry32),
+                _SubKey As Microsoft.Win32.RegistryKey = _BaseKey.CreateSubKey(Pfad)
+            Return CStr(_SubKey.GetValue(Feldname, DefaultWert))
+          End Using
         End If
       Catch ex As Exception
 
       End Try
-      Return CStr(Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Pfad).GetValue(Feldname, DefaultWert))
+      Using _SubKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Pfad)
+        Return CStr(_SubKey.GetValue(Feldname, DefaultWert))
+      End Using
     End If
   End Function
 
@@ -911,9 +919,14 @@ Public Class Funktionen
         If Environment.Is64BitProcess Then
           ' This writes to the same 32-bit view that RegRead_CurrentUser reads in a 64-bit
           ' process. Any failure is ignored.
-          Microsoft.Win32.RegistryKey.OpenBaseKey(Microsoft.Win32.RegistryHive.CurrentUser, Microsoft.Win32.RegistryView.Registry32).CreateSubKey(Pfad).SetValue(Feldname, Wert)
+          Using _BaseKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenBaseKey(Microsoft.Win32.RegistryHive.CurrentUser, Microsoft.Win32.RegistryView.Registry32),
+                _SubKey As Microsoft.Win32.RegistryKey = _BaseKey.CreateSubKey(Pfad)
+            _SubKey.SetValue(Feldname, Wert)
+          End Using
         Else
-          Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Pfad).SetValue(Feldname, Wert)
+          Using _SubKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Pfad)
+            _SubKey.SetValue(Feldname, Wert)
+          End Using
         End If
       Catch ex As Exception
 
