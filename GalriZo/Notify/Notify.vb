@@ -99,15 +99,24 @@ Public Class Notify
         End If
 
         'Für Aufruf aus anderen Threads Timer einsetzen, der nach 50ms eigentlichen aufruf tätigt
-        Dim tmr As New Timer
-        tmr.Interval = 50
-        AddHandler tmr.Tick, Sub()
-                                 ' Stopping on the first tick ensures the notice is shown only
-                                 ' once.
-                                 tmr.Stop()
-                                 _Notify.ZeigeHinweis_(Überschrift, Body, Klasse, Sticky, TimeoutInSekunden, Überschrift_Farbe, Body_Farbe)
-                             End Sub
-        tmr.Start()
+        Dim Starten As Action = Sub()
+                                    Dim tmr As New Timer
+                                    tmr.Interval = 50
+                                    AddHandler tmr.Tick, Sub()
+                                                             ' Stopping on the first tick ensures the notice is shown only
+                                                             ' once.
+                                                             tmr.Stop()
+                                                             _Notify.ZeigeHinweis_(Überschrift, Body, Klasse, Sticky, TimeoutInSekunden, Überschrift_Farbe, Body_Farbe)
+                                                         End Sub
+                                    tmr.Start()
+                                End Sub
+
+        'Timer im Thread des Hauptschirms anlegen, damit er eine Nachrichtenschleife hat
+        If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).InvokeRequired Then
+            Application.OpenForms(0).BeginInvoke(Starten)
+        Else
+            Starten()
+        End If
 
     End Sub
     
