@@ -134,7 +134,7 @@ Public Class frmBrimetoInstallation
                         For Each exe_file As String In exes
                             frm_progressbar.Init("Installiere " & Path.GetFileName(exe_file) & "...")
 
-                            Dim setup_process As New Process
+                            Using setup_process As New Process
                             Select Case Path.GetFileName(exe_file)
                                 Case "Brimeto Product Activation Desktop Setup.exe"
                                     setup_process.StartInfo.FileName = exe_file
@@ -151,6 +151,7 @@ Public Class frmBrimetoInstallation
                                 setup_process.Start()
                                 setup_process.WaitForExit()
                             End If
+                            End Using
 
                             frm_progressbar.PerformStep()
 
