@@ -23,7 +23,9 @@ Friend Class frmHinweis
         AllowTransparency = True
         Dim _image As New Bitmap(Width, Height)
         Using g As Graphics = Graphics.FromImage(_image)
-            g.FillRegion(New SolidBrush(Color.Fuchsia), New Region(New Rectangle(0, 0, Width, Height)))
+            Using b As New SolidBrush(Color.Fuchsia), rg As New Region(New Rectangle(0, 0, Width, Height))
+                g.FillRegion(b, rg)
+            End Using
 
             Using gp As New Drawing2D.GraphicsPath()
                 Dim r As New Rectangle(0, 0, Width, Height)
@@ -38,10 +40,14 @@ Friend Class frmHinweis
                 gp.AddLine(r.X, r.Y + r.Height - _r, r.X, CInt(r.Y + _r / 2))
                 gp.FillMode = Drawing2D.FillMode.Winding
 
-                g.FillPath(New SolidBrush(Color.FromArgb(53, 53, 53)), gp)
+                Using b As New SolidBrush(Color.FromArgb(53, 53, 53))
+                    g.FillPath(b, gp)
+                End Using
             End Using
         End Using
+        Dim altesBild As Image = Panel1.BackgroundImage
         Panel1.BackgroundImage = _image
+        If altesBild IsNot Nothing Then altesBild.Dispose()
     End Sub
 
     Private Sub timer_timeout_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timeoutTimer.Tick
@@ -91,6 +97,8 @@ Friend Class frmHinweis
         Dim g As Graphics = Graphics.FromImage(i)
         Dim Text_Größe As SizeF = g.MeasureString(Text, lblBody.Font)
         Dim Überschrift_Größe As SizeF = g.MeasureString(Überschrift, lblBody.Font)
+        g.Dispose()
+        i.Dispose()
         Dim Größe As SizeF
 
         If Text_Größe.Width > Überschrift_Größe.Width Then
@@ -107,8 +115,8 @@ Friend Class frmHinweis
             Dim p As Point = Nothing
             ' Anchors the popup to the bottom right of the primary screen's working area. With
             ' 1920x1040, width 460, height 62 and padding 20, it lands at 1440, 958.
-            p.X = Screen.PrimaryScreen.WorkingArea.Width - (Me.Width + Me._OutPadding)
-            p.Y = Screen.PrimaryScreen.WorkingArea.Height - (Me._OutPadding + Me.Height)
+            p.X = Screen.PrimaryScreen.WorkingArea.Right - (Me.Width + Me._OutPadding)
+            p.Y = Screen.PrimaryScreen.WorkingArea.Bottom - (Me._OutPadding + Me.Height)
             Me.Location = p
         End If
 
@@ -142,7 +150,7 @@ Friend Class frmHinweis
         If Sticky Then
             Me.Sticky = True
         Else
-            Me.Sticky = True
+            Me.Sticky = False
             ' Timer.Interval rejects values below 1, so TimeoutSekunden of zero or less throws
             ' here; above 2147483 seconds the multiplication overflows.
             timeoutTimer.Interval = TimeoutSekunden * 1000
@@ -168,7 +176,7 @@ Friend Class frmHinweis
     End Sub
 
     Private Sub picClose_Click(sender As Object, e As EventArgs) Handles picClose.Click
-        fadeOutTimer.Start()
+        HinweisSchließen()
     End Sub
 
     ''' <summary>

@@ -52,8 +52,8 @@ Public Class Notify
         If lst.Count = 1 Then
             Dim p As Point
             ' With a working area 1920 wide and a notice 300 wide, X = 1920 - 320 = 1600.
-            p.X = Screen.PrimaryScreen.WorkingArea.Width - (Hinweis_Selber_Klasse.Width + Rand)
-            p.Y = Screen.PrimaryScreen.WorkingArea.Height - (Rand + Hinweis_Selber_Klasse.Height)
+            p.X = Screen.PrimaryScreen.WorkingArea.Right - (Hinweis_Selber_Klasse.Width + Rand)
+            p.Y = Screen.PrimaryScreen.WorkingArea.Bottom - (Rand + Hinweis_Selber_Klasse.Height)
             Hinweis_Selber_Klasse.Location = p
         Else
             ' The new notice is placed relative to the most recently added notice of another
@@ -68,9 +68,9 @@ Public Class Notify
 
             ' If the next slot would reach the top margin, a new column starts one notice width
             ' plus margin to the left, back at the bottom.
-            If p.Y <= Rand Then
+            If p.Y <= Screen.PrimaryScreen.WorkingArea.Top + Rand Then
                 p.X = Letzter_Hinweis.Location.X - (Letzter_Hinweis.Width + Rand)
-                p.Y = Screen.PrimaryScreen.WorkingArea.Height - (Letzter_Hinweis.Height + Rand)
+                p.Y = Screen.PrimaryScreen.WorkingArea.Bottom - (Letzter_Hinweis.Height + Rand)
             End If
             Hinweis_Selber_Klasse.Location = p
         End If
