@@ -15,10 +15,15 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSoftlock_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSoftlock.Click
         If Tablet_Version Then
-            Dim p As Process = New Process
-            p.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Softlock.exe")
-            p.StartInfo.Verb = "runas"
-            p.Start()
+            Try
+                Using p As Process = New Process
+                    p.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Softlock.exe")
+                    p.StartInfo.Verb = "runas"
+                    p.Start()
+                End Using
+            Catch ex As Exception
+                Fehlermeldung(ex, "Fehler beim Starten von Softlock!")
+            End Try
         End If
     End Sub
 
