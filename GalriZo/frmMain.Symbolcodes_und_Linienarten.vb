@@ -322,7 +322,7 @@ Partial Public Class frmMain
             ' The extension is the last four characters, e.g. "Liste.csv" gives ".csv".
             ' AddExtension with DefaultExt in the dialog appends ".txt" when the user types none.
             Dim Extension As String = Exportdatei.Substring(Exportdatei.Length - 4)
-            Select Case Extension
+            Select Case Extension.ToLower
                 Case Is = ".txt", ".csv"
                     '-------------------
                     '--- SY Liste
