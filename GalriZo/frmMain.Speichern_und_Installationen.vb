@@ -613,6 +613,9 @@ Partial Public Class frmMain
             ' Items and buttons are cleared together, so lvInstallationen_DrawItem builds the
             ' buttons again per item index.
             lvInstallationen.Items.Clear()
+            For Each btnAlt As Update_Button In _lvInstallationen_Buttons
+                btnAlt.Dispose()
+            Next
             _lvInstallationen_Buttons.Clear()
 
             For Each GEOINTVersion As GEOINT_Installation In Installationen
