@@ -266,7 +266,7 @@ Public NotInheritable Class Geradenschnitt
         ElseIf holeHöhe2 Then
             Werte.Z = ZH2
         End If
-        Status = StatusCodes.Normal
+        If Status <> StatusCodes.Code4 Then Status = StatusCodes.Normal
 
         'Jetzt muss noch geschaut werden dass Schnittpunkt  innerhalb der Grenzen bleibt
         Call PktAbstecken(PA1, PE1, Werte, ParallelFall1)
