@@ -68,6 +68,7 @@ Public NotInheritable Class KreisAus3Punkten
             Exit Sub
         Else
             Status = StatusCodes.Normal
+            If PM Is Nothing Then PM = New Ortho
         End If
 
         'ACHTUNG: Y ist auf einer Parallelen zu P2-P3 um YAB mittig der Punkte verschoben
@@ -83,7 +84,7 @@ Public NotInheritable Class KreisAus3Punkten
             Bogenrichtung = DrehwinkelEnum.links
         End If
         Radius = PM.Delta(P2).StreckeOert
-        MittelpunktsWinkel = 4 * Math.Atan(Math.Abs(Kleinpunkt.YAB) / hs.StreckeOert)
+        MittelpunktsWinkel = 4 * Math.Atan(2 * Math.Abs(Kleinpunkt.YAB) / hs.StreckeOert)
 
     End Sub
 End Class
