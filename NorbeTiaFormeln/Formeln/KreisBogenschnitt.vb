@@ -51,8 +51,9 @@ Public NotInheritable Class KreisBogenschnitt
         Dim StrA, StRequad, StZquad As Double
         Dim Ungenauigkeit As Double        'Gon je Radiant
         tmp = New Polar
-        ' Any runtime error ends the routine, leaving Status and Werte as set so far.
-        On Error GoTo L0
+        ' Any runtime error is passed on to the caller.
+        On Error GoTo 0
+        Status = InitCodes.OK
         Ungenauigkeit = 63.66197723675813
         'Winkeloptionen definieren
         If WO <> WinkelOptionen.Links Then
