@@ -216,10 +216,10 @@ Public NotInheritable Class Linienerfassung_Basis
                         ' 10.5 for Rechts and 9.5 otherwise.
                         Parallele.Radius = Kreis.Radius - If(Kreis.Bogenrichtung = Formeln.KreisAus3Punkten.DrehwinkelEnum.Rechts, -LO_aktuelles_Objekt.Parallelmaß, LO_aktuelles_Objekt.Parallelmaß)
                         Parallele.Rechnen()
-                        ' With no intersection, the reference point is shifted toward the centre
+                        ' With no intersection (or a radius of 0 or below), the reference point is shifted toward the centre
                         ' by the same signed amount that changed the radius. PNR_Index is always 0
                         ' here, so P1 is the point taken.
-                        If Parallele.Status = Formeln.KreisGeradenschnitt.StatusCodes.keine_Schnittpunkte_vorhanden Then
+                        If Parallele.Status = Formeln.KreisGeradenschnitt.StatusCodes.keine_Schnittpunkte_vorhanden OrElse Parallele.Status = Formeln.KreisGeradenschnitt.StatusCodes.RadiusKleinerNull Then
                           Dim M As New Ortho(Kreis.PM.Y, Kreis.PM.X, 0)
                           Dim P_vorheriger_Punkt_der_Linie As Ortho
                           If PNR_Index = 0 Then

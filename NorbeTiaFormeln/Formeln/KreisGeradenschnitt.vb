@@ -81,6 +81,7 @@ Public NotInheritable Class KreisGeradenschnitt
         ' The offset always comes from a1, so the Par field is never read as input.
         Par = a1
 
+        Status = StatusCodes.OK
         If Radius <= 0.0 Then
             Status = StatusCodes.RadiusKleinerNull
         End If
@@ -89,7 +90,7 @@ Public NotInheritable Class KreisGeradenschnitt
             Status = StatusCodes.AnfEndpktGleich
         End If
 
-        If Status >= 0 Then
+        If Status = StatusCodes.OK Then
 
             'Berechnung Richtungswinkelparallele zur Geraden (Zwischenwerte)
 
@@ -117,7 +118,7 @@ Public NotInheritable Class KreisGeradenschnitt
 
             ' Atan only covers -pi/2..pi/2. Adding pi restores directions that point towards
             ' negative X.
-            If PE.X - PA.X < 0 Then
+            If PE.X - PA.X < 0 OrElse (PE.X - PA.X = 0 AndAlso PE.Y - PA.Y < 0) Then
                 Winkel += Math.PI   'Sprung vom 2. Quadranten in den dritten.
             End If
 
