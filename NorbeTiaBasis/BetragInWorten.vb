@@ -22,6 +22,11 @@ Public Class BetragInWorten
             'Sonderfunktionen2 z_Nachkommastellen_abtrennen
             Dim Nachkommateil As Double = Betrag - Int(Betrag)
             Betrag = Int(Betrag)
+            Nachkommateil = Funktionen.Runden(Nachkommateil * 100, 0)
+            If Nachkommateil >= 100 Then
+                Betrag += 1
+                Nachkommateil = 0
+            End If
 
             ' 1. Aufbereitung
             '================
@@ -62,7 +67,9 @@ Public Class BetragInWorten
                         If Block = "001" Then     ' Prüfen "eins" oder "einhundert?"
                             s3(Gruppe) = s1(Gruppe)
                         Else
-                            s3(Gruppe) = BetragInWorten_GetGruppe(Block) + s2(Gruppe)
+                            Dim Wort As String = BetragInWorten_GetGruppe(Block)
+                            If Wort.EndsWith("eins") Then Wort = Wort.Substring(0, Wort.Length - 1)
+                            s3(Gruppe) = Wort + s2(Gruppe)
                         End If
                     Else
                         ' The last block has no suffix, so a trailing one stays "eins", as in
@@ -76,10 +83,11 @@ Public Class BetragInWorten
             '=============
             ' Entstandene Zeile abschließend aufbereiten
             _return_s = s3(1) + s3(2) + s3(3) + s3(4)
+            If _return_s = "" Then _return_s = "null"
             ' Cents are spelled by a recursive call without the unit. When cents are present,
             ' " Euro" is appended regardless of Einheit_anhängen.
             If Nachkommateil > 0 Then
-                Dim cent As String = Konvertiere(Funktionen.Runden(Nachkommateil * 100, 0), False)
+                Dim cent As String = Konvertiere(Nachkommateil, False)
                 _return_s += " Euro " + cent + " Cent"
             Else
                 If Einheit_anhängen Then _return_s += " Euro"
