@@ -64,6 +64,9 @@ Public NotInheritable Class Koordinatentrafo
 
                         ' UTM-Zone bestimmen
                         Dim UTMZone As Integer = UTMZoneErmittelnAusBreite(lon)
+                        If (UTMZone = 0) Then
+                            UTMZone = If(lon <= 12, 32, 33)
+                        End If
 
                         ' UTM-Koordinate bestimmen. Hierzu muss aber die Koordinate als "ellipsoidale" Koordinate aufgefasst werden.
                         Dim Koordinate1 As New Koordinatentrafo.Koordinate With {.Y = lat, .X = lon}
@@ -121,7 +124,7 @@ Public NotInheritable Class Koordinatentrafo
             ' UTMZone is a by-value copy that keeps the zone picked for the first coordinate,
             ' so every later coordinate in the same call uses it too.
             If (UTMZone = 0) Then
-                If (lat < 9) Then
+                If (lon <= 12) Then
                     UTMZone = 32
                 Else
                     UTMZone = 33
