@@ -258,7 +258,7 @@ Public NotInheritable Class UTMUmrechner
     Public Sub UTMXYToLatLon(ByVal x As Double, ByVal y As Double, ByVal zone As Integer, ByVal southhemi As Boolean, ByRef lat As Double, ByRef lon As Double)
 
         If zone = 0 Then
-            zone = Convert.ToInt32(x / 1000000)
+            zone = Convert.ToInt32(Math.Floor(x / 1000000))
             x = x Mod 1000000
         End If
         ' Strips a zone prefix, so 32512345 becomes 512345.
@@ -272,9 +272,9 @@ Public NotInheritable Class UTMUmrechner
             y -= 10000000.0
         End If
 
-        ' A northing below 5,000,000 is read as if its leading 5 million were left off, so
+        ' A northern northing below 5,000,000 is read as if its leading 5 million were left off, so
         ' 801234 becomes 5801234. Any genuine northing under that value is shifted as well.
-        If (y < (5000000)) Then
+        If (Not southhemi) AndAlso (y < (5000000)) Then
             y += 5000000
         End If
         y /= UTMScaleFactor
