@@ -44,7 +44,7 @@ Partial Public NotInheritable Class Datenaustausch
             If Not ctrlProgress Is Nothing Then
                 ' Two progress steps are budgeted per point. A rejected point gives its two back
                 ' in the reject branch below.
-                ctrlProgress.ProgressBar1.Maximum = (dbx_pktliste.Count - 1) * 2
+                ctrlProgress.ProgressBar1.Maximum = dbx_pktliste.Count * 2
             End If
             ' CInt rounds half to even, so 25 points give 2 and 250 give 25. Below 5 points it is
             ' 0, and then every accepted point triggers a step.
