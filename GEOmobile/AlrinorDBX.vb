@@ -65,8 +65,8 @@ Public NotInheritable Class AlrinorDBX
 
         Dim lstergebnis As New List(Of Punkte)
         ' GetTempFileName already creates an empty file, so the Exists check passes even when the
-        ' native call writes nothing; the result is then empty. If reading throws, the file is not
-        ' deleted.
+        ' native call writes nothing; the result is then empty. The file is deleted even if reading
+        ' throws.
         Dim ZielDatei As String = IO.Path.GetTempFileName()
 
         If NorbeTia.Basis.Funktionen.ist_aktuelle_SmartworX_Version_installiert Then
@@ -75,6 +75,7 @@ Public NotInheritable Class AlrinorDBX
             Call NativeMethods.getPunkteFuerGeointMobileWINCE_alt(Ordner, Projekt, ZielDatei)
         End If
         If IO.File.Exists(ZielDatei) Then
+            Try
             Dim lines = NorbeTia.Basis.Funktionen.ReadAllLines(ZielDatei)
             For Each line In lines
                 line = line.Trim
@@ -88,7 +89,9 @@ Public NotInheritable Class AlrinorDBX
                     End If
                 End If
             Next
-            IO.File.Delete(ZielDatei)
+            Finally
+                IO.File.Delete(ZielDatei)
+            End Try
         End If
 
         If lstergebnis.Count > 0 Then
@@ -306,7 +309,7 @@ Public NotInheritable Class AlrinorDBX
                     neuer_punkt.Epochen_in_ms = CULng(SplittedLine(16).Replace(".", ","))
                 End If
                 '' Antennenhöhe einrechnen
-                neuer_punkt.ETRSKoordinate.H += neuer_punkt.Antennenhöhe
+                If neuer_punkt.Antennenhöhe <> -1 Then neuer_punkt.ETRSKoordinate.H += neuer_punkt.Antennenhöhe
             End If
             Return neuer_punkt
         End Function
