@@ -28,6 +28,7 @@ Partial Public NotInheritable Class Datenaustausch
 
             Dim lagestatus As String
             Dim höhenstatus As String
+            Dim Geoid_DB_offen As Boolean = False
 
 
             If Softlock.Geräteinformationen.unterstützt_DBX_Zugriff = False Then
@@ -65,6 +66,7 @@ Partial Public NotInheritable Class Datenaustausch
                 ' The flag is replaced by the result of opening the geoid database. If opening
                 ' fails, no undulation is added and the database is not closed at the end.
                 If Undulation_anbringen Then Undulation_anbringen = Geoid_Höhen_SQLite.Geoid_DB_öffnen(Nothing)
+                Geoid_DB_offen = Undulation_anbringen
 
                 ' Alle zu exportierenden Punkte in ein Collection-Objekt schreiben
                 For i As Integer = 0 To Globale_Objekte.Punkte.Count - 1
@@ -77,9 +79,9 @@ Partial Public NotInheritable Class Datenaustausch
                     Dim Hoe As Höhe = Nothing
 
                     Dim ImportierePunkt As Boolean = True
-                    ' The defaults are empty strings, not Nothing, so this range test runs unless
-                    ' both bounds are passed as Nothing.
-                    If von_PNR IsNot Nothing OrElse bis_PNR IsNot Nothing Then
+                    ' The range test runs only if at least one bound is given (not Nothing and
+                    ' not empty).
+                    If Not String.IsNullOrEmpty(von_PNR) OrElse Not String.IsNullOrEmpty(bis_PNR) Then
                         ' The point number is parsed as a decimal after replacing the dot with a
                         ' comma. A non-numeric number throws, and the outer Catch then ends the
                         ' whole export with False.
@@ -132,6 +134,7 @@ Partial Public NotInheritable Class Datenaustausch
                 Next
 
                 If Undulation_anbringen Then Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                Geoid_DB_offen = False
 
                 '############################
                 ' VKSt an die Importpunkte anpassen: liegt im xx-Format vor (hier: 6)
@@ -254,10 +257,11 @@ Partial Public NotInheritable Class Datenaustausch
                         AlrinorDBX.ErstelleProjekt(Dateiname)
                     End If
 
-                    ' A failed write is only reported here, and the function still returns True.
-                    ' False comes only from the checks at the start and from the outer Catch.
+                    ' A failed write is reported here, and the function returns False.
+                    ' False also comes from the checks at the start and from the outer Catch.
                     If Not myDBX.SchreibeGeoIntPunkte(Dateiname, PointList) Then
                         Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Fehler beim Schreiben der Punkte in die DBX - Datei!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                        Return False
                     End If
                 Else
                     Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Keine Punkte für den Export vorhanden!" & Environment.NewLine &
@@ -266,6 +270,7 @@ Partial Public NotInheritable Class Datenaustausch
                 End If
                 Return True
             Catch ex As Exception
+                If Geoid_DB_offen Then Geoid_Höhen_SQLite.Geoid_DB_schließen()
                 Funktionen.Fehlerdialog(ex, "Datenaustausch (ALRINOR DBX EX)")
                 Return False
             End Try
