@@ -197,7 +197,7 @@ Partial Public Class Datenaustausch
             Dim Progress_Zähler As Integer
             Dim FeinZaehler As Integer = 0
             ' With an empty project in ask mode the lookup is skipped and every point is inserted
-            ' as new.
+            ' as new, except a point number that repeats the previous one in the sorted list.
             Dim alle_Punkte_neu_einfügen As Boolean = Punkte.Count = 0 AndAlso Überschreibmodus = Überschreibmodus_Typ.fragen
             If importierte_Daten.Count > 0 OrElse Import_Linien.Count > 0 OrElse Import_Beschriftungen.Count > 0 OrElse Import_Flächen.Count > 0 Then
                 Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
@@ -218,7 +218,7 @@ Partial Public Class Datenaustausch
                     End If
                     Dim Index_bestehender_Punkt As Integer = -1
                     Dim bestehender_Punkt As Punkt = Nothing
-                    If alle_Punkte_neu_einfügen = False Then bestehender_Punkt = Ermittle_Punkt_zu_PNR(Import_Punkt.PNR, Index_bestehender_Punkt)
+                    If alle_Punkte_neu_einfügen = False OrElse (i > 0 AndAlso importierte_Daten(i - 1).PNR = Import_Punkt.PNR) Then bestehender_Punkt = Ermittle_Punkt_zu_PNR(Import_Punkt.PNR, Index_bestehender_Punkt)
 
                     Dim bestehende_Lage As Lage = Nothing
                     Dim bestehende_Höhe As Höhe = Nothing
@@ -311,11 +311,11 @@ Partial Public Class Datenaustausch
                                 Case Else
                                     If Messagebox_mit_Standardbuttons_anzeigen("Import abbrechen?",
                                                                              vbYesNo, vbDefaultButton1, vbQuestion) = vbYes Then
-                                        ' This leaves only the point loop. Lines, labels, areas
-                                        ' and parameters are still written and committed
-                                        ' afterwards, and the function returns True when no
-                                        ' progress control is given.
-                                        Exit For
+                                        ' The points written so far are committed; lines, labels,
+                                        ' areas and parameters are not written, and the function
+                                        ' returns False.
+                                        Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
+                                        Return False
                                     End If
                                     ' If the user declines to abort, the dialog's mean values are
                                     ' still applied, the same as with OK.
@@ -716,9 +716,8 @@ Partial Public Class Datenaustausch
                     Anzahl_neu_hinzugefügter_LST & " LSTs wurden dem Projekt hinzugefügt.")) &
                      Environment.NewLine & Environment.NewLine & "Bitte überprüfen Sie nun die LST-Parameter in den Projekteinstellungen.")
                     If alle_Punkte_haben_den_gleichen_LST = False Then
-                        ' Liste_LST_Daten was filled after sorting, so index 0 is the LST of the
-                        ' first point in number order, with an empty LST taken as the project LST.
-                        Globale_Objekte.Parameter.LST = Liste_LST_Daten(0).Trim 'Damit nicht der Bearbeitungs-LST auf irgendeinen Punkt aus einer Datei mit bunt gemischten LST festgelegt wird sondern unverändert bleibt oder selbst festgelegt werden kann.
+                        ' The editing LST is set back to the project LST held before the import.
+                        Globale_Objekte.Parameter.LST = orig_LST 'Damit nicht der Bearbeitungs-LST auf irgendeinen Punkt aus einer Datei mit bunt gemischten LST festgelegt wird sondern unverändert bleibt oder selbst festgelegt werden kann.
                     End If
                     Form_Dispose_x86(myfrmParameter)
                     If myfrmParameter Is Nothing Then
