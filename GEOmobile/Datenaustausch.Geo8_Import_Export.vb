@@ -227,6 +227,10 @@ Partial Public NotInheritable Class Datenaustausch
                 Return Datenaustausch.Punkte_und_Linien_speichern(Importdaten_Liste, ctrlProgress, False)
 
             Catch ex As Exception
+                Try
+                    Globale_Objekte.Schnittstelle_Seriell.Schließen()
+                Catch
+                End Try
                 Funktionen.Fehlerdialog(ex, "Datenaustausch (GEO8 seriell IM)" & Environment.NewLine & Environment.NewLine & "Bitte stellen Sie sicher, dass in GEO8 das MIDEVO 4 - Ausgabeformat eingestellt ist!")
             End Try
 
