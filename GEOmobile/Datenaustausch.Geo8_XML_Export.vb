@@ -57,6 +57,7 @@ Partial Public NotInheritable Class Datenaustausch
                     Dim SQL_DBA As New SQL_Datenbankzugriff(SQL_DB)
                     SQL_DB.Init_Datenbank(DB_Name, Nothing, SQL_DBA, True)
 
+                    Try
                     Dim SQL_Punkte As List(Of Punkt) = SQL_DBA.getPunkte(Nothing, Nothing)
                     For i As Integer = 0 To SQL_Punkte.Count - 1
                         PL_List.Add(New PL(SQL_Punkte(i), Nothing))
@@ -75,9 +76,11 @@ Partial Public NotInheritable Class Datenaustausch
                     SQL_Linien.TrimExcess()
                     System.Windows.Forms.Application.DoEvents()
 
-                    ' Connections to the other project's database are closed once both points and
-                    ' lines have been read.
-                    SQL_DB.Schließe_Verbindungen(False)
+                    ' Connections to the other project's database are closed after reading points
+                    ' and lines, also when reading fails.
+                    Finally
+                        SQL_DB.Schließe_Verbindungen(False)
+                    End Try
                 End If
 
                 Dim Dateiname As String
@@ -449,7 +452,7 @@ Partial Public NotInheritable Class Datenaustausch
                             ' If sorting failed, the steps keep their original order.
                             If fehler = False Then
                                 Berechnung_XML.Berechnungsschritte.Clear()
-                                Berechnung_XML.Berechnungsschritte.Add(Berechnungsschritt_XML)
+                                If Berechnungsschritt_XML IsNot Nothing Then Berechnung_XML.Berechnungsschritte.Add(Berechnungsschritt_XML)
                                 For i2 As Integer = 0 To XML_Berechnungsschritt_für_Sortierung_Liste.Count - 1
                                     Berechnung_XML.Berechnungsschritte.Add(XML_Berechnungsschritt_für_Sortierung_Liste(i2).XML_Berechnungsschritt)
                                 Next
@@ -524,7 +527,8 @@ Partial Public NotInheritable Class Datenaustausch
                             End If
 
                             ' Step 0 exists because this block runs only when the calculation has
-                            ' at least one step. After sorting, step 0 is the Ausgangswerte step.
+                            ' at least one step. After sorting, step 0 is the Ausgangswerte step when
+                            ' there is one.
                             Berechnung_XML.Berechnungsschritte(0).Werte.Add(Berechnungsschritt.String_zu_Eigenschaft(Berechnungsschritt.mögliche_Eigenschaften.GPS_Antennentyp) & "=" & GPS_Antennentyp)
                             Berechnung_XML.Berechnungsschritte(0).Werte.Add(Berechnungsschritt.String_zu_Eigenschaft(Berechnungsschritt.mögliche_Eigenschaften.GPS_SerienNr_Antenne) & "=" & GPS_Antenne_Seriennummer)
                             Berechnung_XML.Berechnungsschritte(0).Werte.Add(Berechnungsschritt.String_zu_Eigenschaft(Berechnungsschritt.mögliche_Eigenschaften.GPS_DOP) & "=" & GPS_DOP)
