@@ -529,11 +529,11 @@ Partial Public NotInheritable Class Datenaustausch
                                 End If
                             End If
                         Else
-                            If Not IsNothing(ctrlProgress) Then ctrlProgress.ProgressBar1.Maximum -= 2
+                            If Not IsNothing(ctrlProgress) Then ctrlProgress.ProgressBar1.Maximum -= 1
                         End If
                     Else
                         Zeilen_mit_unerwarteter_Wertanzahl += 1
-                        If Not IsNothing(ctrlProgress) Then ctrlProgress.ProgressBar1.Maximum -= 2
+                        If Not IsNothing(ctrlProgress) Then ctrlProgress.ProgressBar1.Maximum -= 1
 
                     End If
                     Z += 1
