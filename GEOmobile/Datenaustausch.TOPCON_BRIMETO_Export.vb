@@ -30,6 +30,7 @@ Partial Public NotInheritable Class Datenaustausch
             End If
 
             Dim zeilen As New List(Of String)
+            Dim Geoid_offen As Boolean = False
 
             Try
                 Dim sep As String = ","
@@ -60,6 +61,7 @@ Partial Public NotInheritable Class Datenaustausch
                     ' The flag now holds whether the geoid database opened. If it failed,
                     ' heights go out uncorrected and the close at the end is skipped.
                     Undulation_anbringen = Geoid_Höhen_SQLite.Geoid_DB_öffnen(Nothing)
+                    Geoid_offen = Undulation_anbringen
                 End If
 
                 ' A duplicate field name in the INI value throws here and ends the export in
@@ -185,6 +187,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                 If Undulation_anbringen = True Then
                     Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                    Geoid_offen = False
                 End If
 
                 '*****************************************************************************
@@ -228,6 +231,9 @@ Partial Public NotInheritable Class Datenaustausch
                 ' This also returns True after the no-points message.
                 Return True
             Catch ex As Exception
+                If Geoid_offen = True Then
+                    Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                End If
                 Fehlerdialog(ex, "Datenaustausch (TOPCON/BRIMETO CSV EX)")
                 Return False
             End Try
@@ -311,6 +317,7 @@ Partial Public NotInheritable Class Datenaustausch
             jxl.jobName = Globale_Objekte.Projektname
             ' The timestamp is local time in the form yyyy-MM-ddTHH:mm:ss.
             jxl.TimeStamp = Now.Year & "-" & Now.Month.ToString.PadLeft(2, CChar("0")) & "-" & Now.Day.ToString.PadLeft(2, CChar("0")) & "T" & Now.ToString("HH:mm:ss")
+            Dim Geoid_offen As Boolean = False
 
             Try
                 Dim LAGE_Status As String = Globale_Objekte.Parameter.LST
@@ -335,6 +342,7 @@ Partial Public NotInheritable Class Datenaustausch
                 ' Undulation ?
                 If Undulation_anbringen = True Then
                     Undulation_anbringen = Geoid_Höhen_SQLite.Geoid_DB_öffnen(Nothing)
+                    Geoid_offen = Undulation_anbringen
                 End If
 
                 For i As Integer = 0 To Globale_Objekte.Punkte.Count - 1
@@ -415,6 +423,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                 If Undulation_anbringen = True Then
                     Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                    Geoid_offen = False
                 End If
 
                 '*****************************************************************************
@@ -460,8 +469,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                     ' erzeugen
                     Dim ex As Exception = Nothing
-                    ' On failure an error dialog is shown, but the function still returns
-                    ' True.
+                    ' On failure an error dialog is shown and the function returns False.
                     If NorbeTia.Basis.Funktionen.SerialisiereObjekt_XML(jxl, Dateiname, ex) = True Then
                         Try
                             ' DEFAULT NAMESPACES REMOVEN !UND MIT ANDEREN ZU ERSETZEN!
@@ -496,6 +504,7 @@ Partial Public NotInheritable Class Datenaustausch
                         End Try
                     Else
                         Fehlerdialog(ex, "Fehler bei der Erzeugung der JXL - Exportdatei!")
+                        Return False
                     End If
 
                     If ctrlProgress IsNot Nothing Then
@@ -509,6 +518,9 @@ Partial Public NotInheritable Class Datenaustausch
 
                 Return True
             Catch ex As Exception
+                If Geoid_offen = True Then
+                    Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                End If
                 Fehlerdialog(ex, "Datenaustausch (BRIMETO JXL EX)")
                 Return False
             End Try
