@@ -31,6 +31,7 @@ Partial Public NotInheritable Class Datenaustausch
                 Dim Start As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Port", "COM1")
                 Dim Baud As String = Globale_Objekte.SQL_Datenbankzugriff.getParameter("Datenaustausch_COM_Baud", "9600")
                 Schnittstelle_Seriell.Öffnen(Start, Baud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
+                Try
                 ' The first record must be the point count. It gets a longer wait (10000) than the
                 ' point records (5000).
                 Schnittstelle_Seriell.Empfange_Daten(Punktdaten, Anzahl_Datensätze, 10000, True)
@@ -123,7 +124,9 @@ Partial Public NotInheritable Class Datenaustausch
                     End If
                 End If
                 ' The port is closed before saving, so saving does not hold the port open.
+                Finally
                 Schnittstelle_Seriell.Schließen()
+                End Try
 
                 '-> Jetzt die Daten speichern ======================================================
                 Return Punkte_und_Linien_speichern(Daten_Import, ctrlProgress, False)
@@ -199,7 +202,7 @@ Partial Public NotInheritable Class Datenaustausch
                         ' 65. For example, 4711.3 puts "3" there.
                         If Not Punkte(i).Punktnummer = Int(Punkte(i).Punktnummer) Then
                             'Das ganze ist eine alphanumerische Punktnummer!
-                            Mid(Zeile, 65, 1) = LTrim(Str(Int((Punkte(i).Punktnummer - Int(Punkte(i).Punktnummer)) * 10)))
+                            Mid(Zeile, 65, 1) = LTrim(Str(Int((CDec(Punkte(i).Punktnummer) - Int(CDec(Punkte(i).Punktnummer))) * 10)))
                         End If
                         ' The number is padded to 14 characters. Its first 5 characters go to
                         ' columns 57-61 and its last 9 to columns 2-10, so at most 14 characters
@@ -267,6 +270,7 @@ Partial Public NotInheritable Class Datenaustausch
                     Schnittstelle_Seriell.Öffnen(aktPort, aktBaud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
 
                     Dim ok As Boolean = True
+                    Try
                     For i = 0 To Ausgabedaten.Count - 1
                         ' Each line has 10000 to complete. After the first timeout, sending stops,
                         ' the port is closed and False is returned.
@@ -289,7 +293,9 @@ Partial Public NotInheritable Class Datenaustausch
                             End If
                         End If
                     Next
-                    Schnittstelle_Seriell.Schließen()
+                    Finally
+                        Schnittstelle_Seriell.Schließen()
+                    End Try
                     Return ok
                 Else
                     Messagebox_mit_Standardbuttons_anzeigen("Keine Punkte für den Export vorhanden!",
@@ -333,6 +339,7 @@ Partial Public NotInheritable Class Datenaustausch
         ''' <remarks></remarks>
         Public Overloads Shared Function Export_Meßwerte_über_Schnittstelle_seriell(Optional ByRef ctrlProgress As ctrlBitteWarten = Nothing) As Boolean
             Dim Ausgabedaten As New List(Of String)
+            Dim Init_Daten As New List(Of String)
 
             Try
                 Dim ZK As Char = Chr(AscW(vbCr)) 'neuer Satz
@@ -423,8 +430,8 @@ Partial Public NotInheritable Class Datenaustausch
                                 Dim BerechnungInit As Berechnung = Globale_Objekte.SQL_Datenbankzugriff.getBerechnung(Berechnungsschritte(i).gehört_zu_Berechnung_ID)
                                 Mid(Init_String, 12, 6) = BerechnungInit.Datum.ToString("ddMMyy")
                                 Mid(Init_String, 93, 15) = Left(Berechnungsschritte(i).hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Beobachter), 15)
-                                'und senden!
-                                Schnittstelle_Seriell.Sende_Daten(Init_String & ZK, 10000)
+                                'und nach dem Öffnen der Schnittstelle senden!
+                                Init_Daten.Add(Init_String & ZK)
                             End If
 
                             ' Station records carry zero distance, direction and zenith, and their
@@ -432,6 +439,8 @@ Partial Public NotInheritable Class Datenaustausch
                             aktStat_PS = "10" 'Stationspunkte haben immer die Art 10
                             InstrumentenHöhe = Format_MINKA(Berechnungsschritte(i).hole_Wert_Double(Berechnungsschritt.mögliche_Eigenschaften.Instrumentenhöhe), "#0.000", 6)
                             'Daten sonst 0 setzen
+                            sx = "       "
+                            sy = "       "
                             aktStrecke = 0
                             aktRichtung = 0
                             aktZenit = 0
@@ -569,6 +578,10 @@ Partial Public NotInheritable Class Datenaustausch
                     Schnittstelle_Seriell.Öffnen(aktPort, aktBaud, System.IO.Ports.Parity.None, 8, System.IO.Ports.StopBits.One, System.IO.Ports.Handshake.RequestToSend, True)
 
 
+                    Try
+                    For Each Init_Zeile As String In Init_Daten
+                        Schnittstelle_Seriell.Sende_Daten(Init_Zeile, 10000)
+                    Next
                     For i = 0 To Ausgabedaten.Count - 1
                         Schnittstelle_Seriell.Sende_Daten(Ausgabedaten.Item(i), 10000)
                         If Schnittstelle_Seriell.Timeout_aufgetreten Then
@@ -587,7 +600,9 @@ Partial Public NotInheritable Class Datenaustausch
                             End If
                         End If
                     Next
-                    Schnittstelle_Seriell.Schließen()
+                    Finally
+                        Schnittstelle_Seriell.Schließen()
+                    End Try
                     Return Übertragung_ok
                 Else
                     Messagebox_mit_Standardbuttons_anzeigen("Keine Meßwerte für den Export vorhanden!",
