@@ -284,7 +284,6 @@ Public NotInheritable Class DetailView_MideVo
                                         _DetailView_MideVo_ItemGotFocus_Deselektieren = False
                                         MyBase.SelectedItem = ctrlItem
                                         ctrlItem.SetFocus()
-                                        _DetailView_MideVo_ItemGotFocus_Deselektieren = True
                                         If Minuszahl_geklickt Then
                                             Funktionen.SendKeys("{+}")
                                         Else
@@ -293,6 +292,7 @@ Public NotInheritable Class DetailView_MideVo
                                         ' Lets the sent keystroke reach the focused item before
                                         ' the flag and the overlay are restored.
                                         Application.DoEvents()
+                                        _DetailView_MideVo_ItemGotFocus_Deselektieren = True
                                     End If
 
                                     ' PNR fields get focus back and an Enter, unless a sign key
