@@ -263,7 +263,7 @@ Partial Public NotInheritable Class Funktionen
                     If TypeOf aktuelles_Control.Controls(i) Is DetailView_MideVo Then
 
                         ' aber nur, wenn Ctrl in diese Fenster-Bounds reinpasst
-                        If CType(aktuelles_Control.Controls(i), Control).Bounds.Contains(Ctrl.Bounds) Then
+                        If aktuelles_Control.RectangleToScreen(CType(aktuelles_Control.Controls(i), Control).Bounds).Contains(Ctrl.Parent.RectangleToScreen(Ctrl.Bounds)) Then
                             Return CType(aktuelles_Control.Controls(i), DetailView_MideVo)
                         End If
                     End If
@@ -619,11 +619,11 @@ Fläche_neu_prüfen:
             ' Altlage vorhanden > Berechnung und Anzeige für die ALT-Lage
             Dim DX_Alt, DY_Alt, DZ_Alt, SAlt As Double
 
-            DX_Alt = X
+            DX_Alt = If(l_Alt IsNot Nothing, X, 0)
             If l_Alt IsNot Nothing Then DX_Alt -= l_Alt.X
-            DY_Alt = Y
+            DY_Alt = If(l_Alt IsNot Nothing, Y, 0)
             If l_Alt IsNot Nothing Then DY_Alt -= l_Alt.Y
-            DZ_Alt = Z
+            DZ_Alt = If(h_Alt IsNot Nothing, Z, 0)
             If h_Alt IsNot Nothing Then DZ_Alt -= h_Alt.cs
 
             ' > Invers
@@ -648,11 +648,11 @@ Fläche_neu_prüfen:
             ' Neulage vorhanden > Berechnung und Anzeige für die NEU-Lage
             Dim DX_Neu, DY_Neu, DZ_Neu, SNeu As Double
 
-            DX_Neu = X
+            DX_Neu = If(l_Neu IsNot Nothing, X, 0)
             If l_Neu IsNot Nothing Then DX_Neu -= l_Neu.X
-            DY_Neu = Y
+            DY_Neu = If(l_Neu IsNot Nothing, Y, 0)
             If l_Neu IsNot Nothing Then DY_Neu -= l_Neu.Y
-            DZ_Neu = Z
+            DZ_Neu = If(h_Neu IsNot Nothing, Z, 0)
             If h_Neu IsNot Nothing Then DZ_Neu -= h_Neu.cs
 
             ' > Invers

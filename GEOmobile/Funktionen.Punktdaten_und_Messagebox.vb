@@ -488,7 +488,7 @@ Partial Public NotInheritable Class Funktionen
                     ' (15 / 300) * 150 = 247.5, which the Integer conversion rounds to 248. The
                     ' grey then follows the same white-to-240 gradient that
                     ' Controls_Design_anpassen sets on the DetailView.
-                    Dim HintergrundfarbeGraus As Integer = bc_top - (Hinterlegungshöhe / Detailview.Height) * (ctrl.Top + ctrl.Height / 2 - Detailview.Top)
+                    Dim HintergrundfarbeGraus As Integer = bc_top - (Hinterlegungshöhe / Detailview.Height) * (ctrl.Parent.RectangleToScreen(ctrl.Bounds).Top + ctrl.Height / 2 - Detailview.Parent.RectangleToScreen(Detailview.Bounds).Top)
                     ctrl.BackColor = Color.FromArgb(255, HintergrundfarbeGraus, HintergrundfarbeGraus, HintergrundfarbeGraus)
                 End If
             End If
