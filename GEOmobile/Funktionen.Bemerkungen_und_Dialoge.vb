@@ -198,7 +198,7 @@ Partial Public NotInheritable Class Funktionen
             'Liniencode z.B. [NL1]bestehend_gemauert
             If Bemerkung.Contains("=") Then
                 'Löschen
-                Bemerkung = Bemerkung.Substring(1, Bemerkung.IndexOf("=") - 1).Trim
+                Bemerkung = Bemerkung.Substring(0, Bemerkung.IndexOf("=")).Replace("[", "").Replace("]", "").Trim
             Else
                 'Übernehmen
                 Bemerkung = Bemerkung.Replace("[", "").Replace("]", "").Trim
@@ -221,7 +221,7 @@ Partial Public NotInheritable Class Funktionen
             End If
             ' What remains after removing the tag is a point-number proposal. It is used only if
             ' numeric and the point exists; otherwise the dialog opens without a preselection.
-            PNR_Vorwahl = Bemerkung.Replace(Abspaltung, String.Empty).Trim
+            PNR_Vorwahl = Bemerkung.Replace(Abspaltung, String.Empty).Replace("[", String.Empty).Replace("]", String.Empty).Trim
             'Ist der gefunden Text eine Punktnummer?
             'Ist überprüfen, ob diese vorhanden ist!!!
             Dim i_Pos As Integer = -1
