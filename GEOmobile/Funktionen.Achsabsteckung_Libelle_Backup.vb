@@ -525,7 +525,11 @@ Partial Public NotInheritable Class Funktionen
                         e.Graphics.DrawRectangle(Stift_schwarz, Rect)
 
                         ' The tick is drawn only for the exact text "True".
-                        If cell.Text = "True" Then e.Graphics.DrawImage(My.Resources.richtig_schwarz_64, Rect)
+                        If cell.Text = "True" Then
+                            Using Häkchen As Bitmap = My.Resources.richtig_schwarz_64
+                                e.Graphics.DrawImage(Häkchen, Rect)
+                            End Using
+                        End If
 
                     Next
                 End Using
