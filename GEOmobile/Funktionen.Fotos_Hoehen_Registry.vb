@@ -348,6 +348,9 @@ Partial Public NotInheritable Class Funktionen
             Do While Ergebnis > 360
                 Ergebnis -= 360
             Loop
+            Do While Ergebnis < 0
+                Ergebnis += 360
+            Loop
 
         End If
         Return Ergebnis
@@ -388,9 +391,13 @@ Partial Public NotInheritable Class Funktionen
                     End Using
 
                 Catch ex As Exception
-                    Using RegKey As RegistryKey = RegSchlüssel.CreateSubKey(Pfad)
-                        Return CType(RegKey.GetValue(Feldname, DefaultWert), String)
-                    End Using
+                    Try
+                        Using RegKey As RegistryKey = RegSchlüssel.CreateSubKey(Pfad)
+                            Return CType(RegKey.GetValue(Feldname, DefaultWert), String)
+                        End Using
+                    Catch
+                        Return DefaultWert
+                    End Try
                 End Try
             End Using
         Else
@@ -400,9 +407,13 @@ Partial Public NotInheritable Class Funktionen
                 End Using
 
             Catch ex As Exception
-                Using RegKey As RegistryKey = Registry.LocalMachine.CreateSubKey(Pfad)
-                    Return CType(RegKey.GetValue(Feldname, DefaultWert), String)
-                End Using
+                Try
+                    Using RegKey As RegistryKey = Registry.LocalMachine.CreateSubKey(Pfad)
+                        Return CType(RegKey.GetValue(Feldname, DefaultWert), String)
+                    End Using
+                Catch
+                    Return DefaultWert
+                End Try
             End Try
 
         End If
@@ -458,7 +469,7 @@ Partial Public NotInheritable Class Funktionen
                     RegKey.DeleteValue(Feldname, False)
                 End Using
             Else
-                Registry.LocalMachine.DeleteSubKeyTree(Pfad)
+                Registry.LocalMachine.DeleteSubKeyTree(Pfad, False)
             End If
         End If
     End Sub
@@ -524,7 +535,7 @@ Partial Public NotInheritable Class Funktionen
                     RegKey.DeleteValue(Feldname, False)
                 End Using
             Else
-                Registry.CurrentUser.DeleteSubKeyTree(Pfad)
+                Registry.CurrentUser.DeleteSubKeyTree(Pfad, False)
             End If
         End If
 
