@@ -212,7 +212,7 @@ Partial Public NotInheritable Class Funktionen
                 Satz_C = True
             End If 'If GST_verwenden Then
 
-            If Satz_L OrElse (Satz_B AndAlso Satz_C) Then
+            If Satz_L AndAlso Satz_B AndAlso Satz_C Then
                 'Nur die Daten verzeichnen die neuer als der letzte gespeicherte Satz sind
 
                 If GPS_Satz_GGA IsNot Nothing Then
