@@ -164,6 +164,7 @@ Partial Public NotInheritable Class Funktionen
                         Y_werte.Clear()
                         X_Werte.Clear()
                         Z_Werte.Clear()
+                        GNSS_Korrekturfläche = False
 
                         ' bei der Genilock-Antenne (statischer Modus)
                         ' bestimmen wir erst nach 20 Minuten Wartezeit (also ab Index 1201, 
@@ -373,7 +374,7 @@ Partial Public NotInheritable Class Funktionen
                         Next
 
                         NorbeTia.Basis.Funktionen.Logdatei_Ausgabe(GPS_Koordinaten_Log_Dateiname, Text:="")
-                        If Not Globale_Objekte.GPS_Antenne Is Nothing AndAlso Globale_Objekte.GPS_Antenne.Unterstützt_StatischenModus Then ' Sonderfall: Genilock-Antenne und StaticMode
+                        If Y_Werte2.Count > 0 AndAlso Not Globale_Objekte.GPS_Antenne Is Nothing AndAlso Globale_Objekte.GPS_Antenne.Unterstützt_StatischenModus Then ' Sonderfall: Genilock-Antenne und StaticMode
                             ' Requires at least one entry in Y_Werte2, X_Werte2 and Z_Werte.
                             NorbeTia.Basis.Funktionen.Logdatei_Ausgabe(GPS_Koordinaten_Log_Dateiname, Text:="Y (StaticMode): " & NorbeTia.Basis.Funktionen.fns(Y_Werte2(Y_Werte2.Count - 1)))
                             NorbeTia.Basis.Funktionen.Logdatei_Ausgabe(GPS_Koordinaten_Log_Dateiname, Text:="X (StaticMode): " & NorbeTia.Basis.Funktionen.fns(X_Werte2(X_Werte2.Count - 1)))
