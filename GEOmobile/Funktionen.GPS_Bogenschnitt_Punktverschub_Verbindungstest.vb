@@ -119,7 +119,7 @@ Partial Public NotInheritable Class Funktionen
 
                 'Zeitgleichung
                 Dim fzeitgle As Double = ((monat - 1) * 30.3 + tag - 1 + (stunde + minuten / 60 + sekunde / 3600 - 12) / 24) / 365 'Jahreszahl, genauer
-                Dim beta As Double = (0.006918 - 0.399912 * Cos(2 * π * fzeitgle) + 0.070257 * Sin(2 * π * fzeitgle) - 0.006758 * Cos(2 * π * fzeitgle)) / f 'Deklination der Sonne zum Mittag
+                Dim beta As Double = (0.006918 - 0.399912 * Cos(2 * π * fzeitgle) + 0.070257 * Sin(2 * π * fzeitgle) - 0.006758 * Cos(4 * π * fzeitgle)) / f 'Deklination der Sonne zum Mittag
                 Dim zgl As Double = 229.18 * (0.000075 + 0.001868 * Cos(2 * π * fzeitgle) - 0.032077 * Sin(2 * π * fzeitgle) - 0.014615 * Cos(4 * π * fzeitgle) - 0.040849 * Sin(4 * π * fzeitgle)) 'Zeitgleichung in Minuten
                 ' Clock minutes are turned into degrees of hour angle at 4 minutes per degree,
                 ' less 180°, so 720 minutes of solar time give 0°. The fixed 60 minutes take the
@@ -296,18 +296,22 @@ Partial Public NotInheritable Class Funktionen
                 End If
                 ' With no usable point, all four results stay 0.
                 If Einzelergebnisse.Count > 0 Then
+                    Dim Summe_Sin As Double = 0.0#
+                    Dim Summe_Cos As Double = 0.0#
                     For i = 0 To Einzelergebnisse.Count - 1
                         With Einzelergebnisse(i)
                             dX += .dX
                             dY += .dY
                             Strecke += .Strecke
-                            Richtung += .Richtung
+                            Summe_Sin += Sin(.Richtung * π / 200.0#)
+                            Summe_Cos += Cos(.Richtung * π / 200.0#)
                         End With
                     Next
                     dX = dX / Einzelergebnisse.Count
                     dY = dY / Einzelergebnisse.Count
                     Strecke = Strecke / Einzelergebnisse.Count
-                    Richtung = Richtung / Einzelergebnisse.Count
+                    Richtung = Atan2(Summe_Sin, Summe_Cos) * 200.0# / π
+                    If Richtung < 0 Then Richtung += 400.0#
                 End If
             Catch ex As Exception
                 ' Only logged, with no dialog; any results not yet averaged stay 0.
@@ -329,7 +333,7 @@ Partial Public NotInheritable Class Funktionen
 
             ' Direction in degrees, split into 50° sectors starting at 26°; 0° to 25°, negative
             ' values and anything above 375° get image 0.
-            Select Case Richtung
+            Select Case Round(Richtung)
                 Case 26 To 75
                     Return _Punktverschub_Images.Images(1)
                 Case 76 To 125
@@ -359,7 +363,9 @@ Partial Public NotInheritable Class Funktionen
             Try
                 ' Called from another thread, the dialog is shown on the thread of myfrmMain.
                 If myfrmMain.InvokeRequired Then
-                    myfrmMain.Invoke(New Bluetooth_Geräte_Auswahldialog_Invoker(AddressOf Bluetooth_Geräte_Auswahldialog_GPS), dlgResult)
+                    Dim args As Object() = {dlgResult}
+                    myfrmMain.Invoke(New Bluetooth_Geräte_Auswahldialog_Invoker(AddressOf Bluetooth_Geräte_Auswahldialog_GPS), args)
+                    dlgResult = CType(args(0), DialogResult)
                 Else
                     If myfrmParameter_Bluetooth Is Nothing Then myfrmParameter_Bluetooth = New frmParameter_Bluetooth
                     myfrmParameter_Bluetooth.init_Gerätetyp(frmParameter_Bluetooth.Gerätetyp.GPS_Antenne)
