@@ -318,9 +318,9 @@ Partial Public NotInheritable Class Funktionen
 	''' Initialisiert die Disto neu (bzw. erst). Wichtig! Nach Auswahl eines anderen Distos (=neuer Treiber) Distoname angeben.
 	''' </summary>
 	Public Shared Async Sub Disto_initialisieren(Optional ByVal Distoname As String = Nothing)
+		If _Disto_initialisieren_läuft Then Exit Sub
 		Try
 
-			If _Disto_initialisieren_läuft Then Exit Sub
 
 			_Disto_initialisieren_läuft = True
 
