@@ -656,9 +656,13 @@ Partial Public NotInheritable Class Funktionen
     Public Shared Function Meßstapelindex_aus_Dateiname_ermitteln(ByVal Meßstapeldateiname As String) As Integer
         If Meßstapeldateiname.IndexOf(".M") >= 0 Then
             ' Reads the two characters after the first ".M", trimmed, e.g. 3 from ".M03" or 7 from
-            ' ".M7 ". A non-numeric pair gives 0.
-            If IsNumeric(Meßstapeldateiname.Substring(Meßstapeldateiname.IndexOf(".M") + 2, 2).Trim) Then
-                Return CInt(Meßstapeldateiname.Substring(Meßstapeldateiname.IndexOf(".M") + 2, 2).Trim)
+            ' ".M7 ". A third digit after two digits is included, e.g. 100 from ".M100". A
+            ' non-numeric pair gives 0.
+            Dim Start As Integer = Meßstapeldateiname.IndexOf(".M") + 2
+            Dim Ziffern As String = Meßstapeldateiname.Substring(Start, 2)
+            If Start + 2 < Meßstapeldateiname.Length AndAlso Char.IsDigit(Ziffern(0)) AndAlso Char.IsDigit(Ziffern(1)) AndAlso Char.IsDigit(Meßstapeldateiname(Start + 2)) Then Ziffern &= Meßstapeldateiname(Start + 2)
+            If IsNumeric(Ziffern.Trim) Then
+                Return CInt(Ziffern.Trim)
             End If
         End If
         Return 0
