@@ -122,7 +122,7 @@ Partial Public NotInheritable Class Funktionen
             'In der Liste aller Punkte "Punkte" zu selektiertem Punkt die PunktID ermitteln und die globale PunktListe entsprechend aktualisieren.
 
             'Checken, ob in der Parameterübergabe bereits der globale Index zum Punkt übergeben wurde --> erneute Globale Punktsuche ersparen
-            If vorhandener_Punkt_globaler_Index > 0 Then
+            If vorhandener_Punkt_globaler_Index >= 0 Then
 
                 'Punkt-ID setzen, damit bei Speicherung eine neue ID mit der Speicherstelle erzeugt wird.
                 P.ID = Punkte.Item(vorhandener_Punkt_globaler_Index).ID
