@@ -85,9 +85,9 @@ Partial Public NotInheritable Class Funktionen
 
                             ' The cap is taken from the image before it is replaced by a 128 px
                             ' resource below. A 48x48 image gives a 24x24 cap, and the later -3
-                            ' makes it 21x21. If ImageDefault is Nothing here, the outer Catch
-                            ' ends this control's scaling.
-                            If Not .StretchImage Then
+                            ' makes it 21x21. If ImageDefault is Nothing here, no cap is
+                            ' computed.
+                            If Not .StretchImage AndAlso .ImageDefault IsNot Nothing Then
                                 .MaxStretchImageSize = New Size(CInt(.ImageDefault.Width / 2), CInt(.ImageDefault.Height / 2))
                                 .StretchImage = True
                             End If
@@ -444,7 +444,7 @@ Partial Public NotInheritable Class Funktionen
                             ' (20 -> 30 -> 20). The bar is then placed flush against the right
                             ' edge of the parent.
                             .Width = CInt(.Width / Globale_Objekte.Skalierungsfaktor_X)
-                            CType(ctrl, Control).Left = CType(ctrl, Control).Parent.Left + CType(ctrl, Control).Parent.Width - CType(ctrl, Control).Width
+                            CType(ctrl, Control).Left = CType(ctrl, Control).Parent.Width - CType(ctrl, Control).Width
                         End If
 
                         Dim farbe1 As New Renvaren.Controls.ScrollBar.GradientColor(Color.LightGray, Color.Gray, Renvaren.Controls.ScrollBar.FillDirection.Horizontal)
