@@ -173,7 +173,7 @@ Partial Public NotInheritable Class Funktionen
             ' The backward search starts at index-1, so it needs a position of at least 1 and a
             ' changed SY. A matching earlier point ends the whole routine, which skips the symbol
             ' code lookup below.
-            If SY_geändert AndAlso aktuelle_Position_in_Berechnung >= 1 AndAlso Not SY.Text Is Nothing Then
+            If SY_geändert_Autograf AndAlso aktuelle_Position_in_Berechnung >= 1 AndAlso Not SY.Text Is Nothing Then
 
                If SY.Text.Trim = MIDEVO_INI.INI_Wert_lesen(MIDEVO_INI.INIWert.AUTOGRAF_SY_81) OrElse
                   SY.Text.Trim = MIDEVO_INI.INI_Wert_lesen(MIDEVO_INI.INIWert.AUTOGRAF_SY_82) OrElse
