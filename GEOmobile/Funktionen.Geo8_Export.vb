@@ -133,6 +133,7 @@ Public Shared Sub Datenaustausch_Geo8_Export_Request2_Projektdaten_verarbeiten(P
         Dim SerialisierungsFehler As Exception = Nothing
         ' The response lists one file path per exported item, in export order.
         NorbeTia.Basis.Funktionen.SerialisiereObjekt_XML(ListeExportdateien, _Dateiname_Response, SerialisierungsFehler)
+        If SerialisierungsFehler IsNot Nothing Then Throw SerialisierungsFehler
 
         Try
             ' The request file is removed only after the response has been written. A failed
@@ -229,7 +230,7 @@ End Sub
                         ' edit at 14:00 on that day gives a difference of 0 days and is selected.
                         ' An edit at 23:00 the day before gives -1 and is not.
                         _Geo8_Export_TreeDataset.Tables("MESSSTAPEL").Rows.Add(New Object() {
-                                                                                            (DateDiff(DateInterval.Day, Endedatum.AddDays(-seit_n_Tagen), Bearbeitungsdatum) >= 0),
+                                                                                            (DateDiff(DateInterval.Day, Endedatum.AddDays(-seit_n_Tagen), Bearbeitungsdatum.Date) >= 0),
                                                                                             j + 1,
                                                                                             0,
                                                                                              "M" & (j + 1).ToString.PadLeft(2, "0"c),
@@ -400,6 +401,7 @@ End Sub
                                                         ' to Dateien_Filtri is taken out again, so it gets
                                                         ' no date entry.
                                                         Dateien_Filtri.RemoveAt(Dateien_Filtri.Count - 1)
+                                                        Continue While
                                                     End Try
                                                 End Using
 
@@ -502,7 +504,7 @@ End Sub
                         ' the same index j as Dateien_Filtri, so each list has to hold exactly one
                         ' entry per batch in Dateien_Filtri and in the same order.
                         _Geo8_Export_TreeDataset.Tables("MESSSTAPEL").Rows.Add(New Object() {
-                                                                                            (DateDiff(DateInterval.Day, Endedatum.AddDays(-seit_n_Tagen), Bearbeitungsdaten(j)) >= 0),
+                                                                                            (DateDiff(DateInterval.Day, Endedatum.AddDays(-seit_n_Tagen), Bearbeitungsdaten(j).Date) >= 0),
                                                                                             j + 1,
                                                                                             p + 1,
                                                                                              "M" & (j + 1).ToString.PadLeft(2, "0"c),
