@@ -454,10 +454,12 @@ Partial Public NotInheritable Class Funktionen
     ' The Renvaren title font is a shared setting, so it is saved here and restored after the dialog.
     ' TopMost is set but not reset.
     Dim TitelfontTemp As Font = Renvaren.Controls.MessageBox.MessageBoxEx.Settings.TitleFont
+    Dim TitelfontNeu As Font = Nothing
     Try
       ' The font size scales with Skalierungsfaktor_Y. CInt rounds half to even, e.g. a factor of
       ' 1.5 gives 7 × 1.5 = 10.5, which becomes 10.
-      Renvaren.Controls.MessageBox.MessageBoxEx.Settings.TitleFont = New Font("Tahoma", CInt(7 * Globale_Objekte.Skalierungsfaktor_Y), FontStyle.Regular)
+      TitelfontNeu = New Font("Tahoma", CInt(7 * Globale_Objekte.Skalierungsfaktor_Y), FontStyle.Regular)
+      Renvaren.Controls.MessageBox.MessageBoxEx.Settings.TitleFont = TitelfontNeu
       Renvaren.Controls.MessageBox.MessageBoxEx.Settings.TopMost = True
       Messagebox_mit_Standardbuttons_anzeigen(Fehlermeldung_Messagebox_Langtext.ToString, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
     Catch ex2 As Exception
@@ -467,6 +469,7 @@ Partial Public NotInheritable Class Funktionen
                       MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
     End Try
     Renvaren.Controls.MessageBox.MessageBoxEx.Settings.TitleFont = TitelfontTemp
+    If TitelfontNeu IsNot Nothing Then TitelfontNeu.Dispose()
     If WaitCursor Then Cursor_Waitcursor()
   End Sub
 
