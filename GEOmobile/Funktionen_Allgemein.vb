@@ -699,6 +699,15 @@ Partial Public NotInheritable Class Funktionen
 
 				Dim PosPunkt As Integer = DV_Item.Text.IndexOf(".")
 
+				' A digit typed in front of the dot goes into the integer part and is not limited.
+				Dim Cursorposition As Integer = Integer.MaxValue
+				If TypeOf (DV_Item) Is ItemTextBox_MideVo Then
+					Cursorposition = DirectCast(DV_Item, ItemTextBox_MideVo).SelectionStart
+				ElseIf TypeOf (DV_Item) Is ItemNumeric_MideVo Then
+					Cursorposition = DirectCast(DV_Item, ItemNumeric_MideVo).SelectionStart
+				End If
+				If Cursorposition <= PosPunkt Then Exit Select
+
 				'Die Anzahl der vorhandenen Stellen hinter dem Komma wird geprüft
 				'Anzahl Zulässige < Anzahl gefunden: Fehler
 				If (DV_Item.Text.Length - 1 - PosPunkt) >= Anzahl_mögliche_Nachkommastellen Then
