@@ -99,6 +99,7 @@ Partial Public NotInheritable Class Funktionen
             _Hinweis_mit_Timeout_OverlayForm = New MideVo_Controls.NorbeTia_OverlayForm()
             _Hinweis_mit_Timeout_OverlayForm.KeyPreview = True
             _Hinweis_mit_Timeout_abgebrochen = False
+            _Hinweis_mit_Timeout_geschlossen = False
 
             _Hinweis_mit_Timeout.Location = zentrierte_Location_für_Control(_Hinweis_mit_Timeout, Nothing)
             _Hinweis_mit_Timeout.Hinweistext = Hinweis
@@ -425,7 +426,7 @@ Partial Public NotInheritable Class Funktionen
                                       myImageList.ImageSize.Height * Faktor_Y)
 
         For i As Integer = 0 To myImageList.Images.Count - 1
-            skaliert.Images.Add(Funktionen.Skaliere_Image(myImageList.Images(i)))
+            skaliert.Images.Add(Funktionen.Skaliere_Image(myImageList.Images(i), Faktor_X, Faktor_Y))
         Next
 
         Return skaliert
