@@ -78,7 +78,7 @@ Public NotInheritable Class Geoid_Höhen_SQLite
             ' Values fill the grid row by row, north to south and west to east. Once all values
             ' are used, no further points are added.
             For Breite As Double = Breite_Nord To Breite_Süd Step -_Geoidhöhen_Gitterabstand_in_Breite
-                For Länge As Double = Länge_West To Länge_Ost + _Geoidhöhen_Gitterabstand_in_Länge Step _Geoidhöhen_Gitterabstand_in_Länge
+                For Länge As Double = Länge_West To Länge_Ost + _Geoidhöhen_Gitterabstand_in_Länge / 2.0 Step _Geoidhöhen_Gitterabstand_in_Länge
                     Dim neuer_Gitterpunkt As New Gitterpunkt
                     If i_Wert >= Undulationswerte.Count Then Exit For
                     neuer_Gitterpunkt.Breite = Breite
@@ -149,7 +149,7 @@ Public NotInheritable Class Geoid_Höhen_SQLite
             Using fs As New IO.FileStream(Dateiname, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 Using sr As New IO.StreamReader(fs)
                     Do Until sr.EndOfStream
-                        Dim Werte As String() = sr.ReadLine.Trim.Replace("  ", " ").Split(" ")
+                        Dim Werte As String() = sr.ReadLine.Trim.Replace("  ", " ").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                         Dim neuer_Gitterpunkt As New Gitterpunkt
 
                         neuer_Gitterpunkt.Breite = Werte(0).Replace(".", ",")
