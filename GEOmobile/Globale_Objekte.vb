@@ -617,7 +617,9 @@ Public NotInheritable Class Globale_Objekte
             _TachymeterFunk_NetzwerkID_CACHE = Nothing
             _Tachymeterschnittstelle_CACHE = Nothing
             _TachymeterTCP_IP_CACHE = Nothing
+            _TachymeterUSB_CACHE = Nothing
             _Tachymetertyp_CACHE = Nothing
+            _Distotyp_CACHE = Nothing
             _Vorwahl_BerechnungSpeichern_CACHE = Nothing
             _Vorwahl_Auswertung_Codierung_erster_Standpunkt_örtlich_CACHE = Nothing
             _Vorwahl_Auswertung_MittelungPunktcodes_CACHE = Nothing
@@ -765,7 +767,9 @@ Public NotInheritable Class Globale_Objekte
         ''' projection value not listed is treated as local coordinates.
         ''' </summary>
         Private Sub Lagestatus_aktuell_Faktoren_berechnen()
-            With Lagestatus_aktuell
+            Dim aktuell As Lagestatus = Lagestatus_aktuell
+            If aktuell Is Nothing Then Return
+            With aktuell
                 Select Case .Abbildungsvorschrift
                     Case Lagestatus.Abbildungsvorschriften.GK : Rechenparameter.Abbildung = Rechenparameter.Abbildungen.GK
                     Case Lagestatus.Abbildungsvorschriften.lokal : Rechenparameter.Abbildung = Rechenparameter.Abbildungen.coordinates
