@@ -44,7 +44,7 @@ Public NotInheritable Class ItemCombobox_MideVo
                                                    Parent.DisabledForeColor)),
           KeyHintFont As New Font(MyBase.LabelFont.Name,
                                       MyBase.LabelFont.Size,
-                                      CType(MyBase.LabelFont.Style + 4, FontStyle))
+                                      MyBase.LabelFont.Style Or FontStyle.Underline)
 
             If KeyHintsBack.Color <> Color.Transparent AndAlso Enabled AndAlso Parent.Enabled Then
                 gr.FillRectangle(KeyHintsBack, labelBounds)
@@ -57,7 +57,7 @@ Public NotInheritable Class ItemCombobox_MideVo
                 Dim hint As Boolean = False
                 For i As Integer = 0 To Label.Length - 1
 
-                    If Not Label(i) = "&" Then
+                    If Not Label(i) = "&" OrElse hint Then
 
                         ' A space is measured as "_" because trailing spaces are left out of the
                         ' measured width.
@@ -73,7 +73,7 @@ Public NotInheritable Class ItemCombobox_MideVo
                         ' Disabled items draw every character in the normal font with the disabled
                         ' colour.
                         If Not Enabled OrElse
-                        Not Parent.Enabled Then
+                        Not Parent.Enabled OrElse Label(i) = "&" Then
                             hint = False
                         End If
                         If hint Then
@@ -83,7 +83,7 @@ Public NotInheritable Class ItemCombobox_MideVo
                             If Not KeyHintshortcutback.Color = Color.Transparent Then gr.FillRectangle(KeyHintshortcutback, CSng(labelBounds.X + runningWidth - 1), labelBounds.Y, hintSize + 1,
                                                 If(LabelHeight <= 0, Height, LabelHeight))
                         End If
-                        If Not KeyHintShortcutFore.Color = Color.Transparent Then
+                        If Not (hint AndAlso KeyHintShortcutFore.Color = Color.Transparent) Then
                             If hint Then
 
                                 gr.DrawString(Label(i), KeyHintFont, If(hint,
@@ -101,7 +101,7 @@ Public NotInheritable Class ItemCombobox_MideVo
                         ' Only the single character after an "&" is highlighted.
                         hint = False
                     Else
-                        ' An "&" is not drawn and takes no width. It only marks the next character
+                        ' A single "&" is not drawn and takes no width. It only marks the next character
                         ' as the shortcut.
                         hint = True
                     End If

@@ -118,7 +118,7 @@ Public NotInheritable Class ItemTextBox_MideVo
                                 Dim s_nextCharIsShortcut As Boolean = False
                                 For i As Integer = 0 To Me.Label.Length - 1
                                     'wenn aktuelles Zeichen ist "&" dann als next char Shortcut markieren, ansonsten
-                                    If Me.Label.Chars(i) <> "&" Then
+                                    If Me.Label.Chars(i) <> "&" OrElse s_nextCharIsShortcut Then
                                         'Zeichenkette finden, die als größer in der selben Schrift geschrieben werden kann, als das Zeichen,
                                         'und vom verdoppelten Zeichen abziehen, um den Leerraum zu bekommen, da trotzdem verdoppelt gezeichenet wird
                                         Dim puffer_char As Char = If(Me.Label.Chars(i) = " ", "_", Me.Label.Chars(i))
@@ -135,7 +135,7 @@ Public NotInheritable Class ItemTextBox_MideVo
                                         ' A disabled or read-only field, or a disabled
                                         ' DetailView, draws the shortcut character in the
                                         ' normal font and colour, with no back fill.
-                                        If Not Me.Enabled OrElse [ReadOnly] OrElse Not DirectCast(Parent, DetailView).Enabled Then s_nextCharIsShortcut = False
+                                        If Not Me.Enabled OrElse [ReadOnly] OrElse Not DirectCast(Parent, DetailView).Enabled OrElse Me.Label.Chars(i) = "&" Then s_nextCharIsShortcut = False
                                         ' The back fill starts 1 px left of the character and
                                         ' is 1 px wider. Its height is LabelHeight, or
                                         ' Me.Height when LabelHeight is 0 or less.
@@ -144,11 +144,9 @@ Public NotInheritable Class ItemTextBox_MideVo
                                             If labelShortcutBackBrush.Color <> Color.Transparent Then gr.FillRectangle(labelShortcutBackBrush, labelBounds.X + actualX - 1, labelBounds.Y, breiteVonShortcutChar + 1, If(Me.LabelHeight <= 0, Me.Height, Me.LabelHeight))
                                         End If
                                         'nur zeichnen, wenn nicht: backColor.Transparent
-                                        If labelShortcutForeBrush.Color <> Color.Transparent Then
-                                            ' This point is reached only when
-                                            ' LabelShortcutForeColor is not transparent. A
-                                            ' transparent shortcut fore colour skips every
-                                            ' character of the label, not only the shortcut.
+                                        If Not (s_nextCharIsShortcut AndAlso labelShortcutForeBrush.Color = Color.Transparent) Then
+                                            ' A transparent LabelShortcutForeColor hides only the shortcut
+                                            ' character; the other characters are drawn.
                                             If s_nextCharIsShortcut Then
                                                 gr.DrawString(Me.Label.Chars(i), LabelShortcutFont, If(s_nextCharIsShortcut, labelShortcutForeBrush, labelForeBrush), labelBounds.X + actualX, labelBounds.Y)
                                             Else
@@ -158,10 +156,9 @@ Public NotInheritable Class ItemTextBox_MideVo
                                         actualX += breiteVonShortcutChar
                                         s_nextCharIsShortcut = False
                                     Else
-                                        ' "&" is never drawn and takes no width. It only marks
-                                        ' the next character as the shortcut. In "&&", the
-                                        ' second "&" is also skipped, so no literal ampersand
-                                        ' appears. A trailing "&" has no effect.
+                                        ' A single "&" is not drawn and takes no width. It only marks
+                                        ' the next character as the shortcut. In "&&", the second
+                                        ' "&" is drawn as a literal ampersand. A trailing "&" has no effect.
                                         s_nextCharIsShortcut = True
                                     End If
                                 Next
@@ -267,7 +264,7 @@ Public NotInheritable Class ItemNumeric_MideVo
                                 Dim s_nextCharIsShortcut As Boolean = False
                                 For i As Integer = 0 To Me.Label.Length - 1
                                     'wenn aktuelles Zeichen ist "&" dann als next char Shortcut markieren, ansonsten
-                                    If Me.Label.Chars(i) <> "&" Then
+                                    If Me.Label.Chars(i) <> "&" OrElse s_nextCharIsShortcut Then
                                         'Zeichenkette finden, die als größer in der selben Schrift geschrieben werden kann, als das Zeichen,
                                         'und vom verdoppelten Zeichen abziehen, um den Leerraum zu bekommen, da trotzdem verdoppelt gezeichenet wird
                                         Dim puffer_char As Char = If(Me.Label.Chars(i) = " ", "_", Me.Label.Chars(i))
@@ -275,13 +272,13 @@ Public NotInheritable Class ItemNumeric_MideVo
                                         Dim normalChar As Single = gr.MeasureString(puffer_char, LabelFont).Width
 
                                         Dim breiteVonShortcutChar As Single = grösserChar - normalChar
-                                        If Not Me.Enabled OrElse [ReadOnly] OrElse Not DirectCast(Parent, DetailView).Enabled Then s_nextCharIsShortcut = False
+                                        If Not Me.Enabled OrElse [ReadOnly] OrElse Not DirectCast(Parent, DetailView).Enabled OrElse Me.Label.Chars(i) = "&" Then s_nextCharIsShortcut = False
                                         If s_nextCharIsShortcut Then
                                             'sicherstellen dass bei Shortcut die Back-Farbe nicht transparent ist
                                             If labelShortcutBackBrush.Color <> Color.Transparent Then gr.FillRectangle(labelShortcutBackBrush, labelBounds.X + actualX - 1, labelBounds.Y, breiteVonShortcutChar + 1, If(Me.LabelHeight <= 0, Me.Height, Me.LabelHeight))
                                         End If
                                         'nur zeichnen, wenn nicht: backColor.Transparent
-                                        If labelShortcutForeBrush.Color <> Color.Transparent Then
+                                        If Not (s_nextCharIsShortcut AndAlso labelShortcutForeBrush.Color = Color.Transparent) Then
                                             If s_nextCharIsShortcut Then
                                                 gr.DrawString(Me.Label.Chars(i), LabelShortcutFont, If(s_nextCharIsShortcut, labelShortcutForeBrush, labelForeBrush), labelBounds.X + actualX, labelBounds.Y)
                                             Else
@@ -634,7 +631,7 @@ Public NotInheritable Class ItemLink_MideVo
                                 Dim s_nextCharIsShortcut As Boolean = False
                                 For i As Integer = 0 To Me.Label.Length - 1
                                     'wenn aktuelles Zeichen ist "&" dann als next char Shortcut markieren, ansonsten
-                                    If Me.Label.Chars(i) <> "&" Then
+                                    If Me.Label.Chars(i) <> "&" OrElse s_nextCharIsShortcut Then
                                         'Zeichenkette finden, die als grösser in der selben Schrift geschrieben werden kann, als das Zeichen,
                                         'und vom verdoppelten Zeichen abziehen, um den Leerraum zu bekommen, da trotzdem verdoppelt gezeichenet wird
 
@@ -647,6 +644,7 @@ Public NotInheritable Class ItemLink_MideVo
                                         ' Unlike the text fields, a disabled link keeps the
                                         ' underlined font and back fill for the shortcut. Only
                                         ' the colours switch to DisabledForeColor.
+                                        If Me.Label.Chars(i) = "&" Then s_nextCharIsShortcut = False
                                         If s_nextCharIsShortcut Then
                                             'sicherstellen dass bei Shortcut die Back-Farbe nicht transparent ist
                                             If labelShortcutBackBrush.Color <> Color.Transparent Then
@@ -654,7 +652,7 @@ Public NotInheritable Class ItemLink_MideVo
                                             End If
                                         End If
                                         'nur zeichnen, wenn nicht: backColor.Transparent
-                                        If labelShortcutForeBrush.Color <> Color.Transparent Then
+                                        If Not (s_nextCharIsShortcut AndAlso labelShortcutForeBrush.Color = Color.Transparent) Then
                                             If s_nextCharIsShortcut Then
                                                 gr.DrawString(Me.Label.Chars(i), LabelShortcutFont, If(s_nextCharIsShortcut, labelShortcutForeBrush, labelForeBrush), labelBounds.X + actualX, labelBounds.Y)
                                             Else
