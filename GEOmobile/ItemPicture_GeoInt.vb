@@ -21,6 +21,7 @@ Public NotInheritable Class ItemPicture_MideVo
         End Get
         Set(ByVal value As Bitmap)
             _Image = value
+            _AutoTransparent_prüfen = True
             ' Source rectangle covers the whole image, e.g. 40x30 gives (0,0,40,30); a Nothing
             ' image keeps the previous rectangle.
             If _Image IsNot Nothing Then _Image_Rectangle = New Rectangle(0, 0, _Image.Width, _Image.Height)
@@ -52,7 +53,7 @@ Public NotInheritable Class ItemPicture_MideVo
     End Property
     Protected Overloads Overrides Sub DrawItemTextArea(ByVal gr As Graphics, ByRef textBounds As Rectangle)
         MyBase.DrawItemTextArea(gr, textBounds)
-        ' The colour key is only rebuilt on the first draw after AutoTransparent was set, and is
+        ' The colour key is only rebuilt on the first draw after AutoTransparent or Image was set, and is
         ' read from whatever image is present at that moment.
         If _AutoTransparent_prüfen Then
             If _AutoTransparent = False Then
