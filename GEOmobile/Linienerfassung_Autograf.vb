@@ -166,10 +166,10 @@ Public NotInheritable Class Linienerfassung_Autograf
 
                                                         ' Sized for every record from the 82 to the 83
                                                         ' (Bogenende_Index - i + 1 entries), but only the
-                                                        ' 82, the 81 points and the 83 are copied. If
-                                                        ' records with other codes lie between them, the
-                                                        ' last entries stay Nothing and still count in
-                                                        ' PNR.Count.
+                                                        ' 82, the 81 points and the 83 are copied. The
+                                                        ' array is then cut down to the copied entries,
+                                                        ' so records with other codes between them leave
+                                                        ' no empty entries.
                                                         Dim Linienpunkte(Bogenende_Index - i) As String
                                                         Dim PNR_Index As Integer = 0
                                                         For k As Integer = i To Bogenende_Index
@@ -180,6 +180,7 @@ Public NotInheritable Class Linienerfassung_Autograf
                                                                 PNR_Index += 1
                                                             End If
                                                         Next
+                                                        ReDim Preserve Linienpunkte(PNR_Index - 1)
 
                                                         Dim Parallelmaß As Double = Parallelmaß_vom_Linienanfang_ermitteln(Linienerfassungen, i)
 
