@@ -265,9 +265,9 @@ Public NotInheritable Class Linienerfassung_Basis
                           Dim Parallelpunkt2 As New Ortho
                           Parallelpunkt2.Y = LO_der_Aktuellen_Linieneigenschaft.Parallelpunkte(2).Y
                           Parallelpunkt2.X = LO_der_Aktuellen_Linieneigenschaft.Parallelpunkte(2).X
-                          Dim neue_Linie_vor_neuem_Bogen As New LinienObjekt(eObjektTyp.Linie, LO_aktuelles_Objekt.Linienart, LO_aktuelles_Objekt.BerechnungID, 0, 0, False, 0, False, LO_aktuelles_Objekt.PNR(0), LO_der_Aktuellen_Linieneigenschaft.PNR(2))
-                          neue_Linie_vor_neuem_Bogen.Parallelpunkte.Add(New Ortho(Parallelpunkt.Y, Parallelpunkt.X, 0))
+                          Dim neue_Linie_vor_neuem_Bogen As New LinienObjekt(eObjektTyp.Linie, LO_aktuelles_Objekt.Linienart, LO_aktuelles_Objekt.BerechnungID, 0, 0, False, 0, False, LO_der_Aktuellen_Linieneigenschaft.PNR(2), LO_aktuelles_Objekt.PNR(0))
                           neue_Linie_vor_neuem_Bogen.Parallelpunkte.Add(New Ortho(Parallelpunkt2.Y, Parallelpunkt2.X, 0))
+                          neue_Linie_vor_neuem_Bogen.Parallelpunkte.Add(New Ortho(Parallelpunkt.Y, Parallelpunkt.X, 0))
                           Ergebnisobjekte.Add(neue_Linie_vor_neuem_Bogen)
                         End If
                         'Start des Bogens an Nicht-Linie
@@ -282,7 +282,7 @@ Public NotInheritable Class Linienerfassung_Basis
                         Parallele.PA = LO_der_Nachfolgenden_Linieneigenschaft.PNRKoordinaten(0)
                         Parallele.PE = LO_der_Nachfolgenden_Linieneigenschaft.PNRKoordinaten(1)
                         Parallele.PM = Kreis.PM
-                        Parallele.a1 = LO_aktuelles_Objekt.Parallelmaß
+                        Parallele.a1 = LO_der_Nachfolgenden_Linieneigenschaft.Parallelmaß
                         Parallele.Radius = Kreis.Radius - If(Kreis.Bogenrichtung = Formeln.KreisAus3Punkten.DrehwinkelEnum.Rechts, -LO_aktuelles_Objekt.Parallelmaß, LO_aktuelles_Objekt.Parallelmaß)
                         Parallele.Rechnen()
                         Dim schnittpunkt As Ortho = Parallele.ermittle_nächsten_Schnittpunkt()
@@ -476,9 +476,9 @@ Public NotInheritable Class Linienerfassung_Basis
         [Pseudobogen].P3 = P3
         [Pseudobogen].Rechnen()
 
-        ' Only a positive offset larger than the radius removes the arc. Example: radius 0.4 is
-        ' removed for offset 0.5 and kept for offset -0.5.
-        If [Pseudobogen].Radius < Linienobjekte(Index).Parallelmaß Then
+        ' Only an offset that shrinks the arc by more than its radius removes it. Example: for an
+        ' arc not turning right, radius 0.4 is removed for offset 0.5 and kept for offset -0.5.
+        If [Pseudobogen].Radius < If([Pseudobogen].Bogenrichtung = Formeln.KreisAus3Punkten.DrehwinkelEnum.Rechts, -Linienobjekte(Index).Parallelmaß, Linienobjekte(Index).Parallelmaß) Then
           Linienobjekte.RemoveAt(Index)
         End If
       Next
