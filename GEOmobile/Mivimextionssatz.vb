@@ -123,8 +123,8 @@ Public NotInheritable Class Mivimextionssatz
         _Dateiname_ohne_Endung_und_Pfad = Dateiname_ohne_Endung_und_Pfad
         Try
             ' An existing file is truncated first, so no old keys survive the rewrite.
-            If IO.File.Exists(Dateipfad) = True Then IO.File.Create(Dateipfad).Close() 'leeren und neu anlegen
             Global.NorbeTia.Basis.Funktionen.RemoveWriteProtection(Dateipfad)
+            If IO.File.Exists(Dateipfad) = True Then IO.File.Create(Dateipfad).Close() 'leeren und neu anlegen
             Dim IniData_Klasse As New IniParser.Model.IniData
 
             IniData_Klasse.Sections.AddSection("Info")
