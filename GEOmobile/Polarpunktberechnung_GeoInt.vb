@@ -140,7 +140,7 @@ Public NotInheritable Class Polarpunktberechnung_MideVo
         ' down.
         If Trafo.Mass = 0 Then Faktormalnehmen_oder_nicht = True
 
-        Dim c0 As Double, c1 As Double, n0 As Double, n1 As Double, AT2 As Integer, i As Integer, j As Integer
+        Dim c0 As Double, c1 As Double, n0 As Double, n1 As Double, AT2 As Integer, i As Integer, j As Integer = -1
         For i = 0 To PPMax
             If (Trafo.PPAktiv(i)) Then
                 ' A point counts if it has a non-zero coordinate or is flagged present. The same
@@ -152,7 +152,7 @@ Public NotInheritable Class Polarpunktberechnung_MideVo
                     n1 = n1 + Trafo.NSys(i).x
                     ' j keeps the first counted index and AT2 the last. Only the two-point case
                     ' uses them.
-                    If j = 0 Then
+                    If j = -1 Then
                         j = i
                     Else
                         AT2 = i
