@@ -184,8 +184,7 @@ Public NotInheritable Class Punkt
             'Punkt selber abspeichern / ID aktualisieren
             ID = SQL_Datenbankzugriff.setPunkt(Me)
 
-            ' On failure ID keeps the value <= 0 returned by setPunkt, even if the point had a
-            ' valid ID before.
+            ' On failure ID is set back below to the value it had before setPunkt.
             If ID > 0 Then 'Erfolg
 
                 If LST_HST_Doppelung_prüfen = True Then
@@ -285,6 +284,7 @@ Public NotInheritable Class Punkt
             Else 'Punkt muß erfolgreich abgespeichert sein, Fehler!
                 ' Failures are shown in a message box and returned as False. No exception leaves
                 ' this method.
+                ID = id_neu_oder_update
                 Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Punkt konnte nicht gespeichert werden!" & Environment.NewLine & "ID <= 0",
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None)
                 If eigene_Transaction Then SQL_Datenbankzugriff.Transaction_Rollback()
