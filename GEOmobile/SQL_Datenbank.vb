@@ -643,7 +643,7 @@ Public NotInheritable Class SQL_Datenbank
                     If DB_Parameter_Version_MIDEVO.Trim = "" OrElse Not (New Version(DB_Parameter_Version_MIDEVO) > Assembly.GetExecutingAssembly.GetName.Version) Then
 
                         ' für DA-Projekte wird kein Datenbank-Update durchgeführt
-                        If String.IsNullOrEmpty(Globale_Objekte.SQL_Datenbankzugriff.getParameter("DortaNor", "")) Then  ' reguläres NorbeTia-Projekt
+                        If String.IsNullOrEmpty(SQL_DB_Zugriff_lokal.getParameter("DortaNor", "")) Then  ' reguläres NorbeTia-Projekt
                             Datenbank_update(True, True, ctrlProgress, False, DB_Parameter_Version_MIDEVO)
                         End If
                     End If
