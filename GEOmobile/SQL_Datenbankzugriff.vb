@@ -276,7 +276,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
                     ' with all its Lagen and Höhen.
                     cmd.CommandText &= " " & BuildFilterString_Punkt(Filter)
                     ' Punktlisten bei Bedarf filtern (nach Lagestatus und/oder Höhenstatus)
-                    PunktIDs_Filterbedingungen_erfüllt = Filter_Punktliste_Filterbedingungen_erfüllt(Filter)
+                    PunktIDs_Filterbedingungen_erfüllt = Filter_Punktliste_Filterbedingungen_erfüllt(Filter, SQLConnection)
                 End If
                 ' The cast sorts point numbers by value: 9 before 10, and 12.5 between 12 and 13.
                 ' Text without a leading number casts to 0 and sorts first.
@@ -453,10 +453,10 @@ Public NotInheritable Class SQL_Datenbankzugriff
             If Filter.PNR_von <> "" Then
                 Dim _pnr As String = Filter.PNR_von.Trim
                 If Filter.genaue_Entsprechung Then
-                    Filterbedingung_hinzu(_where, "PNR = '" & SQL_Text(_pnr) & "' OR PNR LIKE '" & SQL_Text(_pnr) & ".%'")
+                    Filterbedingung_hinzu(_where, "(PNR = '" & SQL_Text(_pnr) & "' OR PNR LIKE '" & SQL_Text(_pnr) & ".%')")
                 Else
                     _pnr = _pnr.Replace("%", "")
-                    Filterbedingung_hinzu(_where, "PNR LIKE('%" & SQL_Text(_pnr) & "') OR PNR LIKE('%" & SQL_Text(_pnr) & ".%')")
+                    Filterbedingung_hinzu(_where, "(PNR LIKE('%" & SQL_Text(_pnr) & "') OR PNR LIKE('%" & SQL_Text(_pnr) & ".%'))")
                 End If
             End If
         Else
@@ -466,8 +466,8 @@ Public NotInheritable Class SQL_Datenbankzugriff
             ' 150.2 falls within 100 to 200. With a bound that is not numeric, the range is
             ' dropped without notice.
             If IsNumeric(_pnr_von) AndAlso IsNumeric(_pnr_bis) Then
-                Filterbedingung_hinzu(_where, "CAST(PNR AS NUMERIC) >= " & _pnr_von)
-                Filterbedingung_hinzu(_where, "CAST(PNR AS NUMERIC) <= " & _pnr_bis)
+                Filterbedingung_hinzu(_where, "CAST(PNR AS NUMERIC) >= " & _pnr_von.Replace(",", "."))
+                Filterbedingung_hinzu(_where, "CAST(PNR AS NUMERIC) <= " & _pnr_bis.Replace(",", "."))
             End If
         End If
         ' In exact mode an empty field still adds a condition, so the blank field only matches
@@ -611,7 +611,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
     ''' </summary>
     ''' <param name="Filter"></param>
     ''' <returns></returns>
-    Private Function Filter_Punktliste_Filterbedingungen_erfüllt(Filter As Punktfilter) As HashSet(Of Integer)
+    Private Function Filter_Punktliste_Filterbedingungen_erfüllt(Filter As Punktfilter, SQLConnection As SQLiteConnection) As HashSet(Of Integer)
         Dim Filtertreffer_PunktIDs As New HashSet(Of Integer)()
         Dim PunktIDs_Filterbedingungen_erfüllt_Lage As New HashSet(Of Integer)()
         Dim PunktIDs_Filterbedingungen_erfüllt_Höhe As New HashSet(Of Integer)()
@@ -625,9 +625,8 @@ Public NotInheritable Class SQL_Datenbankzugriff
             ' keine Filterbedingung Lage / Höhe definiert -> es können alle Punkt-IDs angezeigt werden
             Return Nothing
         End If
-        ' This always queries the class's own connection, even when getPunkte was given a
-        ' different one.
-        Using cmd As New SQLiteCommand(_SQL.SQL_Connection)
+        ' This queries the connection that getPunkte was given.
+        Using cmd As New SQLiteCommand(SQLConnection)
             If _whereClause_Lage <> "" Then
                 ' Lagefilter definiert
                 cmd.CommandText = "SELECT DISTINCT(PUNKT_ID) FROM LAGEN " & _whereClause_Lage
@@ -643,7 +642,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
                 End While
             End Using
         End Using
-        Using cmd As New SQLiteCommand(_SQL.SQL_Connection)
+        Using cmd As New SQLiteCommand(SQLConnection)
             If _whereClause_Höhe <> "" Then
                 ' Höhenfilter definiert
                 cmd.CommandText = "SELECT DISTINCT(PUNKT_ID) FROM HOEHEN " & _whereClause_Höhe
@@ -944,7 +943,7 @@ Public NotInheritable Class SQL_Datenbankzugriff
                 End If
             Next
             For i As Integer = 0 To Berechnungen.Count - 1
-                If Berechnungen(i).Typ <> Berechnung.Typdefinitionen.Dateibeginn AndAlso
+                If (Berechnungen(i).Typ <> Berechnung.Typdefinitionen.Dateibeginn OrElse liste(0) IsNot Berechnungen(i)) AndAlso
                     Berechnungen(i).Typ <> Berechnung.Typdefinitionen.GPS_erfassen Then
                     liste.Add(Berechnungen(i))
                 End If
@@ -1279,16 +1278,16 @@ Public NotInheritable Class SQL_Datenbankzugriff
                     neueFläche.ID = GetInteger(sqldatareader, Ordinal_Flächen_ID)
                     neueFläche.Art = GetString(sqldatareader, Ordinal_Flächen_Art)
 
-                    ' The values are split by |-| and read back with CDbl, which parses with the
-                    ' current culture. An empty or NULL YX yields one empty value, CDbl fails, and
-                    ' the area is dropped. With an odd count, the last Y has no X.
+                    ' The values are split by |-| and read back with the comma as the decimal mark,
+                    ' whatever the culture. An empty or NULL YX yields one empty value, parsing
+                    ' fails, and the area is dropped. With an odd count, the last Y has no X.
                     Dim Werte() As String = Split(GetString(sqldatareader, Ordinal_Flächen_YX), "|-|")
                     Dim isY As Boolean = True
                     For j = 0 To Werte.Length - 1
                         If isY Then
-                            neueFläche.Y.Add(CDbl(Werte(j)))
+                            neueFläche.Y.Add(Double.Parse(Werte(j).Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
                         Else
-                            neueFläche.X.Add(CDbl(Werte(j)))
+                            neueFläche.X.Add(Double.Parse(Werte(j).Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
                         End If
                         isY = Not isY
                     Next
