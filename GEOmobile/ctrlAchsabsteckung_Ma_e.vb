@@ -174,7 +174,7 @@ Public Class ctrlAchsabsteckung_Maße
     Select Case Char.ToLower(e.KeyChar)
       Case "."c
         'dezimaler Trennstrich -> nur einmal erlauben
-        If Textbox.Text.Contains(".") = True Then
+        If Textbox.Text.Contains(".") = True AndAlso Textbox.SelectedText.Contains(".") = False Then
           e.Handled = True
         End If
       Case ","c
