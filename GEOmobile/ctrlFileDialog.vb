@@ -295,11 +295,11 @@ Public Class ctrlFileDialog
                 ' The placeholder is removed before the real subfolders are added. The root node
                 ' (no parent) is never re-read here.
                 e.Node.Nodes.RemoveAt(0)
+                Try
+                    Liste_Verzeichnisse2(e.Node.Tag, e.Node)
+                Catch ex As Exception
+                End Try
             End If
-            Try
-                Liste_Verzeichnisse2(e.Node.Tag, e.Node)
-            Catch ex As Exception
-            End Try
         End If
     End Sub
 
@@ -324,10 +324,10 @@ Public Class ctrlFileDialog
                 Tree_Dateien.Nodes.AddRange(ArrayNodes)
             End If
 
-            Tree_Dateien.EndUpdate()
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler bei der Ermittlung der Dateien im Verzeichnis '" & Verzeichnis & "'!")
         End Try
+        Tree_Dateien.EndUpdate()
         Cursor_Default()
     End Sub
 
