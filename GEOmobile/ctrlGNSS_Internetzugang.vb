@@ -236,10 +236,14 @@ Public Class ctrlGNSS_Internetzugang
     End Sub
 
     ''' <summary>
-    ''' Reverse of the cycle in nächstes_Control, but here the items are tested before the buttons.
+    ''' Reverse of the cycle in nächstes_Control, with the buttons likewise tested before the items.
     ''' </summary>
     Private Sub vorheriges_Control()
-        If DetailView_MideVo1.SelectedItem Is txtProfilname Then
+        If cmdOK.Focused Then
+            txtKennwort.SetFocus()
+        ElseIf cmdAbbrechen.Focused Then
+            cmdOK.Focus()
+        ElseIf DetailView_MideVo1.SelectedItem Is txtProfilname Then
             cmdAbbrechen.Focus()
         ElseIf DetailView_MideVo1.SelectedItem Is txtAPN Then
             txtProfilname.SetFocus()
@@ -249,10 +253,6 @@ Public Class ctrlGNSS_Internetzugang
             txtPIN.SetFocus()
         ElseIf DetailView_MideVo1.SelectedItem Is txtKennwort Then
             txtBenutzername.SetFocus()
-        ElseIf cmdOK.Focused Then
-            txtKennwort.SetFocus()
-        ElseIf cmdAbbrechen.Focused Then
-            cmdOK.Focus()
         End If
     End Sub
 
