@@ -306,7 +306,7 @@ Partial Class ctrlGNSS_RTK_Profil
         Me.txtPort.LabelShortcutForeColor = System.Drawing.Color.Red
         Me.txtPort.LabelWidth = 115
         Me.txtPort.LineAlign = Renvaren.Controls.DetailView.VerticalAlignment.Middle
-        Me.txtPort.MaxLength = 4
+        Me.txtPort.MaxLength = 5
         Me.txtPort.Name = "txtPort"
         Me.txtPort.PNR_AltNeu_Einfärbung = False
         Me.txtPort.TextFont = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
