@@ -294,7 +294,11 @@ Public Class ctrlGNSS_RTK_Profil
         End If
     End Sub
     Private Sub vorheriges_Control()
-        If Me.DetailView_MideVo1.SelectedItem Is Me.txtProfilname Then
+        If Me.cmdOK.Focused Then
+            Me.cmbKorrektursignal.SetFocus()
+        ElseIf Me.cmdAbbrechen.Focused Then
+            Me.cmdOK.Focus()
+        ElseIf Me.DetailView_MideVo1.SelectedItem Is Me.txtProfilname Then
             Me.cmdAbbrechen.Focus()
         ElseIf Me.DetailView_MideVo1.SelectedItem Is Me.cmbProfilart Then
             Me.txtProfilname.SetFocus()
@@ -326,10 +330,6 @@ Public Class ctrlGNSS_RTK_Profil
             Else
                 Me.txtBenutzername.SetFocus()
             End If
-        ElseIf Me.cmdOK.Focused Then
-            Me.cmbKorrektursignal.SetFocus()
-        ElseIf Me.cmdAbbrechen.Focused Then
-            Me.cmdOK.Focus()
         End If
     End Sub
 
