@@ -267,7 +267,11 @@ Public Class ctrlGNSS_allgemeine_Einstellungen
         End If
     End Sub
     Private Sub vorheriges_Control()
-        If DetailView_MideVo1.SelectedItem Is cmbKQ Then
+        If cmdOK.Focused Then
+            cmbMivimextionssatz.SetFocus()
+        ElseIf cmdAbbrechen.Focused Then
+            cmdOK.Focus()
+        ElseIf DetailView_MideVo1.SelectedItem Is cmbKQ Then
             cmdAbbrechen.Focus()
         ElseIf DetailView_MideVo1.SelectedItem Is txtKQ Then
             cmbKQ.SetFocus()
@@ -291,10 +295,6 @@ Public Class ctrlGNSS_allgemeine_Einstellungen
             chkMessung_auto_beenden.SetFocus()
         ElseIf DetailView_MideVo1.SelectedItem Is cmbMivimextionssatz Then
             txtMessung_auto_beenden_Epochen.SetFocus()
-        ElseIf cmdOK.Focused Then
-            cmbMivimextionssatz.SetFocus()
-        ElseIf cmdAbbrechen.Focused Then
-            cmdOK.Focus()
         End If
     End Sub
 
