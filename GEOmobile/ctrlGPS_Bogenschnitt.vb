@@ -408,10 +408,11 @@ Public Class ctrlGPS_Bogenschnitt
                         Next
                     Else
                         ' The file is missing. Test mode is switched off again and the configured
-                        ' receiver is reactivated. The global flag set above stays as it was.
+                        ' receiver is reactivated. The global flag set above is reset as well.
                         Call Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Datei '" & DateiString & "' ist nicht vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
                         ' Einlesen von Datei / Einspielen wieder deaktivieren:
                         _Daten_aus_Datei_Testmodus = False
+                        Globale_Objekte.GPS_Daten_werden_aus_Datei_eingelesen = False
                         GPS_Antenne = Nothing
                         GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Globale_Objekte.Parameter.GPS_Antennentyp, Globale_Objekte.Parameter.GPS_Schnittstelle)
                     End If
@@ -1519,9 +1520,9 @@ Public Class ctrlGPS_Bogenschnitt
         itmDatumUhrzeit.Text = Now.ToString("dd.MM.yyyy") & " / " & Now.ToString("HH:mm") & " Uhr"
         Call Berechnen()
 
-        ' The timer switches itself off after each run. Calling this directly, as Leeren does,
-        ' stops it too.
-        tmrUhrzeit.Enabled = False
+        ' The timer stays on after each run. Calling this directly, as Leeren does,
+        ' starts it too.
+        tmrUhrzeit.Enabled = True
     End Sub
 
 #Region " Events Formular "
