@@ -507,7 +507,7 @@ Public Class ctrlGpsSkyPlot
         If Funktionen.ist_Hochformat_Bildschirm() Then
             ' In portrait the control is narrower, and the button moves to the top right beside
             ' the legend, which spans x 5 to 110 at factor 1.
-            Me.Size = New Size(240, 200)
+            Me.Size = New Size(240, 256)
             Me.cmdSatellitenanzeige.Location = New Point(120, 3)
         End If
 
