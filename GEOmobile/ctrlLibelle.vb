@@ -84,6 +84,7 @@ Public Class ctrlLibelle
             _Thread_Neigungswinkel = New System.Threading.Thread(AddressOf ermittle_Neigungswinkel)
             _Thread_Neigungswinkel.IsBackground = True
             _ermittle_Neigungswinkel_läuft = True
+            Dim erfolg_vorher As Boolean = _ermittle_Neigungswinkel_ERFOLG
             ' Reset before the start, so a read cut off at the timeout leaves it False.
             _ermittle_Neigungswinkel_ERFOLG = False
             _Thread_Neigungswinkel.Start()
@@ -114,9 +115,9 @@ Public Class ctrlLibelle
             diff.Stop()
             _Thread_Neigungswinkel = Nothing
 
-            ' Values are copied, repainted and NeueWerte raised only when a value changed. The
-            ' sender and args are Nothing.
-            If _CrossIncline <> _CrossIncline_Thread OrElse _LengthIncline <> _LengthIncline_Thread Then
+            ' Values are copied, repainted and NeueWerte raised only when a value or the success
+            ' flag changed. The sender and args are Nothing.
+            If _CrossIncline <> _CrossIncline_Thread OrElse _LengthIncline <> _LengthIncline_Thread OrElse erfolg_vorher <> _ermittle_Neigungswinkel_ERFOLG Then
                 _CrossIncline = _CrossIncline_Thread
                 _LengthIncline = _LengthIncline_Thread
                 Me.Invalidate()
