@@ -123,7 +123,8 @@ Public Class ctrlMenü
     Private Sub Tastendruck_in_nächste_Zeile_springen(Rückwärts As Boolean)
         Dim NextIndex As Integer
 
-        ' Needs a selected row. Movement stops at the first and last row without wrapping.
+        ' Without a selected row nothing moves. Movement stops at the first and last row without wrapping.
+        If AdvancedList1.SelectedRow Is Nothing Then Exit Sub
         NextIndex = AdvancedList1.SelectedRow.Index + If(Rückwärts, -1, 1)
         If NextIndex >= 0 AndAlso NextIndex <= (AdvancedList1.DataRows.Count - 1) Then
             AdvancedList1.SelectedRow = AdvancedList1.DataRows(NextIndex)
@@ -208,8 +209,9 @@ Public Class ctrlMenü
     End Sub
 
     Public Sub Menü_LostFocus()
-        ' Only the timeout stops here. The collected digits stay in _Gedrückt_Abfolge, and the
-        ' next digit key is appended to them.
+        ' The timeout stops here and the collected digits are cleared, so the next digit key
+        ' starts a new sequence.
+        _Gedrückt_Abfolge = String.Empty
         _StopWatch_KeyDown.Stop()
         Timer1.Enabled = False
     End Sub
@@ -397,10 +399,10 @@ Public Class ctrlMenü
             For Zähler = 0 To Untermenüpunkte.GetLength(0) - 1
                 If Untermenüpunkte(Zähler) <> String.Empty Then
                     Dim neueMenüZeile = New MenüPunkt
-                    ' Empty entries are skipped, but the shown number and Index still count them.
-                    ' After a skipped entry, the number in the label is larger than the list
-                    ' position, and digit input and Gewählter_Menüpunkt both go by list position.
-                    neueMenüZeile.Bezeichnung = (Zähler + 1) & " - " & Untermenüpunkte(Zähler)
+                    ' Empty entries are skipped. The shown number follows the list position, as
+                    ' digit input and Gewählter_Menüpunkt do, while Index still counts the
+                    ' skipped entries.
+                    neueMenüZeile.Bezeichnung = (neuer_Hauptmenüpunkt.Untermenüpunkte.Count + 1) & " - " & Untermenüpunkte(Zähler)
                     neueMenüZeile.Index = Zähler
                     ' The count taken before the Add is the index this new main menu gets.
                     neueMenüZeile.Index_Obermenüpunkt = _Hauptmenüpunkte.Count
