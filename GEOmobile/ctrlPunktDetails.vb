@@ -107,6 +107,7 @@ Public Class ctrlPunktDetails
 
             Lage_Bereich_enabled(False)
             txtALKIS_Genauigkeit.TextBackColor = Color.Transparent
+            txtALKIS_Description.TextBackColor = Color.Transparent
         End If
 
         'Höhe
