@@ -148,9 +148,10 @@ Partial Public Class ctrlSRZ
                 Exit Sub
 
             Case "-", "/"
+                Exit Sub
 
             Case "."
-                If TextBox.Text.Contains(".") Then
+                If TextBox.Text.Contains(".") AndAlso Not TextBox.SelectedText.Contains(".") Then
                     e.Handled = True
                 End If
                 Exit Sub
