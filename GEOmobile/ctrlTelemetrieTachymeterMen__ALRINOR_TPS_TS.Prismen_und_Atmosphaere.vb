@@ -181,7 +181,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_ALRINOR_TPS_TS
 
             ' The previous bitmap is disposed before the temporary files are deleted, because a
             ' Bitmap created from a file keeps that file open.
-            If _Kamerafoto IsNot Nothing Then _Kamerafoto.Dispose()
+            If _Kamerafoto IsNot Nothing Then _Kamerafoto.Dispose() : _Kamerafoto = Nothing
             picKamera.BackColor = Color.Black
             picKamera.Image = Nothing : picKamera.Invalidate() : picKamera.BringToFront()
 
