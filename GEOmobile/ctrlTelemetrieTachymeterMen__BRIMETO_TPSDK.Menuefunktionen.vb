@@ -728,8 +728,10 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
                 Hinweis_mit_Timeout_anzeigen("Prisma gefunden" & If(Tachymetertreiber.unterstützt_Prisma_einloggen, " und eingeloggt.", ""), 3000, ctrlHinweis_mit_Timeout.Icon.Info, True, False)
                 'Schliessen
                 ist_Abgebrochen = True
-                ' On success this returns before the controls are re-enabled and the timer is
-                ' restarted. The panel is closed through ist_Abgebrochen instead.
+                ' On success this returns before the timer is restarted. The panel is closed
+                ' through ist_Abgebrochen instead.
+                _Prismensuche_läuft = False
+                Ctrl_Enabled(True)
                 Exit Sub
             End If
 
