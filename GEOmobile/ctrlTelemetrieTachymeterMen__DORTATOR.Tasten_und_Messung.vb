@@ -73,6 +73,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
                             PPM_aktualisieren(False)
                         End If
                     Catch ex As Exception
+                        Funktionen.Fehlerdialog(ex, "Temperatur konnte nicht übernommen werden!")
                     End Try
                     ctrlLibelle_mit_Werten.Aktiv = True
                     Exit Sub
@@ -92,6 +93,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_DORTATOR
                             PPM_aktualisieren(False)
                         End If
                     Catch ex As Exception
+                        Funktionen.Fehlerdialog(ex, "Luftdruck konnte nicht übernommen werden!")
                     End Try
                     ctrlLibelle_mit_Werten.Aktiv = True
                     Exit Sub
