@@ -115,6 +115,7 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_GPT9000_mit_RC
 
         ' Tracklight and face are not queried here; they are always reset to off and face I.
         Zeige_Tracklight_Status(False)
+        _Tracklight_ein = False
 
         Zeige_Lagenwechsel_Status(False)
 
