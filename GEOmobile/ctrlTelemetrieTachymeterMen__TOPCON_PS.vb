@@ -482,8 +482,8 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
     Private Sub cmdPowersearch_R_Clicked(ByVal sender As System.Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmdPowersearch_R.Clicked
         Dim ret As Integer
 
-        Ctrl_Enabled(False, "suche Prisma...")
         Winkelmessung_auf_Abschluss_warten(False)
+        Ctrl_Enabled(False, "suche Prisma...")
         Deaktiviere_Joystick()
 
 
@@ -633,9 +633,9 @@ Public Class ctrlTelemetrieTachymeterMenü_TOPCON_PS
     ''' wartet auf das Ende einer laufenden Winkelmessung (höchstens 2 Sekunden)
     ''' </summary>
     Private Sub Winkelmessung_auf_Abschluss_warten(Optional ByVal Timer_ggf_neu_starten As Boolean = True)
+        tmrWinkel.Enabled = False
         If _Winkelmessung_läuft = True Then
 
-            tmrWinkel.Enabled = False
 
             Ctrl_Enabled(False)
             Dim t As New Stopwatch
