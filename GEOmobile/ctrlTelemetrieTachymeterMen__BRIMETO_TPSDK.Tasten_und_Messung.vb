@@ -436,6 +436,7 @@ Partial Public Class ctrlTelemetrieTachymeterMenü_BRIMETO_TPSDK
 
         Ctrl_Enabled(False, "Messung wird ausgeführt...")
 
+        Me.tmrWinkel.Enabled = False
         Winkelmessung_auf_Abschluss_warten(False)
 
         ' The controls are disabled again because the wait above re-enables them whenever a
