@@ -47,6 +47,7 @@ Partial Public Class ctrlTransparentText
         End Get
         Set(value As Boolean)
             _DrawGradient_Background = value
+            Invalidate()
         End Set
     End Property
 
