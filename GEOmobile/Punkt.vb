@@ -286,7 +286,7 @@ Public NotInheritable Class Punkt
                 ' this method.
                 ID = id_neu_oder_update
                 Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Punkt konnte nicht gespeichert werden!" & Environment.NewLine & "ID <= 0",
-                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None)
+                    MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation)
                 If eigene_Transaction Then SQL_Datenbankzugriff.Transaction_Rollback()
                 Return False
             End If
@@ -296,7 +296,7 @@ Public NotInheritable Class Punkt
             ' Any exception, including one from a Lage or Höhe save, rolls back only a transaction
             ' opened here.
             Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Punkt konnte nicht gespeichert werden!" & Environment.NewLine & "Fehler: " & ex.Message,
-                MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None)
+                MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation)
             If eigene_Transaction Then SQL_Datenbankzugriff.Transaction_Rollback()
             Return False
         End Try
@@ -315,7 +315,7 @@ Public NotInheritable Class Punkt
             Globale_Objekte.SQL_Datenbankzugriff.deletePunkt(Me.ID)
         Catch ex As Exception
             Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Punkt konnte nicht gelöscht werden!" & Environment.NewLine & "Fehler: " & ex.Message,
-              MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None)
+              MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation)
             Return False
         End Try
         Return True

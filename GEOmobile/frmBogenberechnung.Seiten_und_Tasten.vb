@@ -47,7 +47,7 @@ Partial Public Class frmBogenberechnung
             'Abfrage, ob alle drei Punkte festgelegt sind
             If _Punkt(0) Is Nothing OrElse _Punkt(1) Is Nothing OrElse _Punkt(2) Is Nothing Then
                 Me.DetailView1.Pages(0).Show()
-                Messagebox_mit_Standardbuttons_anzeigen("Bitte legen Sie erst die Ausgangspunkte fest.", MessageBoxButtons.OK, CType(MessageBoxIcon.Information, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Messagebox_mit_Standardbuttons_anzeigen("Bitte legen Sie erst die Ausgangspunkte fest.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 If _Punkt(0) Is Nothing Then
                     Me.DetailView1.SelectedItem = Me.txtPNR_1
                 ElseIf _Punkt(1) Is Nothing Then
@@ -61,13 +61,13 @@ Partial Public Class frmBogenberechnung
                 ' Only the point numbers are compared, so two different numbers with identical
                 ' coordinates pass this check.
                 Me.DetailView1.Pages(0).Show()
-                Messagebox_mit_Standardbuttons_anzeigen("Punktnummer mehrfach angegeben - bitte überprüfen!", MessageBoxButtons.OK, CType(MessageBoxIcon.Information, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Messagebox_mit_Standardbuttons_anzeigen("Punktnummer mehrfach angegeben - bitte überprüfen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 Me.DetailView1.SelectedItem = Me.txtPNR_1
             ElseIf _Berechnung IsNot Nothing AndAlso _Berechnung.Status = Formeln.ZwischenPunktberechnung.StatusCodes.Radientoleranz_überschritten Then
                 ' The tolerance is only checked once a calculation exists. With _Berechnung
                 ' Nothing the page change is accepted.
                 Me.DetailView1.Pages(0).Show()
-                Messagebox_mit_Standardbuttons_anzeigen("Radientoleranz überschritten - bitte die Ausgangspunkte überprüfen!", MessageBoxButtons.OK, CType(MessageBoxIcon.Information, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Messagebox_mit_Standardbuttons_anzeigen("Radientoleranz überschritten - bitte die Ausgangspunkte überprüfen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 Me.DetailView1.SelectedItem = Me.txtPNR_1
             Else
                 ' On an accepted change to the second page, the remembered control is dropped and

@@ -380,7 +380,7 @@ Public Class frmFilter
             ' DialogResult unchanged. With no points loaded at all, even an empty filter ends
             ' here.
             If Filter_Punkte.Count = 0 Then
-                Messagebox_mit_Standardbuttons_anzeigen("Keine den Filterkriterien entsprechenden Punkte gefunden.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Messagebox_mit_Standardbuttons_anzeigen("Keine den Filterkriterien entsprechenden Punkte gefunden.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 cmdOK.Focus()
                 Exit Sub
             End If

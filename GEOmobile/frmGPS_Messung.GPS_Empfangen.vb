@@ -320,13 +320,13 @@ Partial Public Class frmGPS_Messung
 
         If Me._Messung_GGA.Count = 0 Then
             Beep()
-            Messagebox_mit_Standardbuttons_anzeigen("Keine Messwerte vorhanden, bitte zunächst Messung durchführen!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Messagebox_mit_Standardbuttons_anzeigen("Keine Messwerte vorhanden, bitte zunächst Messung durchführen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             Return False
         End If
         If Globale_Objekte.Demomodus AndAlso Me._GPS_Punkte.Count >= Globale_Objekte.Demomodus_Berechnungspunkte_maximal Then
             Beep()
 
-            Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Globale_Objekte.Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Globale_Objekte.Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             Return False
         End If
 
@@ -336,7 +336,7 @@ Partial Public Class frmGPS_Messung
 
         If Me.txtSG_Punkt_N.Value Is Nothing OrElse Me.txtSG_Punkt_N.Value.ToString.Trim = "0" OrElse Me.txtSG_Punkt_N.Value.ToString.Trim = "" Then
             Beep()
-            Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
 
             Me.txtSG_Punkt_N.SetFocus()
             Return False

@@ -145,7 +145,7 @@ Partial Public Class frmGPS_Messung
             Messagebox_mit_Standardbuttons_anzeigen("Bitte Linienfunktion prüfen:" & Environment.NewLine & Environment.NewLine &
                                 "Eine Kombination aus Linienende '" & cmdAGLinienfunktion.Text &
                                 "' und Bogenanfang '" & cmdAGBogenfunktion.Text & "' ist nicht möglich.",
-                                MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                                MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             cmdAGLinienfunktion.Focus()
             Return False
         End If
@@ -164,7 +164,7 @@ Partial Public Class frmGPS_Messung
         If Demomodus AndAlso
            _GPS_Punkte.Count >= Demomodus_Berechnungspunkte_maximal Then
             Beep()
-            Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             Exit Sub
         End If
 
@@ -176,7 +176,7 @@ Partial Public Class frmGPS_Messung
         If txtPNR_N.Value Is Nothing OrElse txtPNR_N.Value.ToString.Trim = "0" OrElse
             txtPNR_N.Value.ToString.Trim = "" Then
             Beep()
-            Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             txtPNR_N.SetFocus()
             Exit Sub
         End If
@@ -188,7 +188,7 @@ Partial Public Class frmGPS_Messung
             If Position_aktuell = _GPS_Punkte.Count - 1 AndAlso
                (_GPS_Punkte(Position_aktuell).X_Koordinate_GPS = 0 OrElse _GPS_Punkte(Position_aktuell).Y_Koordinate_GPS = 0) Then
                 Beep()
-                Messagebox_mit_Standardbuttons_anzeigen("Der aktuelle Punkt hat noch keine Messwerte!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Messagebox_mit_Standardbuttons_anzeigen("Der aktuelle Punkt hat noch keine Messwerte!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 txtPNR_N.SetFocus()
                 Exit Sub
             End If
@@ -200,7 +200,7 @@ Partial Public Class frmGPS_Messung
                 Beep()
                 If Messagebox_mit_Standardbuttons_anzeigen("Höhe < 0m!" & Environment.NewLine & Environment.NewLine &
                                     "Möchten Sie trotzdem fortfahren?",
-                                    MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxIcon.None, MessageBoxDefaultButton.Button2) = MsgBoxResult.Cancel Then
+                                    MessageBoxButtons.OKCancel, MessageBoxDefaultButton.Button1, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = MsgBoxResult.Cancel Then
                     txtPNR_N.SetFocus()
                     Exit Sub
                 End If

@@ -392,7 +392,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
         If Globale_Objekte.Demomodus = True Then
             If _Neupunkte.Count >= Globale_Objekte.Demomodus_Berechnungspunkte_maximal Then
                 Beep()
-                Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & CStr(Globale_Objekte.Demomodus_Berechnungspunkte_maximal) & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None)
+                Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & CStr(Globale_Objekte.Demomodus_Berechnungspunkte_maximal) & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information)
                 Exit Sub
             End If
         End If
@@ -403,7 +403,7 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
 
         If txtPNR_N.Value.ToString().Trim = "0" OrElse txtPNR_N.Value.ToString().Trim = "" Then
             Beep()
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Neupunkt eingeben.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None)
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Neupunkt eingeben.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information)
             txtPNR_N.SetFocus()
 
             Exit Sub

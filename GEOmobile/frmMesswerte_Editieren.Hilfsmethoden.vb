@@ -209,7 +209,7 @@ Partial Public Class frmMesswerte_Editieren
         Dim Wait_schon_an As Boolean = Cursor.Current Is Cursors.WaitCursor
         If Wait_schon_an Then Funktionen.Cursor_Default()
         ' Meldung entweder mit Berechnungsbeschreibung (einzel) anzeigen oder ausführliche Berechnungsbeschreibung vorweg:
-        Funktionen.Messagebox_mit_Standardbuttons_anzeigen(If(Berechnungsbeschreibung = "", "", Berechnungsbeschreibung & Environment.NewLine & Environment.NewLine) & Meldung, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None)
+        Funktionen.Messagebox_mit_Standardbuttons_anzeigen(If(Berechnungsbeschreibung = "", "", Berechnungsbeschreibung & Environment.NewLine & Environment.NewLine) & Meldung, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation)
         If Wait_schon_an Then Funktionen.Cursor_Waitcursor()
         Application.DoEvents()
     End Sub

@@ -480,7 +480,7 @@ Partial Public Class frmOrthogonale_Kleinpunkte
           Punkt_Standard_Lage_und_Höhe_ermitteln_nur_ALT(myPunkt, myLage, myHöhe, "", "", True, True, True)
         End If
         If myLage Is Nothing Then
-          Messagebox_mit_Standardbuttons_anzeigen("Der Punkt '" & txtPNR_Absteckung.Text & "' hat weder eine Lage mit " & Environment.NewLine & "dem Standard-LST des Projekts, noch mit einem der optionalen LSTs!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+          Messagebox_mit_Standardbuttons_anzeigen("Der Punkt '" & txtPNR_Absteckung.Text & "' hat weder eine Lage mit " & Environment.NewLine & "dem Standard-LST des Projekts, noch mit einem der optionalen LSTs!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
           ' If there is no standard position, the first available position is shown instead. The
           ' number field is reset to "0" and focus returns to it.
           If myPunkt.Lagen.Count > 0 Then myLage = myPunkt.Lagen(0) Else myLage = Nothing

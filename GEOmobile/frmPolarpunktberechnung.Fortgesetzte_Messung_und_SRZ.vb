@@ -25,17 +25,17 @@ Partial Public Class frmPolarpunktberechnung
             Beep()
         ElseIf _Messung_Strecke = 0 Then
             Beep()
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Keine Messwerte vorhanden, bitte zunächst Messung durchführen!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Keine Messwerte vorhanden, bitte zunächst Messung durchführen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
         ElseIf Demomodus = True AndAlso _Polarpunkte.Count >= Demomodus_Berechnungspunkte_maximal Then
             Beep()
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
         Else
             Aktualisiere_Detailview_Werte(True)
             Dim PNR_Absteckung As String
             ' An empty or "0" number counts as no point number.
             If txtPNR_Absteckung.Value Is Nothing OrElse txtPNR_Absteckung.Value.ToString.Trim = "0" OrElse txtPNR_Absteckung.Value.ToString.Trim = String.Empty Then
                 Beep()
-                Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 txtPNR_Absteckung.SetFocus()
                 Return False
             Else

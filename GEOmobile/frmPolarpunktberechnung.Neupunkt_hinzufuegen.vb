@@ -182,7 +182,7 @@ Partial Public Class frmPolarpunktberechnung
         ' returns False and focuses the line function button.
         If cmbTopografieModus.SelectedIndex = 1 AndAlso cmdAGLinienfunktion.Text = Linienerfassung.Linienfunktion_to_String(Linienerfassung.eLinienfunktion.Linienende) AndAlso cmdAGBogenfunktion.Text = Linienerfassung.Bogenfunktion_to_String(Linienerfassung.eBogenfunktion.Bogenanfang) Then
             Beep()
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte Linienfunktion prüfen:" & Environment.NewLine & Environment.NewLine & "Eine Kombination aus Linienende '" & cmdAGLinienfunktion.Text & "' und Bogenanfang '" & cmdAGBogenfunktion.Text & "' ist nicht möglich.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte Linienfunktion prüfen:" & Environment.NewLine & Environment.NewLine & "Eine Kombination aus Linienende '" & cmdAGLinienfunktion.Text & "' und Bogenanfang '" & cmdAGBogenfunktion.Text & "' ist nicht möglich.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
             cmdAGLinienfunktion.Focus()
             Return False
         Else

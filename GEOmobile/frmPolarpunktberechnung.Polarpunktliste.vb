@@ -503,7 +503,7 @@ Partial Public Class frmPolarpunktberechnung
                 ' The check uses >= because at the limit the new point would be one too many.
                 If _Polarpunkte.Count >= Demomodus_Berechnungspunkte_maximal Then
                     Beep()
-                    Call Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                    Call Messagebox_mit_Standardbuttons_anzeigen("Das Limit von " & Demomodus_Berechnungspunkte_maximal & " Punkten je Berechnung in der Demoversion wurde erreicht!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                     Exit Sub
                 End If
             End If
@@ -513,7 +513,7 @@ Partial Public Class frmPolarpunktberechnung
 
             If txtPNR_N.Value Is Nothing OrElse txtPNR_N.Value.ToString.Trim = "0" OrElse txtPNR_N.Value.ToString.Trim = "" Then
                 Beep()
-                Call Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Call Messagebox_mit_Standardbuttons_anzeigen("Bitte erst eine Punktnummer für diesen Punkt eingeben.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                 txtPNR_N.SetFocus()
                 Exit Sub
             End If
@@ -529,7 +529,7 @@ Partial Public Class frmPolarpunktberechnung
                 If txtZ.Value = 0 OrElse txtZ.Value = 100 Then
                     If Position_aktuell = _Polarpunkte.Count - 1 Then
                         Beep()
-                        Call Messagebox_mit_Standardbuttons_anzeigen("Der aktuelle Punkt hat noch keine Messwerte!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                        Call Messagebox_mit_Standardbuttons_anzeigen("Der aktuelle Punkt hat noch keine Messwerte!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                         txtPNR_N.SetFocus()
                         Exit Sub
                     End If

@@ -54,7 +54,7 @@ Partial Public Class frmPunktbearbeitung
 
                         'Sonst, Fehlermeldung ausgeben. 
                         Dim ret As DialogResult
-                        ret = Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Eine Lage mit identischem Lagestatus ist bei diesem Punkt bereits vorhanden!", MessageBoxButtons.OK, CType(MessageBoxIcon.Information, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                        ret = Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Eine Lage mit identischem Lagestatus ist bei diesem Punkt bereits vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                         '18.09.09, war in der Form: Höhenstatus
                         cmbLagen_LST.SetFocus()
                         LST_doppelt_Prüfung = False
@@ -91,7 +91,7 @@ Partial Public Class frmPunktbearbeitung
 
                     'Sonst, Fehlermeldung ausgeben. 
                     Dim ret As DialogResult
-                    ret = Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Eine Höhe mit identischem Höhenstatus ist bei diesem Punkt bereits vorhanden!", MessageBoxButtons.OK, CType(MessageBoxIcon.Information, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                    ret = Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Eine Höhe mit identischem Höhenstatus ist bei diesem Punkt bereits vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, CType(-1, MessageBoxDefaultButton))
                     '18.09.09, war in der Form: Höhenstatus
                     Me.cmbHöhen_HST.SetFocus()
                     ' The first clash ends the check, so only one message is shown.

@@ -327,7 +327,7 @@ Auswahl_anzeigen:
             ' At least one position must remain, since the point's kind and the new-point check
             ' both read Lagen(0). With only 1 position, nothing is deleted.
             If _Lagen_aktueller_Punkt.Count <= 1 Then
-                Messagebox_mit_Standardbuttons_anzeigen("Mindestens eine Lage zum Punkt benötigt!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Messagebox_mit_Standardbuttons_anzeigen("Mindestens eine Lage zum Punkt benötigt!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information)
                 Exit Sub
             End If
 

@@ -488,7 +488,7 @@ Partial Public Class frmStreckenberechnung
                     Berechnungsschritt.setze_Wert(Berechnungsschritt.mögliche_Eigenschaften.Strecke, txtStreckeGemessen.Text)
                     Berechnungsschritt.Speichern(Nothing)
                 Else
-                    Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Berechnungen konnten nicht gespeichert werden!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None, -1)
+                    Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Berechnungen konnten nicht gespeichert werden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, -1)
                 End If
             End If
         Else
@@ -511,7 +511,7 @@ Partial Public Class frmStreckenberechnung
 
     Private Sub cmdOK_Clicked(ByVal sender As Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmdOK.Clicked
         If _Punkt(0) Is Nothing OrElse _Punkt(1) Is Nothing Then
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte geben Sie beide Punkte an!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, -1)
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte geben Sie beide Punkte an!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, -1)
             If _Punkt(0) Is Nothing Then
                 DetailView1.SelectedItem = txtPNR_1
             Else
@@ -523,7 +523,7 @@ Partial Public Class frmStreckenberechnung
         ' The same PNR twice is allowed only when one entry is an old point and the other is not
         ' (Tag differs). Edit mode skips this check.
         If Not _Bearbeiten_Modus AndAlso _Punkt(0).Punktnummer = _Punkt(1).Punktnummer AndAlso txtPNR_1.Tag = txtPNR_2.Tag Then
-            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte geben Sie unterschiedliche Punktnummern ein!", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxIcon.None, -1)
+            Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte geben Sie unterschiedliche Punktnummern ein!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, -1)
             DetailView1.SelectedItem = txtPNR_1 : Exit Sub
         End If
 
