@@ -694,6 +694,9 @@ Public Class frmDatenaustausch
     ''' </summary>
     Private Sub cmbDatenaustauschTyp_Changed(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles cmbDatenaustauschTyp.Changed
         Me.cmbMittelungsoption.Visible = Not _Exportmodus
+        ' OK may have been disabled by the file grid of the GEO8 file type; every type starts with
+        ' OK enabled, and the grid selection decides again for the GEO8 file type.
+        Me.cmdOK.Enabled = True
 
         If Not _Exportmodus Then
             Select Case Me.cmbDatenaustauschTyp.SelectedIndex
