@@ -686,7 +686,7 @@ Public Class frmDreiecksberechnung
 
                             ' Answering No replaces the acute arcsin value of B with π - B, the
                             ' obtuse solution. Any other answer keeps the acute B.
-                            If Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Dreieckslösung zweideutig!" & Environment.NewLine & Environment.NewLine & "Winkel A spitz?",
+                            If Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Dreieckslösung zweideutig!" & Environment.NewLine & Environment.NewLine & "Winkel β spitz?",
                                 MessageBoxButtons.YesNo, MessageBoxDefaultButton.Button1, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = MsgBoxResult.No Then Winkel_B = (Math.PI) - Winkel_B
 
                             Winkel_C = 4 * Math.Atan(1) - (Winkel_A + Winkel_B)
