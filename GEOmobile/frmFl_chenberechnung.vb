@@ -476,7 +476,7 @@ Public Class frmFlächenberechnung
     End Property
     Private Property Wert_Radius(Optional ByVal Zeile As Integer = -1) As String
         Get
-            If SmartGrid1.SelectedCell.IsInEditMode AndAlso SmartGrid1.SelectedCell.ColumnIndex = 2 Then
+            If SmartGrid1.SelectedCell.IsInEditMode AndAlso SmartGrid1.SelectedCell.ColumnIndex = 2 AndAlso (Zeile = -1 OrElse Zeile = SmartGrid1.SelectedCell.RowIndex) Then
                 Return SmartGrid1.EditingTextBox.Text
             Else
                 Return Wert_SmartGrid_Row_Column(Zeile, 2)
@@ -641,6 +641,10 @@ Public Class frmFlächenberechnung
                 For i As Integer = SmartGrid1.Rows.Count - 1 To 0 Step -1
                     If Wert_PNR(i) = "0" OrElse Wert_PNR(i) = "" Then
                         SmartGrid1.Rows.RemoveAt(i)
+                        _Punkte.RemoveAt(i)
+                        _Lagen.RemoveAt(i)
+                        _Höhen.RemoveAt(i)
+                        _Lage_ist_ALT.RemoveAt(i)
                         Doppelte_Einträge_gelöscht = True
                         Exit For
                     End If
@@ -691,7 +695,7 @@ Public Class frmFlächenberechnung
                         End If
                     Next
                 Else
-                    Messagebox_mit_Standardbuttons_anzeigen("Berechnungen konnten nicht gespeichert werden!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                    Messagebox_mit_Standardbuttons_anzeigen("Berechnungen konnten nicht gespeichert werden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
                 End If
             End If
         Else
@@ -1154,8 +1158,8 @@ Public Class frmFlächenberechnung
             End If
 
             If GewählteListe.Count = 1 Then
-                Wert_PNR(ActRowindex) = GewählteListe.Item(0).eg.Punktnummer
-                _Lage_ist_ALT.Item(ActRowindex) = GewählteListe.Item(0).ist_Altpunkt
+                Wert_PNR(0) = GewählteListe.Item(0).eg.Punktnummer
+                _Lage_ist_ALT.Item(0) = GewählteListe.Item(0).ist_Altpunkt
                 SmartGrid1.EditSelectedCell()
             ElseIf GewählteListe.Count > 1 Then
                 Wert_PNR(0) = GewählteListe.Item(0).eg.Punktnummer
@@ -1225,9 +1229,11 @@ Public Class frmFlächenberechnung
         Else
             If Eingabe_Ende = "0" OrElse Eingabe_Ende = "" Then
                 Wert_PNR(SmartGrid1.Rows.Count - 1) = Eingabe_Anfang
+                _Lage_ist_ALT.Item(SmartGrid1.Rows.Count - 1) = _Lage_ist_ALT.Item(0)
             Else
                 Call Neue_Einzelpunkteingabe_hinzufügen()
                 Wert_PNR(-1) = Eingabe_Anfang
+                _Lage_ist_ALT.Item(_Lage_ist_ALT.Count - 1) = _Lage_ist_ALT.Item(0)
             End If
             Call SmartGrid1_Validated(SmartGrid1, New System.EventArgs)
             Call Berechnen()
