@@ -441,7 +441,7 @@ Partial Public Class frmGPS_Messung
             cmdSeiteWechseln.Height = 22 * Skalierungsfaktor_Y
             cmbMivimextionssatz.Visible = False
             cmdMivimextionssatz_Info.Visible = False
-            Item49.Visible = True
+            Item49.Visible = False
         End If
     End Sub
 
@@ -484,12 +484,12 @@ Partial Public Class frmGPS_Messung
     End Sub
 
     Private Function Prüfe_fortgesetzte_Messung() As Boolean
+        Dim ctrl_Bitte_warten_GPS_erfassen_Punkte As ctrlBitteWarten = Nothing
         Try
             Dim Messung_fortsetzen As Berechnung = Funktionen.GPS.GPS_Messung_im_aktuellen_Meßstapel_ermitteln()
             If Not Messung_fortsetzen Is Nothing Then
                 _Berechnung_zum_Bearbeiten = Messung_fortsetzen
                 Dim Zähler As Integer
-                Dim ctrl_Bitte_warten_GPS_erfassen_Punkte As ctrlBitteWarten = Nothing
                 Dim Berechnungsschrittanzahl As Integer = Globale_Objekte.SQL_Datenbankzugriff.getBerechnungsschritteAnzahl(_Berechnung_zum_Bearbeiten.ID, Berechnungsschritt.Typdefinitionen_BS.GPS_erfassen)
                 ' The progress dialog appears only above 100 GNSS point steps. It advances in
                 ' batches of 5, so up to 4 trailing points are not reported before it stops.
@@ -530,7 +530,7 @@ Partial Public Class frmGPS_Messung
                 If Not ctrl_Bitte_warten_GPS_erfassen_Punkte Is Nothing Then
                     ctrl_Bitte_warten_GPS_erfassen_Punkte.Stoppen()
                     ctrl_Bitte_warten_GPS_erfassen_Punkte.Dispose()
-
+                    ctrl_Bitte_warten_GPS_erfassen_Punkte = Nothing
                 End If
 
                 ' Averages are rebuilt once per point number; duplicates are skipped by
@@ -562,6 +562,10 @@ Partial Public Class frmGPS_Messung
             ' On any error the resumed calculation is dropped and False is returned, though points
             ' read so far remain in _GPS_Punkte.
             _Berechnung_zum_Bearbeiten = Nothing
+            If Not ctrl_Bitte_warten_GPS_erfassen_Punkte Is Nothing Then
+                ctrl_Bitte_warten_GPS_erfassen_Punkte.Stoppen()
+                ctrl_Bitte_warten_GPS_erfassen_Punkte.Dispose()
+            End If
             Funktionen.Fehlerdialog(ex, "Fehler beim Prüfen auf Möglichkeit, vorherige GPS-Messung fortzusetzen!")
         End Try
         Return False
