@@ -83,7 +83,7 @@ Partial Public Class frmGPS_Messung
             If sMessage <> "" Then
 
                 'Messung verwerfen?
-                Using actDetail As Renvaren.Controls.DetailView.Item = DetailView1.SelectedItem
+                Dim actDetail As Renvaren.Controls.DetailView.Item = DetailView1.SelectedItem
 
                     Dim actControl As Control = Nothing
                     If actDetail Is Nothing Then
@@ -120,7 +120,6 @@ Partial Public Class frmGPS_Messung
                     Catch ex As Exception
 
                     End Try
-                End Using
             End If
 
         End If
