@@ -100,6 +100,7 @@ Partial Public Class frmGPS_Messung
             End If
 
         Catch ex As Exception
+            Me.Enabled = True
             Fehlerdialog(ex, "Fehler beim Verbindungsaufbau!")
         End Try
 
