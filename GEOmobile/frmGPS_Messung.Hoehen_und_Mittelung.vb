@@ -274,6 +274,7 @@ Partial Public Class frmGPS_Messung
                         ' The abort is flagged for the caller. Double.MinValue cannot be confused
                         ' with a real mean.
                         Me.Neuauswertung_wurde_abgebrochen = True
+                        If Not cursor_gesetzt Then Cursor_Default()
                         Return Double.MinValue
                     End If
                     Form_Dispose_x86(myfrmGPSMessung_Referenzhöhen)
