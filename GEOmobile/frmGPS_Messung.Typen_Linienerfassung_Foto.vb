@@ -60,10 +60,8 @@ Partial Public Class frmGPS_Messung
 
             If Not Enabled Then Exit Sub                            'Kein Bild im Hintergrund malen, wenn Schaltfläche disabled ist
 
-            ' Partial invalidations only repaint the base button. The minus, plus and separator
-            ' overlay is drawn only when the clip covers the whole control.
-            If e.ClipRectangle.Width <> Width Then Exit Sub
-            If e.ClipRectangle.Height <> Height Then Exit Sub
+            ' The minus, plus and separator overlay is drawn on every paint. The graphics clip
+            ' limits it to the repainted region.
 
             With e.Graphics
                 Using p As New System.Drawing.Pen(Me.BorderColor, CSng(1 * Skalierungsfaktor_X))
