@@ -108,11 +108,12 @@ Partial Public Class frmGPS_Messung
                     'Aktiviert Die Dateimodus
                     '''''''''''''''''''''''''''''''
                     Dim Dateiname_für_GPS_Daten As String = Path.Combine(ProgrammPfad, "gps.txt")
-                    ' If the file is missing the mode flag is set back to false and the configured
+                    ' If the file is missing both mode flags are set back to false and the configured
                     ' antenna is started again.
                     If Not File.Exists(Dateiname_für_GPS_Daten) Then
                         Messagebox_mit_Standardbuttons_anzeigen("Datei '" & Dateiname_für_GPS_Daten & "' ist nicht vorhanden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
                         _Daten_aus_Datei_Testmodus = False
+                        GPS_Daten_werden_aus_Datei_eingelesen = False
                         GPS_Antenne = Nothing
                         GPS_Antenne = myfrmParameter.GPS_Antenne_aktivieren(Parameter.GPS_Antennentyp, Parameter.GPS_Schnittstelle)
                     Else
