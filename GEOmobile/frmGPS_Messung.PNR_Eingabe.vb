@@ -36,13 +36,12 @@ Partial Public Class frmGPS_Messung
 
 
     Private Sub txtABM_LostFocus(ByVal sender As Object, ByVal e As Renvaren.Controls.DetailView.ItemEventArgs) Handles txtABM.LostFocus, txtGST.LostFocus, txtDES.LostFocus, txtKST.LostFocus
-        Using DV_ItemNumberic As ItemNumeric_MideVo = CType(sender, ItemNumeric_MideVo)
-            ' A zero entered in ABM, GST, DES or KST is cleared to Nothing, so the field shows as
-            ' empty instead of 0.
-            If DV_ItemNumberic.Value = 0 Then
-                DV_ItemNumberic.Value = Nothing
-            End If
-        End Using
+        Dim DV_ItemNumberic As ItemNumeric_MideVo = CType(sender, ItemNumeric_MideVo)
+        ' A zero entered in ABM, GST, DES or KST is cleared to Nothing, so the field shows as
+        ' empty instead of 0.
+        If DV_ItemNumberic.Value = 0 Then
+            DV_ItemNumberic.Value = Nothing
+        End If
     End Sub
 
 
@@ -165,7 +164,8 @@ Partial Public Class frmGPS_Messung
                     Dim s As String = Auswahlhilfe.Gewählte_Kennung
                     ' The remark passes through the template check and the variable query before
                     ' it is written into the field.
-                    Bemerkung_AUTOGRAF_Vorlage_prüfen_und_ggf_ausführen(s, txtSY.Value)
+                    Dim SY_Feld As ItemTextBox_MideVo = If(_Auswahlhilfe_Item Is txtAbsteckung_Bemerkung, txtAbsteckung_SY, If(_Auswahlhilfe_Item Is txtAchsabsteckung_Bemerkung, txtAchsabsteckung_SY, txtSY))
+                    Bemerkung_AUTOGRAF_Vorlage_prüfen_und_ggf_ausführen(s, SY_Feld.Value)
                     Eigenschaftsfeld_Variablen_abfragen(s)
                     CType(_Auswahlhilfe_Item, Item).Value = s
                     If _Auswahlhilfe_Item Is txtBemerkungZielpunkt Then
