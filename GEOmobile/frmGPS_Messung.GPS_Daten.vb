@@ -392,7 +392,9 @@ Partial Public Class frmGPS_Messung
             _Messung_Schrägstellung_geändert = False
             ' Captured here so Daten_auswerten can tell whether the tilt correction changed during
             ' the measurement.
-            _Messung_Schrägstellung_bei_Messbeginn = Globale_Objekte.GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
+            If Globale_Objekte.GPS_Antenne IsNot Nothing Then
+                _Messung_Schrägstellung_bei_Messbeginn = Globale_Objekte.GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
+            End If
         Else
             Messung_läuft = False
         End If

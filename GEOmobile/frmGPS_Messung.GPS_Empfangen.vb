@@ -233,7 +233,9 @@ Partial Public Class frmGPS_Messung
             Me._zuletzt_gemessene_PNR_Achsabsteckung = txtSG_Punkt_N.Text.Trim
             Me._Schrägmessung_Achsabsteckung_durchgeführt = False
             Me._Messung_Schrägstellung_geändert = False
-            Me._Messung_Schrägstellung_bei_Messbeginn = Globale_Objekte.GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
+            If Globale_Objekte.GPS_Antenne IsNot Nothing Then
+                Me._Messung_Schrägstellung_bei_Messbeginn = Globale_Objekte.GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
+            End If
         Else
             ' Clearing the flag here stops further values from being collected while the
             ' evaluation below runs.
