@@ -278,6 +278,7 @@ Public Class frmGPS_Messung_Mittelung
         ' dialog stays open even on Escape.
         If Gewählte_Indizes.Count < 1 Then
             Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte wählen Sie mindestens eine Messung für die Mittelung aus!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            _Escape_gedrückt = False
             Exit Sub
         End If
 
@@ -502,7 +503,8 @@ Public Class frmGPS_Messung_Mittelung
                             datum1 = gps.Datum
                             VRS1 = gps.VRS
                             index1 = _Punkt_Indizes.Item(index)
-                        ElseIf gps.Datum > datum2 Then
+                        End If
+                        If gps.Datum >= datum2 Then
                             datum2 = gps.Datum
                             VRS2 = gps.VRS
                             index2 = _Punkt_Indizes.Item(index)
