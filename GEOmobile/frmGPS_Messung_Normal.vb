@@ -319,7 +319,7 @@ Abbruch:
                Else
                   Mivimextionssatz_für_GPS = Nothing
                End If
-            Else
+            ElseIf Mivimextionssatz_geaendert Then
                Mivimextionssatz_für_GPS = Nothing
             End If
 
