@@ -262,6 +262,9 @@ Public Class frmGPS_Messung_Punktverschub
 
 
         Dim Punktverschub_Liste_ausgewählt As List(Of String) = NorbeTia.Basis.Funktionen.String_zu_Generic_List(Funktionen.GPS.Punktverschub_Punktnummernliste, ",")
+        For j As Integer = 0 To Punktverschub_Liste_ausgewählt.Count - 1
+            Punktverschub_Liste_ausgewählt(j) = Punktverschub_Liste_ausgewählt(j).TrimStart(" "c)
+        Next
 
         For i As Integer = 0 To Punklisten_Verschub.Count - 1
             Dim Berechnungsdetail As Funktionen.GPS.Punktverschub_Einzelergebnis = Punklisten_Verschub(i)
