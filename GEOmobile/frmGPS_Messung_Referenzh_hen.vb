@@ -293,7 +293,7 @@ Public Class frmGPS_Messung_Referenzhöhen
             cmdAbbrechen_Neuauswertung.WordWrap = True
             cmdOK_Neuauswertung.Size = New Size(110, 29)
             cmdOK_Neuauswertung.Location = New Point(5, 288)
-            cmdAbbrechen_Neuauswertung.Size = New Size(230, 29)
+            cmdAbbrechen_Neuauswertung.Size = New Size(110, 29)
             cmdAbbrechen_Neuauswertung.Location = New Point(125, 288)
             advancedList1.Width = 240
             advancedList1.Height += 60
