@@ -469,9 +469,9 @@ Partial Public Class frmGeraden_Parallelen_Schnitt
     ''' </summary>
     Private Sub txtRaute1_Changed(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles txtRaute1.Changed, txtRaute2.Changed
         'Falls im Bereich "Neupunkt" Raute1 oder Raute2 eingegeben wird, wird ein eventl vorhandener Parallelpunkt aus _Neupunkte gelöscht.
-        If _Neupunkt_Anzeige_wird_aufgebaut = False Then
-            Berechnen()
+        If _Neupunkt_Anzeige_wird_aufgebaut = False AndAlso _Berechnung_Läuft = False Then
             If sender Is txtRaute1 Then _Neupunkte(Position_aktuell).Parallelpunkt1_PNR = "" Else _Neupunkte(Position_aktuell).Parallelpunkt2_PNR = ""
+            Berechnen()
         End If
     End Sub
 
