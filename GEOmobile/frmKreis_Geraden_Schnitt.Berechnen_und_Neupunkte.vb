@@ -189,8 +189,8 @@ Partial Public Class frmKreis_Geraden_Schnitt
         End If
     End Sub
     Private Sub Berechnen()
-        ' This guard prevents re-entry. Setting txtRaute1.Value further down raises Changed, which
-        ' calls Berechnen again. The flag is only set after the early exit below, so that exit
+        ' This guard prevents re-entry. Setting txtRaute1.Value further down raises Changed, whose
+        ' handler skips its work while the flag is set. The flag is only set after the early exit below, so that exit
         ' cannot leave it stuck on True.
         If _Berechnung_Läuft Then Exit Sub
         If _Punkt(0) Is Nothing OrElse _Punkt(1) Is Nothing OrElse _Punkt(2) Is Nothing Then
@@ -572,13 +572,13 @@ Partial Public Class frmKreis_Geraden_Schnitt
     End Sub
 
     Private Sub txtRaute1_Changed(sender As Object, e As Renvaren.Controls.DetailView.ItemEventArgs) Handles txtRaute1.Changed, txtRadius.Changed
-        If _Neupunkt_Anzeige_wird_aufgebaut = False Then
-            Berechnen()
+        If _Neupunkt_Anzeige_wird_aufgebaut = False AndAlso _Berechnung_Läuft = False Then
             If sender Is txtRaute1 Then
-                ' A hand-entered Raute replaces the parallel point, so calculations after this one
-                ' use the typed value. A radius change leaves the parallel point in place.
+                ' A hand-entered Raute replaces the parallel point, so this calculation and the
+                ' ones after it use the typed value. A radius change leaves the parallel point in place.
                 _Neupunkte(Position_aktuell).Parallelpunkt1_PNR = ""
             End If
+            Berechnen()
         End If
     End Sub
 
