@@ -165,6 +165,9 @@ Partial Public Class frmMain
             ElseIf (System.IO.File.Exists(System.IO.Path.Combine(DatenPfad, Vorwahl_Dateiname))) Then
                 'Projektdateiname enthält NUR Dateinamen: Prüfen, ob im Datenpfad existiert: Dateinamen nehmen:
                 Projektdateiname_ohne_Pfad = New System.IO.FileInfo(System.IO.Path.Combine(DatenPfad, Vorwahl_Dateiname)).Name
+            ElseIf (System.IO.File.Exists(System.IO.Path.Combine(DatenPfad, Vorwahl_Dateiname & ".db"))) Then
+                'Projektdateiname ohne Extension angegeben: '.db' ergänzen und Dateinamen nehmen:
+                Projektdateiname_ohne_Pfad = New System.IO.FileInfo(System.IO.Path.Combine(DatenPfad, Vorwahl_Dateiname & ".db")).Name
             End If
             If (Projektdateiname_ohne_Pfad <> "") Then
 
