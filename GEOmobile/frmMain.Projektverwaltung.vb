@@ -94,10 +94,12 @@ Partial Public Class frmMain
             ' (durchsuche aktuellen Ordner nach *.s Datei; prüfe ob es auch *.pkt gibt; prüfe anhand dem Projektnamen ob ein NorbeTia Projekt bereits geöffnet ist)
             '--------------------------------------------------------------------------------------
             Dim NorbeTia_Overlayform As MideVo_Controls.NorbeTia_OverlayForm = Nothing
+            Dim Triggerdatei As String = ""
             Try
                 Dim Filter As String = "*.s"
                 Dim Dateien As String() = IO.Directory.GetFiles(ImportPfad, Filter)
                 For i As Integer = 0 To Dateien.Length - 1
+                    Triggerdatei = Dateien(i)
 
                     Dim DateiInfo As New System.IO.FileInfo(Dateien(i))
 
@@ -159,7 +161,12 @@ Partial Public Class frmMain
                 Next
             Catch ex As Exception
                 Me.Enabled = True
-                ' Only breaks when a debugger is attached; otherwise the exception is swallowed.
+                Fehler_Log_Datei_schreiben(ex, "Fehler beim automatischen Import (" & Triggerdatei & ")", False)
+                Try
+                    If Triggerdatei <> "" Then IO.File.Delete(Triggerdatei)
+                Catch
+                End Try
+                ' Only breaks when a debugger is attached.
                 If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
             If NorbeTia_Overlayform IsNot Nothing Then
@@ -287,7 +294,7 @@ Partial Public Class frmMain
                 ' A typed ".db" suffix is removed in any case, e.g. "Baustelle.DB" becomes
                 ' "Baustelle".
                 If Projektname_neu.ToLower.Trim.EndsWith(".db") Then
-                    Projektname_neu = Projektname_neu.Substring(0, Projektname_neu.ToLower.IndexOf(".db"))
+                    Projektname_neu = Projektname_neu.Substring(0, Projektname_neu.ToLower.LastIndexOf(".db"))
                 End If
                 If NorbeTia.Basis.Funktionen.ist_gültiger_Dateiname(Projektname_neu) = False Then
                     Call Messagebox_mit_Standardbuttons_anzeigen("Der Projektname enthält ungültige Zeichen - bitte korrigieren!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
