@@ -343,6 +343,13 @@ Partial Public Class frmMain
 
                     If strProjektname_nachher <> "" AndAlso strProjektname_nachher <> Projektname Then
 
+                        If Not NorbeTia.Basis.Funktionen.ist_gültiger_Dateiname(strProjektname_nachher) Then
+                            Messagebox_mit_Standardbuttons_anzeigen("Der neue Projektname enthält unzulässige Zeichen!" & Environment.NewLine & Environment.NewLine & "Der Dateiname wird nicht geändert.",
+                                                                    MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None)
+                            GridProjekte.Focus()
+                            Exit Sub
+                        End If
+
                         strProjektname_nachher = Path.Combine(DatenPfad, strProjektname_nachher & ".db")
 
                         If Not File.Exists(strProjektname_nachher) Then
