@@ -285,7 +285,9 @@ Partial Public Class frmMesswerte_Editieren
                                     If tempDecimal > tempMaximalPunktnummer Then tempMaximalPunktnummer = tempDecimal
                                 Next
                             End If
-                            If tempMindestPunktnummer = tempMaximalPunktnummer Then
+                            If tempPunktnummerListe.Count = 0 Then
+                                Exit For
+                            ElseIf tempMindestPunktnummer = tempMaximalPunktnummer Then
                                 tempPunktnummer = tempMindestPunktnummer
                             Else
                                 ' Long ranges are shortened. A bound longer than 8 characters
