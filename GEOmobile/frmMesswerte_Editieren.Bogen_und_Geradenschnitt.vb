@@ -152,7 +152,7 @@ Partial Public Class frmMesswerte_Editieren
                             ' Only Neupunkt points are passed to Punkt_Global_aktualisieren and
                             ' counted.
                             If Punktcode_Index = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
-                                Punkt_Global_aktualisieren(Punkt, False, False, -1)
+                                If Not Punkt Is Nothing Then Punkt_Global_aktualisieren(Punkt, False, False, -1)
                                 _Anzahl_Punkte_berechnet += 1
                                 ' Without the flag each new intermediate point counts on its own.
                                 ' _Anzahl_Punkte_berechnet always counts each one.
