@@ -105,6 +105,9 @@ Public Class frmMesswerte_Editieren_Fehlerlog
             ' Selects the first row so that Enter or the edit button works without tapping a row
             ' first. This only runs when there is at least one entry.
             SmartGrid1.ActiveRowIndex = 0
+        Else
+            SmartGrid1.EndInit()
+            SmartGrid1.ResumeLayout()
         End If
 
     End Sub
