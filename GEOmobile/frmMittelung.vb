@@ -409,7 +409,7 @@ Public Class frmMittelung
         If Gewählte_Indizes.Count > 0 Then
             itmMittel_Y.Text = _Mittel_Y.ToString("0.000")
             itmMittel_X.Text = _Mittel_X.ToString("0.000")
-            itmMittel_Z.Text = _Mittel_Z.ToString("0.000")
+            itmMittel_Z.Text = If(Double.IsInfinity(_Mittel_Z) OrElse Double.IsNaN(_Mittel_Z), "-", _Mittel_Z.ToString("0.000"))
         Else
             itmMittel_Y.Text = "-"
             itmMittel_X.Text = "-"
