@@ -136,6 +136,7 @@ Partial Public Class frmMivimextion
             If Grid_Ergebnisse.Focused AndAlso cmdMivimextion.Enabled Then
                 e.Handled = True
                 cmdMivimextion_Clicked(Nothing, New Renvaren.Controls.DetailView.ItemEventArgs())
+                Exit Sub
             End If
 
             ' On link items, or on a combobox that is not dropped down, Enter stays unhandled so
