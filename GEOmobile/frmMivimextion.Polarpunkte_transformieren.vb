@@ -353,6 +353,10 @@ Partial Public Class frmMivimextion
                             _ist_Altpunkt_Ziel.Add(Polarpunkte(i).Ziel_ALT_Koordinaten)
                         Else
                             _Punkte_Ursprung.RemoveAt(_Punkte_Ursprung.Count - 1)
+                            _Lagen_Ursprung.RemoveAt(_Lagen_Ursprung.Count - 1)
+                            _Lagen_Ziel.RemoveAt(_Lagen_Ziel.Count - 1)
+                            _Höhen_Ursprung.RemoveAt(_Höhen_Ursprung.Count - 1)
+                            _Höhen_Ziel.RemoveAt(_Höhen_Ziel.Count - 1)
                         End If
 
                         If pPunkt_im_Gelände Is Nothing = False Then
