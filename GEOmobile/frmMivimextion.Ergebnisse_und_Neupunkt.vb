@@ -276,6 +276,7 @@ Partial Public Class frmMivimextion
                     End If
                 Next
 
+                value.PNR = PNR
                 Koordinaten_Liste.Add(value)
             End Set
         End Property
