@@ -533,11 +533,15 @@ Partial Public Class frmOrthogonale_Kleinpunkte
 
         ' dSIst is the computed end measure minus the measured one. For example, 50.012 - 50.000
         ' gives 0.012.
-        Dim dSIst As Double = _KP_Berechnung.EndmaßGer.Strecke - _KP_Berechnung.PEX
-        ' When no end measure was entered (PEX = 0), the difference would equal the whole computed
-        ' distance. It is shown as 0 instead, e.g. 50.012 - 0 becomes 0 rather than 50.012.
-        If dSIst = _KP_Berechnung.EndmaßGer.Strecke Then dSIst = 0
-        HeaderdSIst.Value = dSIst.ToString("0.000")
+        Try
+            Dim dSIst As Double = _KP_Berechnung.EndmaßGer.Strecke - _KP_Berechnung.PEX
+            ' When no end measure was entered (PEX = 0), the difference would equal the whole computed
+            ' distance. It is shown as 0 instead, e.g. 50.012 - 0 becomes 0 rather than 50.012.
+            If dSIst = _KP_Berechnung.EndmaßGer.Strecke Then dSIst = 0
+            HeaderdSIst.Value = dSIst.ToString("0.000")
+        Catch ex As Exception
+            HeaderdSIst.Value = _nicht_definiert
+        End Try
 
         _Berechnung_Läuft = False
 
