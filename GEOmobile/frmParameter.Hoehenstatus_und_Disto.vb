@@ -18,6 +18,7 @@ Partial Public Class frmParameter
             Try
                 'Den ausgewählten HST zum Standardwert machen:
                 Dim pfad As String = IO.Path.Combine(ParameterPfad, "HST.xml")
+                Dim gespeichert As Boolean = False
                 If IO.File.Exists(pfad) Then
                     ' XML-Datei einlesen
                     Dim XML1 As New Xml.XmlDocument()
@@ -50,6 +51,7 @@ Partial Public Class frmParameter
                                 ' Leave the loop right after the move because the node list was
                                 ' changed while being enumerated, and only the first match should
                                 ' be moved.
+                                gespeichert = True
                                 Exit For
                             End If
                         Next
@@ -67,7 +69,11 @@ Partial Public Class frmParameter
 
                 Höhenstati_XML_einlesen()
 
-                Messagebox_mit_Standardbuttons_anzeigen("HST '" & cmbHST.SelectedItem.ToString & "' als Standard-HST für neue Projekte gespeichert!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                If gespeichert Then
+                    Messagebox_mit_Standardbuttons_anzeigen("HST '" & cmbHST.SelectedItem.ToString & "' als Standard-HST für neue Projekte gespeichert!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                Else
+                    Messagebox_mit_Standardbuttons_anzeigen("HST '" & cmbHST.SelectedItem.ToString & "' konnte nicht als Standard-HST gespeichert werden!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+                End If
             Catch ex As Exception
                 Fehlerdialog(ex, "Fehler beim Bearbeiten der 'HST.xml'.")
             Finally
