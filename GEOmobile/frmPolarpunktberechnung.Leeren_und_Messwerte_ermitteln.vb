@@ -271,8 +271,8 @@ Partial Public Class frmPolarpunktberechnung
                     DetailView1.Pages(0).Show()
                     Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Bitte geben Sie die Standpunktnummer ein.",
                                                                        MessageBoxButtons.OK,
-                                                                       MessageBoxIcon.Information,
-                                                                       MessageBoxIcon.None)
+                                                                       MessageBoxDefaultButton.Button1,
+                                                                       MessageBoxIcon.Information)
                     DetailView1.SelectedItem = txtPNR_1
                     Exit Sub
 
@@ -448,7 +448,9 @@ Partial Public Class frmPolarpunktberechnung
 
         ' The TPSDK driver always gets the menu. Other drivers get it only for the listed types,
         ' and the first group shows none.
-        If Not Globale_Objekte.Tachymetertreiber.ist_Brimeto_TPSDK_Treiber Then
+        If Globale_Objekte.Tachymetertreiber Is Nothing Then
+            ' Ohne Treiber wird kein Menü angezeigt.
+        ElseIf Not Globale_Objekte.Tachymetertreiber.ist_Brimeto_TPSDK_Treiber Then
             Select Case Globale_Objekte.Tachymetertreiber.Tachymetertyp
                 Case Tachymeter_Basis.eTachymetertypen.Brimeto_R10__Statuslogic_,
                      Tachymeter_Basis.eTachymetertypen.Brimeto_S6__Trinity_GNSS___T,
