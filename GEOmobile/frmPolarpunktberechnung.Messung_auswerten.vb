@@ -204,7 +204,7 @@ Partial Public Class frmPolarpunktberechnung
                             ' First pass, which measured the lower prism. After OK the upper prism
                             ' is measured and its values land in S2/R2/Z2 on the next completed
                             ' tick.
-                            If Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Oberes Prisma anzielen", MessageBoxButtons.OKCancel, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton)) = MsgBoxResult.Ok Then
+                            If _Messung_Fehler Is Nothing AndAlso (_Messung_Richtung <> 0.0 OrElse _Messung_Strecke <> 0.0 OrElse _Messung_Zenit <> 0.0) AndAlso Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Oberes Prisma anzielen", MessageBoxButtons.OKCancel, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton)) = MsgBoxResult.Ok Then
                                 _Messung_Kanalpunkt_oberes_Prisma = True
                                 Messwerte_ermitteln_Start(False)
                             End If
