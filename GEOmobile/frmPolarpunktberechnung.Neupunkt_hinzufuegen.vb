@@ -90,7 +90,7 @@ Partial Public Class frmPolarpunktberechnung
                         ' line is continued only if that capture is a line point, and the search
                         ' stops there either way. Start positions 0 and 1 are not searched.
                         If Startposition > 1 Then
-                            For i As Integer = Startposition To 0 Step -1
+                            For i As Integer = Math.Min(Startposition, _Polarpunkte.Count - 1) To 0 Step -1
                                 If _Polarpunkte(i).Linienerfassungen.Count = 1 Then
                                     With _Polarpunkte(i).Linienerfassungen(0)
                                         Select Case .Linienfunktion
