@@ -184,7 +184,7 @@ Partial Public Class frmPolarpunktberechnung
 
                     ' Zur Sicherheit wird die Höhe einmal standardmäßig gemäß der Default-Parameter gesetzt.
                     '------------------------------------------------------------------------------------
-                    _Standpunkt_Höhe = New Höhe
+                    If _Standpunkt_Höhe Is Nothing Then _Standpunkt_Höhe = New Höhe
 
                     ' Den Default_HST für aktuell gemessenen Punkt übernehmen
                     _Standpunkt_Höhe.Höhenstatus = _Default_HST
