@@ -239,6 +239,7 @@ Punkt_überspringen:
         Try
             Dim dY, dX As Double
             Dim Ziel_Polarpunkte As New List(Of Zielpunkt_Berechnung) 'Liste mit Zielpunktnummer, Rp-Einzelorientierungen und Orientierungs-Fehlerinfo
+            Dim Ziele_ohne_Höhe As New List(Of Zielpunkt_Berechnung)
 
             'Erzeuge eine temporäre Liste
             Dim Polarpunktliste_zu_berechnen As New List(Of Polarpunkt)
@@ -329,6 +330,9 @@ Punkt_überspringen:
                                         If chkMitHöhenberechnung.Checked Then
                                             If Polarpunktliste_zu_berechnen(I).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z OrElse Polarpunktliste_zu_berechnen(I).Punktcode_SelectedIndex = Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ Then
 
+                                                If H Is Nothing AndAlso Höhe_aus_Bemerkung = Double.MinValue Then
+                                                    Ziele_ohne_Höhe.Add(Ziele)
+                                                Else
                                                 If H IsNot Nothing Then
                                                     Anschlusshöhe = H.cs
                                                 End If
@@ -339,6 +343,7 @@ Punkt_überspringen:
 
                                                 Höhendifferenz = Anschlusshöhe + Polarpunktliste_zu_berechnen(I).Reflektorhöhe - (Cos(Z2) * S2) - txtInstrumentenhöhe.Value
                                                 Ziele.Höhe = fns(Höhendifferenz)
+                                                End If
                                             End If
                                         End If
 
@@ -433,8 +438,10 @@ Punkt_überspringen:
                     For I As Integer = 0 To Ziel_Polarpunkte.Count - 1
                         Select Case Ziel_Polarpunkte(I).Polarpunkt_Objekt.Punktcode_SelectedIndex
                             Case Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, Berechnungsschritt.mögliche_Punktcodes.Anschluss_Z
-                                mittlere_Höhe += Ziel_Polarpunkte(I).Höhe
-                                Höhenzähler += 1
+                                If Not Ziele_ohne_Höhe.Contains(Ziel_Polarpunkte(I)) Then
+                                    mittlere_Höhe += Ziel_Polarpunkte(I).Höhe
+                                    Höhenzähler += 1
+                                End If
                         End Select
                     Next I
                     If Höhenzähler > 0 Then
@@ -460,7 +467,7 @@ Punkt_überspringen:
                     ' The measured horizontal distance is S·sin(Z), compared without the QStr
                     ' factor used for new points.
                     Ziel_Polarpunkte(I).dSx_Streckenabweichung = Ziel_Polarpunkte(I).Strecke_aus_Koordinaten - S * Sin(Z)
-                    If chkMitHöhenberechnung.Checked Then
+                    If chkMitHöhenberechnung.Checked AndAlso Not Ziele_ohne_Höhe.Contains(Ziel_Polarpunkte(I)) Then
                         Ziel_Polarpunkte(I).dZx_Höhenabweichung = mittlere_Höhe - Ziel_Polarpunkte(I).Höhe
                     End If
 
