@@ -151,12 +151,12 @@ Partial Public Class frmPolarpunktberechnung
             R.Init()
             R.Rechnen()
 
-            ' Only one wrap step into the range 0 to below 400 is done, e.g. -12.5 becomes
-            ' 387.5. Values outside -400 to 800 stay outside the range.
+            ' Only one wrap step into the range 0 to below a full circle (2 Pi) is done, e.g.
+            ' -0.1 becomes 2 Pi - 0.1. Values outside -2 Pi to 4 Pi stay outside the range.
             If R.StreckeGer.Richtung < 0 Then
-                R.StreckeGer.Richtung += 400
-            ElseIf R.StreckeGer.Richtung >= 400 Then
-                R.StreckeGer.Richtung -= 400
+                R.StreckeGer.Richtung += 2 * Math.PI
+            ElseIf R.StreckeGer.Richtung >= 2 * Math.PI Then
+                R.StreckeGer.Richtung -= 2 * Math.PI
             End If
             HeaderSG_Länge.Text = R.StreckeGer.Strecke.ToString("0.000")
             HeaderSG_Winkel.Text = NorbeTia.Basis.Funktionen.Bogenmaß_zu_Gradmaß(R.StreckeGer.Richtung).ToString("0.0000")
@@ -216,6 +216,7 @@ Partial Public Class frmPolarpunktberechnung
         Achsabsteckung_letzte_Aufnahme = Nothing
         If _Achsabsteckung_Punkt(0) Is Nothing AndAlso _Achsabsteckung_Punkt(1) Is Nothing Then
             cmdSG_Abbrechen_Click(cmdSG_Abbrechen, New EventArgs)
+            Exit Sub
         End If
         If _Achsabsteckung_Punkt(0) Is Nothing Then
             PText = "Bitte legen Sie den Anfangspunkt der Referenzgeraden fest."
@@ -342,7 +343,7 @@ Partial Public Class frmPolarpunktberechnung
             Panel_Achsabsteckung_Messwerte_anzeigen(False)
             txtR.Value = 0
             txtS.Value = 0
-            ' Zenith is reset to 100. On the 400 circle used above this is a horizontal sight.
+            ' Zenith is reset to 100. On the 400 gon circle this is a horizontal sight.
             txtZ.Value = 100
             txtLEH.Value = 0
             txtSE.Value = 0
