@@ -46,6 +46,7 @@ Partial Public Class frmPolarpunktberechnung
                     If Löschung Then
                         Funktionen.Cursor_Waitcursor()
                         Dim Fehler As Boolean = False
+                        Dim Ausnahme As Exception = Nothing
                         Try
                             Globale_Objekte.SQL_Datenbankzugriff.Transaction_Begin()
                             For psIndex As Integer = 0 To _Polarpunkte.Count - 1
@@ -73,6 +74,7 @@ Partial Public Class frmPolarpunktberechnung
                             End If
                         Catch ex As Exception
                             Fehler = True
+                            Ausnahme = ex
                         End Try
                         If Not Fehler Then
                             Globale_Objekte.SQL_Datenbankzugriff.Transaction_Commit()
@@ -80,6 +82,9 @@ Partial Public Class frmPolarpunktberechnung
                             Globale_Objekte.SQL_Datenbankzugriff.Transaction_Rollback()
                         End If
                         Funktionen.Cursor_Default()
+                        If Ausnahme IsNot Nothing Then
+                            Funktionen.Fehlerdialog(Ausnahme, "Fehler beim Speichern der bestätigten Löschungen!")
+                        End If
                     End If
                 End If
             End If
