@@ -53,6 +53,8 @@ Partial Public Class frmPolarpunktberechnung
                         Else
                             cmdAchsabsteckung_Meßwerte_OK.Focus()
                         End If
+                    ElseIf cmdAchsabsteckung_T.Focused Then
+                        cmdAchsabsteckung_Meßwerte_OK.Focus()
                     ElseIf cmdAchsabsteckung_Meßwerte_OK.Focused Then
                         cmdAchsabsteckung_Meßwerte_Abbrechen.Focus()
                     ElseIf cmdAchsabsteckung_Meßwerte_Abbrechen.Focused Then
@@ -631,7 +633,7 @@ Partial Public Class frmPolarpunktberechnung
                                     cmdAbsteckung_I.Focus()
                                     DetailView1.SelectedItem = Nothing
                                     Exit Sub
-                                ElseIf cmdAbsteckung_I.Focus Then
+                                ElseIf cmdAbsteckung_I.Focused Then
                                     If cmdAbsteckung_T.Visible Then
                                         cmdAbsteckung_T.Focus()
                                         DetailView1.SelectedItem = Nothing
@@ -673,7 +675,7 @@ Partial Public Class frmPolarpunktberechnung
 
                     ' End jumps to the page's confirm button, or to its cancel button when confirm
                     ' is disabled. In an input field End is left for the text cursor. Page 3 uses
-                    ' the axis measurement panel's buttons.
+                    ' the axis page's own buttons.
                     If e.KeyCode = Keys.End Then
                         If DetailView_Eingabefeld_selektiert(DetailView1) Then
                             Exit Sub
@@ -690,10 +692,10 @@ Partial Public Class frmPolarpunktberechnung
                                     cmdAbsteckung_Abbrechen.Focus()
                                 End If
                             Case 3
-                                If cmdAchsabsteckung_Meßwerte_OK.Enabled Then
-                                    cmdAchsabsteckung_Meßwerte_OK.Focus()
+                                If cmdSG_OK.Enabled Then
+                                    cmdSG_OK.Focus()
                                 Else
-                                    cmdAchsabsteckung_Meßwerte_Abbrechen.Focus()
+                                    cmdSG_Abbrechen.Focus()
                                 End If
                         End Select
                         ' End is consumed even when the page index matches no case.
