@@ -324,6 +324,9 @@ Partial Public Class frmPolarpunktberechnung
                   DetailView1.SelectedItem = txtSG_Punkt_E
                ElseIf sender Is cmdPNR_N Then
                   DetailView1.SelectedItem = txtPNR_N
+               ElseIf sender Is cmdPNR_Absteckung Then
+                  DetailView1.SelectedItem = txtPNR_Absteckung
+                  txtPNR_Absteckung.SetFocus()
                End If
             End If
          ElseIf gewählte_Punkte.Count = 2 Then
