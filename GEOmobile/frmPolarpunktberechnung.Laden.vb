@@ -314,7 +314,8 @@ Partial Public Class frmPolarpunktberechnung
 					Dim BemText As String = Auswahlhilfe.Gewählte_Kennung
 					' The remark goes through the AUTOGRAF template check and the variable prompts
 					' before it is written to the field.
-					Funktionen.Bemerkung_AUTOGRAF_Vorlage_prüfen_und_ggf_ausführen(BemText, txtSY.Value)
+					Dim SY_Feld As ItemTextBox_MideVo = If(_Auswahlhilfe_Item Is txtAbsteckung_Bemerkung, txtAbsteckung_SY, txtSY)
+					Funktionen.Bemerkung_AUTOGRAF_Vorlage_prüfen_und_ggf_ausführen(BemText, SY_Feld.Value)
 					Funktionen.Eigenschaftsfeld_Variablen_abfragen(BemText)
                     CType(_Auswahlhilfe_Item, Item).Value = BemText
                     If _Auswahlhilfe_Item Is txtBemerkungZielpunkt Then
