@@ -735,7 +735,7 @@ Public Class frmPunktübersicht
                 Punkteliste.AddRange(Filter_Punkte)
                 Punkteliste = Punktliste_filtern_nach_ALT_NEU(Punkteliste, Letzter_Ausgeführter_Filter.PunktArt)
 
-                Punkte_Liste_zu_Grid_Liste(Punkteliste, _Punkte_für_Grid_Filter, True, Punktfilter.mögliche_PunktArten.Neu_und_Alt)
+                Punkte_Liste_zu_Grid_Liste(Punkteliste, _Punkte_für_Grid_Filter, Letzter_Ausgeführter_Filter.nur_aktuelle_LSTs, Letzter_Ausgeführter_Filter.PunktArt)
             End If
 
             If Neu_hinzugefügter_Punkt Is Nothing Then
@@ -853,9 +853,9 @@ Public Class frmPunktübersicht
                 'Bereich der Kamera: Wenn Klick in diesem Bereich, dann Fotoanzeige triggern
                 If Control.MousePosition.X < GridPunkte.RowHeight Then
                     Dim PNR As String = e.Cell.Row.StringData(4)
-                    ' Only a leading "N" is stripped before the lookup. CustomizeCell uses the
+                    ' The leading "A" or "N" is stripped before the lookup. CustomizeCell uses the
                     ' same key rule, so the icon shown and the click agree.
-                    If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso PNR.StartsWith("N") Then PNR = PNR.Substring(1).Trim
+                    If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso (PNR.StartsWith("N") OrElse PNR.StartsWith("A")) Then PNR = PNR.Substring(1).Trim
                     If Not _vorhandene_Fotos.ContainsKey(PNR) Then Exit Sub
 
                     Try
@@ -907,7 +907,7 @@ Public Class frmPunktübersicht
                 '"Kamera zeichnen bei Fotos vorhanden"
             ElseIf e.Cell.ColumnIndex = 0 Then
                 Dim PNR As String = e.Cell.Row.StringData(4)
-                If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso PNR.StartsWith("N") Then PNR = PNR.Substring(1).Trim
+                If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso (PNR.StartsWith("N") OrElse PNR.StartsWith("A")) Then PNR = PNR.Substring(1).Trim
                 If _vorhandene_Fotos.ContainsKey(PNR) Then e.Cell.Image = Kamera_Image Else e.Cell.Image = Leer_Image
             End If
         End If
@@ -1144,9 +1144,9 @@ Public Class frmPunktübersicht
                     If Punkte_für_Grid(intRowIndex).PunktID = Punkt_löschen.ID Then
                         If ALT_und_NEU_vorhanden = True Then
                             If istAltfunkt = True Then
-                                Punkte_für_Grid(intRowIndex).Lage_NEU = Nothing
-                            Else
                                 Punkte_für_Grid(intRowIndex).Lage_ALT = Nothing
+                            Else
+                                Punkte_für_Grid(intRowIndex).Lage_NEU = Nothing
                             End If
                         Else        'nur Alt oder nur Neupunkt vorhanden: komplette Zeile aus der Liste löschen
                             Punkte_für_Grid.RemoveAt(intRowIndex)
@@ -1177,6 +1177,8 @@ Public Class frmPunktübersicht
                         Exit For
                     End If
                 Next
+
+                If _Filter_Modus = True Then Punkte_Liste_zu_Grid_Liste(_Punkte_Liste_nur_mit_aktuellen_LSTs, _Punkte_für_Grid_aktuelle_LSTs, True, Punktfilter.mögliche_PunktArten.Neu_und_Alt)
 
                 ' The grid row is removed directly instead of refilling. The selection stays at
                 ' the same index, or moves to the new last row.
