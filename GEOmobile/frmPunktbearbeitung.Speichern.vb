@@ -50,10 +50,11 @@ Partial Public Class frmPunktbearbeitung
                     Case 0 'Korrektur
                         cmbHST.SetFocus()
                         Exit Sub
-                    ' Nothing is set here. Aktuellen_Punkt_speichern writes a height only if the
+                    ' Z is cleared here. Aktuellen_Punkt_speichern writes a height only if the
                     ' point already has one or a status is chosen, so for a point without heights
                     ' the Z value is dropped.
                     Case 1 ' Höhe verwerfen
+                        txtZ.Value = 0
                     Case 2 'Parameter.HST eintragen
                         ' If the default status is not in the list, the first entry after index 0
                         ' is used instead.
@@ -239,8 +240,16 @@ Partial Public Class frmPunktbearbeitung
             If I <> Aktuelle_Position Then
                 If Punkte(I).Punktnummer = P.Punktnummer Then
                     'gleicher Punkt vorhanden
-                    If Punkte(I).Lagen IsNot Nothing AndAlso Punkte(I).Lagen.Count > 0 Then P.Lagen.AddRange(Punkte(I).Lagen)
-                    If Punkte(I).Höhen IsNot Nothing AndAlso Punkte(I).Höhen.Count > 0 Then P.Höhen.AddRange(Punkte(I).Höhen)
+                    If Punkte(I).Lagen IsNot Nothing AndAlso Punkte(I).Lagen.Count > 0 Then
+                        For Each La As Lage In Punkte(I).Lagen
+                            If Not P.Lagen.Contains(La) Then P.Lagen.Add(La)
+                        Next
+                    End If
+                    If Punkte(I).Höhen IsNot Nothing AndAlso Punkte(I).Höhen.Count > 0 Then
+                        For Each Ho As Höhe In Punkte(I).Höhen
+                            If Not P.Höhen.Contains(Ho) Then P.Höhen.Add(Ho)
+                        Next
+                    End If
                     ' If P already has a database ID, only the first other entry with the same
                     ' number is merged. Otherwise P takes over that entry's ID, so the new alt/neu
                     ' twin is stored under the existing point.
