@@ -345,14 +345,15 @@ Partial Public Class frmPunktbearbeitung
                             ' trimmed, so " 1001" stored in a point does not match "1001".
                             If Globale_Objekte.Punkte(Q).Punktnummer = Punktnummer_String Then
                                 'Prüfe die Lagenstati
-                                Dim ist_aktuell As Boolean = True
+                                Dim ist_Alt As Boolean = Punkt_aktuell.Lagen.Count = 0 OrElse Punkt_aktuell.Lagen(0).ID <= 0 OrElse Punkt_aktuell.Lagen(0).ist_Alt_Lage
+                                Dim gleiche_Art As Boolean = False
                                 For S As Integer = 0 To Globale_Objekte.Punkte(Q).Lagen.Count - 1
-                                    If Globale_Objekte.Punkte(Q).Lagen(S).ist_Alt_Lage Then ist_aktuell = False : Exit For
+                                    If Globale_Objekte.Punkte(Q).Lagen(S).ist_Alt_Lage = ist_Alt Then gleiche_Art = True : Exit For
                                 Next
-                                ' A number is rejected only if the other point has at least one
-                                ' ALT Lage. A duplicate whose Lagen are all non-ALT passes, and so
-                                ' does a duplicate with no Lagen.
-                                If ist_aktuell = False Then
+                                ' A number is rejected only if the other point has a Lage of the
+                                ' same kind (ALT or NEU) as this point, which is ALT while unsaved.
+                                ' An ALT point may join a NEU-only point as its twin.
+                                If gleiche_Art Then
                                     Funktionen.Messagebox_mit_Standardbuttons_anzeigen("Die Punktnummer ist bereits vorhanden." & Environment.NewLine & "Bitte geben Sie eine andere Nummer ein.", MessageBoxButtons.OK, CType(64, MessageBoxDefaultButton), MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
                                     DetailView1.SelectedItem = txtPNR
                                     txtPNR.SetFocus()
@@ -644,7 +645,7 @@ Partial Public Class frmPunktbearbeitung
                     txtPNR.SetFocus()
                 Else
                     Me.DetailView1.SelectedItem = Me.txtSY
-                    cmbALKIS_OA.SetFocus()
+                    txtSY.SetFocus()
                 End If
 
             End If
