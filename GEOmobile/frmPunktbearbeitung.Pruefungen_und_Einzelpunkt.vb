@@ -34,7 +34,7 @@ Partial Public Class frmPunktbearbeitung
     Private Function LST_doppelt_Prüfung() As Boolean
 
         'Prüft bei mehreren Lagen ob diese mit doppeltem Lagestatus möglich sind.
-        If Me._Bearbeiten_Modus = True AndAlso cmbLagen_LST.SelectedItem.ToString.Trim <> "" Then
+        If Me._Bearbeiten_Modus = True AndAlso cmbLagen_LST.SelectedItem IsNot Nothing AndAlso cmbLagen_LST.SelectedItem.ToString.Trim <> "" Then
             ' This check reads _Punkt_aktuell.Lagen, while the height check reads
             ' _Höhen_aktueller_Punkt.
             With Me._Punkt_aktuell.Lagen
