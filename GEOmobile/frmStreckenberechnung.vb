@@ -104,7 +104,7 @@ Partial Public Class frmStreckenberechnung
                 If e.KeyData = Keys.Tab AndAlso DetailView1.Focused Then
                     If DetailView1.SelectedItem Is txtPNR_1 OrElse _
                        DetailView1.SelectedItem Is txtPNR_2 Then
-                        PNR_Vervollständigen(True)
+                        e.Handled = True : PNR_Vervollständigen(True) : Exit Sub
                     End If
                 End If
 
@@ -634,6 +634,7 @@ Partial Public Class frmStreckenberechnung
                     Dim Punkt_Lage As Lage = myfrmPunktBearbeitung.EinzelLage_aus_Dialog()
                     Punkt_Objekt.Lagen.Add(Punkt_Lage)
                     Punkt_Objekt_Lage = Punkt_Lage
+                    Funktionen.Punkt_Global_aktualisieren(Punkt_Objekt, False, False, -1)
                 Else
                     txtPNR_Control.Value = "0" : DetailView1.Focus() : DetailView1.SelectedItem = txtPNR_Control : txtPNR_Control.SetFocus()
                     _txtPNR_LostFocus_läuft = False : Exit Sub
@@ -692,7 +693,8 @@ Partial Public Class frmStreckenberechnung
             If Not txtPNR_2_lokal Is Nothing AndAlso txtPNR_2_lokal <> "0" AndAlso txtPNR_2_lokal <> String.Empty Then myfrmPunktmatrix.Punktwahl_Gewählten_Punkt_hinzufügen(txtPNR_2_lokal)
             myfrmPunktmatrix.picGrafik.CtrlPunktmatrix1.Punktwahl_neu_zeichnen(1)
         End If
-        myfrmPunktmatrix.ShowDialog()
+        _Verarbeite_Tastendruck = True
+        myfrmPunktmatrix.ShowDialog() : _Verarbeite_Tastendruck = False
         Dim GewählterPunkt As List(Of frmPunktmatrix.Gewählter_Punkt) = myfrmPunktmatrix.Punktwahl_Gewählte_Punkte
 
         If GewählterPunkt.Count = 0 Then    'Abbruch
