@@ -17,6 +17,10 @@ Public Class frmTaschenrechner
     Dim Operation As String
     Dim EraseNext As Boolean
     Dim doOperation As Boolean = True
+    ''' <summary>
+    ''' Set when a key other than a digit, the comma or CE gives the display a new operand.
+    ''' </summary>
+    Dim OperandChanged As Boolean
 
     ''' <summary>
     ''' The decimal mark is a comma, the same character decimalButton appends.
@@ -63,6 +67,7 @@ Public Class frmTaschenrechner
         ' Nothing assigned to a Decimal is 0.
         Num1 = Nothing
         Num2 = Nothing
+        Operation = String.Empty
         clearentryButton_Click(Nothing, Nothing)
     End Sub
 
@@ -82,13 +87,15 @@ Public Class frmTaschenrechner
         sDruckspeicher = displayLabel.Text
         ' Removing the last character falls back to 0.
         If sDruckspeicher.Length = 0 Then displayLabel.Text = "0"
+        OperandChanged = True
     End Sub
 
     Private Sub operationButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles plusButton.Click, minusButton.Click, divisionButton.Click, multiplicationButton.Click, exponentButton.Click
         ' A pending operation is evaluated first, so 2 + 3 + shows 5 before the next operand is
         ' typed. Operation starts as Nothing, which VB compares as equal to String.Empty, so the
         ' first press skips this.
-        If Operation <> String.Empty And doOperation Then equalsButton_Click(Nothing, Nothing)
+        If Operation <> String.Empty And doOperation And (Not EraseNext Or OperandChanged) Then equalsButton_Click(Nothing, Nothing)
+        OperandChanged = False
         Dim btn As Renvaren.Controls.OutlookControls.ImageButton = TryCast(sender, Renvaren.Controls.OutlookControls.ImageButton)
         Operation = btn.Text
         Try
@@ -108,6 +115,8 @@ Public Class frmTaschenrechner
             ' 5, = shows 8, = shows 11.
             If doOperation Then
                 Num2 = CDec(displayLabel.Text)
+            ElseIf Not EraseNext Then
+                Num1 = CDec(displayLabel.Text)
             End If
             Select Case Operation
                 Case "+"
@@ -120,7 +129,7 @@ Public Class frmTaschenrechner
                     displayLabel.Text = (Num1 * Num2).ToString
                 Case "^"
                     ' VB evaluates ^ in Double, so the result does not keep Decimal precision.
-                    displayLabel.Text = (Num1 ^ Num2).ToString
+                    displayLabel.Text = CDec(Num1 ^ Num2).ToString
                 Case "sqrt"
                     rootButton_Click(Nothing, Nothing)
                 Case "1/x"
@@ -155,18 +164,21 @@ Public Class frmTaschenrechner
                 displayLabel.Text = "-" & sDruckspeicher
             End If
         End If
+        OperandChanged = True
     End Sub
 
     Private Sub decimalButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles decimalButton.Click
+        If EraseNext Then displayLabel.Text = "0" : EraseNext = False
         If Not IsDecimal Then displayLabel.Text += ","
     End Sub
 
     Private Sub rootButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rootButton.Click
 
-        ' Overwrites Num2, so a following repeated = uses this value as its operand. Zero is left
-        ' as it is.
+        ' Overwrites Num2, so a following repeated = uses this value as its operand. Zero and
+        ' negative values are left as they are.
         Num2 = CDec(displayLabel.Text)
-        If Num2 <> 0 Then displayLabel.Text = Math.Sqrt(CDbl(Num2)).ToString
+        If Num2 > 0 Then displayLabel.Text = Math.Sqrt(CDbl(Num2)).ToString
+        OperandChanged = True
 
     End Sub
 
@@ -176,6 +188,7 @@ Public Class frmTaschenrechner
         ' rootButton_Click.
         Num2 = CDec(displayLabel.Text)
         If Num2 <> 0 Then displayLabel.Text = (1 / Num2).ToString
+        OperandChanged = True
 
     End Sub
 
@@ -189,6 +202,7 @@ Public Class frmTaschenrechner
         displayLabel.Text = Memory.ToString
         ' The next digit replaces the recalled value.
         EraseNext = True
+        OperandChanged = True
     End Sub
 
     Private Sub memoryclearButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles memoryclearButton.Click
