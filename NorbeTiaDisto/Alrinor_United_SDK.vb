@@ -193,7 +193,7 @@ Public Class Alrinor_United_SDK
             Dim z As New Stopwatch
             z.Start()
             While z.Elapsed.TotalSeconds < 10
-                Threading.Thread.Sleep(100)
+                Await Task.Delay(100)
             End While
             _SDK.DeviceManager.StopScanning()
             For Each g In _SDK.DeviceManager.AvailableDevices
