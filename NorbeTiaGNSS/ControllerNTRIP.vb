@@ -113,7 +113,9 @@ Public Class ControllerNTRIP
     Public Function Mountpointabfrage(ParentForm As Form, NTRIP_IP As String, NTRIP_Port As String) As String
 
         Dim s As String = ""
+        Dim warAktiv As Boolean = NTRIPThread IsNot Nothing AndAlso NTRIPThread.IsAlive
         Try
+            If warAktiv Then StopNTRIP()
 
             Basis.Funktionen.WarteDialogAnzeigen(ParentForm, 3, "ermittle Mountpointliste", "Bitte warten...", False, False)
 
@@ -154,6 +156,8 @@ ende:
         ' This runs after the Finally block, so later StartNTRIP calls log normally again even
         ' after an error here.
         _MountpointabfrageModus = False
+        If MostRecentGGA = "." Then MostRecentGGA = ""
+        If warAktiv Then StartNTRIP()
         Return s
     End Function
     ''' <summary>
