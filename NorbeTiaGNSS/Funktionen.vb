@@ -25,14 +25,14 @@ Public NotInheritable Class Funktionen
                     ' them sits one field further right.
                     If splitDaten(10) = "10" Then position += 1
 
-                    ' CDbl follows the current culture. Turning the points into commas makes the
-                    ' receiver's values parse where the comma is the decimal separator.
-                    Dim CurrSDEV = CDbl(splitDaten(position).Replace(".", ","))
-                    Dim VarVNRTHN = CDbl(splitDaten(position + 1).Replace(".", ","))
-                    Dim VarVNRTVE = CDbl(splitDaten(position + 4).Replace(".", ","))
+                    ' The receiver writes a point as decimal separator, so the values are read
+                    ' with the invariant culture, independent of the current culture.
+                    Dim CurrSDEV = Double.Parse(splitDaten(position), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim VarVNRTHN = Double.Parse(splitDaten(position + 1), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim VarVNRTVE = Double.Parse(splitDaten(position + 4), System.Globalization.CultureInfo.InvariantCulture)
 
                     If nur_KQ2D_berechnen = False Then
-                        Dim VarVNRTVK = CDbl(splitDaten(position + 6).Replace(".", ","))
+                        Dim VarVNRTVK = Double.Parse(splitDaten(position + 6), System.Globalization.CultureInfo.InvariantCulture)
                         ' KQ = SDEV · sqrt(sum of variances). Example: SDEV 1.2 with variances
                         ' 0.01 and 0.03 gives 1.2 · 0.2 = 0.24 in 2D. 3D adds the third variance.
                         ' When only 2D is requested, KQ3D keeps the caller's value.
@@ -328,7 +328,7 @@ Public NotInheritable Class Funktionen
 
         For i = 0 To Messdaten_GST_GGQ_LLQ_oder_alle.Count - 1
             ' A single GST anywhere in the list switches the evaluation to GST records only.
-            If Messdaten_GST_GGQ_LLQ_oder_alle.Item(i).Art = GNSS_Datensatz.mögliche_Arten.GST_GNSS_Pseudorange_Error_STatistics Then
+            If Messdaten_GST_GGQ_LLQ_oder_alle.Item(i) IsNot Nothing AndAlso Messdaten_GST_GGQ_LLQ_oder_alle.Item(i).Art = GNSS_Datensatz.mögliche_Arten.GST_GNSS_Pseudorange_Error_STatistics Then
                 GST_Messung_vorhanden = True
                 Exit For
             End If
@@ -426,7 +426,7 @@ Public NotInheritable Class Funktionen
         ' Without any GST record the height accuracy is 0. Otherwise it is the largest GST height
         ' value.
         For i = 0 To Messdaten_GST_oder_alle.Count - 1
-            If Messdaten_GST_oder_alle.Item(i).Art = GNSS_Datensatz.mögliche_Arten.GST_GNSS_Pseudorange_Error_STatistics Then
+            If Messdaten_GST_oder_alle.Item(i) IsNot Nothing AndAlso Messdaten_GST_oder_alle.Item(i).Art = GNSS_Datensatz.mögliche_Arten.GST_GNSS_Pseudorange_Error_STatistics Then
                 GST_Messung_vorhanden = True
                 Exit For
             End If
