@@ -51,8 +51,8 @@ Public Class GNSS_Alrinor_GS14
         _Koordinatenqualität_2D = 0
         Try
             ' This is the progress dialog's step total. For example, an internet connect is
-            ' 2+6+7=15, a telephone connect is 2+6+10=18, and a disconnect is 3.
-            Dim Schritte As Integer = 2
+            ' 3+6+7=16, a telephone connect is 3+6+10=19, and a disconnect is 4.
+            Dim Schritte As Integer = 3
 
             If Connect Then
                 Schritte += 6
@@ -405,12 +405,21 @@ Public Class GNSS_Alrinor_GS14
                 If Not WarteDialogAbgebrochen() Then WarteDialogPerformStep(1)
                 Log_Verbindung.Verbindung_RTK_trennen_Ende()
                 Log_Verbindung.Verbindung_Internet_trennen_Ende()
+
+                Start_NMEA()
+                AutoReceive(True)
             End If
             ' The final step is skipped after a cancel, since Zuende will close the dialog anyway.
             If Not WarteDialogAbgebrochen() Then WarteDialogPerformStep(1)
 
         Catch ex As Exception
+            Connect = False
             Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
+            Try
+                Start_NMEA()
+                AutoReceive(True)
+            Catch
+            End Try
         End Try
 
 ' The label comes after Try, so it also runs after an exception has been shown. The dialog closes
@@ -426,8 +435,8 @@ Zuende:
         End If
         WarteDialogSchließen()
         Cursor_Default()
-        ' The flag is set from Connect. Connect was cleared on a missing receiver answer or a user
-        ' cancel, and is always False for a disconnect.
+        ' The flag is set from Connect. Connect was cleared on a missing receiver answer, an
+        ' exception or a user cancel, and is always False for a disconnect.
         _Echtzeitkorrekturen_verbunden = Connect
 
     End Sub
