@@ -39,13 +39,13 @@ Public Class GNSS_Alrinor_GS15
         ' connect fails.
         Me._Koordinatenqualität_2D = 0.0
         Try
-            ' The step count must match the dialog. It is 2 base steps, plus 5 for connecting,
-            ' plus 7 for Internet or 10 for phone. An Internet connect gives 2+5+7 = 14, and a
-            ' disconnect gives 3.
-            Dim Schrittanzahl As Integer = 2
+            ' The step count must match the dialog. It is 3 base steps, plus 6 for connecting,
+            ' plus 7 for Internet or 10 for phone. An Internet connect gives 3+6+7 = 16, and a
+            ' disconnect gives 4.
+            Dim Schrittanzahl As Integer = 3
             Dim Antwort As String
             If Connect Then
-                Schrittanzahl = Schrittanzahl + 5
+                Schrittanzahl = Schrittanzahl + 6
                 Select Case Einstellungen.Verbindungsart
                     Case RTK_Profil.mögliche_Profilarten.Internet
                         Schrittanzahl = Schrittanzahl + 7
@@ -301,12 +301,21 @@ Public Class GNSS_Alrinor_GS15
                 Log_Verbindung.Verbindung_RTK_trennen_Ende()
                 Log_Verbindung.Verbindung_Internet_trennen_Ende()
 
+                Start_NMEA()
+                Me.AutoReceive(True) 'Antenne automatisches senden wieder einschalten
+
             End If
 
             If WarteDialogAbgebrochen() = False Then WarteDialogPerformStep(1)
 
         Catch ex As Exception
+            Connect = False
             Call Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
+            Try
+                Start_NMEA()
+                Me.AutoReceive(True) 'Antenne automatisches senden wieder einschalten
+            Catch
+            End Try
         End Try
 
         ' Checked after the Try, so a cancel that left through Exit Try disconnects the
@@ -318,8 +327,7 @@ Public Class GNSS_Alrinor_GS15
         End If
         WarteDialogSchließen()
         Cursor_Default()
-        ' Connect is cleared only on no reply or on cancel. An exception caught above still
-        ' leaves it unchanged.
+        ' Connect is cleared on no reply, on cancel or on an exception caught above.
         Me._Echtzeitkorrekturen_verbunden = Connect
     End Sub
 

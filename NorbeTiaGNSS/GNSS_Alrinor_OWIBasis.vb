@@ -314,12 +314,13 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
     Public Overrides Sub Antenne_trennen(Optional ByVal nur_Geräteverbindung_trennen As Boolean = False)
         Log_Verbindung.Verbindung_trennen_Start()
         ' With True, only the reader thread is stopped and corrections are left untouched.
-        ' Otherwise the correction connection is closed. The interface is closed in both
-        ' cases.
+        ' Otherwise the correction connection is closed; that restarts the reader, so it is
+        ' stopped afterwards. The interface is closed in both cases.
         If nur_Geräteverbindung_trennen Then
             AutoReceive(False)
         Else
             Echtzeitkorrekturen_trennen()
+            AutoReceive(False)
         End If
         Schnittstelle_schließen()
         Log_Verbindung.Verbindung_trennen_Ende()
