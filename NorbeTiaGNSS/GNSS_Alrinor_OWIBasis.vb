@@ -718,7 +718,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
             Schreibe_mit_Rückgabe("$PLEIQ,DCT,0,200,3", 0)
             Dim Status As String = String.Empty
             Do Until Status.Contains("$PLEIR") AndAlso Status.Contains("*")
-                Status = Lese()
+                Status &= Lese()
                 If Stoppuhr.ElapsedMilliseconds > 2000 Then Exit Do
             Loop
             Log_Verbindung.Log(Status)
@@ -915,13 +915,22 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
                 Case ePointOccupation.Begin
                     Antwort = Schreibe_mit_Rückgabe("$PLEIS,POB", 5000)
             End Select
-            ' The cached mode and the True result do not depend on the reply, so a rejected
-            ' command is still recorded as done.
+            ' Without a reply, or when the receiver rejects the command, the cached mode is
+            ' kept and False is returned.
+            If Antwort.Trim = String.Empty OrElse ACK_abgelehnt(Antwort) Then Return False
             _letzter_PointOccupationMode = Art
             Return True
         Else
             Return False
         End If
+    End Function
+
+    Private Function ACK_abgelehnt(ByVal Antwort As String) As Boolean
+        Dim Start As Integer = Antwort.ToLower.IndexOf("$pleir,ack")
+        If Start < 0 Then Return False
+        Dim Subs() As String = Antwort.Substring(Start).Split(","c)
+        If Subs.Length < 4 OrElse Not Subs(3).Contains("*") Then Return False
+        Return Subs(3).Substring(0, Subs(3).IndexOf("*")).Trim <> "0"
     End Function
 
 #End Region
