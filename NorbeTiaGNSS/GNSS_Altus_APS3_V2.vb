@@ -812,7 +812,7 @@ Public Class GNSS_Altus_APS3_V2
             ' In telephone mode the number to dial is stored in the NTRIP user name field.
             Dim Rufnummer As String = Einstellungen.NtripBenutzername
             If SendWaitFor("AT+CBST=7,0,1", True, "OK", 30, False, Rückgabe) Then 'Setzen für Datenverbindung
-                If SendWaitFor("+++", True, "OK", 30, False, Rückgabe) Then
+                If SendWaitFor("+++", True, "OK", 30, True, Rückgabe) Then
                     If SendWaitFor("AT", True, "OK", 30, False, Rückgabe) Then
                         System.Threading.Thread.Sleep(500)
                         If SendWaitFor("ATD" & Rufnummer, True, "CONNECT", 60, False, Rückgabe) Then
@@ -869,8 +869,8 @@ weiter:
                             ' 3.225806451612903 is 100/31, so rssi 31 maps to 1.0 and rssi 20 to
                             ' about 0.65. Values below 0.5 are logged as errors.
                             _Signalstärke = Rückgabe.Split(New Char() {","})(0).Replace(",", ".") * 3.225806451612903 / 100
-                            Log_Verbindung.Log("Dämpfung = -" & dämpfung & " dBM", (_Signalstärke < 0.5))
-                            Log_Verbindung.Log("Signalstärke = " & Basis.Funktionen.Runden(_Signalstärke, 0) * 100 & "%", (_Signalstärke < 0.5))
+                            Log_Verbindung.Log("Dämpfung = " & dämpfung & " dBM", (_Signalstärke < 0.5))
+                            Log_Verbindung.Log("Signalstärke = " & Basis.Funktionen.Runden(_Signalstärke * 100, 0) & "%", (_Signalstärke < 0.5))
                         End If
 
                     End If
