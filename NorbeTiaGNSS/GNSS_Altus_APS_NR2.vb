@@ -23,6 +23,7 @@ Public Class GNSS_Altus_APS_NR2
     ''' Start_NMEA for the reader thread to start at all.
     ''' </summary>
     Private lesen As Boolean = True
+    Private _leseThread As System.Threading.Thread = Nothing
     Private Sub AutoReceive(status As Boolean)
         Try
             If lesen <> status Then
@@ -33,10 +34,15 @@ Public Class GNSS_Altus_APS_NR2
                     Dim d1 As New System.Threading.ThreadStart(AddressOf AutoReceive2)
                     Dim t1 As New System.Threading.Thread(d1)
                     t1.IsBackground = True
+                    _leseThread = t1
                     t1.Start()
                 Else
-                    ' Stopping only clears the flag. The reader thread leaves its loop at its
-                    ' next check.
+                    ' Stopping clears the flag and waits until the reader thread has left its
+                    ' loop.
+                    If _leseThread IsNot Nothing Then
+                        _leseThread.Join()
+                        _leseThread = Nothing
+                    End If
                     System.Threading.Thread.Sleep(50)
                 End If
             End If
@@ -251,9 +257,9 @@ Public Class GNSS_Altus_APS_NR2
                 _BatteryAktiv1 = Funktionen.IsBitSet(Bytes1(21), 2)
                 'Restdauer
                 If _BatteryStatus1 > 0 Then
-                    ' Remaining runtime is high byte * 255 + low byte. For example, low 10 and
-                    ' high 2 give 520.
-                    _Battery1_Restdauer = Bytes1(23) * 255 + Bytes1(22)
+                    ' Remaining runtime is high byte * 256 + low byte. For example, low 10 and
+                    ' high 2 give 522.
+                    _Battery1_Restdauer = Bytes1(23) * 256 + Bytes1(22)
                 Else
                     _Battery1_Restdauer = 0
                 End If
@@ -269,7 +275,7 @@ Public Class GNSS_Altus_APS_NR2
                 _BatteryAktiv2 = Funktionen.IsBitSet(Bytes1(29), 2)
                 'Restdauer
                 If _BatteryStatus2 > 0 Then
-                    _Battery2_Restdauer = Bytes1(31) * 255 + Bytes1(30)
+                    _Battery2_Restdauer = Bytes1(31) * 256 + Bytes1(30)
                 Else
                     _Battery2_Restdauer = 0
                 End If
@@ -283,7 +289,7 @@ Public Class GNSS_Altus_APS_NR2
                 _BatteryAktiv1 = (Bytes1(21) = 5)
 
                 If _BatteryStatus1 > 0 Then
-                    _Battery1_Restdauer = Bytes1(23) * 255 + Bytes1(22)
+                    _Battery1_Restdauer = Bytes1(23) * 256 + Bytes1(22)
                 Else
                     _Battery1_Restdauer = 0
                 End If
@@ -293,7 +299,7 @@ Public Class GNSS_Altus_APS_NR2
                 _BatteryAktiv2 = (Bytes1(25) = 5)
 
                 If _BatteryStatus2 > 0 Then
-                    _Battery2_Restdauer = Bytes1(27) * 255 + Bytes1(26)
+                    _Battery2_Restdauer = Bytes1(27) * 256 + Bytes1(26)
                 Else
                     _Battery2_Restdauer = 0
                 End If
@@ -657,16 +663,12 @@ Public Class GNSS_Altus_APS_NR2
                             Verbindungsstatus = Bytes3(36)
                             Errorcode = Bytes3(37)
                             Dim strError = String.Empty
-                            Select Case Errorcode
-                                Case 1
-                                    strError = "SIM card not detected"
-                                Case 2
-                                    strError = "PIN code invalid"
-                                Case 3
-                                    strError = "Connection error"
-                                Case 4
-                                    strError = "SIM card blocked, PUK code needed"
-                            End Select
+                            Dim Fehlertexte As New List(Of String)
+                            If (Errorcode And 1) <> 0 Then Fehlertexte.Add("SIM card not detected")
+                            If (Errorcode And 2) <> 0 Then Fehlertexte.Add("PIN code invalid")
+                            If (Errorcode And 8) <> 0 Then Fehlertexte.Add("Connection error")
+                            If (Errorcode And 16) <> 0 Then Fehlertexte.Add("SIM card blocked, PUK code needed")
+                            strError = String.Join("; ", Fehlertexte)
                             Try
                                 ' Index 38 exists only when 39 or more bytes arrived. With
                                 ' exactly 38 bytes the read throws and the catch leaves 0.
@@ -885,15 +887,15 @@ Public Class GNSS_Altus_APS_NR2
 
         SendWaitFor("setDataInOut, " & NMEA_Ausgabeport & ", auto, NMEA", True, WaitForTimeout:=5, Rückgabe:=strResponse1)
 
-        ' Start_NMEA always returns True, whatever the receiver replied.
-        AutoReceive(True)   'auf Rover-Rückgabe prüfen
-
         If Einstellungen.Verbindungsart = RTK_Profil.mögliche_Profilarten.Telefon Then
             'NMEA Ausgabe über GSM Telefonwähleingang
             SendWaitFor("setDataInOut, DCL1, auto", True, WaitForTimeout:=5, Rückgabe:=strResponse1)
             ' In phone mode a GGA sentence also goes out over the data call every 10 s.
             SendWaitFor("setNMEAOutput, Stream2, DCL1, GGA, sec10", True, WaitForTimeout:=5, Rückgabe:=strResponse1)
         End If
+
+        ' Start_NMEA always returns True, whatever the receiver replied.
+        AutoReceive(True)   'auf Rover-Rückgabe prüfen
 
         Return True
     End Function
@@ -904,14 +906,18 @@ Public Class GNSS_Altus_APS_NR2
         Dim sw As New Stopwatch
         sw.Start()
 
-        Dim Bytes As Byte()
+        Dim Bytes As Byte() = New Byte(0) {}
         While True
-            ' Bytes always holds only the latest LeseAlsBytes result, so bytes from earlier
-            ' polls in this loop are not kept.
-            Bytes = LeseAlsBytes()
+            ' Bytes collects the results of all LeseAlsBytes calls in this loop, so a reply
+            ' that arrives in several parts is kept whole. Each result ends in one 0 byte
+            ' (a single 0 when nothing was read), which the next result overwrites.
+            Dim Neu As Byte() = LeseAlsBytes()
+            Dim Bisher = Bytes.Length - 1
+            ReDim Preserve Bytes(Bisher + Neu.Length - 1)
+            Array.Copy(Neu, 0, Bytes, Bisher, Neu.Length)
             ' Timeout is in seconds. A negative timeout means a single read. Otherwise the
             ' loop returns as soon as more than Byteanzahl_Minimum bytes arrive, or after the
-            ' timeout with whatever was last read, which may be short. Callers must check the
+            ' timeout with whatever was collected, which may be short. Callers must check the
             ' length.
             If Timeout < 0 OrElse Bytes.Length > Byteanzahl_Minimum OrElse sw.ElapsedMilliseconds > Timeout * 1000 Then
                 Exit While
