@@ -315,7 +315,7 @@ Partial Public Class GNSS_Altus_APS_NR4
 
             Try
                 '$SYOK,FF*42("CHARGING"),81(Prozent),4026(mV)
-                _BatteryStatus = CSng(ant_response.Substring(ant_response.IndexOf(",") + 1, ant_response.Length - ant_response.IndexOf("*") - 1)) / 100
+                _BatteryStatus = CSng(ant_response.Substring(ant_response.IndexOf(",") + 1, ant_response.IndexOf("*") - ant_response.IndexOf(",") - 1)) / 100
                 _BatteryStatus_Prüfuhrzeit = Now
             Catch ex As Exception
             End Try
@@ -388,6 +388,7 @@ Partial Public Class GNSS_Altus_APS_NR4
 
         Dim ant_response As String
         ant_response = String.Empty
+        Dim bModem_OK As Boolean = True
 
         Try
 
@@ -430,13 +431,15 @@ Partial Public Class GNSS_Altus_APS_NR4
                     WarteDialogPerformStep(1)
                     'Error in Antennenantwort: "$3G,+CREG:0,0"
 
-                    SendWaitFor("$3G,1," & .NtripIpAdresse & "," & .NtripPort & ",0," & .NtripMountPoint & "," & .NtripBenutzername & "," & .NtripPasswort & ",1,1", True, "3g", , , ant_response)
+                    bModem_OK = SendWaitFor("$3G,1," & .NtripIpAdresse & "," & .NtripPort & ",0," & .NtripMountPoint & "," & .NtripBenutzername & "," & .NtripPasswort & ",1,1", True, "3g", , , ant_response)
 
                     WarteDialogPerformStep(1)
                 End If
 
             End With
 
+            ' NMEA output is restarted below also when the modem command failed; the flag is
+            ' cleared after that.
             _Echtzeitkorrekturen_verbunden = True
 
             If _Echtzeitkorrekturen_verbunden Then
@@ -463,6 +466,7 @@ Partial Public Class GNSS_Altus_APS_NR4
                 End If
                 WarteDialogPerformStep(1)
             End If
+            If Not bModem_OK Then _Echtzeitkorrekturen_verbunden = False
 
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler beim Verbindungsaufbau!")
