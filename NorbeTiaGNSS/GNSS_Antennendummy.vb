@@ -189,6 +189,8 @@ Public Class GNSS_Antennendummy
                 'Der Stream wird mit FileShare.ReadWrite geöffnet, damit die Datei auch dann gelesen werden kann,
                 'wenn sie noch von einer anderen Stelle geöffnet ist.
 
+                If _Daten_aus_Datei_StreamReader IsNot Nothing Then _Daten_aus_Datei_StreamReader.Dispose()
+                If _Daten_aus_Datei_FileStream IsNot Nothing Then _Daten_aus_Datei_FileStream.Dispose()
                 _Daten_aus_Datei_FileStream = New System.IO.FileStream(dateiname, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 ' The reader stays open after the scan. Hole_NMEA_Daten keeps reading from it
                 ' until Antenne_trennen closes it.
@@ -299,7 +301,7 @@ Public Class GNSS_Antennendummy
                         _Daten_aus_Datei_StreamReader.BaseStream.Seek(0, System.IO.SeekOrigin.Begin)
                     End If
                     Dim zeile As String = _Daten_aus_Datei_StreamReader.ReadLine()
-                    NMEA_Sätze.Add(zeile)
+                    If zeile IsNot Nothing Then NMEA_Sätze.Add(zeile)
                 Next
 
                 If NMEA_Sätze.Count > 0 Then
