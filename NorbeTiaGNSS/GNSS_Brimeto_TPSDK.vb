@@ -461,6 +461,7 @@ Private _Referenzstation As String = String.Empty
     Loop
 
   Catch ex As Exception
+    _Echtzeitkorrekturen_Verbindungsaufbau_abgeschlossen = True
     Fehlerdialog(ex, "Fehler beim Aufbau der RTK-Verbindung!")
   End Try
 End Sub
@@ -928,7 +929,7 @@ End Sub
 
           'Time in seconds since last SC104 type 1 or 9 update, empty field when DGPS is not used
           If CorrectionAge IsNot Nothing Then
-              GGA &= CorrectionAge.Age.Seconds.ToString("0.0").Replace(",", ".") & ","
+              GGA &= CorrectionAge.Age.TotalSeconds.ToString("0.0").Replace(",", ".") & ","
           Else
               GGA &= ","
           End If
