@@ -60,7 +60,7 @@ Public NotInheritable Class GNSS_Datensatz
     ''' </summary>
     Private Shared Function Formatiere_UTC_Datum(ByVal UTC_Datum As String) As String
         If UTC_Datum.Length = 6 Then
-            Return UTC_Datum.Substring(2, 2) & "." & UTC_Datum.Substring(0, 2) & ".20" & UTC_Datum.Substring(4, 2)
+            Return UTC_Datum.Substring(0, 2) & "." & UTC_Datum.Substring(2, 2) & ".20" & UTC_Datum.Substring(4, 2)
         Else
             Return String.Empty
         End If
