@@ -226,11 +226,15 @@ Public Class GNSS_ProNivo_PNR21 : Inherits GNSS_Antenne_Basis
 
     Public Overrides Sub Akkuabfrage(Optional mit_Progressbar As Boolean = False)
 
+        Dim Lesethread_lief As Boolean = False
+
         ' During connect this flag is False, because Verbindungsstatus_ändern has already
         ' stopped NMEA and restarts it itself.
         If _CheckbatteryStatus_STOP_START_NMEA Then
             ' bei Connection auf Stop_NMEA() verzichten
             ' nur zur Akkuabfrage auf die Verbindung festgestellt wird
+            Lesethread_lief = _Lesethread IsNot Nothing AndAlso _Lesethread.IsAlive
+            If Lesethread_lief Then AutoReceive(False)
             Stop_NMEA()
         End If
 
@@ -263,6 +267,7 @@ Public Class GNSS_ProNivo_PNR21 : Inherits GNSS_Antenne_Basis
             ' bei Connection auf Start_NMEA() verzichten
             ' nur zur Akkuabfrage auf die Verbindung festgestellt wird
             Start_NMEA()
+            If Lesethread_lief Then AutoReceive(True)
         End If
 
     End Sub
@@ -757,11 +762,11 @@ Retry:
 
             If DatenListe.Length = 7 Then
                 ' Exactly 7 fields are required; otherwise the previous offset stays in place.
-                ' The dot is replaced by a comma before CDbl, which assumes a culture with a
-                ' comma decimal separator. The offset is (L1 + L2) / 1000; with the sample
+                ' The values are parsed with the invariant culture, so the dot is the decimal
+                ' separator. The offset is (L1 + L2) / 1000; with the sample
                 ' reply that is (4.400 + 9.900) / 1000 = 0.0143.
-                Dim Pol_L1_Height_m As Double = CDbl(DatenListe(4).Replace(".", ","))
-                Dim Pol_L2_Height_m As Double = CDbl(DatenListe(5).Replace(".", ","))
+                Dim Pol_L1_Height_m As Double = Double.Parse(DatenListe(4), Globalization.CultureInfo.InvariantCulture)
+                Dim Pol_L2_Height_m As Double = Double.Parse(DatenListe(5), Globalization.CultureInfo.InvariantCulture)
 
                 ' Höhe aus L1- und L2-Signal: 
                 _Höhenoffset = (Pol_L1_Height_m + Pol_L2_Height_m) / 1000
@@ -799,6 +804,7 @@ Retry:
 #Region "AutoReceive - Lesen der seriellen Schnittstelle"
 
     Private lesen As Boolean = True
+    Private _Lesethread As Threading.Thread
     Private _Stopwatch_Heartbeat As New Stopwatch
 
     Private Sub AutoReceive(NMEA As Boolean)
@@ -806,8 +812,9 @@ Retry:
         ' Thread zum autmatischen auslesen der seriellen Schnittstelle starten
         Try
 
-            ' Setting False only signals the reader thread. It leaves its loop after its
-            ' current pass, which includes a 400 ms sleep.
+            ' Setting False signals the reader thread, and the call waits until it has
+            ' left its loop after its current pass. The wait is bounded: a heartbeat in that
+            ' pass logs, which during a connection test waits for this (UI) thread.
             lesen = NMEA
 
             If lesen Then
@@ -815,8 +822,10 @@ Retry:
                 ' existing one first.
                 Dim t As New Threading.Thread(New Threading.ThreadStart(AddressOf AutoReceive2))
                 t.IsBackground = True
+                _Lesethread = t
                 t.Start()
             Else
+                If _Lesethread IsNot Nothing Then _Lesethread.Join(Timeout + 1000)
                 System.Threading.Thread.Sleep(100)
             End If
 
@@ -1239,7 +1248,7 @@ Retry:
             Schreibe_mit_Rückgabe("SET,DATALINK,NONE", Timeout, "*")
             NorbeTia.Basis.Funktionen.WarteDialogPerformStep(1)
             ' Antenne trennen
-            Antenne_trennen()
+            Antenne_trennen(True)
             NorbeTia.Basis.Funktionen.WarteDialogPerformStep(1)
 
             Try
