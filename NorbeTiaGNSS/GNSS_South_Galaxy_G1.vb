@@ -2,6 +2,7 @@ Option Explicit On
 
 Imports InTheHand.Net.Bluetooth
 Imports System.Collections.Generic
+Imports System.Globalization
 Imports System.IO.Ports
 Imports System.Threading
 Imports System.Windows.Forms
@@ -138,6 +139,7 @@ Public Class GNSS_South_Galaxy_G1
             AutoReceive(False)
         Else
             Echtzeitkorrekturen_trennen()
+            AutoReceive(False)
         End If
 
         Schnittstelle_schließen()
@@ -241,6 +243,8 @@ Public Class GNSS_South_Galaxy_G1
 
         ' The flag is false during the first query in VerbindungAufbauen, where output is already
         ' stopped. Afterwards every call stops and restarts NMEA output around the query.
+        Dim Leser_aktiv As Boolean = _CheckbatteryStatus_STOP_START_NMEA AndAlso lesen
+        If Leser_aktiv Then AutoReceive(False)
         If _CheckbatteryStatus_STOP_START_NMEA Then Stop_NMEA()
 
         Dim xx As String = Schreibe_mit_Rückgabe("#sic,,get,device.power_level", Timeout, "power_level")
@@ -273,6 +277,7 @@ Public Class GNSS_South_Galaxy_G1
         End If
 
         If _CheckbatteryStatus_STOP_START_NMEA Then Start_NMEA()
+        If Leser_aktiv Then AutoReceive(True)
 
     End Sub
 
@@ -361,6 +366,8 @@ Public Class GNSS_South_Galaxy_G1
 
             WarteDialogAnzeigen(ParentForm, 13, "kalibriere Beschleunigung...", "Bitte warten...", False, True)
 
+            Dim Leser_aktiv As Boolean = lesen
+            AutoReceive(False)
             Stop_NMEA()
             WarteDialogPerformStep(1)
 
@@ -415,6 +422,7 @@ Public Class GNSS_South_Galaxy_G1
 
                 If WarteDialogAbgebrochen() Then
                     Messagebox_mit_Standardbuttons_anzeigen("Kalibrierung abgebrochen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, MessageBoxDefaultButton.Button3)
+                    Kalibrierung_beenden(Leser_aktiv)
                     WarteDialogSchließen()
                     Return
                 End If
@@ -429,6 +437,7 @@ Public Class GNSS_South_Galaxy_G1
                                                         , MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button3)
             End If
 
+            Kalibrierung_beenden(Leser_aktiv)
             WarteDialogSchließen()
 
         End If
@@ -438,6 +447,8 @@ Public Class GNSS_South_Galaxy_G1
 
             WarteDialogAnzeigen(ParentForm, 13, "kalibriere Magnetsensor...", "bitte G1 um alle Achsen drehen", False, True)
 
+            Dim Leser_aktiv As Boolean = lesen
+            AutoReceive(False)
             Stop_NMEA()
             WarteDialogPerformStep(1)
 
@@ -449,6 +460,7 @@ Public Class GNSS_South_Galaxy_G1
             ' Unlike the accelerometer part, a cancel during the setup commands is honoured before
             ' the waiting loop starts.
             If WarteDialogAbgebrochen() Then
+                Kalibrierung_beenden(Leser_aktiv)
                 WarteDialogSchließen()
                 Return
             End If
@@ -489,6 +501,7 @@ Public Class GNSS_South_Galaxy_G1
 
                 If WarteDialogAbgebrochen() Then
                     Messagebox_mit_Standardbuttons_anzeigen("Kalibrierung abgebrochen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, MessageBoxDefaultButton.Button3)
+                    Kalibrierung_beenden(Leser_aktiv)
                     WarteDialogSchließen()
                     Return
                 End If
@@ -505,6 +518,7 @@ Public Class GNSS_South_Galaxy_G1
                 Messagebox_mit_Standardbuttons_anzeigen("Kalibrierung erfolgreich abgeschlossen.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, MessageBoxDefaultButton.Button3)
             End If
 
+            Kalibrierung_beenden(Leser_aktiv)
             WarteDialogSchließen()
 
         End If
@@ -621,22 +635,40 @@ Public Class GNSS_South_Galaxy_G1
                 Log_Verbindung.Verbindung_RTK_trennen_Ende()
                 Log_Verbindung.Verbindung_Internet_trennen_Ende()
 
+                Start_NMEA()
+                AutoReceive(True)
+
             End If
             WarteDialogPerformStep(1)
 
 
         Catch ex As Exception
             Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
+            If Connect AndAlso Not lesen Then
+                Connect = False
+                Try
+                    Start_NMEA()
+                    AutoReceive(True)
+                Catch ex2 As Exception
+                End Try
+            End If
         End Try
 
 lblEndeVerbindungAufbauen:
 
         WarteDialogSchließen()
         Cursor_Default()
-        ' Set from Connect, which is only cleared when Stop_NMEA gets no reply. The replies to the
+        ' Set from Connect, which is cleared when Stop_NMEA gets no reply or the setup fails. The replies to the
         ' network commands are not checked.
         _Echtzeitkorrekturen_verbunden = Connect
 
+    End Sub
+
+    Private Sub Kalibrierung_beenden(ByVal Leser_aktiv As Boolean)
+        If Leser_aktiv Then
+            Start_NMEA()
+            AutoReceive(True)
+        End If
     End Sub
 
     Private Function Stop_NMEA() As Boolean
@@ -767,9 +799,9 @@ lblEndeVerbindungAufbauen:
                                 'Bauteile(5) = Heading / Richtungswinkel
                                 Dim Bauteile() As String = akt.Split(","c)
                                 If Bauteile.Length > 5 Then
-                                    _Libelle_Winkel_Y = -Convert.ToDouble(Bauteile(3).Replace(".", ","))
-                                    _Libelle_Winkel_X = -Convert.ToDouble(Bauteile(4).Replace(".", ","))
-                                    _Richtungswinkel = Convert.ToDouble(Bauteile(5).Replace(".", ","))
+                                    _Libelle_Winkel_Y = -Convert.ToDouble(Bauteile(3), CultureInfo.InvariantCulture)
+                                    _Libelle_Winkel_X = -Convert.ToDouble(Bauteile(4), CultureInfo.InvariantCulture)
+                                    _Richtungswinkel = Convert.ToDouble(Bauteile(5), CultureInfo.InvariantCulture)
                                 End If
                             Catch ex As Exception
                             End Try
@@ -894,8 +926,9 @@ lblEndeVerbindungAufbauen:
         Dim empfangeneDatenSTK As String = String.Empty
         If empfangeneDaten.Contains("SOURCETABLE") Then
 
-            ' Only data read after the header goes into this string. Reading lasts up to 90 s or
+            ' The data from the header onwards goes into this string. Reading lasts up to 90 s or
             ' until ENDSOURCETABLE.
+            empfangeneDatenSTK = empfangeneDaten.Substring(empfangeneDaten.IndexOf("SOURCETABLE"))
             Dim myStopwatch2 As Stopwatch = New Stopwatch
             myStopwatch2.Start()
             While myStopwatch2.ElapsedMilliseconds <= 90000
