@@ -125,6 +125,7 @@ Public Class GNSS_South_Galaxy_G1_Plus
             AutoReceive(False)
         Else
             Echtzeitkorrekturen_trennen()
+            AutoReceive(False)
         End If
         Schnittstelle_schließen()
         ' Tilt and heading reset to NaN so no stale values are reported after disconnecting.
@@ -191,6 +192,8 @@ Public Class GNSS_South_Galaxy_G1_Plus
     ''' restarted after it.
     ''' </summary>
     Public Overrides Sub Akkuabfrage(Optional mit_Progressbar As Boolean = False)
+        Dim Leser_aktiv As Boolean = _CheckbatteryStatus_STOP_START_NMEA AndAlso lesen
+        If Leser_aktiv Then AutoReceive(False)
         If _CheckbatteryStatus_STOP_START_NMEA Then Stop_NMEA()
         Dim Rückmeldung As String = Schreibe_mit_Rückgabe("#sic,,get,device.power_free", Timeout, "power_free")
         Rückmeldung = Rückmeldung.ToUpper
@@ -224,6 +227,7 @@ Public Class GNSS_South_Galaxy_G1_Plus
             End If
         End If
         If _CheckbatteryStatus_STOP_START_NMEA Then Start_NMEA()
+        If Leser_aktiv Then AutoReceive(True)
     End Sub
 
 
@@ -287,7 +291,7 @@ Public Class GNSS_South_Galaxy_G1_Plus
                         If Zeilen(Zeilennummer).Contains("@SIC") AndAlso Zeilen(Zeilennummer).ToLower.Contains("connect_type") Then
                             Log_Verbindung.Log(Zeilen(Zeilennummer), False)
                             Dim ErgebnisDaten() As String = Zeilen(Zeilennummer).Split(",")
-                            If ErgebnisDaten.Length < 5 Then Exit For
+                            If ErgebnisDaten.Length < 6 Then Exit For
                             Dim Ergebnis As String = ErgebnisDaten(5).Trim.ToUpper
                             If Ergebnis.Contains("*") Then Ergebnis = Ergebnis.Substring(0, Ergebnis.IndexOf("*")).Trim
                             _Netz_Mobilfunkstandard = Ergebnis
@@ -649,6 +653,8 @@ Public Class GNSS_South_Galaxy_G1_Plus
 
                 Log_Verbindung.Verbindung_RTK_trennen_Ende()
                 Log_Verbindung.Verbindung_Internet_trennen_Ende()
+                Start_NMEA()
+                AutoReceive(True)
             End If
             WarteDialogPerformStep(1)
         Catch ex As Exception
