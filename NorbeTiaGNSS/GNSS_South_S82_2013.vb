@@ -96,6 +96,7 @@ Public Class GNSS_South_S82_2013
             Call AutoReceive(False)
         Else
             Echtzeitkorrekturen_trennen()
+            Call AutoReceive(False)
         End If
         Call Schnittstelle_schließen()
         Log_Verbindung.Verbindung_trennen_Ende()
@@ -160,6 +161,8 @@ Public Class GNSS_South_S82_2013
     Public Overrides Sub Akkuabfrage(Optional mit_Progressbar As Boolean = False)
         ' Replies are read up to the first "*", and NMEA lines contain one too. Output is stopped
         ' so that a position line is not taken as the reply.
+        Dim Leser_lief As Boolean = lesen
+        If Leser_lief Then Call AutoReceive(False)
         If _CheckbatteryStatus_STOP_START_NMEA Then Call Stop_NMEA()
         Dim rückgabe As String = Schreibe_mit_Rückgabe("#sic,,get,device.power_level", Timeout)
         If rückgabe.StartsWith("@SIC") Then
@@ -176,6 +179,7 @@ Public Class GNSS_South_S82_2013
             End If
         End If
         If _CheckbatteryStatus_STOP_START_NMEA Then Call Start_NMEA()
+        If Leser_lief Then Call AutoReceive(True)
     End Sub
 
     Public Overrides ReadOnly Property Unterstützt_Akkuabfrage As Boolean
@@ -248,6 +252,8 @@ Public Class GNSS_South_S82_2013
                 Call NorbeTia.Basis.Funktionen.WarteDialogPerformStep(1)
                 Log_Verbindung.Verbindung_RTK_trennen_Ende()
                 Log_Verbindung.Verbindung_Internet_trennen_Ende()
+                Call Start_NMEA()
+                Call AutoReceive(True)
             End If
             Call NorbeTia.Basis.Funktionen.WarteDialogPerformStep(1)
         Catch ex As Exception
