@@ -81,6 +81,19 @@ Namespace GNSSTests
         End Sub
 
         <Fact>
+        Public Sub Antennendummy_mit_leerer_NMEA_Datei()
+            ' An empty replay file connects, and reading from it gives no sentences.
+            File.WriteAllText(Path.Combine(Programmordner, "gps.txt"), "")
+            Dim Antenne As New GNSS_Antennendummy
+            Try
+                Assert.True(Antenne.Antenne_verbinden())
+                Assert.Empty(Antenne.Hole_NMEA_Daten())
+            Finally
+                Antenne.Antenne_trennen()
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub NMEA_Satz_mit_falscher_Prüfsumme_wird_verworfen()
             ' One digit of the height changed, the checksum kept.
             Dim Verfälscht As String = GGA.Replace("24.809", "24.808")
