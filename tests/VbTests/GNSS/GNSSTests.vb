@@ -192,6 +192,60 @@ Namespace GNSSTests
         End Sub
 
         <Fact>
+        Public Sub Mountpointabfrage_bei_laufender_NTRIP_Verbindung()
+            ' The correction caster answers each connection with "ICY 200 OK"; the list server
+            ' sends its source table.
+            Dim Live As New TcpListener(IPAddress.Loopback, 0)
+            Live.Start()
+            Dim Anfragen As New Concurrent.BlockingCollection(Of String)
+            Dim Korrekturcaster = Task.Run(Sub()
+                                               For n As Integer = 1 To 2
+                                                   Using Client As TcpClient = Live.AcceptTcpClient()
+                                                       Dim Strom = Client.GetStream()
+                                                       Strom.ReadTimeout = 20000
+                                                       Anfragen.Add(Lies_bis(Strom, vbCrLf & vbCrLf))
+                                                       Dim Bytes = Encoding.ASCII.GetBytes("ICY 200 OK" & vbCrLf & vbCrLf)
+                                                       Strom.Write(Bytes, 0, Bytes.Length)
+                                                       Thread.Sleep(500)
+                                                   End Using
+                                               Next
+                                           End Sub)
+            Dim Liste As New TcpListener(IPAddress.Loopback, 0)
+            Liste.Start()
+            Dim Listenserver = Caster(Liste, "SOURCETABLE 200 OK" & vbCrLf & vbCrLf &
+                                      "STR;MP1;Ort 1;RTCM 3.2;;2;GPS+GLO;NET;DEU;51.50;6.30;1;0;sNTRIP;none;B;N;0;" & vbCrLf &
+                                      "ENDSOURCETABLE" & vbCrLf)
+            Globale_Objekte.GNSS_Antenne = New GNSS_Antennendummy
+            With Globale_Objekte.GNSS_Antenne.Einstellungen_ReadOnly
+                .NtripIpAdresse = "127.0.0.1"
+                .NtripPort = CType(Live.LocalEndpoint, IPEndPoint).Port.ToString
+                .NtripMountPoint = "MP1"
+                .NtripBenutzername = ""
+            End With
+
+            Dim NTRIP As New ControllerNTRIP
+            Try
+                NTRIP.MostRecentGGA = GGA
+                NTRIP.StartNTRIP()
+                Dim Anfrage As String = Nothing
+                Assert.True(Anfragen.TryTake(Anfrage, 20000))
+                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Anfrage)
+
+                ' The list comes while corrections run; afterwards the correction connection is
+                ' made again once the receiver delivers its next GGA.
+                Dim Tabelle As String = NTRIP.Mountpointabfrage(Nothing, "127.0.0.1", CType(Liste.LocalEndpoint, IPEndPoint).Port.ToString)
+                Assert.Contains("STR;MP1;", Tabelle)
+                NTRIP.MostRecentGGA = GGA
+                Assert.True(Anfragen.TryTake(Anfrage, 20000))
+                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Anfrage)
+            Finally
+                NTRIP.StopNTRIP()
+                Live.Stop()
+                Liste.Stop()
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub NTRIP_Caster_verweigert_die_Verbindung()
             ' A port nobody listens on.
             Dim Listener As New TcpListener(IPAddress.Loopback, 0)
