@@ -126,6 +126,20 @@ Namespace GEOmobile
             Assert.Equal("1,000/2,000/3,000", Lage("6"))
         End Sub
 
+        ''' <summary>G20: with "Mittelung: fragen" in an empty project, a point number that comes twice
+        ''' in the file with two height statuses gives one point with both heights, not two points of
+        ''' that number.</summary>
+        <Fact>
+        Public Sub Punktnummer_mit_zwei_Höhenstati_ergibt_einen_Punkt()
+            Geo.Projekt_anlegen("G20h")
+            Dim Datei = Path.Combine(Geo.Ordner, "G20h.csv")
+            File.WriteAllLines(Datei, {"8,100.000,200.000,50.000,,,100", "8,100.000,200.000,51.000,,,160"})
+            Mit_Mittelung_importieren(Datei)
+            Dim Punkte = Globale_Objekte.Punkte.Where(Function(p) p.Punktnummer = "8").ToList
+            Assert.True(Punkte.Count = 1, Punkte.Count & " | " & String.Join(" | ", Geo.Meldungen))
+            Assert.Equal({"100", "160"}, Punkte(0).Höhen.Select(Function(h) h.Höhenstatus).OrderBy(Function(h) h).ToArray)
+        End Sub
+
         ''' <summary>One request of the LAN exchange server: over TCP on 127.0.0.1 when this
         ''' program's server holds port 6060, else on a stream through its own request handler.</summary>
         Private Shared Function An_Server(Kopf As String, Optional Daten As Byte() = Nothing) As Byte()
