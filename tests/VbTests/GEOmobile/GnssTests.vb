@@ -176,5 +176,28 @@ Namespace GEOmobile
                    End Sub)
             Assert.True("3,000 4,000 1,000" = Werte, Werte & " | " & String.Join(" | ", Geo.Meldungen))
         End Sub
+
+        ''' <summary>G9's point shift: two control points whose new positions lie 1 m towards 390 gon
+        ''' and 30 gon from their old ones give the mean direction 10 gon (north), not 210 gon.</summary>
+        <Fact>
+        Public Sub Punktverschub_mittelt_die_Richtung_über_Norden()
+            Geo.Projekt_anlegen("G9Vs")
+            Dim Richtung As Double
+            Geo.UI(Sub()
+                       Dim LST = Funktionen.GPS.GPS_StandardLST()
+                       Dim Gon = {390.0, 30.0}
+                       For i = 0 To 1
+                           Dim P As New Punkt
+                           P.Punktnummer = CStr(21 + i)
+                           P.Lagen.Clear()
+                           P.Lagen.Add(New Lage With {.Lagestatus = LST, .Y = 1000, .X = 2000})
+                           P.Lagen.Add(New Lage With {.Lagestatus = LST, .Y = 1000 + Math.Sin(Gon(i) * Math.PI / 200), .X = 2000 + Math.Cos(Gon(i) * Math.PI / 200), .ist_Alt_Lage = True})
+                           Globale_Objekte.Punkte.Add(P)
+                       Next
+                       Dim dX, dY, Strecke As Double
+                       Funktionen.GPS.Punktverschub("21,22", dX, dY, Strecke, Richtung)
+                   End Sub)
+            Assert.InRange(Richtung, 9.99, 10.01)
+        End Sub
     End Class
 End Namespace
