@@ -44,5 +44,38 @@ Namespace GEOmobile
             In_der_Punktübersicht("cmdLöschen_Click")
             Assert.Null(Lage("7"))
         End Sub
+
+        ''' <summary>G5: the filter screen. A point number with a symbol code finds only the points whose
+        ''' number ends so and that carry the code (7.1, not 7 without it); a range typed with decimal
+        ''' commas (6,5 to 7,5) finds 7 and 7.1.</summary>
+        <Fact>
+        Public Sub Punktfilter_Punktnummer_mit_Symbolcode_und_Bereich()
+            Geo.Projekt_anlegen("G5Filter", "7,10.000,20.000,0", "7.1,11.000,21.000,0", "8,12.000,22.000,0")
+            Geo.UI(Sub()
+                       For Each Nr In {"7.1", "8"}
+                           Dim P = Funktionen.Ermittle_Punkt_zu_PNR(Nr, -1)
+                           P.Symbolcode = "3"
+                           P.Speichern()
+                       Next
+                   End Sub)
+            Dim Gefunden = Function(PNR As String, PNR_bis As String, SY As String) As String
+                               Globale_Objekte.Filter_Punkte = New List(Of Punkt)
+                               Geo.UI(Sub()
+                                          Geo.Bei(Of frmPunktübersicht)(Sub(f) Geo.Rufe(f, "cmdFilter_Click", Nothing, EventArgs.Empty))
+                                          Geo.Bei(Of frmFilter)(Sub(f)
+                                                                    Geo.Element(Of Object)(f, "txtPNR").Text = PNR
+                                                                    Geo.Element(Of Object)(f, "txtPNR_bis").Text = PNR_bis
+                                                                    Geo.Element(Of Object)(f, "txtSY").Text = SY
+                                                                    Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                                End Sub)
+                                          Geo.Menü(0, 0)
+                                      End Sub)
+                               Return String.Join(" ", Globale_Objekte.Filter_Punkte.Select(Function(p) p.Punktnummer))
+                           End Function
+            Dim Nummer_und_Code = Gefunden("7", "", "3")
+            Assert.True("7.1" = Nummer_und_Code, Nummer_und_Code & " || " & String.Join(" | ", Geo.Meldungen))
+            Dim Bereich = Gefunden("6,5", "7,5", "")
+            Assert.True("7 7.1" = Bereich, Bereich & " || " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
