@@ -65,5 +65,31 @@ Namespace GEOmobile
             Assert.Equal("G30", Globale_Objekte.Projektname)
             Assert.False(Globale_Objekte.Beenden_Änderungen_Verwerfen)
         End Sub
+
+        ''' <summary>G30: in the list menu a digit chooses the row of that number; a digit typed
+        ''' after the menu lost the focus (as Enter on an entry does) starts a new number instead
+        ''' of being appended to the earlier one: "1", then later "2" chooses row 2.</summary>
+        <Fact>
+        Public Sub Ziffer_nach_Fokusverlust_beginnt_neue_Auswahl()
+            Geo.Projekt_anlegen("G30z")
+            Dim Zeile As Integer = -1
+            Geo.UI(Sub()
+                       Dim Menu = Geo.Element(Of Object)(Globale_Objekte.myfrmMain, "CtrlMenü1")
+                       Dim Modus = Menu.GetType.GetField("_GrafikMenü", Geo.BF)
+                       Dim Modus_vorher = Modus.GetValue(Menu)
+                       Modus.SetValue(Menu, DataGridViewTriState.False)
+                       Menu.GetType.GetField("_Hauptmenüpunkt_Index", Geo.BF).SetValue(Menu, 0)
+                       Geo.Rufe(Menu, "Zeichne_Hauptmenüpunkt")
+                       Dim Liste = Geo.Element(Of Object)(Menu, "AdvancedList1")
+                       Geo.Rufe(Menu, "UiListView1_KeyDown", Liste, New KeyEventArgs(Keys.D1))
+                       Geo.Rufe(Menu, "ctrlMenü_LostFocus", Menu, EventArgs.Empty)
+                       Geo.Rufe(Menu, "UiListView1_KeyDown", Liste, New KeyEventArgs(Keys.D2))
+                       Geo.Rufe(Menu, "Timer1_Tick", Nothing, EventArgs.Empty)
+                       Zeile = Liste.SelectedRow.Index
+                       Geo.Rufe(Menu, "Menü_LostFocus")
+                       Modus.SetValue(Menu, Modus_vorher)
+                   End Sub)
+            Assert.Equal(1, Zeile)
+        End Sub
     End Class
 End Namespace
