@@ -34,6 +34,32 @@ Namespace GEOmobile
             Assert.True("600,00 m²" = Rechteck AndAlso "300,00 m²" = Dreieck AndAlso Geo.Meldungen.Count = 0, Rechteck & " / " & Dreieck & " " & String.Join(" | ", Geo.Meldungen))
         End Sub
 
+        ''' <summary>G10: a radius typed into the closing row's radius cell and confirmed with Enter
+        ''' (which computes at once) belongs to that row alone: the area equals the one computed after
+        ''' the same radius has been taken into the cell.</summary>
+        <Fact>
+        Public Sub Radius_der_Schlusszeile_gilt_nur_für_diese_Zeile()
+            Geo.Projekt_anlegen("G10r", "1,100.000,200.000,0", "2,100.000,220.000,0", "3,130.000,220.000,0", "4,130.000,200.000,0")
+            Dim Mit_Enter As String = Nothing, Übernommen As String = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmFlächenberechnung)(Sub(f)
+                                                            Dim Grid = Geo.Element(Of Renvaren.Controls.SmartGrid.SmartGrid)(f, "SmartGrid1")
+                                                            Punkte_eingeben(f, "1", "2", "3", "4", "1")
+                                                            Geo.Rufe(f, "cmdMenüKorrektur_Click", Nothing, EventArgs.Empty)
+                                                            Grid.ActivateCell(Grid.Rows.Count - 1, 2)
+                                                            Grid.EditSelectedCell()
+                                                            Grid.EditingTextBox.Text = "25"
+                                                            Geo.Rufe(f, "frmFlächenberechnung_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                                            Mit_Enter = Geo.Element(Of Control)(f, "txtFläche").Text
+                                                            Grid.EndEdit()
+                                                            Geo.Rufe(f, "Berechnen", False)
+                                                            Übernommen = Geo.Element(Of Control)(f, "txtFläche").Text
+                                                        End Sub)
+                       Geo.Menü(0, 4)
+                   End Sub)
+            Assert.True(Übernommen IsNot Nothing AndAlso Übernommen = Mit_Enter, Mit_Enter & " / " & Übernommen & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
+
         ''' <summary>G10's rule: the same rectangle entered anticlockwise is refused as "Linksläufig".</summary>
         <Fact>
         Public Sub Linksläufige_Fläche_wird_gemeldet()
