@@ -60,6 +60,19 @@ Namespace FormelnTests
         End Sub
 
         <Fact>
+        Public Sub Kreis_Geraden_Schnitt_Parallele_zu_einer_Geraden_nach_Westen()
+            ' The line runs west (equal X, PE at lower Y); the offset 5 lies on its right, north at
+            ' X 5, as for any line that is not exactly along Y: (±8.6603, 5), the point nearer to PA first.
+            Dim KG As New KreisGeradenschnitt With {.PA = New Ortho(20, 0, 0), .PE = New Ortho(-20, 0, 0), .PM = New Ortho(0, 0, 0), .Radius = 10, .a1 = 5}
+            KG.Rechnen()
+            Assert.Equal(KreisGeradenschnitt.StatusCodes.OK, KG.Status)
+            Assert.Equal(8.6603, KG.PS1.Y, 3)
+            Assert.Equal(5.0, KG.PS1.X, 3)
+            Assert.Equal(-8.6603, KG.PS2.Y, 3)
+            Assert.Equal(5.0, KG.PS2.X, 3)
+        End Sub
+
+        <Fact>
         Public Sub Kreis_Geraden_Schnitt_ohne_Schnittpunkt()
             ' Y = X + 10 passes the centre at 7.07 m, farther than the radius 5.
             Dim KG As New KreisGeradenschnitt With {.PA = New Ortho(-10, -20, 0), .PE = New Ortho(30, 20, 0), .PM = New Ortho(0, 0, 0), .Radius = 5}
