@@ -141,6 +141,17 @@ Namespace GalriZoTests
         End Sub
 
         <Fact>
+        Public Sub Symbolcodes_Export_mit_großgeschriebener_Endung()
+            Aufruf("frmMain_Load", Form, EventArgs.Empty)
+            Dim Datei As String = Path.Combine(Ordner, "Liste.CSV")
+
+            Aufruf("Exportiere_Datei", Datei)
+
+            Assert.Equal({"5;Zaun", "7;Mauer"}, File.ReadAllLines(Datei))
+            Assert.Equal({"Export abgeschlossen!"}, Dialoge.Meldungen.ToArray())
+        End Sub
+
+        <Fact>
         Public Sub Import_weist_ein_ZIP_ohne_Sicherungskennung_zurück()
             Dim Zip As String = Path.Combine(Ordner, "Fremd.zip")
             Using Archiv = ZipFile.Open(Zip, ZipArchiveMode.Create)
