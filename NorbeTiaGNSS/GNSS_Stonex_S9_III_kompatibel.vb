@@ -22,6 +22,7 @@ Public MustInherit Class GNSS_Stonex_S9_III_kompatibel
     Private Timeout As Integer = 30000
     Private _Korrekturdaten_empfangen As Boolean = False
     Private lesen As Boolean = True
+    Private _LeseThread As Thread
 
     ''' <summary>
     ''' NaN means no valid value.
@@ -396,9 +397,11 @@ Public MustInherit Class GNSS_Stonex_S9_III_kompatibel
                     ' Polls the network status once per second for up to 60 s. It counts as up
                     ' only when the reply has "STATUS,OK" and no "430". When the limit passes,
                     ' setup continues anyway.
+                    _Echtzeitkorrekturen_verbunden = False
                     While VerbindungTestStopwatch.Elapsed.TotalSeconds <= 60
                         Ausgabe = Schreibe_mit_Rückgabe("GET,NETWORK.STATUS", Timeout)
                         If Ausgabe.Contains("STATUS,OK") AndAlso Ausgabe.Contains("430") = False Then
+                            _Echtzeitkorrekturen_verbunden = True
                             Exit While
                         Else
                             Thread.Sleep(1000)
@@ -496,12 +499,13 @@ Public MustInherit Class GNSS_Stonex_S9_III_kompatibel
             End If
             WarteDialogPerformStep(1)
         Catch ex As Exception
+            _Echtzeitkorrekturen_verbunden = False
             Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
         End Try
 VerbindungAufbauenFertig:
         WarteDialogSchließen()
         Cursor_Default()
-        _Echtzeitkorrekturen_verbunden = Connect
+        _Echtzeitkorrekturen_verbunden = Connect AndAlso _Echtzeitkorrekturen_verbunden
 
     End Sub
 
@@ -588,11 +592,13 @@ VerbindungAufbauenFertig:
         Try
             ' The flag is shared with the reader thread. False only clears it and pauses 100 ms,
             ' so a reader inside its 400 ms sleep finishes that cycle before it sees the flag.
-            ' Each True call starts a further background thread.
+            ' Each True call starts a further background thread, and an older one leaves its
+            ' loop at its next check.
             lesen = NMEA
             If lesen Then
                 Dim ThreadAutoReceive As New Thread(AddressOf AutoReceive2)
                 ThreadAutoReceive.IsBackground = True
+                _LeseThread = ThreadAutoReceive
                 ThreadAutoReceive.Start()
             Else
                 Thread.Sleep(100)
@@ -604,7 +610,7 @@ VerbindungAufbauenFertig:
 
     Private Sub AutoReceive2()
         Dim AbgeholtByte As String = ""
-        While lesen
+        While lesen AndAlso Thread.CurrentThread Is _LeseThread
             Try
                 AbgeholtByte &= Lese()
                 Dim AbgeholtByte_vorher As String
@@ -689,8 +695,8 @@ VerbindungAufbauenFertig:
 
                             Dim ListeA = strZeilen(i).Split(",")
                             If ListeA.Length > 7 Then
-                                _Libelle_Winkel_Y = Convert.ToDouble(ListeA(2).Replace(".", ",")) * 5
-                                _Libelle_Winkel_X = Convert.ToDouble(ListeA(3).Replace(".", ",")) * -5
+                                _Libelle_Winkel_Y = Convert.ToDouble(ListeA(2), System.Globalization.CultureInfo.InvariantCulture) * 5
+                                _Libelle_Winkel_X = Convert.ToDouble(ListeA(3), System.Globalization.CultureInfo.InvariantCulture) * -5
 
                                 If Verwendet_Schrägmessung Then
                                     Dim Winkelvalidität As String = ListeA(6)
@@ -700,8 +706,8 @@ VerbindungAufbauenFertig:
                                     ' which makes Antenne_korrigiert_aktuell_Schrägstellung false
                                     ' and stops the GGA extension.
                                     If Winkelvalidität = "1" AndAlso Azimuthvalidität = "1" AndAlso Not String.IsNullOrEmpty(ListeA(4)) Then
-                                        _TiltAngle = Convert.ToDouble(ListeA(4).Replace(".", ","))
-                                        _TiltOrientation = Convert.ToDouble(ListeA(5).Replace(".", ","))
+                                        _TiltAngle = Convert.ToDouble(ListeA(4), System.Globalization.CultureInfo.InvariantCulture)
+                                        _TiltOrientation = Convert.ToDouble(ListeA(5), System.Globalization.CultureInfo.InvariantCulture)
                                     Else
                                         _TiltAngle = Double.NaN
                                         _TiltOrientation = Double.NaN
@@ -727,14 +733,14 @@ VerbindungAufbauenFertig:
                 End If
             Next
             ' Everything after the last complete line is kept for the next read, and its pieces
-            ' are joined without line breaks. Incomplete lines before that point are dropped. If
+            ' are joined with line breaks. Incomplete lines before that point are dropped. If
             ' no line is complete, the buffer is returned unchanged from its first "$" or "@".
             If letzter_Index <> -1 Then
                 strNMEA = String.Empty
                 Try
                     If letzter_Index <> strZeilen.Length - 1 Then
                         For i = letzter_Index + 1 To strZeilen.Length - 1
-                            strNMEA &= strZeilen(i)
+                            strNMEA &= If(i > letzter_Index + 1, Environment.NewLine, String.Empty) & strZeilen(i)
                         Next
                     End If
                 Catch ex As Exception
