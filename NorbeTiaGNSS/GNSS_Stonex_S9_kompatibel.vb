@@ -135,13 +135,13 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
       Dim Antwort As String = ""
       Dim _watch As New Stopwatch
       _watch.Start()
-      ' Reads until a chunk contains "endsourcetable" in any case, at most 30 seconds.
+      ' Reads until the collected text contains "endsourcetable" in any case, at most 30 seconds.
       While _watch.ElapsedMilliseconds < 30000 'Maximal nach 30 Sekunden abbrechen
         Try
           Thread.Sleep(MilliSecondsWait)
           Dim inp As String = Lese()
           Antwort &= inp
-          If inp.ToLower.Contains("endsourcetable") Then Exit While
+          If Antwort.ToLower.Contains("endsourcetable") Then Exit While
         Catch ex As Exception
           If Debugger.IsAttached Then Debugger.Break()
           Exit While
@@ -246,6 +246,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
     Cursor_Waitcursor()
     ' -1 stays as the value when the CSQ query below gets no usable answer.
     _Signalstärke = -1.0F
+    Dim erfolgreich As Boolean = False
     Try
 
       ' Six steps always run; each flag adds one more, e.g. Connect alone gives 7. Keep this in
@@ -377,6 +378,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
       ElseIf Konfigurieren Then
         Log_Verbindung.Konfigurieren_Ende()
       End If
+      erfolgreich = True
 
     Catch ex As Exception
       Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
@@ -384,9 +386,9 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
 
     WarteDialogSchließen()
     Cursor_Default()
-    ' This follows the Connect argument, also after Exit Try or an exception, not the receiver's
-    ' answer.
-    _Echtzeitkorrekturen_verbunden = Connect
+    ' This follows the Connect argument when all steps ran, False after Exit Try or an exception,
+    ' not the receiver's answer.
+    _Echtzeitkorrekturen_verbunden = Connect AndAlso erfolgreich
   End Sub
 
   ''' <summary>
@@ -449,7 +451,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
             Dim Fehlermeldung As String = Rückgabe_split(2)
             If Rückgabe_split(2).Contains(" ") Then
               Try
-                Fehlermeldung = Rückgabe_split(2).Substring(0, Rückgabe_split(2).IndexOf(" "))(0)
+                Fehlermeldung = Rückgabe_split(2).Substring(0, Rückgabe_split(2).IndexOf(" "))
               Catch ex As Exception
 
               End Try
