@@ -269,14 +269,14 @@ Public Class GNSS_Topcon_GRIL
 
             'Batterieabfrage
             If Unterstützt_Akkuabfrage Then
-                ' The dot is swapped for a comma before converting with the current culture. A
+                ' The value is converted with the invariant culture. A
                 ' reply value of "85" gives 0.85.
                 Dim Antwort As String = Schreibe_mit_Rückgabe("print,/par/pwr/charge/level", _Timeout)
                 If Antwort.StartsWith("RE") Then
                     Dim Status = getValue(Antwort)
                     If IsNumeric(Status) Then
                         _BatteryStatus_Prüfuhrzeit = Now
-                        _BatteryStatus1 = Convert.ToSingle(Status.Replace(".", ",")) / 100
+                        _BatteryStatus1 = Convert.ToSingle(Status, System.Globalization.CultureInfo.InvariantCulture) / 100
                     End If
                 End If
             End If
@@ -421,6 +421,7 @@ Public Class GNSS_Topcon_GRIL
             End If
 
         Catch ex As Exception
+            Connect = False
             Fehlerdialog(ex, "Fehler bei Antennenverbindung!")
 
 
@@ -429,17 +430,18 @@ Public Class GNSS_Topcon_GRIL
             Messagebox_mit_Standardbuttons_anzeigen("Verbindungsaufbau durch Benutzer abgebrochen.", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.None, MessageBoxDefaultButton.Button3)
             ' This runs a full disconnect, which calls VerbindungAufbauen(False, True) once more
             ' from inside this call.
+            Connect = False
             Antenne_trennen()
         End If
         WarteDialogSchließen()
         Cursor_Default()
-        ' Set even after an exception. Reflects Connect as possibly changed by Position_prüfen.
+        ' False after an exception or a cancel. Reflects Connect as possibly changed by Position_prüfen.
         _Echtzeitkorrekturen_verbunden = Connect
     End Sub
 
     ''' <summary>
     ''' Polls GGA until the latitude is neither empty nor "0". Without a position, the next poll
-    ''' follows at once, and each poll waits up to _Timeout for its reply.
+    ''' follows after a 1 s pause, and each poll waits up to _Timeout for its reply.
     ''' </summary>
     Protected Function Position_prüfen(ByRef Connect As Boolean) As Boolean
         Dim AktuellePositionVorhanden As Boolean = False
@@ -471,7 +473,6 @@ Public Class GNSS_Topcon_GRIL
                         sw.Start()
                     End If
                 End If
-            Else
                 Threading.Thread.Sleep(1000)
                 Application.DoEvents()
             End If
@@ -610,7 +611,7 @@ Public Class GNSS_Topcon_GRIL
 
     End Function
     ''' <summary>
-    ''' Same sum over raw bytes. This overload is used for correction frames.
+    ''' Same sum over raw bytes, always as two hex digits. Used for correction frames.
     ''' </summary>
     Private Shared Function Checksum8Bit(ByVal bytes As Byte()) As String
         Try
@@ -619,7 +620,7 @@ Public Class GNSS_Topcon_GRIL
                 Summe = Summe << 2 Or Summe >> 6 Xor bytes(i)
             Next
             Summe = Summe << 2 Or Summe >> 6
-            Return Hex(Summe)
+            Return Summe.ToString("X2")
         Catch ex As Exception
             Return String.Empty
         End Try
