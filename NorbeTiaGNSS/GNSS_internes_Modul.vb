@@ -308,6 +308,7 @@ Partial Public Class GNSS_internes_Modul
     ''' after the thread's current pass.
     ''' </summary>
     Private _lesen As Boolean = True
+    Private _LeseThread As Threading.Thread
     Private Sub AutoReceive(Status As Boolean)
         Try
             _lesen = Status
@@ -315,6 +316,7 @@ Partial Public Class GNSS_internes_Modul
                 ' A background thread does not keep the process alive when the application exits.
                 Dim ActionThread As New Threading.Thread(AddressOf AutoReceive2)
                 ActionThread.IsBackground = True
+                _LeseThread = ActionThread
                 ActionThread.Start()
             Else
                 ' Clearing the buffer keeps lines from the previous connection out of the next
@@ -339,12 +341,12 @@ Partial Public Class GNSS_internes_Modul
         '-- String zum Sammeln aller Empfangszeichen:
         Dim empfangene_String As String = ""
         '-- Schleifenindikator:
-        Do While _lesen = True
+        Do While _lesen = True AndAlso Threading.Thread.CurrentThread Is _LeseThread
             Try
                 '---Neue Daten abholen
                 empfangene_String += Lese()
                 '-- Bis keine neuen Daten mehr da sind, alles auswerten und entfernen:
-                If _lesen Then
+                If _lesen AndAlso Threading.Thread.CurrentThread Is _LeseThread Then
                     Dim Letzte_Nachricht As String = ""
                     Do Until Letzte_Nachricht = empfangene_String
                         Letzte_Nachricht = empfangene_String
@@ -443,13 +445,13 @@ Partial Public Class GNSS_internes_Modul
                     ' do nothing
                 Else
                     ' Everything up to the last valid sentence is dropped, including invalid
-                    ' pieces before it. Later pieces are joined without line breaks and kept for
+                    ' pieces before it. Later pieces are joined with line breaks and kept for
                     ' the next pass.
                     strNMEA = String.Empty
                     Try
                         If lngLastIndex <> teile.Length - 1 Then
                             For i As Integer = lngLastIndex + 1 To teile.Length - 1
-                                strNMEA = strNMEA & teile(i)
+                                strNMEA = strNMEA & If(i > lngLastIndex + 1, Environment.NewLine, String.Empty) & teile(i)
                             Next ' i
                         End If
                     Catch exb As Exception
