@@ -126,6 +126,7 @@ Public Class GNSS_externe_NMEA_Daten
     ''' </summary>
     Private Const MilliSecondsWait As Integer = 50
     Private _lesen As Boolean = True
+    Private _Lesethread As Threading.Thread
 
     Protected NonStandardNMEALines As New List(Of String)
 
@@ -221,6 +222,7 @@ Public Class GNSS_externe_NMEA_Daten
             _lesen = Status
             If Status Then
                 Dim myThread = New Threading.Thread(New ThreadStart(AddressOf AutoReceive2)) With {.IsBackground = True}
+                _Lesethread = myThread
                 myThread.Start()
             Else
                 System.Threading.Thread.Sleep(MilliSecondsWait * 2)
@@ -239,7 +241,7 @@ Public Class GNSS_externe_NMEA_Daten
 
         ' While reading, the loop sleeps 200 ms between reads, and 100 ms once _lesen has
         ' turned false.
-        Do While _lesen
+        Do While _lesen AndAlso Threading.Thread.CurrentThread Is _Lesethread
             Try
                 strData &= Lese()
 
@@ -333,14 +335,14 @@ Public Class GNSS_externe_NMEA_Daten
                 Next
             End SyncLock
 
-            ' The carried-over pieces are joined without line breaks.
+            ' The carried-over pieces are joined with line breaks.
             If ixCrLf <> -1 Then
                 strNMEA = String.Empty
 
                 Try
                     If ixCrLf <> strArr.Length - 1 Then
                         For i = ixCrLf + 1 To strArr.Length - 1
-                            strNMEA &= strArr(i)
+                            strNMEA &= If(i > ixCrLf + 1, Environment.NewLine, String.Empty) & strArr(i)
                         Next
                     End If
                 Catch ex As Exception
@@ -609,7 +611,8 @@ Public Class GNSS_Emlid_Reach_RS3
 
     ''' <summary>
     ''' With tilt measurement, each GGA line is rewritten from the ETC line with the same UTC
-    ''' time. The first GGA with no such ETC line yet stops delivery there. That line and all
+    ''' time. A GGA without an ETC line is passed on like one without valid tilt once a later GGA
+    ''' has been paired. Otherwise the first GGA with no such ETC line yet stops delivery there. That line and all
     ''' later ones stay buffered, so a later call can pair them once the ETC line has arrived.
     ''' </summary>
     Public Overrides Function Hole_NMEA_Daten() As List(Of String)
@@ -645,8 +648,20 @@ Public Class GNSS_Emlid_Reach_RS3
                                     _NmeaLines(i) = GNSS_Antenne_Basis.Schrägmesswerte_in_GGA_eintragen(_NmeaLines(i), Double.NaN, Double.NaN, _Datensatz.Daten_GGA.Höhe_über_bzw_unter_Meeresspiegel + _Datensatz.Daten_GGA.Geoidundulation - _Antennenhöhe)
                                 End If
                             Else
-                                letzterIndex = i - 1
-                                Exit For
+                                Dim später_gepaart As Boolean = False
+                                For j = i + 1 To _NmeaLines.Count - 1
+                                    Dim späterer As New GNSS_Datensatz(_NmeaLines(j), True)
+                                    If späterer.Art = GNSS_Datensatz.mögliche_Arten.GGA_GNSS_Positionsdaten AndAlso NonStandardNMEALines.Any(Function(x As String) x.Contains("ETC,") AndAlso x.Contains(späterer.Daten_GGA.UTC_Zeit)) Then
+                                        später_gepaart = True
+                                        Exit For
+                                    End If
+                                Next
+                                If später_gepaart Then
+                                    _NmeaLines(i) = GNSS_Antenne_Basis.Schrägmesswerte_in_GGA_eintragen(_NmeaLines(i), Double.NaN, Double.NaN, _Datensatz.Daten_GGA.Höhe_über_bzw_unter_Meeresspiegel + _Datensatz.Daten_GGA.Geoidundulation - _Antennenhöhe)
+                                Else
+                                    letzterIndex = i - 1
+                                    Exit For
+                                End If
                             End If
 
                         End If
