@@ -61,6 +61,8 @@ Public NotInheritable Class Schnittstelle_Bluetooth
             ' is read again.
             If ist_verbunden() Then
                 Schließen()
+            ElseIf _BluetoothClient IsNot Nothing Then
+                _BluetoothClient.Close()
             End If
         Catch ex As Exception
         End Try
@@ -397,7 +399,8 @@ Public NotInheritable Class Schnittstelle_Bluetooth
                     Do
                         Einlesen = .ReadByte
                         If Einlesen < 0 Then
-                            'Noch keine Daten vorhanden, daher nur durchlaufen lassen!
+                            'Ende des Datenstroms: Die Gegenstelle hat die Verbindung beendet!
+                            Throw New System.IO.EndOfStreamException("Verbindung vor dem Endzeichen beendet.")
                         Else
                             Daten_Puffer(i) = Einlesen
                             i = i + 1
