@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Globalization
 Imports NorbeTia.Basis
 Imports NorbeTia.Tachymeter.Parameter
 
@@ -77,7 +78,7 @@ Public MustInherit Class Alrinor_Basis
                                 aktivesGewähltesPrisma.ID = Prismentyp
 
                                 If IsNumeric(aktivesGewähltesPrisma.Bezeichnung) = True Then
-                                    aktivesGewähltesPrisma.Bezeichnung = Basis.Funktionen.Runden(Convert.ToDouble(aktivesGewähltesPrisma.Bezeichnung.Replace(".", ",")), 4)
+                                    aktivesGewähltesPrisma.Bezeichnung = Basis.Funktionen.Runden(Convert.ToDouble(aktivesGewähltesPrisma.Bezeichnung, CultureInfo.InvariantCulture), 4)
                                 End If
 
                                 ' A prism whose translated constant is empty is left out,
@@ -136,9 +137,8 @@ Public MustInherit Class Alrinor_Basis
                         Dim tokens As String() = sEmpfang.Split(","c)
                         '1151,0,,Additionskonstante, Prismenbez. Name, Typ
                         If tokens.Length = 6 AndAlso IsNumeric(tokens(3)) = True Then
-                            ' The same comma-for-dot swap as in GetPrismDef, so the same
-                            ' culture dependence applies.
-                            Return Convert.ToDouble(tokens(3).Replace(".", ","))
+                            ' Parsed with the invariant culture, as in GetPrismDef.
+                            Return Convert.ToDouble(tokens(3), CultureInfo.InvariantCulture)
                         End If
                     End If
                 End If
@@ -296,9 +296,9 @@ Public MustInherit Class Alrinor_Basis
                     If tokens.Length = 4 Then
                         'Folgende Dinge sind möglich: 1151,0,,+1.999999e-006<CR><LF> oder einfach nur 1151,0,,+2.000000e-006
                         If tokens(3).Contains(Environment.NewLine) Then
-                            Skalierfaktor = Convert.ToDouble(tokens(3).Split(Environment.NewLine)(0).Replace(".", ","))
+                            Skalierfaktor = Convert.ToDouble(tokens(3).Split(Environment.NewLine)(0), CultureInfo.InvariantCulture)
                         Else
-                            Skalierfaktor = Convert.ToDouble(tokens(3).Replace(".", ","))
+                            Skalierfaktor = Convert.ToDouble(tokens(3), CultureInfo.InvariantCulture)
                         End If
                     End If
                 End If
