@@ -114,7 +114,7 @@ Public MustInherit Class Alrinor_TPS_1100_kompatibel
                                     ' usable index this read is skipped and the read below
                                     ' takes the SET/161 reply, so each reply is read once.
                                     Erfolg = SchnittstellenManager_empfange_Daten(Passwort_Antwort, 10, _Timeout_ms)
-                                    Erfolg = SchnittstellenManager_sende_Daten("SET/130/" & iMeßprogrammindex_Standard.ToString & vbCrLf, 5000)
+                                    If Erfolg Then Erfolg = SchnittstellenManager_sende_Daten("SET/130/" & iMeßprogrammindex_Standard.ToString & vbCrLf, 5000)
                                 End If
                             End If
                         Catch ex As Exception
@@ -241,8 +241,8 @@ Public MustInherit Class Alrinor_TPS_1100_kompatibel
             ' are radians.
             If werte.Length > 8 Then
                 If Not werte(2) = "0:0" Then Return False
-                CrossIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(7).Replace(".", ",")))
-                LengthIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(8).Replace(".", ",")))
+                CrossIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(7), System.Globalization.CultureInfo.InvariantCulture))
+                LengthIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(8), System.Globalization.CultureInfo.InvariantCulture))
             Else
                 Return False
             End If
