@@ -351,11 +351,11 @@ Public MustInherit Class Brimeto_TPSDK_Tachymeter
                 Dim ausgewähltesPrisma As Parameter.Prisma_aus_XML = gewähltes_Prisma()
                 If ausgewähltesPrisma IsNot Nothing Then
                     If IsNumeric(ausgewähltesPrisma.Additionskonstante) Then
-                        ' IsNumeric checked the raw string. The dot is replaced by a comma
-                        ' before CDbl, so the text is read with the current culture's
-                        ' separator. Example: "-0.0344" becomes "-0,0344", which gives -0.0344
-                        ' under a comma-decimal culture.
-                        Dim AK As Double = CDbl(ausgewähltesPrisma.Additionskonstante.Replace(".", ","))
+                        ' IsNumeric checked the raw string. A comma is replaced by a dot and
+                        ' the text is read with the invariant culture, so the result does not
+                        ' depend on the current culture. Example: "-0,0344" and "-0.0344" both
+                        ' give -0.0344.
+                        Dim AK As Double = Double.Parse(ausgewähltesPrisma.Additionskonstante.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                         Strecke_gemessen += AK
                         Tachymeter_letzte_Messung_Prismenkonstante = AK
                         Tachymeter_letzte_Messung_Prismenname = ausgewähltesPrisma.Bezeichnung
@@ -1480,7 +1480,8 @@ Public MustInherit Class Brimeto_TPSDK_Tachymeter
 
         If Not SensorInterface_Measurement Is Nothing Then
             Try
-                If SensorInterface_Measurement.MeasurementState = Observations.MeasurementState.Complete OrElse
+                If SensorInterface_Measurement.MeasurementState = Observations.MeasurementState.Measuring OrElse
+                   SensorInterface_Measurement.MeasurementState = Observations.MeasurementState.Active OrElse
                    _Messung_läuft Then
 
                     SensorInterface_Measurement.CancelMeasure()
