@@ -404,7 +404,7 @@ Public MustInherit Class Dortator_DX_kompatibel
             If SchnittstellenManager_sende_Daten("Ee" & vbCr & vbLf, 5000) Then
                 If SchnittstellenManager_empfange_Daten(antwort, 10, 2500) Then
                     Dim antworten As String() = antwort.Split(","c)
-                    If antworten.Length >= 7 Then
+                    If antworten.Length >= 8 Then
                         CrossIncline = Convert.ToDouble(antworten(7).Replace(".", ","))
                         LengthIncline = Convert.ToDouble(antworten(6).Replace(".", ","))
                         ' The instrument's tilt signs are inverted for the caller.
@@ -431,6 +431,7 @@ Public MustInherit Class Dortator_DX_kompatibel
     ''' </summary>
     Private _Trackingmodus_deaktiviert As Boolean = False
     Private _Trackingmodus_aktiv As Boolean = False
+    Private _Trackingmodus_Thread As Threading.Thread
 
     Protected Overridable Sub Infrarotmessung_Prisma_einstellen()
         Try
@@ -499,7 +500,7 @@ Public MustInherit Class Dortator_DX_kompatibel
                 Dim AltAutomatischEinloggen As Boolean = automatisch_Einloggen
                 automatisch_Einloggen = True : Prismensuche(ePrismensucheModus.Standard) : automatisch_Einloggen = AltAutomatischEinloggen
                 ' Bei Fehlschlagen das Tracking nicht starten
-                If Not Lockstatus() Then Return False
+                If Not Lockstatus() Then WarteDialogSchließen() : Return False
             End If
 
             ' Tracking einschalten 
@@ -519,7 +520,7 @@ Public MustInherit Class Dortator_DX_kompatibel
             ' Must be set before the thread starts, because the loop runs only while this flag is
             ' True.
             _Trackingmodus_aktiv = True
-            Dim t As New Threading.Thread(AddressOf Trackingmodus) : t.IsBackground = True : t.Start()
+            Dim t As New Threading.Thread(AddressOf Trackingmodus) : t.IsBackground = True : _Trackingmodus_Thread = t : t.Start()
             Dim sw As New Stopwatch : sw.Start()
             ' Waits up to 30 s, pumping the UI, for the background loop's first nonzero distance.
             ' It exits early if _Trackingmodus_aktiv is cleared.
@@ -527,9 +528,10 @@ Public MustInherit Class Dortator_DX_kompatibel
                 Application.DoEvents() : Threading.Thread.Sleep(50)
                 If sw.ElapsedMilliseconds > 30000 OrElse Not _Trackingmodus_aktiv Then Exit While
             End While : sw.Stop()
-            If _Trackingmodus_S = 0 Then Trackingmodus_deaktivieren()
+            If _Trackingmodus_S = 0 Then Trackingmodus_ausschalten()
             Return _Trackingmodus_S <> 0
         Catch ex As Exception
+            WarteDialogSchließen()
             Fehlerdialog(ex, "Fehler bei der Verbindung oder im DORTATOR-Datensatz!")
             Return False
         End Try
@@ -537,8 +539,14 @@ Public MustInherit Class Dortator_DX_kompatibel
     Public Overrides Function Trackingmodus_ausschalten() As Boolean
         ' Warten, bis das Tracking komplett gestoppt wurde
         If Not _Trackingmodus_aktiv Then Return True
-        ' Only clears the flag. The 1 s pause gives the loop time to notice it.
-        _Trackingmodus_aktiv = False : Threading.Thread.Sleep(1000)
+        ' Clears the flag and waits until the loop has ended and its cleanup has run. The UI is
+        ' pumped meanwhile, since the loop's status messages Invoke it; at most 40 s, as its
+        ' receive alone may wait 30 s.
+        _Trackingmodus_aktiv = False
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        While _Trackingmodus_Thread IsNot Nothing AndAlso Not _Trackingmodus_Thread.Join(50) AndAlso sw.ElapsedMilliseconds < 40000
+            Application.DoEvents()
+        End While
         _Trackingmodus_S = 0 : _Trackingmodus_R = 0 : _Trackingmodus_Z = 0 : _Trackingmodus_deaktiviert = False
         Return True
     End Function
@@ -682,7 +690,7 @@ Public MustInherit Class Dortator_DX_kompatibel
                     ' become commas for CDbl.
                     DatenErhalten = DatenErhalten.Replace("Di", "").Trim
                     Dim Datensatz() As String = Split(DatenErhalten, ",")
-                    If Datensatz.Length >= 3 Then
+                    If Datensatz.Length >= 4 Then
                         Temperatur = CDbl(Datensatz(0).Replace(".", ","))
                         Luftdruck = CDbl(Datensatz(1).Replace(".", ","))
                         PPM = CDbl(Datensatz(3).Replace(".", ","))
