@@ -123,9 +123,9 @@ Public Class Dortator_IX_Robotik
         If objPrisma IsNot Nothing AndAlso IsNumeric(objPrisma.Additionskonstante) Then
             Try
                 ' The constant is in metres and is sent in millimetres with a dot, e.g.
-                ' "-0.0344" becomes -34.4 and then "-34.4". Dots are turned into commas before
-                ' CDbl, so parsing relies on a culture with a comma decimal separator.
-                sKorrekte_Zielkonstante = (CDbl(objPrisma.Additionskonstante.Replace(".", ",")) * 1000).ToString.Replace(",", ".")
+                ' "-0.0344" becomes -34.4 and then "-34.4". Commas are turned into dots and the
+                ' value is parsed and formatted independently of the current culture.
+                sKorrekte_Zielkonstante = (Double.Parse(objPrisma.Additionskonstante.Replace(",", "."), Globalization.CultureInfo.InvariantCulture) * 1000).ToString(Globalization.CultureInfo.InvariantCulture).Replace(",", ".")
             Catch ex As Exception
 
             End Try
