@@ -50,27 +50,28 @@ Public MustInherit Class Dortator_Set_ABCF
         ' the chosen mode follow.
         If Messmodus > 0 And _Tachymetertyp = eTachymetertypen.Dortator_Set_C Then
             bit_result = SchnittstellenManager_sende_Daten("Xf" & vbCr & vbLf, 5000) 'Experten-Modus Reflektorloss aktivieren
-            bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+            If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
             TastInk(0.1)
 
             If Messmodus = Parameter.Messmodus.IR_Standard_I Then
-                bit_result = SchnittstellenManager_sende_Daten("Xa" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
-                bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+                If bit_result Then bit_result = SchnittstellenManager_sende_Daten("Xa" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
+                If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
 
-                bit_result = SchnittstellenManager_sende_Daten("/C 0" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
-                bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+                If bit_result Then bit_result = SchnittstellenManager_sende_Daten("/C 0" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
+                If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
             ElseIf Messmodus = Parameter.Messmodus.Winkel_W Then
-                bit_result = SchnittstellenManager_sende_Daten("Xg" & vbCr & vbLf, 5000) 'Experten-Modus Reflektorloss aktivieren
-                bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+                If bit_result Then bit_result = SchnittstellenManager_sende_Daten("Xg" & vbCr & vbLf, 5000) 'Experten-Modus Reflektorloss aktivieren
+                If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
             ElseIf Messmodus = Parameter.Messmodus.RL_Standard_R Then
-                bit_result = SchnittstellenManager_sende_Daten("Xa" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
-                bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+                If bit_result Then bit_result = SchnittstellenManager_sende_Daten("Xa" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
+                If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
 
-                bit_result = SchnittstellenManager_sende_Daten("/C 2" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
-                bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
+                If bit_result Then bit_result = SchnittstellenManager_sende_Daten("/C 2" & vbCr & vbLf, 5000) 'Experten-Modus Standard aktivieren
+                If bit_result Then bit_result = SchnittstellenManager_empfange_Daten(sAntwort, , _Timeout_ms)
             End If
 
             TastInk(0.1)
+            If Not bit_result Then Return False
         End If
 
         If Messmodus = Parameter.Messmodus.Winkel_W Then
@@ -81,7 +82,7 @@ Public MustInherit Class Dortator_Set_ABCF
             ' Any "E" in the reply means an error and returns False without a message. Angles
             ' are seven digits divided by 10000: zenith at chars 9-15, direction at 17-23,
             ' e.g. "0912345" gives 91.2345.
-            If InStr(sAntwort, "E") = 0 Then
+            If bit_result AndAlso Not String.IsNullOrEmpty(sAntwort) AndAlso InStr(sAntwort, "E") = 0 Then
                 dStrecke = 0
                 dRichtung = Val(Mid(sAntwort, 17, 7)) / 10000
                 dZenit = Val(Mid(sAntwort, 9, 7)) / 10000
