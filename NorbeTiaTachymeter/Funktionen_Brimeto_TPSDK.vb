@@ -161,7 +161,7 @@ Public Class Funktionen_Brimeto_TPSDK
                             count += 1
                         Next
                     End If
-                    _Batteriestatus = CSng(summ / count / 100) 'Nur mit CSng wird richtig gerundet
+                    _Batteriestatus = If(count > 0, CSng(summ / count / 100), -1) 'Nur mit CSng wird richtig gerundet
                     If _Batteriestatus > 0 Then Exit Do
                     If tempStopWatch.Elapsed.TotalSeconds > 10 Then Exit Do
                 Loop
