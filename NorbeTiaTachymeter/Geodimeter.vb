@@ -88,7 +88,8 @@ Public Class Geodimeter
         End Select
 
         ' Repeats RGD until parsing of one reply ends or an exchange fails. In the IR modes, a
-        ' reply whose distance is 0 is polled again.
+        ' reply whose distance is 0 is polled again until _Timeout_ms has passed.
+        Dim swAbfrage As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
         Do
             bReturn = SchnittstellenManager_sende_Daten("RGD" & vbCrLf, 5000)
             sEmpfang_lang = Space(80)
@@ -139,6 +140,7 @@ Public Class Geodimeter
             End If
             If (bMessung_mit_Streckenmessung = True) AndAlso (bTimeout_aufgetreten = True) Then
                 If dStrecke = 0.0# Then bTimeout_aufgetreten = False
+                If (dStrecke = 0.0#) AndAlso (swAbfrage.ElapsedMilliseconds > _Timeout_ms) Then bDistanz_verfügbar = True
             Else
                 ' Without distance measurement, the distance is always reset to 0.
                 dStrecke = 0#
