@@ -100,10 +100,13 @@ Public Class Alrinor_TPS_1200
             If p Then p = SchnittstellenManager_empfange_Daten(Anwort, 10, _Timeout_ms)
             If p Then
                 GeoComFehlercode = Alrinor.RC_bilden(Anwort)
+                If GeoComFehlercode <> 0 Then p = False
             Else
+                GeoComFehlercode = -1
+            End If
+            If Not p Then
                 Messagebox_mit_Standardbuttons_anzeigen("GEOCOM-Fehler!" & Environment.NewLine & Environment.NewLine & "BAP_SetMeasPrg",
                                                         MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, MessageBoxDefaultButton.Button3)
-                GeoComFehlercode = -1
             End If
         End If
 
@@ -114,8 +117,8 @@ Public Class Alrinor_TPS_1200
 
             ' RL_Standard_R clears the recorded prism, Winkel_W keeps the previous values,
             ' other modes copy the selected prism; with none selected the previous values also
-            ' stay. The constant parses with the current culture after the period becomes a
-            ' comma.
+            ' stay. The constant parses culture-independently after a comma becomes a
+            ' period.
             Select Case Messmodus
                 Case Parameter.Messmodus.Winkel_W
                 Case Parameter.Messmodus.RL_Standard_R
@@ -125,7 +128,7 @@ Public Class Alrinor_TPS_1200
                     Dim Prisma As Parameter.Prisma_aus_XML = gewähltes_Prisma()
                     If Prisma IsNot Nothing Then
                         Globale_Objekte.Tachymeter_letzte_Messung_Prismenname = Prisma.Bezeichnung
-                        Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante = Convert.ToDouble(Prisma.Additionskonstante.Replace(".", ","))
+                        Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante = Convert.ToDouble(Prisma.Additionskonstante.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                     End If
             End Select
             Globale_Objekte.Tachymeter_letzte_Messung_PPM = PPM()
@@ -333,10 +336,10 @@ Public Class Alrinor_TPS_1200
             Dim werte() As String = Anwort.Split(CChar(","))
             If werte.Length > 8 Then
                 ' The third comma field must read "0:0"; fields 7 and 8 are radians parsed
-                ' with the current culture.
+                ' culture-independently.
                 If Not werte(2) = "0:0" Then Return False
-                CrossIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(7).Replace(".", ",")))
-                LengthIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(8).Replace(".", ",")))
+                CrossIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(7), System.Globalization.CultureInfo.InvariantCulture))
+                LengthIncline = Bogenmaß_zu_Gradmaß(Convert.ToDouble(werte(8), System.Globalization.CultureInfo.InvariantCulture))
             Else
                 Return False
             End If
