@@ -126,7 +126,7 @@ Public Class TOPCON_GPT9000
                         dZenit = Val(Mid(antwort, 2, 7)) / 10000
                     End If
 
-                    Return True
+                    Return bit_result
 
                 Case Parameter.Messmodus.IR_Standard_F
 
