@@ -27,6 +27,7 @@ Public Class TOPCON_PS
     Private _Trackingmodus_R As Double = 0
     Private _Trackingmodus_Z As Double = 0
     Private _Trackingmodus_aktiv As Boolean = False
+    Private _thdTrackingmodus As System.Threading.Thread
 
 
     Public Sub New()
@@ -182,7 +183,7 @@ Public Class TOPCON_PS
 
                                 Globale_Objekte.Tachymeter_letzte_Messung_Prismenname = gewähltes_Prisma.Bezeichnung
                                 Try
-                                    Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante = CDbl(add)
+                                    Globale_Objekte.Tachymeter_letzte_Messung_Prismenkonstante = CDbl(add.Replace(".", ","))
                                 Catch ex As Exception : End Try
 
                             Catch ex As System.Exception
@@ -547,6 +548,7 @@ fehler:
             Dim thdTrackingmodus As New System.Threading.Thread(AddressOf Trackingmodus)
             thdTrackingmodus.IsBackground = True
             thdTrackingmodus.Start()
+            _thdTrackingmodus = thdTrackingmodus
 
             Dim watchTimeoutMessung As New Stopwatch : watchTimeoutMessung.Start()
             ' A distance of 0 counts as "no reading yet"; waits at most 5 s for the first reading
@@ -568,8 +570,13 @@ fehler:
     Public Overrides Function Trackingmodus_ausschalten() As Boolean
         If _Trackingmodus_aktiv Then
             _Trackingmodus_aktiv = False
-            ' Gives the tracking thread time to see the flag before the values are zeroed.
-            System.Threading.Thread.Sleep(250)
+            ' Waits up to 7 s for the tracking thread to send its stop frame and end before the
+            ' values are zeroed. Messages keep running meanwhile: on Bluetooth and radio the
+            ' thread's sends and reads show status texts through the UI thread.
+            Dim watchEnde As Stopwatch = Stopwatch.StartNew()
+            Do Until _thdTrackingmodus Is Nothing OrElse _thdTrackingmodus.Join(50) OrElse watchEnde.ElapsedMilliseconds > 7000
+                Application.DoEvents()
+            Loop
 
             _Trackingmodus_S = 0
             _Trackingmodus_R = 0
@@ -606,7 +613,7 @@ fehler:
                         Richtung = Val(Mid(empfang_final, 21, 9)) / 100000
 
                         ' Checked again because the loop can still be inside a 500 ms read when
-                        ' Trackingmodus_ausschalten clears the values; a reading that comes in
+                        ' Trackingmodus_ausschalten clears the flag; a reading that comes in
                         ' after switching off is not stored.
                         If _Trackingmodus_aktiv Then
                             _Trackingmodus_S = Strecke
@@ -620,6 +627,8 @@ fehler:
                 End Try
 
             End While
+        Else
+            _Trackingmodus_aktiv = False
         End If
 
         ' Sent without STX framing after the loop ends, also when C66 was never acknowledged.
@@ -730,7 +739,7 @@ fehler:
             If SchnittstellenManager_sende_Daten(TOPCON.Generiere_Befehl("T31"), 5000) Then
                 Return auf_Prisma_einloggen()
             Else
-                Return 0
+                Return -1
             End If
         Else
             ' Only sets the flag; a running auf_Prisma_einloggen then sends T30 and returns -2.
