@@ -119,14 +119,18 @@ Public Class Topcon_CTS_GTS
                     End If
 
                     'zwischenantwort
-                    If _Tachymetertyp = eTachymetertypen.TOPCON_GTS_3B Then
+                    If bit_result AndAlso _Tachymetertyp = eTachymetertypen.TOPCON_GTS_3B Then
                         bit_result = SchnittstellenManager_empfange_Daten(antwort, zeilenlänge_Antwort, _Timeout_ms)
                     End If
 
-                    bit_result = SchnittstellenManager_empfange_Daten(meldung, zeilenlänge_Antwort, _Timeout_ms)
+                    If bit_result Then
+                        bit_result = SchnittstellenManager_empfange_Daten(meldung, zeilenlänge_Antwort, _Timeout_ms)
+                    End If
 
-                    bit_result = SchnittstellenManager_sende_Daten(Chr(6) & "006" & cr, 5000)
-                    If _Tachymetertyp = eTachymetertypen.TOPCON_GTS_3B Then
+                    If bit_result Then
+                        bit_result = SchnittstellenManager_sende_Daten(Chr(6) & "006" & cr, 5000)
+                    End If
+                    If bit_result AndAlso _Tachymetertyp = eTachymetertypen.TOPCON_GTS_3B Then
                         'zwischenantwort
                         bit_result = SchnittstellenManager_empfange_Daten(antwort, zeilenlänge_Antwort, _Timeout_ms)
                     End If
@@ -134,8 +138,8 @@ Public Class Topcon_CTS_GTS
                     dStrecke = 0
                     dRichtung = 0
                     dZenit = 0
-                    ' Same field layout as the GPT9000 reply. A failed final step returns
-                    ' False and leaves all values at 0.
+                    ' Same field layout as the GPT9000 reply. A failed step returns False
+                    ' and leaves all values at 0.
                     If bit_result Then
                         If Left(meldung, 1) = "?" Then
                             dStrecke = Val(Mid(meldung, 2, 9)) / 1000
@@ -192,6 +196,10 @@ Public Class Topcon_CTS_GTS
                     Return False
 
             End Select
+
+            If Not bit_result Then
+                Return False
+            End If
         Loop
     End Function
 
