@@ -269,6 +269,8 @@ Public Class Topcon_GPT9000_mit_RC
                                 End If
                                 nMD = 1
                             End If
+                        Else
+                            nMD = 0
                         End If
                     End If
                 ElseIf MesMod = 3 Then
@@ -337,7 +339,7 @@ Public Class Topcon_GPT9000_mit_RC
                     ' Richtung and Zenit stay intact.
                     nested = t_Topcon_GTS_GPT_mit_RC(0, 30, MesMod, "", 0, 0, dLI, dBS, "", "") ' last instrument point values
 
-                    If nested <> res Then
+                    If nested > 0 Then
 
                         ' The move is sent as a difference from the current position, with
                         ' opposite sign conventions for the two angles. For example, a target Hz
