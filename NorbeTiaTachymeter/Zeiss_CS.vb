@@ -2,6 +2,7 @@ Imports NorbeTia.Basis
 Imports NorbeTia.Schnittstellen
 Imports Brimeto.Brasatec.DriverManagement.Windows
 Imports System.IO.Ports
+Imports System.Globalization
 Imports System.Windows.Forms
 ''' <summary>
 ''' Driver for the Zeiss CS series on a 9600 baud, 8N1 line. Turning to a point is not supported, so
@@ -43,10 +44,11 @@ Public Class Zeiss_CS
             ' The measurement is triggered on the instrument. This first reply is read into
             ' strRück and not used. Only the reply that follows "B" is parsed.
             bOK = SchnittstellenManager_empfange_Daten(strRück, 10, _Timeout_ms)
-            bOK = SchnittstellenManager_sende_Daten("B" & Chr(13) & Chr(10), 5000)
-            bOK = SchnittstellenManager_empfange_Daten(strempf, 10, _Timeout_ms)
-            bOK = SchnittstellenManager_sende_Daten("Z" & Chr(13) & Chr(10), 5000)
+            bOK = SchnittstellenManager_sende_Daten("B" & Chr(13) & Chr(10), 5000) AndAlso bOK
+            bOK = SchnittstellenManager_empfange_Daten(strempf, 10, _Timeout_ms) AndAlso bOK
+            bOK = SchnittstellenManager_sende_Daten("Z" & Chr(13) & Chr(10), 5000) AndAlso bOK
         Catch ex As Exception
+            bOK = False
             Funktionen.Fehlerdialog(ex, "Fehler bei der Messung!")
         End Try
 
@@ -61,19 +63,19 @@ Public Class Zeiss_CS
             ' The columns are fixed and Mid counts from 1. A short reply gives an empty Mid, so
             ' the field counts as missing.
             If Mid(strempf, 37, 1) = "D" Then 'we have a distance measurement
-                ' Convert.ToDecimal uses the current culture, so the point is swapped for a comma,
-                ' e.g. "123.4560" becomes "123,4560".
-                dStrecke = Convert.ToDecimal(Mid(strempf, 39, 12).Replace(".", ","))
+                ' Convert.ToDecimal is given the invariant culture, so the point is read as the
+                ' decimal sign, e.g. "123.4560".
+                dStrecke = Convert.ToDecimal(Mid(strempf, 39, 12), CultureInfo.InvariantCulture)
                 enInh += 1
             End If
 
             If Mid(strempf, 52, 2) = "Hz" Then 'we have a hz measurement
-                dRichtung = Convert.ToDecimal(Mid(strempf, 54, 13).Replace(".", ","))
+                dRichtung = Convert.ToDecimal(Mid(strempf, 54, 13), CultureInfo.InvariantCulture)
                 enInh += 2
             End If
 
             If Mid(strempf, 68, 1) = "V" Then 'we have a zenith angle measurement
-                dZenit = Convert.ToDecimal(Mid(strempf, 70, 9).Replace(".", ","))
+                dZenit = Convert.ToDecimal(Mid(strempf, 70, 9), CultureInfo.InvariantCulture)
                 enInh += 4
             End If
 
