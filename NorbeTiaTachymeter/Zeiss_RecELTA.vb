@@ -65,7 +65,7 @@ Public Class Zeiss_RecELTA
 
         ' Replies that do not start with "A" are skipped.
         Do
-            SchnittstellenManager_empfange_Daten(strempf, 10, _Timeout_ms)
+            If Not SchnittstellenManager_empfange_Daten(strempf, 10, _Timeout_ms) Then Return False
         Loop Until Left(strempf, 1) = "A"
 
         SchnittstellenManager_sende_Daten("B" & Chr(13) & Chr(10), 5000)
