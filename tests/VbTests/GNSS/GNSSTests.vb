@@ -311,6 +311,15 @@ Namespace GNSSTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub GRIL_Korrekturrahmen_Prüfsumme_unter_0x10_mit_zwei_Hexziffern()
+            ' Frame ">>" + length + "c" + data + checksum: the length (data + 3) counts "c" and a
+            ' checksum of two hex digits. ">>006c" with D3 00 20 sums to 0x06.
+            Dim Prüfsumme = GetType(GNSS_Topcon_GRIL).GetMethod("Checksum8Bit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(Byte())}, Nothing)
+            Dim Rahmen As New List(Of Byte)(Encoding.ASCII.GetBytes(">>006c")) From {&HD3, &H0, &H20}
+            Assert.Equal("06", Prüfsumme.Invoke(Nothing, {Rahmen.ToArray()}))
+        End Sub
+
     End Class
 
 End Namespace
