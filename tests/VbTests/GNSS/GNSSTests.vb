@@ -320,6 +320,14 @@ Namespace GNSSTests
             Assert.Equal("06", Prüfsumme.Invoke(Nothing, {Rahmen.ToArray()}))
         End Sub
 
+        <Fact>
+        Public Sub Stonex_S9_Korrekturdaten_nach_gescheitertem_Verbindungsaufbau_getrennt()
+            ' The receiver's port is closed, so the first command of the setup fails.
+            Dim Antenne As New GNSS_Stonex_S9
+            Antenne.Echtzeitkorrekturen_verbinden()
+            Assert.False(Antenne.Echtzeitkorrekturen_verbunden)
+        End Sub
+
     End Class
 
 End Namespace
