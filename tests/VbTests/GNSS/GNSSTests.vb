@@ -328,6 +328,28 @@ Namespace GNSSTests
             Assert.False(Antenne.Echtzeitkorrekturen_verbunden)
         End Sub
 
+        ' Runs the reader's parsing as its loop does: GetNmeaString until the text stops changing.
+        Private Shared Function Auswerten(Antenne As GNSS_Antenne_Basis, Text As String) As String
+            Dim Methode = Antenne.GetType().GetMethod("GetNmeaString", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim Vorher As String
+            Do
+                Vorher = Text
+                Text = CStr(Methode.Invoke(Antenne, {Text}))
+            Loop Until Text = Vorher
+            Return Text
+        End Function
+
+        <Fact>
+        Public Sub NMEA_Satz_nach_zu_kurzer_Zeile_bleibt_ganz()
+            ' A short sentence after the last complete one, and the next GGA split across two reads.
+            Dim NL As String = Environment.NewLine
+            For Each Antenne As GNSS_Antenne_Basis In New GNSS_Antenne_Basis() {New GNSS_internes_Modul, New GNSS_externe_NMEA_Daten}
+                Dim Rest As String = Auswerten(Antenne, GGA & NL & "$GPTXT,01" & NL & GGA.Substring(0, 30))
+                Auswerten(Antenne, Rest & GGA.Substring(30) & NL)
+                Assert.Equal({GGA, GGA}, Antenne.Hole_NMEA_Daten())
+            Next
+        End Sub
+
     End Class
 
 End Namespace
