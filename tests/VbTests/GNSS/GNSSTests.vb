@@ -350,6 +350,24 @@ Namespace GNSSTests
             Next
         End Sub
 
+        ' Feeds buffered position lines and ETC tilt lines as the reader would.
+        Private Class Emlid_RS3_mit_Puffer
+            Inherits GNSS_Emlid_Reach_RS3_mit_Schrägmessung
+            Public Sub Einspeisen(Zeilen As String(), ETC As String())
+                _NmeaLines.AddRange(Zeilen)
+                NonStandardNMEALines.AddRange(ETC)
+            End Sub
+        End Class
+
+        <Fact>
+        Public Sub Schrägmessung_ohne_ETC_Zeile_hält_spätere_Positionen_nicht_auf()
+            ' The tilt line of the first GGA never came; the second GGA has its own.
+            Dim GGA2 As String = GGA.Replace("101530.00", "101531.00").Replace("*7A", "*7B")
+            Dim Antenne As New Emlid_RS3_mit_Puffer
+            Antenne.Einspeisen({GGA, GGA2}, {"$GNETC,101531.00,10,0,0,0,0*73"})
+            Assert.Equal({"101530.00", "101531.00"}, Antenne.Hole_NMEA_Daten().Select(Function(z) z.Split(","c)(1)))
+        End Sub
+
     End Class
 
 End Namespace
