@@ -127,6 +127,23 @@ Namespace TachymeterTests
         End Sub
 
         <Fact>
+        Public Sub GeoCOM_Messprogramm_abgelehnt()
+            ' A reflectorless measurement on an instrument that refuses that measuring program (return
+            ' code 2): no distance is measured with the previous program, Messen fails and says why.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"%R1Q,17019:3", "%R1P,0,0:2"},
+                {"%R1Q,2151:", "%R1P,0,0:0,+2.000000e-006"},
+                {"%R1Q,17017:2", "%R1P,0,0:0,1.2345678,1.5,123.4567,0,0"}}
+            Using Gegenstelle As New GeoCOM_Gegenstelle(Antworten)
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
+                Dim R, S, Z As Double
+                Assert.False(Treiber.Messen(Parameter.Messmodus.RL_Standard_R, R, S, Z))
+                Assert.DoesNotContain("%R1Q,17017:2", Gegenstelle.Anfragen)
+                Assert.Single(_Meldungen, Function(m) m.EndsWith("BAP_SetMeasPrg"))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub GeoCOM_ohne_Antwort()
             ' The instrument takes the connection but never answers: PPM gives up after its 5 s and
             ' reports 0, and the driver's receive status turns False.
