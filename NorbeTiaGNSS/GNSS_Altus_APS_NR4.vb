@@ -223,7 +223,7 @@ Partial Public Class GNSS_Altus_APS_NR4
                     If LetzteNMEAZeile <> str.Length - 1 Then
 
                         For i As Integer = LetzteNMEAZeile + 1 To str.Length - 1
-                            strNMEA &= str(i)
+                            strNMEA &= If(i > LetzteNMEAZeile + 1, Environment.NewLine, String.Empty) & str(i)
                         Next
                     End If
                 Catch ex As Exception

@@ -1137,7 +1137,7 @@ Retry:
 
                                 For i As Integer = lEndPos + 1 To strSplit.Length - 1
 
-                                    strNMEA &= strSplit(i)
+                                    strNMEA &= If(i > lEndPos + 1, Environment.NewLine, String.Empty) & strSplit(i)
 
                                 Next
 

@@ -375,13 +375,13 @@ Ende:
             Next
             ' When nothing is accepted, the text from "$" onward is returned unchanged, so the
             ' caller's loop ends. Otherwise only the parts after the last accepted line remain,
-            ' joined without line breaks.
+            ' joined with line breaks.
             If letzten_teil_verwendet <> -1 Then
                 strNMEA = String.Empty
                 Try
                     If letzten_teil_verwendet <> teile.Length - 1 Then
                         For i As Integer = letzten_teil_verwendet + 1 To teile.Length - 1
-                            strNMEA = strNMEA & teile(i)
+                            strNMEA = strNMEA & If(i > letzten_teil_verwendet + 1, Environment.NewLine, String.Empty) & teile(i)
                         Next
                     End If
                 Catch ex As Exception
