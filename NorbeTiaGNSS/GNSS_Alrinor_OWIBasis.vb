@@ -39,6 +39,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
     Protected _Koordinatenqualität_2D As Double = 0.0
 
     Protected lesen As Boolean = True
+    Private _LeseThread As Thread
     Private _StartStop_NMEA_Port As String = "0"
     Private _Timeout_StartStop_NMEA As Integer = 5000
 
@@ -546,6 +547,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
             If lesen Then
                 receivethread = New Thread(AddressOf AutoReceive2)
                 receivethread.IsBackground = True
+                _LeseThread = receivethread
                 receivethread.Start()
             Else
                 System.Threading.Thread.Sleep(100)
@@ -558,7 +560,7 @@ Public MustInherit Class GNSS_Alrinor_OWIBasis
     Protected Sub AutoReceive2()
         Dim str As String = ""
 
-        Do While lesen
+        Do While lesen AndAlso Thread.CurrentThread Is _LeseThread
             Try
                 str &= Lese()
 

@@ -181,6 +181,7 @@ Public Class GNSS_Altus_APS3_V2
     ''' Echtzeitkorrekturen_verbinden make that False call first.
     ''' </summary>
     Private lesen As Boolean = True
+    Private _LeseThread As System.Threading.Thread
     ''' <summary>
     ''' Switch off before any SendWaitFor exchange that waits for replies. Both the reader and
     ''' SendWaitFor call Lese, and whatever the reader takes is missing from the reply being waited
@@ -193,6 +194,7 @@ Public Class GNSS_Altus_APS3_V2
                 If status Then
                     Dim myThread As New System.Threading.Thread(AddressOf AutoReceive2)
                     myThread.IsBackground = True
+                    _LeseThread = myThread
                     myThread.Start()
                 Else
                     ' The reader sleeps 400 ms between reads and checks the flag only at the top
@@ -211,7 +213,7 @@ Public Class GNSS_Altus_APS3_V2
     ''' </summary>
     Private Sub AutoReceive2()
         Dim strNMEA As String = ""
-        While lesen
+        While lesen AndAlso System.Threading.Thread.CurrentThread Is _LeseThread
             Try
                 strNMEA += Lese() 'ReadExisting
                 Dim alterString As String = ""

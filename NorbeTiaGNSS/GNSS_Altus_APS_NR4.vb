@@ -12,6 +12,7 @@ Partial Public Class GNSS_Altus_APS_NR4
     ''' earlier AutoReceive(False). Start_NMEA therefore needs Stop_NMEA to have run first.
     ''' </summary>
     Private lesen As Boolean = True
+    Private _LeseThread As Thread
 
     Public Overrides ReadOnly Property Antennentyp() As mögliche_Antennentypen
         Get
@@ -26,6 +27,7 @@ Partial Public Class GNSS_Altus_APS_NR4
                 If status = True Then
                     Dim t As New Thread(AddressOf AutoReceive2)
                     t.IsBackground = True
+                    _LeseThread = t
                     t.Start()
                 Else
                     ' The reader loop only checks the flag between its 400 ms pauses, so it
@@ -39,7 +41,7 @@ Partial Public Class GNSS_Altus_APS_NR4
 
     Private Sub AutoReceive2()
         Dim s As String = ""
-        While lesen
+        While lesen AndAlso Thread.CurrentThread Is _LeseThread
             Try
                 s &= Lese()
 

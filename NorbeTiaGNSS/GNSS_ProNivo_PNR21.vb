@@ -818,8 +818,8 @@ Retry:
             lesen = NMEA
 
             If lesen Then
-                ' Each call with True starts a further reader thread. Nothing here ends an
-                ' existing one first.
+                ' Each call with True starts a further reader thread. An older one leaves its
+                ' loop at its next check.
                 Dim t As New Threading.Thread(New Threading.ThreadStart(AddressOf AutoReceive2))
                 t.IsBackground = True
                 _Lesethread = t
@@ -840,7 +840,7 @@ Retry:
         Dim strEingabestring As String = ""
         _Stopwatch_Heartbeat.Restart()
 
-        Do While lesen
+        Do While lesen AndAlso Threading.Thread.CurrentThread Is _Lesethread
 
             Try
 

@@ -35,6 +35,7 @@ Public Class GNSS_South_Galaxy_G1
     Private Timeout As Integer = 30000
 
     Private lesen As Boolean = True
+    Private _LeseThread As Thread
 
     Private _Libelle_Winkel_X As Double = Double.NaN
     Private _Libelle_Winkel_Y As Double = Double.NaN
@@ -719,10 +720,11 @@ lblEndeVerbindungAufbauen:
             lesen = NMEA
 
             If lesen Then
-                ' Each call with True starts a new reader thread, so it must only follow a call
-                ' with False. Otherwise two loops would both call Lese.
+                ' Each call with True starts a new reader thread. An older one still running
+                ' leaves its loop at its next check.
                 Dim oThread As New Thread(New ThreadStart(AddressOf AutoReceive2))
                 oThread.IsBackground = True
+                _LeseThread = oThread
                 oThread.Start()
             Else
                 ' False only clears the flag. The reader checks it once per pass and sleeps 200 ms
@@ -739,7 +741,7 @@ lblEndeVerbindungAufbauen:
 
         Dim empfangeneDaten = ""
 
-        While lesen
+        While lesen AndAlso Thread.CurrentThread Is _LeseThread
 
             Try
 

@@ -29,6 +29,7 @@ Public Class GNSS_South_Galaxy_G1_Plus
     ''' Shared with the reader thread; clearing it ends that thread's loop.
     ''' </summary>
     Private lesen As Boolean = True
+    Private _LeseThread As Thread
 
 #Region "Datenaustausch"
     Private _Libelle_Winkel_X As Double = Double.NaN
@@ -734,9 +735,10 @@ Verbindungsaufbau_Abgebrochen:
             lesen = NMEA
             If lesen Then
                 ' Each call with True starts a new background thread, which ends once the flag is
-                ' cleared.
+                ' cleared or a newer one has started.
                 Dim thdAutoReceive As New Thread(AddressOf AutoReceive2)
                 thdAutoReceive.IsBackground = True
+                _LeseThread = thdAutoReceive
                 thdAutoReceive.Start()
             Else
                 Thread.Sleep(100)
@@ -748,7 +750,7 @@ Verbindungsaufbau_Abgebrochen:
 
     Private Sub AutoReceive2()
         Dim x As String = ""
-        While lesen
+        While lesen AndAlso Thread.CurrentThread Is _LeseThread
             Try
                 x &= Lese()
 

@@ -28,6 +28,7 @@ Public Class GNSS_South_S82_2013
     ''' pass.
     ''' </summary>
     Private lesen As Boolean = True
+    Private _LeseThread As Threading.Thread
 #End Region
 
 #Region "Eigenschaften"
@@ -317,6 +318,7 @@ Ende:
             If lesen Then
                 Dim thd As New Threading.Thread(AddressOf AutoReceive2)
                 thd.IsBackground = True
+                _LeseThread = thd
                 thd.Start()
             Else
                 System.Threading.Thread.Sleep(100)
@@ -331,7 +333,7 @@ Ende:
     ''' </summary>
     Private Sub AutoReceive2()
         Dim gesamttext As String = ""
-        Do While lesen
+        Do While lesen AndAlso Threading.Thread.CurrentThread Is _LeseThread
             Try
                 gesamttext = gesamttext & Lese()
                 Dim altertext As String = ""

@@ -16,6 +16,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
   Private _Echtzeitkorrekturen_verbunden As Boolean = False
 
   Private lesen As Boolean = True
+  Private _LeseThread As Thread
   Private LeseNmea As Boolean = False
   Private LeseICY200OK As Boolean = False
 
@@ -516,7 +517,8 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
     Try
       LeseNmea = NMEA
       LeseICY200OK = ICY200OK
-      ' Every call that enables reading starts another thread; all of them share these flags.
+      ' Every call that enables reading starts another thread; all of them share these flags,
+      ' and an older one leaves its loop at its next check.
       lesen = (NMEA Or ICY200OK)
       ' The return value is ignored, so whatever is pending in the buffer is discarded before
       ' reading starts or stops.
@@ -524,6 +526,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
       If lesen Then
         Dim _AutoReceive2 As New Thread(AddressOf AutoReceive2)
         _AutoReceive2.IsBackground = True
+        _LeseThread = _AutoReceive2
         _AutoReceive2.Start()
       Else
         ' Gives the reader thread time to see lesen = False and leave its loop before the list
@@ -541,7 +544,7 @@ Public MustInherit Class GNSS_Stonex_S9_kompatibel : Inherits GNSS_Antenne_Basis
 
   Private Sub AutoReceive2()
     Dim data As String = ""
-    While lesen
+    While lesen AndAlso Thread.CurrentThread Is _LeseThread
       Try
         data &= Lese()
         If LeseNmea Then

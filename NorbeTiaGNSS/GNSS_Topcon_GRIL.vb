@@ -25,6 +25,7 @@ Public Class GNSS_Topcon_GRIL
     ''' next check.
     ''' </summary>
     Private LeseNmea As Boolean = False
+    Private _LeseThread As Thread
 
     <CLSCompliant(False)>
     Protected _Verbindungstest_läuft As Boolean = False
@@ -493,6 +494,7 @@ Public Class GNSS_Topcon_GRIL
                 Lese()
                 Dim t As New Thread(AddressOf AutoReceive2)
                 t.IsBackground = True
+                _LeseThread = t
                 t.Start()
             Else
                 Threading.Thread.Sleep(100)
@@ -513,7 +515,7 @@ Public Class GNSS_Topcon_GRIL
     ''' </summary>
     Private Sub AutoReceive2()
         Dim Puffer As String = ""
-        While LeseNmea
+        While LeseNmea AndAlso Thread.CurrentThread Is _LeseThread
             Try
                 Puffer &= Lese()
                 If LeseNmea Then
