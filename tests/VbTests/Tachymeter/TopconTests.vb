@@ -102,6 +102,16 @@ Namespace TachymeterTests
             End Using
         End Sub
 
+        <Fact>
+        Public Sub GTS_Messung_ohne_Datenzeile_schlägt_fehl()
+            ' The instrument acknowledges the measuring command C067 but never sends the data line:
+            ' after the 25 s wait the measurement fails instead of giving a point with all zeros.
+            Using Gegenstelle As New Topcon_Gegenstelle(New Dictionary(Of String, String()) From {{"C067", {Chr(6) & "006"}}})
+                Dim R, S, Z As Double
+                Assert.False(New TOPCON_GTS().Messen(Parameter.Messmodus.aktueller_Modus, R, S, Z))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
