@@ -114,6 +114,16 @@ Namespace TachymeterTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub Dortator_Set_Winkelmessung_ohne_Antwort()
+            ' Angle measurement with a Set A/B that does not answer: a failure, not zero angles.
+            Using Gegenstelle As New Zeilen_Gegenstelle(New Dictionary(Of String, String))
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Dortator_Set_AB)
+                Dim R, S, Z As Double
+                Assert.False(Treiber.Messen(Parameter.Messmodus.Winkel_W, R, S, Z))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
