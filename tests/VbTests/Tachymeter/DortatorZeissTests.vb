@@ -124,6 +124,24 @@ Namespace TachymeterTests
             End Using
         End Sub
 
+        <Fact>
+        Public Sub Geodimeter_ohne_Ziel_gibt_auf()
+            ' IR measurement while the instrument keeps replying with distance 0 (no target): after
+            ' the 25 s of polling, Messen fails with zeroed values instead of polling forever.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"RGD", "0" & vbCrLf & "123.4567" & vbCrLf & "98.7654" & vbCrLf & "0.000" & vbCrLf & ">"}, {"TG", ">"}}
+            Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Geodimeter)
+                Dim R, S, Z As Double
+                Dim Ergebnis As Boolean = True
+                Dim Messung As New Thread(Sub() Ergebnis = Treiber.Messen(Parameter.Messmodus.IR_Standard_I, R, S, Z)) With {.IsBackground = True}
+                Messung.Start()
+                Assert.True(Messung.Join(60000))
+                Assert.False(Ergebnis)
+                Assert.Equal(0.0, R)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
