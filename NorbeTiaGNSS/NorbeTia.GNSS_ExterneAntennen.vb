@@ -648,14 +648,8 @@ Public Class GNSS_Emlid_Reach_RS3
                                     _NmeaLines(i) = GNSS_Antenne_Basis.Schrägmesswerte_in_GGA_eintragen(_NmeaLines(i), Double.NaN, Double.NaN, _Datensatz.Daten_GGA.Höhe_über_bzw_unter_Meeresspiegel + _Datensatz.Daten_GGA.Geoidundulation - _Antennenhöhe)
                                 End If
                             Else
-                                Dim später_gepaart As Boolean = False
-                                For j = i + 1 To _NmeaLines.Count - 1
-                                    Dim späterer As New GNSS_Datensatz(_NmeaLines(j), True)
-                                    If späterer.Art = GNSS_Datensatz.mögliche_Arten.GGA_GNSS_Positionsdaten AndAlso NonStandardNMEALines.Any(Function(x As String) x.Contains("ETC,") AndAlso x.Contains(späterer.Daten_GGA.UTC_Zeit)) Then
-                                        später_gepaart = True
-                                        Exit For
-                                    End If
-                                Next
+                                Dim später_gepaart As Boolean = _NmeaLines.Skip(i + 1).Select(Function(z As String) New GNSS_Datensatz(z, True)).Any(
+                                    Function(d As GNSS_Datensatz) d.Art = GNSS_Datensatz.mögliche_Arten.GGA_GNSS_Positionsdaten AndAlso NonStandardNMEALines.Any(Function(x As String) x.Contains("ETC,") AndAlso x.Contains(d.Daten_GGA.UTC_Zeit)))
                                 If später_gepaart Then
                                     _NmeaLines(i) = GNSS_Antenne_Basis.Schrägmesswerte_in_GGA_eintragen(_NmeaLines(i), Double.NaN, Double.NaN, _Datensatz.Daten_GGA.Höhe_über_bzw_unter_Meeresspiegel + _Datensatz.Daten_GGA.Geoidundulation - _Antennenhöhe)
                                 Else

@@ -125,7 +125,7 @@ Public Class Dortator_IX_Robotik
                 ' The constant is in metres and is sent in millimetres with a dot, e.g.
                 ' "-0.0344" becomes -34.4 and then "-34.4". Commas are turned into dots and the
                 ' value is parsed and formatted independently of the current culture.
-                sKorrekte_Zielkonstante = (Double.Parse(objPrisma.Additionskonstante.Replace(",", "."), Globalization.CultureInfo.InvariantCulture) * 1000).ToString(Globalization.CultureInfo.InvariantCulture).Replace(",", ".")
+                sKorrekte_Zielkonstante = (Double.Parse(objPrisma.Additionskonstante.Replace(",", "."), Globalization.CultureInfo.InvariantCulture) * 1000).ToString(Globalization.CultureInfo.InvariantCulture)
             Catch ex As Exception
 
             End Try
