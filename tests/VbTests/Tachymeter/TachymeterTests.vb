@@ -9,10 +9,11 @@ Imports NorbeTia.Tachymeter
 Namespace TachymeterTests
 
     ''' <summary>
-    ''' A GeoCOM-like total station on 127.0.0.1:50000, the port of the drivers' TCP path. It answers each
-    ''' "%R1Q,..." request line with the reply given for it and stays silent on any other request.
+    ''' A total station on 127.0.0.1:50000, the port of the drivers' TCP path. It answers each request
+    ''' line (ended by CR LF, e.g. GeoCOM's "%R1Q,...") with the reply given for it, sent in parts split
+    ''' at "|" with 100 ms between them, and stays silent on any other request.
     ''' </summary>
-    Friend NotInheritable Class GeoCOM_Gegenstelle
+    Friend NotInheritable Class Zeilen_Gegenstelle
         Implements IDisposable
 
         Private ReadOnly _Listener As TcpListener
@@ -58,8 +59,12 @@ Namespace TachymeterTests
                             End SyncLock
                             Dim Antwort As String = Nothing
                             If _Antworten.TryGetValue(Anfrage, Antwort) Then
-                                Dim Bytes As Byte() = Encoding.ASCII.GetBytes(Antwort & vbCrLf)
-                                Strom.Write(Bytes, 0, Bytes.Length)
+                                Dim Teile As String() = Antwort.Split("|"c)
+                                For t = 0 To Teile.Length - 1
+                                    If t > 0 Then Thread.Sleep(100)
+                                    Dim Bytes As Byte() = Encoding.ASCII.GetBytes(Teile(t) & vbCrLf)
+                                    Strom.Write(Bytes, 0, Bytes.Length)
+                                Next
                             End If
                             Ende = Eingang.IndexOf(vbCrLf)
                         End While
@@ -112,7 +117,7 @@ Namespace TachymeterTests
                 {"%R1Q,17023:1", "%R1P,0,0:0,""+017.5 mm"",Mini,3"},
                 {"%R1Q,2151:", "%R1P,0,0:0,+2.000000e-006"},
                 {"%R1Q,17017:2", "%R1P,0,0:0,1.2345678,1.5,123.4567,0,0"}}
-            Using Gegenstelle As New GeoCOM_Gegenstelle(Antworten)
+            Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
                 Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
                 Dim R, S, Z As Double
                 Assert.True(Treiber.Messen(Parameter.Messmodus.Richtung_Strecke_Zenit, R, S, Z))
@@ -134,7 +139,7 @@ Namespace TachymeterTests
                 {"%R1Q,17019:3", "%R1P,0,0:2"},
                 {"%R1Q,2151:", "%R1P,0,0:0,+2.000000e-006"},
                 {"%R1Q,17017:2", "%R1P,0,0:0,1.2345678,1.5,123.4567,0,0"}}
-            Using Gegenstelle As New GeoCOM_Gegenstelle(Antworten)
+            Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
                 Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
                 Dim R, S, Z As Double
                 Assert.False(Treiber.Messen(Parameter.Messmodus.RL_Standard_R, R, S, Z))
@@ -147,7 +152,7 @@ Namespace TachymeterTests
         Public Sub GeoCOM_ohne_Antwort()
             ' The instrument takes the connection but never answers: PPM gives up after its 5 s and
             ' reports 0, and the driver's receive status turns False.
-            Using Gegenstelle As New GeoCOM_Gegenstelle(New Dictionary(Of String, String))
+            Using Gegenstelle As New Zeilen_Gegenstelle(New Dictionary(Of String, String))
                 Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
                 Assert.Equal(0.0, Treiber.PPM())
                 Assert.False(Treiber.SchnittstellenManager_empfange_Daten_letzter_Status)
@@ -199,6 +204,66 @@ Namespace TachymeterTests
             Finally
                 Treiber.TachymeterVerbindung_schließen()
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub Dortator_Tracking_ausschalten_wartet_auf_Ende()
+            ' Tracking to a locked prism, then switched off. Like GEO mobile's main form, the status
+            ' messages that the tracking thread raises are Invoked on the UI thread (here bounded to
+            ' 5 s). Switching off returns only after the thread has sent *Q and restored the lock,
+            ' and it keeps the UI thread serving those messages meanwhile.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"*ST1", "5,0,0"}, {"*ST0", Chr(6)}, {"Xe", Chr(6)}, {"*PG", "PG0,0,0"}, {"*TBON", Chr(6)},
+                {Chr(17), "000123451000000 2000000"}, {"*Q", Chr(6)}, {"*SJ3 0,1,9999,,,,", Chr(6) & "|OK"}}
+            Dim UI As New Control() : UI.CreateControl()
+            Dim blockiert As Boolean = False
+            Dim Handler As NorbeTia.Basis.Funktionen.EventHinweisMitTimeoutAnzeigenEventHandler =
+                Sub(h, t, i, a, n)
+                    If UI.InvokeRequired AndAlso Not UI.BeginInvoke(New MethodInvoker(AddressOf UI.Refresh)).AsyncWaitHandle.WaitOne(5000) Then blockiert = True
+                End Sub
+            AddHandler NorbeTia.Basis.Funktionen.EventHinweisMitTimeoutAnzeigen, Handler
+            Try
+                Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
+                    Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Dortator_DX_IX_SRX)
+                    Assert.True(Treiber.Trackingmodus_einschalten())
+                    Assert.Equal(12.345, Treiber.Trackingmodus_S, 10)
+                    Treiber.Trackingmodus_ausschalten()
+                    Assert.Contains("*Q", Gegenstelle.Anfragen)
+                    Assert.Contains("*SJ3 0,1,9999,,,,", Gegenstelle.Anfragen)
+                    Assert.False(blockiert)
+                End Using
+            Finally
+                RemoveHandler NorbeTia.Basis.Funktionen.EventHinweisMitTimeoutAnzeigen, Handler
+                UI.Dispose()
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub Dortator_Set_Winkelmessung_ohne_Antwort()
+            ' Angle measurement with a Set A/B that does not answer: a failure, not zero angles.
+            Using Gegenstelle As New Zeilen_Gegenstelle(New Dictionary(Of String, String))
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Dortator_Set_AB)
+                Dim R, S, Z As Double
+                Assert.False(Treiber.Messen(Parameter.Messmodus.Winkel_W, R, S, Z))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub Geodimeter_ohne_Ziel_gibt_auf()
+            ' IR measurement while the instrument keeps replying with distance 0 (no target): after
+            ' the 25 s of polling, Messen fails with zeroed values instead of polling forever.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"RGD", "0" & vbCrLf & "123.4567" & vbCrLf & "98.7654" & vbCrLf & "0.000" & vbCrLf & ">"}, {"TG", ">"}}
+            Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Geodimeter)
+                Dim R, S, Z As Double
+                Dim Ergebnis As Boolean = True
+                Dim Messung As New Thread(Sub() Ergebnis = Treiber.Messen(Parameter.Messmodus.IR_Standard_I, R, S, Z)) With {.IsBackground = True}
+                Messung.Start()
+                Assert.True(Messung.Join(60000))
+                Assert.False(Ergebnis)
+                Assert.Equal(0.0, R)
+            End Using
         End Sub
 
     End Class
