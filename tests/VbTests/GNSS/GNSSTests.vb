@@ -197,19 +197,7 @@ Namespace GNSSTests
             ' sends its source table.
             Dim Live As New TcpListener(IPAddress.Loopback, 0)
             Live.Start()
-            Dim Anfragen As New Concurrent.BlockingCollection(Of String)
-            Dim Korrekturcaster = Task.Run(Sub()
-                                               For n As Integer = 1 To 2
-                                                   Using Client As TcpClient = Live.AcceptTcpClient()
-                                                       Dim Strom = Client.GetStream()
-                                                       Strom.ReadTimeout = 20000
-                                                       Anfragen.Add(Lies_bis(Strom, vbCrLf & vbCrLf))
-                                                       Dim Bytes = Encoding.ASCII.GetBytes("ICY 200 OK" & vbCrLf & vbCrLf)
-                                                       Strom.Write(Bytes, 0, Bytes.Length)
-                                                       Thread.Sleep(500)
-                                                   End Using
-                                               Next
-                                           End Sub)
+            Dim Korrekturen = Caster(Live, "ICY 200 OK" & vbCrLf & vbCrLf)
             Dim Liste As New TcpListener(IPAddress.Loopback, 0)
             Liste.Start()
             Dim Listenserver = Caster(Liste, "SOURCETABLE 200 OK" & vbCrLf & vbCrLf &
@@ -227,17 +215,17 @@ Namespace GNSSTests
             Try
                 NTRIP.MostRecentGGA = GGA
                 NTRIP.StartNTRIP()
-                Dim Anfrage As String = Nothing
-                Assert.True(Anfragen.TryTake(Anfrage, 20000))
-                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Anfrage)
+                Assert.True(Korrekturen.Wait(20000))
+                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Korrekturen.Result)
+                Korrekturen = Caster(Live, "ICY 200 OK" & vbCrLf & vbCrLf)
 
                 ' The list comes while corrections run; afterwards the correction connection is
                 ' made again once the receiver delivers its next GGA.
                 Dim Tabelle As String = NTRIP.Mountpointabfrage(Nothing, "127.0.0.1", CType(Liste.LocalEndpoint, IPEndPoint).Port.ToString)
                 Assert.Contains("STR;MP1;", Tabelle)
                 NTRIP.MostRecentGGA = GGA
-                Assert.True(Anfragen.TryTake(Anfrage, 20000))
-                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Anfrage)
+                Assert.True(Korrekturen.Wait(20000))
+                Assert.StartsWith("GET /MP1 HTTP/1.0" & vbCrLf, Korrekturen.Result)
             Finally
                 NTRIP.StopNTRIP()
                 Live.Stop()
