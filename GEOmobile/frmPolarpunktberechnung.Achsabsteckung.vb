@@ -151,12 +151,12 @@ Partial Public Class frmPolarpunktberechnung
             R.Init()
             R.Rechnen()
 
-            ' Only one wrap step into the range 0 to below a full circle (2 Pi) is done, e.g.
-            ' -0.1 becomes 2 Pi - 0.1. Values outside -2 Pi to 4 Pi stay outside the range.
+            ' Only one wrap step into the range 0 to below 400 is done, e.g. -12.5 becomes
+            ' 387.5. Values outside -400 to 800 stay outside the range.
             If R.StreckeGer.Richtung < 0 Then
-                R.StreckeGer.Richtung += 2 * Math.PI
-            ElseIf R.StreckeGer.Richtung >= 2 * Math.PI Then
-                R.StreckeGer.Richtung -= 2 * Math.PI
+                R.StreckeGer.Richtung += 400
+            ElseIf R.StreckeGer.Richtung >= 400 Then
+                R.StreckeGer.Richtung -= 400
             End If
             HeaderSG_Länge.Text = R.StreckeGer.Strecke.ToString("0.000")
             HeaderSG_Winkel.Text = NorbeTia.Basis.Funktionen.Bogenmaß_zu_Gradmaß(R.StreckeGer.Richtung).ToString("0.0000")
