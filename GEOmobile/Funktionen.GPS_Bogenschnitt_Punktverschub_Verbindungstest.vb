@@ -303,15 +303,14 @@ Partial Public NotInheritable Class Funktionen
                             dX += .dX
                             dY += .dY
                             Strecke += .Strecke
-                            Summe_Sin += Sin(.Richtung * π / 200.0#)
-                            Summe_Cos += Cos(.Richtung * π / 200.0#)
+                            Summe_Sin += Sin(Gradmaß_zu_Bogenmaß(.Richtung))
+                            Summe_Cos += Cos(Gradmaß_zu_Bogenmaß(.Richtung))
                         End With
                     Next
                     dX = dX / Einzelergebnisse.Count
                     dY = dY / Einzelergebnisse.Count
                     Strecke = Strecke / Einzelergebnisse.Count
-                    Richtung = Atan2(Summe_Sin, Summe_Cos) * 200.0# / π
-                    If Richtung < 0 Then Richtung += 400.0#
+                    Richtung = Bogenmaß_zu_Gradmaß(Global.NorbeTia.Formeln.Helfer.WinkelOk(Atan2(Summe_Sin, Summe_Cos)))
                 End If
             Catch ex As Exception
                 ' Only logged, with no dialog; any results not yet averaged stay 0.
