@@ -852,10 +852,9 @@ Public Class frmPunktübersicht
             If Not e.Cell Is Nothing AndAlso e.Cell.RowIndex >= 0 AndAlso e.Cell.ColumnIndex = 0 Then
                 'Bereich der Kamera: Wenn Klick in diesem Bereich, dann Fotoanzeige triggern
                 If Control.MousePosition.X < GridPunkte.RowHeight Then
-                    Dim PNR As String = e.Cell.Row.StringData(4)
                     ' The leading "A" or "N" is stripped before the lookup. CustomizeCell uses the
                     ' same key rule, so the icon shown and the click agree.
-                    If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso (PNR.StartsWith("N") OrElse PNR.StartsWith("A")) Then PNR = PNR.Substring(1).Trim
+                    Dim PNR As String = e.Cell.Row.StringData(4).Substring(1).Trim
                     If Not _vorhandene_Fotos.ContainsKey(PNR) Then Exit Sub
 
                     Try
@@ -906,8 +905,7 @@ Public Class frmPunktübersicht
                 End If
                 '"Kamera zeichnen bei Fotos vorhanden"
             ElseIf e.Cell.ColumnIndex = 0 Then
-                Dim PNR As String = e.Cell.Row.StringData(4)
-                If Not PNR Is Nothing AndAlso PNR.Length > 1 AndAlso (PNR.StartsWith("N") OrElse PNR.StartsWith("A")) Then PNR = PNR.Substring(1).Trim
+                Dim PNR As String = e.Cell.Row.StringData(4).Substring(1).Trim
                 If _vorhandene_Fotos.ContainsKey(PNR) Then e.Cell.Image = Kamera_Image Else e.Cell.Image = Leer_Image
             End If
         End If
