@@ -333,12 +333,6 @@ Partial Public Class frmMivimextion
                         Else
                             pPunkt.Höhen(0).cs = 0
                         End If
-                        _Punkte_Ursprung.Add(pPunkt)
-                        _Lagen_Ursprung.Add(pPunkt.Lagen(0))
-                        _Lagen_Ziel.Add(pPunkt.Lagen(0))
-                        _Höhen_Ursprung.Add(pPunkt.Höhen(0))
-                        _Höhen_Ziel.Add(pPunkt.Höhen(0))
-
                         Dim pPunkt_im_Gelände As Punkt
                         Dim n_index As Integer = -1
                         ' The target is the field point with the same number. If none exists, the
@@ -349,14 +343,13 @@ Partial Public Class frmMivimextion
                             If Polarpunkte(i).Bemerkung Is Nothing = False AndAlso Polarpunkte(i).Bemerkung.ToUpper.Contains("HP=") Then
                                 pPunkt_im_Gelände.Tag = Polarpunkte(i).Bemerkung
                             End If
+                            _Punkte_Ursprung.Add(pPunkt)
+                            _Lagen_Ursprung.Add(pPunkt.Lagen(0))
+                            _Lagen_Ziel.Add(pPunkt.Lagen(0))
+                            _Höhen_Ursprung.Add(pPunkt.Höhen(0))
+                            _Höhen_Ziel.Add(pPunkt.Höhen(0))
                             _Punkte_Ziel.Add(pPunkt_im_Gelände)
                             _ist_Altpunkt_Ziel.Add(Polarpunkte(i).Ziel_ALT_Koordinaten)
-                        Else
-                            _Punkte_Ursprung.RemoveAt(_Punkte_Ursprung.Count - 1)
-                            _Lagen_Ursprung.RemoveAt(_Lagen_Ursprung.Count - 1)
-                            _Lagen_Ziel.RemoveAt(_Lagen_Ziel.Count - 1)
-                            _Höhen_Ursprung.RemoveAt(_Höhen_Ursprung.Count - 1)
-                            _Höhen_Ziel.RemoveAt(_Höhen_Ziel.Count - 1)
                         End If
 
                         If pPunkt_im_Gelände Is Nothing = False Then
