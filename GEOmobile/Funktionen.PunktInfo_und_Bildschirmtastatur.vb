@@ -619,12 +619,9 @@ Fläche_neu_prüfen:
             ' Altlage vorhanden > Berechnung und Anzeige für die ALT-Lage
             Dim DX_Alt, DY_Alt, DZ_Alt, SAlt As Double
 
-            DX_Alt = If(l_Alt IsNot Nothing, X, 0)
-            If l_Alt IsNot Nothing Then DX_Alt -= l_Alt.X
-            DY_Alt = If(l_Alt IsNot Nothing, Y, 0)
-            If l_Alt IsNot Nothing Then DY_Alt -= l_Alt.Y
-            DZ_Alt = If(h_Alt IsNot Nothing, Z, 0)
-            If h_Alt IsNot Nothing Then DZ_Alt -= h_Alt.cs
+            DX_Alt = If(l_Alt IsNot Nothing, X - l_Alt.X, 0)
+            DY_Alt = If(l_Alt IsNot Nothing, Y - l_Alt.Y, 0)
+            DZ_Alt = If(h_Alt IsNot Nothing, Z - h_Alt.cs, 0)
 
             ' > Invers
             DX_Alt *= -1
@@ -648,12 +645,9 @@ Fläche_neu_prüfen:
             ' Neulage vorhanden > Berechnung und Anzeige für die NEU-Lage
             Dim DX_Neu, DY_Neu, DZ_Neu, SNeu As Double
 
-            DX_Neu = If(l_Neu IsNot Nothing, X, 0)
-            If l_Neu IsNot Nothing Then DX_Neu -= l_Neu.X
-            DY_Neu = If(l_Neu IsNot Nothing, Y, 0)
-            If l_Neu IsNot Nothing Then DY_Neu -= l_Neu.Y
-            DZ_Neu = If(h_Neu IsNot Nothing, Z, 0)
-            If h_Neu IsNot Nothing Then DZ_Neu -= h_Neu.cs
+            DX_Neu = If(l_Neu IsNot Nothing, X - l_Neu.X, 0)
+            DY_Neu = If(l_Neu IsNot Nothing, Y - l_Neu.Y, 0)
+            DZ_Neu = If(h_Neu IsNot Nothing, Z - h_Neu.cs, 0)
 
             ' > Invers
             DX_Neu *= -1
