@@ -663,6 +663,7 @@ Partial Public NotInheritable Class Funktionen
 		' Zugelassene Zeichen für eine Punktnummer in der Eingabemaske
 		' List der zulässigen Zeichen
 		Dim Gesamter_Text_markiert As Boolean = False
+		Dim Cursorposition As Integer = Integer.MaxValue
 
 		If TypeOf (DV_Item) Is ItemTextBox_MideVo Then
 			' When everything is selected, the key replaces the whole text, so existing dots and
@@ -671,11 +672,13 @@ Partial Public NotInheritable Class Funktionen
 			If (DirectCast(DV_Item, ItemTextBox_MideVo).SelectionLength = DV_Item.Text.Length) Then
 				Gesamter_Text_markiert = True
 			End If
+			Cursorposition = DirectCast(DV_Item, ItemTextBox_MideVo).SelectionStart
 
 		ElseIf TypeOf (DV_Item) Is ItemNumeric_MideVo Then
 			If (DirectCast(DV_Item, ItemNumeric_MideVo).SelectionLength = DV_Item.Text.Length) Then
 				Gesamter_Text_markiert = True
 			End If
+			Cursorposition = DirectCast(DV_Item, ItemNumeric_MideVo).SelectionStart
 
 		End If
 
@@ -700,12 +703,6 @@ Partial Public NotInheritable Class Funktionen
 				Dim PosPunkt As Integer = DV_Item.Text.IndexOf(".")
 
 				' A digit typed in front of the dot goes into the integer part and is not limited.
-				Dim Cursorposition As Integer = Integer.MaxValue
-				If TypeOf (DV_Item) Is ItemTextBox_MideVo Then
-					Cursorposition = DirectCast(DV_Item, ItemTextBox_MideVo).SelectionStart
-				ElseIf TypeOf (DV_Item) Is ItemNumeric_MideVo Then
-					Cursorposition = DirectCast(DV_Item, ItemNumeric_MideVo).SelectionStart
-				End If
 				If Cursorposition <= PosPunkt Then Exit Select
 
 				'Die Anzahl der vorhandenen Stellen hinter dem Komma wird geprüft
