@@ -407,11 +407,7 @@ Partial Public Class frmGPS_Messung
             _zuletzt_gemessene_PNR_Absteckung = Me.txtPNR_Absteckung.Text.Trim
             _Schrägmessung_Absteckung_durchgeführt = False
             _Messung_Schrägstellung_geändert = False
-            If GPS_Antenne IsNot Nothing Then
-                _Messung_Schrägstellung_bei_Messbeginn = GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
-            Else
-                _Messung_Schrägstellung_bei_Messbeginn = Nothing
-            End If
+            _Messung_Schrägstellung_bei_Messbeginn = GPS_Antenne IsNot Nothing AndAlso GPS_Antenne.Antenne_korrigiert_aktuell_Schrägstellung
             If DetailView1.CurrentPageIndex = 2 Then    'Ergebniszeilen ausblenden
                 ItemAbsteckung_Ergebnis_dS.Visible = False
                 ItemAbsteckung_Ergebnis_dZ.Visible = False
