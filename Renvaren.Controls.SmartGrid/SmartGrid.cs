@@ -2040,7 +2040,7 @@ namespace Renvaren.Controls.SmartGrid
             int height = this.Height;
             while (m_dbConnector.MoveNext())
             {
-                Row rw = new Row(this.RowHeight, (object)this.m_dbConnector.Current, this.m_mapLast);
+                Row rw = new Row(this.RowHeight, this.m_dbConnector.Current, this.m_mapLast);
                 m_colRows.Add(rw);
                 height -= rw.Height;
                 
@@ -3789,7 +3789,7 @@ namespace Renvaren.Controls.SmartGrid
                             return loadedRows;
                         }
 
-                        Row row = new Row(this.RowHeight, (object)m_dbConnector.Current, m_mapLast);
+                        Row row = new Row(this.RowHeight, m_dbConnector.Current, m_mapLast);
                         m_colRows.Add(row);
                     }
                 }
