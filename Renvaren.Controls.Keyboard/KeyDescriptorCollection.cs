@@ -90,14 +90,14 @@ namespace Renvaren.Controls.Keyboard
         ///</summary>
         public int IndexOf(KeyDescriptor value)
         {
-            return (List.IndexOf((object)value));
+            return (List.IndexOf(value));
         }
         ///<summary>
         /// Defines whether the specific <see cref="KeyDescriptor">KeyDescriptor</see> object is in the collection.
         /// </summary>
         public bool Contains(KeyDescriptor value)
         {
-            return List.Contains((object)value);
+            return List.Contains(value);
         } 
         #endregion
     }
