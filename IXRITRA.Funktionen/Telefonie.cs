@@ -33,8 +33,7 @@ namespace IXRITRA.Funktionen
                     }
                 }
             }
-            var ret = new List<string>(_landesVorwahlen);
-            return ret;
+            return new List<string>(_landesVorwahlen);
         }
 
 

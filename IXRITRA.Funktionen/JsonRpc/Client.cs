@@ -193,8 +193,7 @@ namespace IXRITRA.Funktionen.JsonRpc
                             Port = int.Parse(Teiler[1]);
                         }
 
-                        var Ergebniss = await ConnectAsync(lstAdressen.ToArray(), Port, SslVerwenden, ClientTarget);
-                        return Ergebniss;
+                        return await ConnectAsync(lstAdressen.ToArray(), Port, SslVerwenden, ClientTarget);
                     }
                 }
             }

@@ -55,8 +55,7 @@ namespace IXRITRA.Funktionen.Netzwerk
         {
             using (var wc = new WebClient())
             {
-                var v4 = wc.DownloadString("https://api.ipify.org");
-                return v4;
+                return wc.DownloadString("https://api.ipify.org");
             }
         }
 
@@ -64,8 +63,7 @@ namespace IXRITRA.Funktionen.Netzwerk
         {
             using (var wc = new WebClient())
             {
-                var v6v4 = wc.DownloadString("https://api64.ipify.org");
-                return v6v4;
+                return wc.DownloadString("https://api64.ipify.org");
             }
         }
 

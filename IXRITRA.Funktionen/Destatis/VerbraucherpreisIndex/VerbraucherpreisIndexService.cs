@@ -68,8 +68,7 @@ namespace IXRITRA.Funktionen.Destatis.VerbraucherpreisIndex
             {
                 if (eintrag["bezeichnung"].ToString().ToLower() == "Verbraucherpreisindex".ToLower())
                 {
-                    var url = eintrag["updateUri"].ToString();
-                    return url;
+                    return eintrag["updateUri"].ToString();
                 }
             }
 
