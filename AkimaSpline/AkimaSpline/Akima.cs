@@ -62,8 +62,7 @@ namespace AkimaSpline
         public static List<List<Point2d>> ComputeAkima(List<List<Point2d>> lis)
         {
             Akima ak = new Akima(lis);
-            List<List<Point2d>> lisAkima = ak.ComputeAkimaList();
-            return lisAkima;
+            return ak.ComputeAkimaList();
         }
 
         /// <summary>
@@ -75,8 +74,7 @@ namespace AkimaSpline
         public static List<List<Point2d>> ComputeAkima(List<List<Point2d>> lis, double tension)
         {
             Akima ak = new Akima(lis, tension);
-            List<List<Point2d>> lisAkima = ak.ComputeAkimaList();
-            return lisAkima;
+            return ak.ComputeAkimaList();
         }
 
         /// <summary>
@@ -90,8 +88,7 @@ namespace AkimaSpline
         {
             Akima ak = new Akima(lis, tension, tensionCircle, smoothing);
             ak.UseDistWeight = useDistWeight;
-            List<List<Point2d>> lisAkima = ak.ComputeAkimaList();
-            return lisAkima; ;
+            return ak.ComputeAkimaList();
         }
 
         /// <summary>

@@ -64,11 +64,9 @@ namespace AkimaSpline
             {
                 throw new ArgumentException("Es sind zu wenig Punkte für die Interpolation.");
             }
-            List<Point2d> PktParabel;
             Parabola par = new Parabola(pointsAkima, step, glat);
             List<double> ParabolParameters = par.ComputeParabolaParameter();
-            PktParabel = par.ComputeParabolaPoints(ParabolParameters);
-            return PktParabel;
+            return par.ComputeParabolaPoints(ParabolParameters);
         }
 
 
