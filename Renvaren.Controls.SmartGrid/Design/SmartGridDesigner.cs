@@ -400,8 +400,7 @@ namespace Renvaren.Controls.SmartGrid.Design
       {
         if (Control != null)
         {
-          Control prevControl = (Control)oldVScrollBarPropertyDescriptor.GetValue(Control);
-          return prevControl;
+          return (Control)oldVScrollBarPropertyDescriptor.GetValue(Control);
         }
         return null;
       }
@@ -436,8 +435,7 @@ namespace Renvaren.Controls.SmartGrid.Design
       {
         if (Control != null)
         {
-          Control prevControl = (Control)oldHScrollBarPropertyDescriptor.GetValue(Control);
-          return prevControl;
+          return (Control)oldHScrollBarPropertyDescriptor.GetValue(Control);
         }
         return null;
       }

@@ -32,8 +32,7 @@ namespace Renvaren.Controls.SmartGrid.Design
     {
       if (IsColumnType(value))
       {
-        PropertyDescriptorCollection pdc = TypeDescriptor.GetProperties(value, attributes);
-        return pdc;
+        return TypeDescriptor.GetProperties(value, attributes);
       }
       return base.GetProperties(context, value, attributes);
     }
