@@ -129,8 +129,7 @@ namespace IXRITRA.Funktionen.JsonRpc
                 }
                 var rpc = StreamJsonRpc.JsonRpc.Attach(stream, ClientTarget);
                 Funktionen.Logger.Information("Attach Interface");
-                T erg = (T)rpc.Attach(typeof(T));
-                return erg;
+                return (T)rpc.Attach(typeof(T));
             }
             catch (Exception e)
             {

@@ -42,8 +42,7 @@ namespace IXRITRA.Funktionen.MatrixMessanger
 
         private static string GetAnfrageUri(string raumId)
         {
-            string anfrageUri = "_matrix/client/r0/rooms/" + raumId + "/send/m.room.message/" + CreateTransactionId();
-            return anfrageUri;
+            return "_matrix/client/r0/rooms/" + raumId + "/send/m.room.message/" + CreateTransactionId();
         }
 
         private static string GetRaumId(eRaume raum)

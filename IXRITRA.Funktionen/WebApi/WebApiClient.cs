@@ -54,8 +54,7 @@ namespace IXRITRA.Funktionen.WebApi
             DefaultRequestHeaders.Accept.Add(new MediaTypeWithQualityHeaderValue("application/json"));
             HttpResponseMessage response = await this.GetAsync("api/v1/uhrzeit/");
             response.EnsureSuccessStatusCode();
-            DateTime Antwort = await response.Content.ReadAsAsync<DateTime>();
-            return Antwort;
+            return await response.Content.ReadAsAsync<DateTime>();
         }
     }
 }

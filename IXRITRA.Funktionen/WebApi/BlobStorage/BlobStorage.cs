@@ -99,8 +99,7 @@ namespace IXRITRA.Funktionen.WebApi.BlobStorage
 
             // Any non-success status throws before this point. The body must be exactly "true" or
             // "false", otherwise bool.Parse throws.
-            bool Antwort = bool.Parse(await response.Content.ReadAsStringAsync());            
-            return Antwort;
+            return bool.Parse(await response.Content.ReadAsStringAsync());
         }
         public async Task<BlobStorage.Blob.BlobItem> GetValueInfoAsync()
         {
@@ -183,8 +182,7 @@ namespace IXRITRA.Funktionen.WebApi.BlobStorage
 
                     // The status code is not checked here; an error response whose body is not a
                     // boolean makes bool.Parse throw.
-                    bool Antwort = bool.Parse(await response.Content.ReadAsStringAsync()); 
-                    return Antwort;
+                    return bool.Parse(await response.Content.ReadAsStringAsync());
 
                 }
             }
@@ -251,8 +249,7 @@ namespace IXRITRA.Funktionen.WebApi.BlobStorage
             HttpResponseMessage response = await client.DeleteAsync("api/v1/blob/" + Pfad + "/" + BlobID);
             response.EnsureSuccessStatusCode();
 
-            string Antwort = await response.Content.ReadAsStringAsync();
-            return Antwort;
+            return await response.Content.ReadAsStringAsync();
         }
     }   
 }
