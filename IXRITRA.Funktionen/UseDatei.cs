@@ -146,7 +146,7 @@ namespace IXRITRA.Funktionen
                            // Parsed with the current culture. Speichern writes the long date and
                            // time formats, so reading on a machine with a different culture can
                            // throw.
-                           Zeit = DateTime.Parse( Wert ); ;
+                           Zeit = DateTime.Parse( Wert );
                            break;
                         default:
                            break;
