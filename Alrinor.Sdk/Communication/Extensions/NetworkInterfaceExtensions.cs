@@ -41,7 +41,7 @@ namespace Alrinor.Sdk.Communication.Extensions
             var hostAdressUint = BitConverter.ToUInt32(hostAddress.GetAddressBytes(), 0);
             var subNetMaskUint = BitConverter.ToUInt32(subnetMask.GetAddressBytes(), 0);
 
-            return new IPAddress(BitConverter.GetBytes((uint)(hostAdressUint | ~subNetMaskUint)));
+            return new IPAddress(BitConverter.GetBytes(hostAdressUint | ~subNetMaskUint));
         }
 
         internal static IEnumerable<NetworkInterface> FilterEthernetInterfaces(this IEnumerable<NetworkInterface> networkInterfaces)
