@@ -42,7 +42,7 @@ namespace Alrinor.Sdk.Core.Parsers.Wifi
             // Sets the event marker to "EvMp" when the reply contains it, otherwise to an empty
             // string.
             const string notificationSuffix = "EvMp";
-            var event1 = rawData.Contains(notificationSuffix) ? notificationSuffix : string.Empty;
+            var eventMarker = rawData.Contains(notificationSuffix) ? notificationSuffix : string.Empty;
             var image = GetImage();
             var result = new MeasurementsWifiResponse(
                 rawData,
@@ -54,7 +54,7 @@ namespace Alrinor.Sdk.Core.Parsers.Wifi
                 GetEnumValue<MeasurementStatusEnum>("75"),
                 GetNumberValue<float>("70").FilterNull(),
                 GetNumberValue<float>("71").FilterNull(),
-                GetNumberValue<float>("72").FilterNull(), event1.FilterNull(), image, GetNumberValue<short>("210").FilterNull(),
+                GetNumberValue<float>("72").FilterNull(), eventMarker.FilterNull(), image, GetNumberValue<short>("210").FilterNull(),
                 GetNumberValue<short>("211").FilterNull());
             return result;
         }
