@@ -51,14 +51,14 @@ namespace Alrinor.Sdk.Core.Parsers.Wifi
             // Whitespace is removed before matching, so the pattern and the stored raw data are
             // both whitespace-free.
             var dataAsStr = data.ToUtf8String().RemoveWhiteChars();
-            var exc = new Regex(Errors.RegexPattern);
+            var regex = new Regex(Errors.RegexPattern);
             const string replacement = "${errorNumber}";
-            var match = exc.Match(dataAsStr);
+            var match = regex.Match(dataAsStr);
             if (match.Success)
             {
                 // The named group "errorNumber" from the match is extracted, then normalized with
                 // ToErrorKey so it lines up with the keys built by PrepareErrors.
-                _errorMessageNumber = exc.Match(match.Value).Result(replacement);
+                _errorMessageNumber = regex.Match(match.Value).Result(replacement);
             }
             else
             {
