@@ -52,7 +52,7 @@ namespace Alrinor.Sdk.Communication.Extensions
             // Queries every interface at once and waits for all of them. Duplicate BRASATECDs seen on
             // several interfaces are kept.
             var wlans = await Task.WhenAll(enumerable.Select(wlan => wlan.GetAvailableSsids(ct)));
-            return wlans.SelectMany(enumerable1 => enumerable1);
+            return wlans.SelectMany(ssids => ssids);
         }
 
         #endregion
