@@ -36,9 +36,9 @@ namespace Alrinor.Sdk.Core.Factories
             // Both channel types receive the same factories and availability service. Only the
             // concrete class differs.
             return deviceInfo.IsYeti ? new YetiDeviceChannel(deviceInfo, _listenerFactory, _commandExecutorFactory, _bluetoothLEDeviceFactory,
-                availabilityService, _messageHandlerFactory, _reconnectionStrategyFactory) as IDeviceChannel :
+                availabilityService, _messageHandlerFactory, _reconnectionStrategyFactory) :
                 new BluetoothDeviceChannel(deviceInfo, _listenerFactory, _commandExecutorFactory, _bluetoothLEDeviceFactory,
-                availabilityService, _messageHandlerFactory, _reconnectionStrategyFactory) as IDeviceChannel;
+                availabilityService, _messageHandlerFactory, _reconnectionStrategyFactory);
         }
     }
 }

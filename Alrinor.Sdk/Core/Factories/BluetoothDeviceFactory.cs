@@ -50,7 +50,7 @@ namespace Alrinor.Sdk.Core.Factories
             // ones.
             return deviceInfo.IsYeti
                 ? new YetiDevice(_yetiPayloadService, _responseService, (Core.Communication.DeviceChannels.DeviceChannelBase)channel,
-                                 _yetiCommands, deviceInfo, _yetiUpdateServiceFactory) as IDevice
+                                 _yetiCommands, deviceInfo, _yetiUpdateServiceFactory)
                 : new BluetoothDevice(_payloadService, _responseService, (Core.Communication.DeviceChannels.DeviceChannelBase)channel, _commands, deviceInfo);
         }
     }
