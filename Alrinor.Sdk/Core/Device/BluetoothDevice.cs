@@ -49,9 +49,7 @@ namespace Alrinor.Sdk.Core.Device
                                            !bluetoothRawResponse.KeyByteData.ContainsKey("DS_DISTANCE_UNIT");
                 if (canReadDistanceUnit)
                 {
-                    var m = await bluetoothDeviceChannelBase.ReadSpecificCharacteristic("DS_DISTANCE_UNIT");
-
-                    byte[] data = m;
+                    byte[] data = await bluetoothDeviceChannelBase.ReadSpecificCharacteristic("DS_DISTANCE_UNIT");
 
                     // A null or empty unit read leaves the original response as it is, without a
                     // unit.
