@@ -53,8 +53,8 @@ namespace Alrinor.Sdk.Core.Device
 
                     // A null or empty unit read leaves the original response as it is, without a
                     // unit.
-                    bool megaCondition = data != null && data.Any();
-                    if (megaCondition)
+                    bool hasUnit = data != null && data.Any();
+                    if (hasUnit)
                     {
                         // The key data is copied into a new dictionary, so the original response
                         // is not modified when the unit is added.
