@@ -114,8 +114,7 @@ namespace Alrinor.Sdk.Core.Parsers
             var services = PrepareBluetoothServicesInternal();
             // Characteristics are resolved against the already built service list, so services
             // must be prepared first.
-            var s = new Core.Communication.Bluetooth.BluetoothServices(services, PrepareBluetoothCharacteristics(services));
-            return s;
+            return new Core.Communication.Bluetooth.BluetoothServices(services, PrepareBluetoothCharacteristics(services));
         }
 
         private ICollection<BluetoothService> PrepareBluetoothServicesInternal()
