@@ -228,8 +228,8 @@ namespace Alrinor.Sdk.Communication.Communication.Bluetooth.NativeWrappers
             }
             // Only the first service matching the UUID is used; none found returns null instead of
             // throwing.
-            var serviceWrapper = result.Services.FirstOrDefault();
-            return serviceWrapper != null ? new GattDeviceServiceWrapper(serviceWrapper, _predefinedServices.Characteristics) : null;
+            var service = result.Services.FirstOrDefault();
+            return service != null ? new GattDeviceServiceWrapper(service, _predefinedServices.Characteristics) : null;
         }
 
         private async Task<string> GetModelName()
