@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Threading;
 using System.Threading.Tasks;
+using Alrinor.Sdk.Common.Internal;
 using Alrinor.Sdk.Common.Internal.Communication;
 using Alrinor.Sdk.Common.Internal.Device;
 using Alrinor.Sdk.Common.Internal.Device.Abstractions;
@@ -229,7 +230,7 @@ namespace Alrinor.Sdk.Core.Device.Observers
             {
                 try
                 {
-                    await Task.Delay(TimeSpan.FromSeconds(3), ct);
+                    await Task.Delay(AlrinorSdkConstants.DefaultConnectionCheckInterval, ct);
                 }
                 catch (TaskCanceledException)
                 {
