@@ -3,36 +3,36 @@ namespace DeviceMessages {
 	/// Mutable value type; copies are independent, so changes to a copy do not reach the source.
 	/// </summary>
 	internal struct MeasurementData {
-		public double Value01;
-		public double Value02;
-		public double Value03;
-		public double Value04;
-		public double Value05;
-		public double Value06;
-		public double Value07;
-		public double Value08;
-		public double Value09;
-		public double Value10;
-		public double Value11;
-		public double Value12;
-		public double Value13;
-		public double Value14;
-		public double Value15;
-		public double Value16;
-		public double Value17;
-		public double Value18;
-		public double Value19;
-		public double Value20;
-		public double Value21;
-		public double Value22;
-		public double Value23;
-		public double Value24;
-		public double Value25;
-		public string Text1;
-		public string Text2;
-		public string Text3;
-		public string Text4;
-		public string Text5;
+		public double F1ScanLimit;
+		public double F1PositionLimit;
+		public double F2PositionLimit;
+		public double JoystickHaSpeedLimit;
+		public double JoystickVaSpeedLimit;
+		public double MinRange;
+		public double MaxRange;
+		public double DrMinRange;
+		public double DrMaxRange;
+		public double DrEdmPrecisionMeter;
+		public double DrEdmPrecisionPpm;
+		public double DrHaPrecision;
+		public double DrVaPrecision;
+		public double DrTrackingEdmPrecisionMeter;
+		public double DrTrackingEdmPrecisionPpm;
+		public double DrTrackingHaPrecision;
+		public double DrTrackingVaPrecision;
+		public double PrismEdmPrecisionMeter;
+		public double PrismEdmPrecisionPpm;
+		public double PrismHaPrecision;
+		public double PrismVaPrecision;
+		public double PrismTrackingEdmPrecisionMeter;
+		public double PrismTrackingEdmPrecisionPpm;
+		public double PrismTrackingHaPrecision;
+		public double PrismTrackingVaPrecision;
+		public string DeviceName;
+		public string DeviceSerial;
+		public string DeviceLabel;
+		public string DeviceModel;
+		public string DeviceVersion;
 		/// <summary>
 		/// Defaults to false, so a fresh struct reads as invalid.
 		/// </summary>

@@ -62,7 +62,7 @@ namespace DeviceMessages
         /// </summary>
         internal double MaxDeviation
         {
-            get { return distanceMeter.Value04; }
+            get { return instrumentData.JoystickHaSpeedLimit; }
         }
 
         /// <summary>
@@ -83,12 +83,12 @@ namespace DeviceMessages
 
         internal double MaxLimitVerticalAngle
         {
-            get { return distanceMeter.Value02; }
+            get { return instrumentData.F1PositionLimit; }
         }
 
         internal double MinLimitVerticalAngleF2
         {
-            get { return distanceMeter.Value03; }
+            get { return instrumentData.F2PositionLimit; }
         }
 
         internal double MaxLimitVerticalAngleF2

@@ -73,12 +73,12 @@ namespace DeviceMessages
 
     public void GetAngleAndEdmSettings(out double ha, out double va, out double edmConstant, out double sf)
     {
-      ha = this.distanceMeter.Value20;
-      va = this.distanceMeter.Value21;
+      ha = this.instrumentData.PrismHaPrecision;
+      va = this.instrumentData.PrismVaPrecision;
       // The scale factor is stored as parts per million. For example, 25 gives 25 / 1e6 + 1 =
       // 1.000025.
-      sf = (double) this.distanceMeter.Value19 / 1000000.0 + 1.0;
-      edmConstant = this.distanceMeter.Value18;
+      sf = (double) this.instrumentData.PrismEdmPrecisionPpm / 1000000.0 + 1.0;
+      edmConstant = this.instrumentData.PrismEdmPrecisionMeter;
     }
 
     /// <summary>
@@ -94,24 +94,24 @@ namespace DeviceMessages
       {
         if (isTracking)
         {
-          constant = this.distanceMeter.Value14;
-          ppm = this.distanceMeter.Value15;
+          constant = this.instrumentData.DrTrackingEdmPrecisionMeter;
+          ppm = this.instrumentData.DrTrackingEdmPrecisionPpm;
         }
         else
         {
-          constant = this.distanceMeter.Value10;
-          ppm = this.distanceMeter.Value11;
+          constant = this.instrumentData.DrEdmPrecisionMeter;
+          ppm = this.instrumentData.DrEdmPrecisionPpm;
         }
       }
       else if (isTracking)
       {
-        constant = this.distanceMeter.Value22;
-        ppm = this.distanceMeter.Value23;
+        constant = this.instrumentData.PrismTrackingEdmPrecisionMeter;
+        ppm = this.instrumentData.PrismTrackingEdmPrecisionPpm;
       }
       else
       {
-        constant = this.distanceMeter.Value18;
-        ppm = this.distanceMeter.Value19;
+        constant = this.instrumentData.PrismEdmPrecisionMeter;
+        ppm = this.instrumentData.PrismEdmPrecisionPpm;
       }
       return constant + Math.Abs(sd * Helper.PPM2Scale(ppm) - sd);
     }
@@ -126,22 +126,22 @@ namespace DeviceMessages
       {
         if (isTracking)
         {
-          haAccuracy = this.distanceMeter.Value16;
-          vaAccuracy = this.distanceMeter.Value17;
+          haAccuracy = this.instrumentData.DrTrackingHaPrecision;
+          vaAccuracy = this.instrumentData.DrTrackingVaPrecision;
           return;
         }
-        haAccuracy = this.distanceMeter.Value12;
-        vaAccuracy = this.distanceMeter.Value13;
+        haAccuracy = this.instrumentData.DrHaPrecision;
+        vaAccuracy = this.instrumentData.DrVaPrecision;
         return;
       }
       if (isTracking)
       {
-        haAccuracy = this.distanceMeter.Value24;
-        vaAccuracy = this.distanceMeter.Value25;
+        haAccuracy = this.instrumentData.PrismTrackingHaPrecision;
+        vaAccuracy = this.instrumentData.PrismTrackingVaPrecision;
         return;
       }
-      haAccuracy = this.distanceMeter.Value20;
-      vaAccuracy = this.distanceMeter.Value21;
+      haAccuracy = this.instrumentData.PrismHaPrecision;
+      vaAccuracy = this.instrumentData.PrismVaPrecision;
     }
 
     private void HandleMeasureComplete(bool complete, SurveyObservation measureData)

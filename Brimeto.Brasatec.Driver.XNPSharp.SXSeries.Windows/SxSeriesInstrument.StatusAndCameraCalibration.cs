@@ -194,7 +194,7 @@ namespace DeviceMessages
 
         public bool IsDistanceMeterReady()
         {
-            return distanceMeter.IsValid;
+            return instrumentData.IsValid;
         }
 
         internal void GetCirronetConfig(out int channel, out int networkId)

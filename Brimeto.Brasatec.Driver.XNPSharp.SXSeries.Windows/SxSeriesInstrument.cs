@@ -25,7 +25,7 @@ namespace DeviceMessages
     private IXnpDeviceHandler deviceHandler;
     private IXnpDeviceHandler deviceHandler2;
     private PointFormatType pointFormat;
-    private MeasurementData distanceMeter;
+    private MeasurementData instrumentData;
     private FocusSettings angleState;
     private Boolean isConnected;
     private Boolean isCaptureMode;
@@ -94,18 +94,18 @@ namespace DeviceMessages
         SecondarySession.Dispose();
     }
 
-    internal Double MaxRange => distanceMeter.Value07;
+    internal Double MaxRange => instrumentData.MaxRange;
 
-    internal Double MinRange => distanceMeter.Value06;
+    internal Double MinRange => instrumentData.MinRange;
 
     /// <summary>
     /// This and BaseOffset are fixed at zero rather than read from the device.
     /// </summary>
     public Double MeasuredValue1 => 0.0;
 
-    public Double CalibrationA => distanceMeter.Value01;
+    public Double CalibrationA => instrumentData.F1ScanLimit;
 
-    public Double CalibrationB => distanceMeter.Value02;
+    public Double CalibrationB => instrumentData.F1PositionLimit;
 
     public Double BaseOffset => 0.0;
 
@@ -114,25 +114,25 @@ namespace DeviceMessages
     /// </summary>
     public Double FullCircle => 2.0*Math.PI;
 
-    public Double CalibrationC => distanceMeter.Value03;
+    public Double CalibrationC => instrumentData.F2PositionLimit;
 
-    public Double CalibrationD => distanceMeter.Value04;
+    public Double CalibrationD => instrumentData.JoystickHaSpeedLimit;
 
-    public Double CalibrationE => distanceMeter.Value05;
+    public Double CalibrationE => instrumentData.JoystickVaSpeedLimit;
 
-    public String DeviceName => distanceMeter.Text1;
+    public String DeviceName => instrumentData.DeviceName;
 
-    public String DeviceSerial => distanceMeter.Text2;
+    public String DeviceSerial => instrumentData.DeviceSerial;
 
-    public String DeviceVersion => distanceMeter.Text5;
+    public String DeviceVersion => instrumentData.DeviceVersion;
 
-    public String DeviceModel => distanceMeter.Text4;
+    public String DeviceModel => instrumentData.DeviceModel;
 
-    public String DeviceLabel => distanceMeter.Text3;
+    public String DeviceLabel => instrumentData.DeviceLabel;
 
-    public Int32 ChannelCount => distanceMeter.IndexA;
+    public Int32 ChannelCount => instrumentData.IndexA;
 
-    public Int32 ActiveScanId => distanceMeter.IndexB;
+    public Int32 ActiveScanId => instrumentData.IndexB;
 
     private CameraController PrimarySession
     {
@@ -153,32 +153,32 @@ namespace DeviceMessages
     /// </summary>
     internal void GetDefaults ()
     {
-      distanceMeter.Value06 = -1.0;
-      distanceMeter.Value07 = -1.0;
-      distanceMeter.Value08 = 2.0;
-      distanceMeter.Value09 = 5000.0;
-      distanceMeter.Value10 = 0.0;
-      distanceMeter.Value11 = 0.0;
-      distanceMeter.Value12 = 0.0;
-      distanceMeter.Value13 = 0.0;
-      distanceMeter.Value14 = 0.0;
-      distanceMeter.Value15 = 0.0;
-      distanceMeter.Value16 = 0.0;
-      distanceMeter.Value17 = 0.0;
-      distanceMeter.Value18 = 0.0;
-      distanceMeter.Value19 = 0.0;
-      distanceMeter.Value20 = 0.0;
-      distanceMeter.Value21 = 0.0;
-      distanceMeter.Value22 = 0.0;
-      distanceMeter.Value23 = 0.0;
-      distanceMeter.Value24 = 0.0;
-      distanceMeter.Value25 = 0.0;
-      distanceMeter.Text1 = String.Empty;
-      distanceMeter.Text2 = String.Empty;
-      distanceMeter.Text3 = String.Empty;
-      distanceMeter.Text4 = String.Empty;
-      distanceMeter.Text5 = String.Empty;
-      distanceMeter.IsValid = false;
+      instrumentData.MinRange = -1.0;
+      instrumentData.MaxRange = -1.0;
+      instrumentData.DrMinRange = 2.0;
+      instrumentData.DrMaxRange = 5000.0;
+      instrumentData.DrEdmPrecisionMeter = 0.0;
+      instrumentData.DrEdmPrecisionPpm = 0.0;
+      instrumentData.DrHaPrecision = 0.0;
+      instrumentData.DrVaPrecision = 0.0;
+      instrumentData.DrTrackingEdmPrecisionMeter = 0.0;
+      instrumentData.DrTrackingEdmPrecisionPpm = 0.0;
+      instrumentData.DrTrackingHaPrecision = 0.0;
+      instrumentData.DrTrackingVaPrecision = 0.0;
+      instrumentData.PrismEdmPrecisionMeter = 0.0;
+      instrumentData.PrismEdmPrecisionPpm = 0.0;
+      instrumentData.PrismHaPrecision = 0.0;
+      instrumentData.PrismVaPrecision = 0.0;
+      instrumentData.PrismTrackingEdmPrecisionMeter = 0.0;
+      instrumentData.PrismTrackingEdmPrecisionPpm = 0.0;
+      instrumentData.PrismTrackingHaPrecision = 0.0;
+      instrumentData.PrismTrackingVaPrecision = 0.0;
+      instrumentData.DeviceName = String.Empty;
+      instrumentData.DeviceSerial = String.Empty;
+      instrumentData.DeviceLabel = String.Empty;
+      instrumentData.DeviceModel = String.Empty;
+      instrumentData.DeviceVersion = String.Empty;
+      instrumentData.IsValid = false;
       angleState.IsEnabled = false;
       angleState.IsLocked = false;
       angleState.IsInverted = false;
@@ -200,41 +200,41 @@ namespace DeviceMessages
     {
       SendRequestForResponse(new InstrumentLimitsRequest(), out InstrumentLimitsResponse limits);
 
-      distanceMeter.Value01 = (double) limits.F1ScanLimit;
-      distanceMeter.Value02 = (double) limits.F1PositionLimit;
-      distanceMeter.Value03 = (double) limits.F2PositionLimit;
-      distanceMeter.Value04 = (double) limits.JoystickHaSpeedLimit;
-      distanceMeter.Value05 = (double) limits.JoystickVaSpeedLimit;
+      instrumentData.F1ScanLimit = (double) limits.F1ScanLimit;
+      instrumentData.F1PositionLimit = (double) limits.F1PositionLimit;
+      instrumentData.F2PositionLimit = (double) limits.F2PositionLimit;
+      instrumentData.JoystickHaSpeedLimit = (double) limits.JoystickHaSpeedLimit;
+      instrumentData.JoystickVaSpeedLimit = (double) limits.JoystickVaSpeedLimit;
 
       SendRequestForResponse(new GetSurveyInstrumentDataRequest2(), out GetSurveyInstrumentDataResponse2 surveyData);
 
       // MaxRange and MinRange are read back from these two slots, so both scale with
       // GroupRefractionIndex; an index of 2.0 gives about 0.539 and 1.864.
-      distanceMeter.Value06 = (double) surveyData.GroupRefractionIndex*0.2695780903034789;
-      distanceMeter.Value07 = (double) surveyData.GroupRefractionIndex*0.9317755415316391;
+      instrumentData.MinRange = (double) surveyData.GroupRefractionIndex*0.2695780903034789;
+      instrumentData.MaxRange = (double) surveyData.GroupRefractionIndex*0.9317755415316391;
 
-      distanceMeter.Value08 = (double) surveyData.DrMinRangeInMeter;
-      distanceMeter.Value09 = (double) surveyData.DrMaxRangeInMeter;
+      instrumentData.DrMinRange = (double) surveyData.DrMinRangeInMeter;
+      instrumentData.DrMaxRange = (double) surveyData.DrMaxRangeInMeter;
 
-      distanceMeter.Value10 = (double) surveyData.DrPrecision.h;
-      distanceMeter.Value11 = (double) surveyData.DrPrecision.i;
-      distanceMeter.Value12 = (double) surveyData.DrPrecision.f;
-      distanceMeter.Value13 = (double) surveyData.DrPrecision.g;
+      instrumentData.DrEdmPrecisionMeter = (double) surveyData.DrPrecision.h;
+      instrumentData.DrEdmPrecisionPpm = (double) surveyData.DrPrecision.i;
+      instrumentData.DrHaPrecision = (double) surveyData.DrPrecision.f;
+      instrumentData.DrVaPrecision = (double) surveyData.DrPrecision.g;
 
-      distanceMeter.Value14 = (double) surveyData.DrTrackingPrecision.h;
-      distanceMeter.Value15 = (double) surveyData.DrTrackingPrecision.i;
-      distanceMeter.Value16 = (double) surveyData.DrTrackingPrecision.f;
-      distanceMeter.Value17 = (double) surveyData.DrTrackingPrecision.g;
+      instrumentData.DrTrackingEdmPrecisionMeter = (double) surveyData.DrTrackingPrecision.h;
+      instrumentData.DrTrackingEdmPrecisionPpm = (double) surveyData.DrTrackingPrecision.i;
+      instrumentData.DrTrackingHaPrecision = (double) surveyData.DrTrackingPrecision.f;
+      instrumentData.DrTrackingVaPrecision = (double) surveyData.DrTrackingPrecision.g;
 
-      distanceMeter.Value18 = (double) surveyData.PrismPrecision.h;
-      distanceMeter.Value19 = (double) surveyData.PrismPrecision.i;
-      distanceMeter.Value20 = (double) surveyData.PrismPrecision.f;
-      distanceMeter.Value21 = (double) surveyData.PrismPrecision.g;
+      instrumentData.PrismEdmPrecisionMeter = (double) surveyData.PrismPrecision.h;
+      instrumentData.PrismEdmPrecisionPpm = (double) surveyData.PrismPrecision.i;
+      instrumentData.PrismHaPrecision = (double) surveyData.PrismPrecision.f;
+      instrumentData.PrismVaPrecision = (double) surveyData.PrismPrecision.g;
 
-      distanceMeter.Value22 = (double) surveyData.PrismTrackingPrecision.h;
-      distanceMeter.Value23 = (double) surveyData.PrismTrackingPrecision.i;
-      distanceMeter.Value24 = (double) surveyData.PrismTrackingPrecision.f;
-      distanceMeter.Value25 = (double) surveyData.PrismTrackingPrecision.g;
+      instrumentData.PrismTrackingEdmPrecisionMeter = (double) surveyData.PrismTrackingPrecision.h;
+      instrumentData.PrismTrackingEdmPrecisionPpm = (double) surveyData.PrismTrackingPrecision.i;
+      instrumentData.PrismTrackingHaPrecision = (double) surveyData.PrismTrackingPrecision.f;
+      instrumentData.PrismTrackingVaPrecision = (double) surveyData.PrismTrackingPrecision.g;
 
       CapabilityV2[] capabilities = Connection.FunctionalCapabilities;
 
@@ -247,30 +247,30 @@ namespace DeviceMessages
         switch ((DriverFeature) (ushort) capability.Id)
         {
           case DriverFeature.r:
-            distanceMeter.Text5 = (string) capability.Serial;
+            instrumentData.DeviceVersion = (string) capability.Serial;
             break;
           case DriverFeature.al:
-            distanceMeter.Text2 = (string) capability.Serial;
+            instrumentData.DeviceSerial = (string) capability.Serial;
             break;
           case DriverFeature.ak:
-            distanceMeter.Text1 = (string) capability.Serial;
+            instrumentData.DeviceName = (string) capability.Serial;
             break;
           case DriverFeature.aj:
-            distanceMeter.Text3 = (string) capability.Serial;
+            instrumentData.DeviceLabel = (string) capability.Serial;
             break;
           case DriverFeature.ai:
-            distanceMeter.Text4 = (string) capability.Serial;
+            instrumentData.DeviceModel = (string) capability.Serial;
             break;
           case DriverFeature.bx:
             // Calibration counts as valid if either the factory or the user status is Valid.
-            distanceMeter.IsValid = capability.Valid == CapabilityStatus.Ok ||
+            instrumentData.IsValid = capability.Valid == CapabilityStatus.Ok ||
               capability.UserCalibrated == CapabilityStatus.Ok;
             break;
         }
       }
 
       // Fills ChannelCount and ActiveScanId.
-      GetStepperRange(out distanceMeter.IndexA, out distanceMeter.IndexB);
+      GetStepperRange(out instrumentData.IndexA, out instrumentData.IndexB);
     }
 
     internal void GetScannerStatus()
