@@ -457,7 +457,7 @@ namespace DeviceMessages
 
         public override IScanParameter CreateScanParameter()
         {
-            return new ScanParameters(this, this.sensor.Instrument.MeasuredValue1, this.sensor.Instrument.CalibrationA);
+            return new ScanParameters(this, this.sensor.Instrument.MeasuredValue1, this.sensor.Instrument.F1ScanLimit);
         }
         #endregion
 

@@ -126,10 +126,10 @@ namespace DeviceMessages
 					FrameType.Ring,
 					FrameType.Polygonal
 				};
-				// The frame is offered with vertical limits 0.0 and the instrument's CalibrationB,
+				// The frame is offered with vertical limits 0.0 and the instrument's F1PositionLimit,
 				// and defaults to a full frame over that same range.
-				CaptureParameterFrame captureParameterFrame = new CaptureParameterFrame(supportedFrames, 0.0, instrumentSensor.Instrument.CalibrationB);
-				captureParameterFrame.Frame = new FrameFull(0.0, instrumentSensor.Instrument.CalibrationB);
+				CaptureParameterFrame captureParameterFrame = new CaptureParameterFrame(supportedFrames, 0.0, instrumentSensor.Instrument.F1PositionLimit);
+				captureParameterFrame.Frame = new FrameFull(0.0, instrumentSensor.Instrument.F1PositionLimit);
 				return captureParameterFrame;
 			}
 			case CaptureParameterType.PanoramaOverlap:
@@ -353,7 +353,7 @@ namespace DeviceMessages
 			// first supported one. An empty list gives the enum's default value, which
 			// ToPanoramaResolution may reject.
 			resolution = (supportedResolutions.Any((PanoramaResolution r) => ToPanoramaResolution(r) == PanoramaResolution2.Full) ? PanoramaResolution2.Full : ToPanoramaResolution(supportedResolutions.FirstOrDefault()));
-			frame = new FrameFull(0.0, instrumentSensor.Instrument.CalibrationB);
+			frame = new FrameFull(0.0, instrumentSensor.Instrument.F1PositionLimit);
 			exposureMode = ToExposureMode(PanoramaExposureMode.ExposureNormal);
 			// Defaults are 10 % overlap, the preferred resolution, a full frame and normal
 			// exposure. Each parameter found below overrides one default.

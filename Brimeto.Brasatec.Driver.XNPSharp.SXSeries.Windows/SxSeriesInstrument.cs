@@ -103,9 +103,9 @@ namespace DeviceMessages
     /// </summary>
     public Double MeasuredValue1 => 0.0;
 
-    public Double CalibrationA => instrumentData.F1ScanLimit;
+    public Double F1ScanLimit => instrumentData.F1ScanLimit;
 
-    public Double CalibrationB => instrumentData.F1PositionLimit;
+    public Double F1PositionLimit => instrumentData.F1PositionLimit;
 
     public Double BaseOffset => 0.0;
 
@@ -114,11 +114,11 @@ namespace DeviceMessages
     /// </summary>
     public Double FullCircle => 2.0*Math.PI;
 
-    public Double CalibrationC => instrumentData.F2PositionLimit;
+    public Double F2PositionLimit => instrumentData.F2PositionLimit;
 
-    public Double CalibrationD => instrumentData.JoystickHaSpeedLimit;
+    public Double JoystickHaSpeedLimit => instrumentData.JoystickHaSpeedLimit;
 
-    public Double CalibrationE => instrumentData.JoystickVaSpeedLimit;
+    public Double JoystickVaSpeedLimit => instrumentData.JoystickVaSpeedLimit;
 
     public String DeviceName => instrumentData.DeviceName;
 
