@@ -50,12 +50,12 @@ namespace DeviceMessages
 
     internal enum DriverFeature : ushort
     {
-        r = 0,
-        al = 1,
-        ak = 2,
-        aj = 3,
-        ai = 4,
-        bx = 5,
+        DeviceVersion = 0,
+        DeviceSerial = 1,
+        DeviceName = 2,
+        DeviceLabel = 3,
+        DeviceModel = 4,
+        DistanceMeter = 5,
         fj = 6,
         ew = 7,
         fh = 8,

@@ -246,22 +246,22 @@ namespace DeviceMessages
         // are ignored, and a repeated id overwrites the earlier text.
         switch ((DriverFeature) (ushort) capability.Id)
         {
-          case DriverFeature.r:
+          case DriverFeature.DeviceVersion:
             instrumentData.DeviceVersion = (string) capability.Serial;
             break;
-          case DriverFeature.al:
+          case DriverFeature.DeviceSerial:
             instrumentData.DeviceSerial = (string) capability.Serial;
             break;
-          case DriverFeature.ak:
+          case DriverFeature.DeviceName:
             instrumentData.DeviceName = (string) capability.Serial;
             break;
-          case DriverFeature.aj:
+          case DriverFeature.DeviceLabel:
             instrumentData.DeviceLabel = (string) capability.Serial;
             break;
-          case DriverFeature.ai:
+          case DriverFeature.DeviceModel:
             instrumentData.DeviceModel = (string) capability.Serial;
             break;
-          case DriverFeature.bx:
+          case DriverFeature.DistanceMeter:
             // Calibration counts as valid if either the factory or the user status is Valid.
             instrumentData.IsValid = capability.Valid == CapabilityStatus.Ok ||
               capability.UserCalibrated == CapabilityStatus.Ok;
