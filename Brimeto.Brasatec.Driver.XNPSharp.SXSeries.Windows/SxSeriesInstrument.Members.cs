@@ -37,11 +37,6 @@ namespace DeviceMessages
             return HasCapability(capability);
         }
 
-        private bool e(CapabilityId capability)
-        {
-            return HasCapability(capability);
-        }
-
         internal bool SupportsWifi()
         {
             return base.Supports(Brimeto.Core.CoreCommon.CapabilityId.FuncWiFi);

@@ -277,7 +277,7 @@ namespace DeviceMessages
     internal bool IsCameraUnavailable()
     {
       // Despite its name, this returns true when any one of the camera capabilities is present.
-      return this.e(CapabilityId.ep) || this.e(CapabilityId.er) || this.e(CapabilityId.eu) || this.e(CapabilityId.eq);
+      return this.HasCapability(CapabilityId.ep) || this.HasCapability(CapabilityId.er) || this.HasCapability(CapabilityId.eu) || this.HasCapability(CapabilityId.eq);
     }
 
     internal bool HasCameraFeature(Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation cameraInfo)
@@ -285,17 +285,17 @@ namespace DeviceMessages
       switch (cameraInfo)
       {
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Any:
-          return this.e(CapabilityId.eq) || this.e(CapabilityId.ep) || this.e(CapabilityId.er);
+          return this.HasCapability(CapabilityId.eq) || this.HasCapability(CapabilityId.ep) || this.HasCapability(CapabilityId.er);
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Telescope:
-          return this.e(CapabilityId.eq);
+          return this.HasCapability(CapabilityId.eq);
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Overview:
-          return this.e(CapabilityId.ep);
+          return this.HasCapability(CapabilityId.ep);
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Primary:
-          return this.e(CapabilityId.er);
+          return this.HasCapability(CapabilityId.er);
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Panorama:
-          return this.e(CapabilityId.eu);
+          return this.HasCapability(CapabilityId.eu);
         case Brimeto.Brasatec.Interfaces.Vision.Camera.CameraInformation.Auxiliary:
-          return this.e(CapabilityId.ep) || this.e(CapabilityId.er);
+          return this.HasCapability(CapabilityId.ep) || this.HasCapability(CapabilityId.er);
         default:
           return false;
       }
@@ -316,7 +316,7 @@ namespace DeviceMessages
       this.arr.FiEvent += new XnpFiEventHandler(this.LogEventStatus);
       // The fragment size is set only on instruments that report this capability. On others the
       // connection ends after the handlers are attached.
-      if (!this.e(CapabilityId.fn))
+      if (!this.HasCapability(CapabilityId.fn))
         return;
       IRequestInfo requestInfo = this.PrimarySession.SetMaxFragmentSize(10000);
       if (!requestInfo.IsOk)
