@@ -7,26 +7,26 @@ namespace DeviceMessages
     using Brimeto.Types.Devices;
 
     /// <summary>
-    /// Event with function code 7 on interface 0x11 whose body is one xu enum value.
+    /// Event with function code 7 on interface 0x11 whose body is one StaticControlQuality enum value.
     /// </summary>
     [DeviceEvent]
     internal class ReportStaticControlQualityEvent : DeviceEventFromServer<ReportStaticControlQualityEvent>
     {
-        private xu quality;
+        private StaticControlQuality quality;
         public const byte FunctionCode = 7;
 
         public ReportStaticControlQualityEvent()
         {
-            // The default quality is xu.a, so a default-built event always holds a defined member.
-            this.quality = xu.a;
+            // The default quality is StaticControlQuality.a, so a default-built event always holds a defined member.
+            this.quality = StaticControlQuality.a;
         }
 
-        public ReportStaticControlQualityEvent(xu quality)
+        public ReportStaticControlQualityEvent(StaticControlQuality quality)
         {
             this.quality = quality;
         }
 
-        public xu Quality
+        public StaticControlQuality Quality
         {
             get
             {
@@ -79,7 +79,7 @@ namespace DeviceMessages
         {
             try
             {
-                CalrivoSerializeRoot.WriteEnum<xu>(this.quality, writer);
+                CalrivoSerializeRoot.WriteEnum<StaticControlQuality>(this.quality, writer);
             }
             catch (Exception )
             {
@@ -95,7 +95,7 @@ namespace DeviceMessages
         {
             try
             {
-                this.quality = (xu) CalrivoSerializeRoot.ReadEnum<xu>(reader);
+                this.quality = (StaticControlQuality) CalrivoSerializeRoot.ReadEnum<StaticControlQuality>(reader);
                 base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )

@@ -7,27 +7,27 @@ namespace DeviceMessages
     using Brimeto.Types.Devices;
 
     /// <summary>
-    /// Request with function code 3 on interface 0x11 whose body is the same xt prism speed field
+    /// Request with function code 3 on interface 0x11 whose body is the same PrismSpeed field
     /// that StartDynamicRequest sends.
     /// </summary>
     [Request]
     internal class StartDynamicReportIndexRequest : DeviceRequest<StartDynamicReportIndexRequest>
     {
-        private xt prismSpeed;
+        private PrismSpeed prismSpeed;
         public const byte FunctionCode = 3;
 
         public StartDynamicReportIndexRequest()
         {
-            // The default prism speed is xt.a, so a default-built request sends a defined value.
-            this.prismSpeed = xt.a;
+            // The default prism speed is PrismSpeed.a, so a default-built request sends a defined value.
+            this.prismSpeed = PrismSpeed.a;
         }
 
-        public StartDynamicReportIndexRequest(xt prismSpeed)
+        public StartDynamicReportIndexRequest(PrismSpeed prismSpeed)
         {
             this.prismSpeed = prismSpeed;
         }
 
-        public xt PrismSpeed
+        public PrismSpeed PrismSpeed
         {
             get
             {
@@ -92,7 +92,7 @@ namespace DeviceMessages
         {
             try
             {
-                CalrivoSerializeRoot.WriteEnum<xt>(this.prismSpeed, writer);
+                CalrivoSerializeRoot.WriteEnum<PrismSpeed>(this.prismSpeed, writer);
             }
             catch (Exception )
             {
@@ -107,7 +107,7 @@ namespace DeviceMessages
         {
             try
             {
-                this.prismSpeed = (xt) CalrivoSerializeRoot.ReadEnum<xt>(reader);
+                this.prismSpeed = (PrismSpeed) CalrivoSerializeRoot.ReadEnum<PrismSpeed>(reader);
                 base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )

@@ -7,12 +7,12 @@ namespace DeviceMessages
     using Brimeto.Types.Devices;
 
     /// <summary>
-    /// Request with function code 2 on interface 0x11; its only body field is the xt prism speed.
+    /// Request with function code 2 on interface 0x11; its only body field is the PrismSpeed value.
     /// </summary>
     [Request]
     internal class StartDynamicRequest : DeviceRequest<StartDynamicRequest>
     {
-        private xt prismSpeed;
+        private PrismSpeed prismSpeed;
         /// <summary>
         /// StartDynamicResponse and EnterDynamicEvent also use code 2, so code 2 alone does not
         /// name one message.
@@ -21,16 +21,16 @@ namespace DeviceMessages
 
         public StartDynamicRequest()
         {
-            // The default prism speed is xt.a, so a default-built request sends a defined value.
-            this.prismSpeed = xt.a;
+            // The default prism speed is PrismSpeed.a, so a default-built request sends a defined value.
+            this.prismSpeed = PrismSpeed.a;
         }
 
-        public StartDynamicRequest(xt prismSpeed)
+        public StartDynamicRequest(PrismSpeed prismSpeed)
         {
             this.prismSpeed = prismSpeed;
         }
 
-        public xt PrismSpeed
+        public PrismSpeed PrismSpeed
         {
             get
             {
@@ -94,7 +94,7 @@ namespace DeviceMessages
         {
             try
             {
-                CalrivoSerializeRoot.WriteEnum<xt>(this.prismSpeed, writer);
+                CalrivoSerializeRoot.WriteEnum<PrismSpeed>(this.prismSpeed, writer);
             }
             catch (Exception )
             {
@@ -107,7 +107,7 @@ namespace DeviceMessages
             try
             {
                 // Reads the enum written by ToBinaryStream; count is not used.
-                this.prismSpeed = (xt) CalrivoSerializeRoot.ReadEnum<xt>(reader);
+                this.prismSpeed = (PrismSpeed) CalrivoSerializeRoot.ReadEnum<PrismSpeed>(reader);
                 base.Parsed = ParsedStatus.Complete;
             }
             catch (Exception )

@@ -340,12 +340,12 @@ namespace DeviceMessages
         a = 0,
     }
 
-    internal enum xt : byte
+    internal enum PrismSpeed : byte
     {
         a = 0,
     }
 
-    internal enum xu : byte
+    internal enum StaticControlQuality : byte
     {
         a = 0,
     }
