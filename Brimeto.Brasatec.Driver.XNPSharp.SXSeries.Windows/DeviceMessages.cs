@@ -1343,7 +1343,8 @@ namespace DeviceMessages
     }
 
     /// <summary>
-    /// Response reporting which binary is active, as a ur value, and the firmware version string.
+    /// Response reporting which binary is active, as a SubControllerBinary value, and the firmware
+    /// version string.
     /// </summary>
     [Brimeto.Types.ResponseAttribute()]
     internal class QuerySubControllerResponse : Brimeto.Types.Devices.DeviceResponse<QuerySubControllerResponse>
@@ -1352,10 +1353,10 @@ namespace DeviceMessages
         #region Field Declarations
         
         /// <summary>
-        /// ur is used exactly as declared elsewhere. Only its member a appears in this file, as the
-        /// default value.
+        /// SubControllerBinary is used exactly as declared elsewhere. Only its member a appears in this
+        /// file, as the default value.
         /// </summary>
-        private ur activeBinary;
+        private SubControllerBinary activeBinary;
         
         private Brimeto.Types.TStringA firmwareVersion;
 
@@ -1369,13 +1370,13 @@ namespace DeviceMessages
             : 
                 base()
         {
-			this.activeBinary = ur.a;
+			this.activeBinary = SubControllerBinary.a;
 			
 			this.firmwareVersion = new Brimeto.Types.TStringA();
         }
         
         public QuerySubControllerResponse(
-            ur activeBinary, 
+            SubControllerBinary activeBinary, 
             Brimeto.Types.TStringA firmwareVersion) 
 			: 
                 base()
@@ -1389,7 +1390,7 @@ namespace DeviceMessages
 
         #region Property's
         
-        public ur ActiveBinary
+        public SubControllerBinary ActiveBinary
         {
             get
             {
@@ -1470,7 +1471,7 @@ namespace DeviceMessages
         {
             try
             {
-				Brimeto.Types.Devices.CalrivoSerializeRoot.WriteEnum<ur>(this.activeBinary, writer);
+				Brimeto.Types.Devices.CalrivoSerializeRoot.WriteEnum<SubControllerBinary>(this.activeBinary, writer);
                 
                 this.firmwareVersion.ToBinaryStream(writer);
             }
@@ -1484,9 +1485,9 @@ namespace DeviceMessages
         {
             try
             {
-				// ReadEnum decodes using the same encoding WriteEnum uses. The cast back to ur
+				// ReadEnum decodes using the same encoding WriteEnum uses. The cast back to SubControllerBinary
 				// does not check that the value is a defined member.
-				this.activeBinary = ((ur)Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<ur>(reader));
+				this.activeBinary = ((SubControllerBinary)Brimeto.Types.Devices.CalrivoSerializeRoot.ReadEnum<SubControllerBinary>(reader));
                 
                 Brimeto.Types.Globals.UnPack<Brimeto.Types.TStringA>(reader, out this.firmwareVersion);
 

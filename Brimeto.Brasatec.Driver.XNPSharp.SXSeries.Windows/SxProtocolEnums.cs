@@ -335,7 +335,7 @@ namespace DeviceMessages
         Success = 0,
     }
 
-    internal enum ur : byte
+    internal enum SubControllerBinary : byte
     {
         a = 0,
     }
