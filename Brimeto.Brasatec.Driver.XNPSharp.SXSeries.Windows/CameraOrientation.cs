@@ -137,7 +137,7 @@ namespace DeviceMessages
                 Brimeto.Types.Globals.UnPack(reader, out isUpSideDown);
                 // The flag is read first and the camera second, matching the write order in
                 // ToBinaryStream.
-                cameraId = (Sensor)(object)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
+                cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
                 Parsed = ParsedStatus.Complete;
             }
             catch (Exception)

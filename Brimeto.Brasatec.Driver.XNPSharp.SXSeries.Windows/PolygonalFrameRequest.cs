@@ -125,7 +125,7 @@ namespace DeviceMessages
 		{
 			try
 			{
-				this._resolution = (PanoramaResolution3)(object)CalrivoSerializeRoot.ReadEnum<PanoramaResolution3>(reader);
+				this._resolution = (PanoramaResolution3)CalrivoSerializeRoot.ReadEnum<PanoramaResolution3>(reader);
 				Globals.UnPack<TArray<DualAxisValue>>(reader, out this._vertices);
 				base.Parsed = ParsedStatus.Complete;
 			}

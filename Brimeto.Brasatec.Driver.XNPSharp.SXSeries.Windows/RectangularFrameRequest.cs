@@ -134,7 +134,7 @@ namespace DeviceMessages
 			try
 			{
 				// ReadEnum's result is cast through object to reach PanoramaResolution3.
-				this._resolution = (PanoramaResolution3)(object)CalrivoSerializeRoot.ReadEnum<PanoramaResolution3>(reader);
+				this._resolution = (PanoramaResolution3)CalrivoSerializeRoot.ReadEnum<PanoramaResolution3>(reader);
 				// If a read fails part-way, the fields read earlier keep their new values and the
 				// message is marked ReceivedInvalid.
 				Globals.UnPack<DualAxisValue>(reader, out this._upperLeftCorner);

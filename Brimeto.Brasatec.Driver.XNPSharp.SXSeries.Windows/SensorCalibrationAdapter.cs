@@ -100,7 +100,7 @@ namespace DeviceMessages
                         // overwritten.
                         if (!calibrationStateArray.Contains(step.State))
                         {
-                            ((CalibrationStep)(object)step).InjectState(CalibrationState.Removed);
+                            ((CalibrationStep)step).InjectState(CalibrationState.Removed);
                         }
                     }
                 }

@@ -77,7 +77,7 @@ namespace DeviceMessages
       va = this.instrumentData.PrismVaPrecision;
       // The scale factor is stored as parts per million. For example, 25 gives 25 / 1e6 + 1 =
       // 1.000025.
-      sf = (double) this.instrumentData.PrismEdmPrecisionPpm / 1000000.0 + 1.0;
+      sf = this.instrumentData.PrismEdmPrecisionPpm / 1000000.0 + 1.0;
       edmConstant = this.instrumentData.PrismEdmPrecisionMeter;
     }
 

@@ -1053,7 +1053,7 @@ public ImStatusEvent()
 		
 		try
 		{
-			status = (lv)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<lv>(reader);
+			status = (lv)Types.Devices.CalrivoSerializeRoot.ReadEnum<lv>(reader);
 			Types.Globals.UnPack(reader, out Temp);
 			Types.Globals.UnPack(reader, out Air);
 			Parsed = Types.ParsedStatus.Complete;
@@ -1151,8 +1151,8 @@ public StartTrackingRequest()
 		
 		try
 		{
-			outputRate = (OutputRate)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<OutputRate>(reader);
-			mode = (TrackingMode2)(object)Types.Devices.CalrivoSerializeRoot.ReadEnum<TrackingMode2>(reader);
+			outputRate = (OutputRate)Types.Devices.CalrivoSerializeRoot.ReadEnum<OutputRate>(reader);
+			mode = (TrackingMode2)Types.Devices.CalrivoSerializeRoot.ReadEnum<TrackingMode2>(reader);
 			Parsed = Types.ParsedStatus.Complete;
 			return;
 		}
