@@ -9,29 +9,29 @@ namespace DeviceMessages
 [global::Brimeto.Types.DataAttribute]
 	internal class LensDistortion2 : global::Brimeto.Types.Devices.DeviceValueType
 	{
-        private TS32 x1;
+        private TS32 xOffset;
 
-        private TS32 y2;
+        private TS32 yOffset;
 
-        private TArray<TD64> coefficients3;
+        private TArray<TD64> coefficients;
 
         public const ushort ValueTypeId = 6936;
 
 
         public LensDistortion2()
         {
-            x1 = new TS32(0);
-            y2 = new TS32(0);
-            coefficients3 = new TArray<TD64>();
+            xOffset = new TS32(0);
+            yOffset = new TS32(0);
+            coefficients = new TArray<TD64>();
         }
 
         public  LensDistortion2( TS32 xOffset, TS32 yOffset, TArray<TD64> coefficients)
         {
-			x1 = xOffset;
+			this.xOffset = xOffset;
 			
-			y2 = yOffset;
+			this.yOffset = yOffset;
 			
-			coefficients3 = coefficients;
+			this.coefficients = coefficients;
 			
 		}
 
@@ -39,14 +39,14 @@ namespace DeviceMessages
 
 		
 		public TS32 XOffset {
-			get {return x1;}
-			set {x1 = value;}
+			get {return xOffset;}
+			set {xOffset = value;}
 		}
 		
 		
 		public TS32 YOffset {
-			get {return y2;}
-			set {y2 = value;}
+			get {return yOffset;}
+			set {yOffset = value;}
 		}
 		
 		
@@ -55,8 +55,8 @@ namespace DeviceMessages
 		/// the stored TArray itself.
 		/// </summary>
 		public TD64[] Coefficients {
-			get {return (TD64[])coefficients3;}
-			set {coefficients3 = (TArray<TD64>)value;}
+			get {return (TD64[])coefficients;}
+			set {coefficients = (TArray<TD64>)value;}
 		}
 		
 		
@@ -82,11 +82,11 @@ namespace DeviceMessages
 
             LensDistortion2 k = (LensDistortion2)obj;
 
-            if (!x1.Equals(k.x1)) return false;
-			if (!y2.Equals(k.y2)) return false;
+            if (!xOffset.Equals(k.xOffset)) return false;
+			if (!yOffset.Equals(k.yOffset)) return false;
 			// Equality follows whatever TArray.Equals does for the coefficient list, so
 			// element-wise comparison depends on that type.
-			if (!coefficients3.Equals(k.coefficients3)) return false;
+			if (!coefficients.Equals(k.coefficients)) return false;
 			
             return true;
         }
@@ -122,9 +122,9 @@ namespace DeviceMessages
 			{
 				// Fields are read in wire order: X offset, Y offset, then the coefficient array.
 				// Reordering these reads shifts every later field and misreads the message.
-				Globals.UnPack( reader, out x1 );
-				Globals.UnPack( reader, out y2 );
-				Globals.UnPack( reader, out coefficients3 );
+				Globals.UnPack( reader, out xOffset );
+				Globals.UnPack( reader, out yOffset );
+				Globals.UnPack( reader, out coefficients );
 				Parsed = ParsedStatus.Complete;
 				
 			}

@@ -18,9 +18,9 @@ namespace DeviceMessages
         /// The wire order is camera, enable, then a signed 32-bit contrast. Unlike the other fields
         /// in this set, contrast is signed and so may be negative.
         /// </summary>
-        private Sensor a;
-        private TBool b;
-        private TS32 c;
+        private Sensor cameraId;
+        private TBool enable;
+        private TS32 contrast;
         /// <summary>
         /// Function ID of the device function to be used to create the request or processed by the response
         /// </summary>
@@ -35,9 +35,9 @@ namespace DeviceMessages
         {
             // The defaults are Sensor.None with adjustment enabled and a contrast of 0. CameraId
             // must be set before sending.
-            this.a = Sensor.None;
-            this.b = new TBool(true);
-            this.c = new TS32(0);
+            this.cameraId = Sensor.None;
+            this.enable = new TBool(true);
+            this.contrast = new TS32(0);
         }
 
         /// <summary>
@@ -48,9 +48,9 @@ namespace DeviceMessages
         /// <param name="contrast">Grey level of pixel that has been saturated</param>
         public SetContrastSettingRequest(Sensor cameraId, TBool enable, TS32 contrast)
         {
-            this.a = cameraId;
-            this.b = enable;
-            this.c = contrast;
+            this.cameraId = cameraId;
+            this.enable = enable;
+            this.contrast = contrast;
         }
         #endregion
 
@@ -63,11 +63,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.a;
+                return this.cameraId;
             }
             set
             {
-                this.a = value;
+                this.cameraId = value;
             }
         }
 
@@ -79,11 +79,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.b;
+                return this.enable;
             }
             set
             {
-                this.b = value;
+                this.enable = value;
             }
         }
 
@@ -95,11 +95,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.c;
+                return this.contrast;
             }
             set
             {
-                this.c = value;
+                this.contrast = value;
             }
         }
 
@@ -175,11 +175,11 @@ namespace DeviceMessages
         {
             // No ParseBinaryStream override is defined for this request. Reading it back falls to
             // the base class, unlike the other requests in this set.
-            CalrivoSerializeRoot.WriteEnum<Sensor>(this.a, writer);
-            this.b.ToBinaryStream(writer);
+            CalrivoSerializeRoot.WriteEnum<Sensor>(this.cameraId, writer);
+            this.enable.ToBinaryStream(writer);
             // The contrast is written last. Any field added later must follow it to keep the
             // existing layout intact.
-            this.c.ToBinaryStream(writer);
+            this.contrast.ToBinaryStream(writer);
         }
         #endregion
     }

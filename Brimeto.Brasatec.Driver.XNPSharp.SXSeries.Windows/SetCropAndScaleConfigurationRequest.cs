@@ -19,13 +19,13 @@ namespace DeviceMessages
         /// scale factor, crop start column, crop start row, crop width and crop height. Enable is a
         /// TS32 rather than a TBool, so it takes a full 32-bit integer on the wire.
         /// </summary>
-        private Sensor a;
-        private TS32 b;
-        private TU64 c;
-        private TU64 d;
-        private TU64 e;
-        private TU64 f;
-        private TU64 g;
+        private Sensor cameraId;
+        private TS32 enable;
+        private TU64 scaleFactor;
+        private TU64 cropStartColumn;
+        private TU64 cropStartRow;
+        private TU64 cropWidth;
+        private TU64 cropHeight;
         /// <summary>
         /// Function ID of the device function to be used to create the request or processed by the response
         /// </summary>
@@ -40,13 +40,13 @@ namespace DeviceMessages
         {
             // The defaults are enable 0, scale factor 1, and a crop window starting at 0,0 that is
             // 640 by 480 pixels. CameraId must be set before sending.
-            this.a = Sensor.None;
-            this.b = new TS32(0);
-            this.c = new TU64(1);
-            this.d = new TU64(0);
-            this.e = new TU64(0);
-            this.f = new TU64(640);
-            this.g = new TU64(480);
+            this.cameraId = Sensor.None;
+            this.enable = new TS32(0);
+            this.scaleFactor = new TU64(1);
+            this.cropStartColumn = new TU64(0);
+            this.cropStartRow = new TU64(0);
+            this.cropWidth = new TU64(640);
+            this.cropHeight = new TU64(480);
         }
 
         /// <summary>
@@ -63,13 +63,13 @@ namespace DeviceMessages
         {
             // The arguments are stored without checks. For example, a start column of 600 with a
             // width of 640 is sent unchanged, even though the window then reaches column 1240.
-            this.a = cameraId;
-            this.b = enable;
-            this.c = scaleFactor;
-            this.d = cropStartColumn;
-            this.e = cropStartRow;
-            this.f = cropWidth;
-            this.g = cropHeight;
+            this.cameraId = cameraId;
+            this.enable = enable;
+            this.scaleFactor = scaleFactor;
+            this.cropStartColumn = cropStartColumn;
+            this.cropStartRow = cropStartRow;
+            this.cropWidth = cropWidth;
+            this.cropHeight = cropHeight;
         }
         #endregion
 
@@ -82,11 +82,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.a;
+                return this.cameraId;
             }
             set
             {
-                this.a = value;
+                this.cameraId = value;
             }
         }
 
@@ -98,11 +98,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.b;
+                return this.enable;
             }
             set
             {
-                this.b = value;
+                this.enable = value;
             }
         }
 
@@ -114,11 +114,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.c;
+                return this.scaleFactor;
             }
             set
             {
-                this.c = value;
+                this.scaleFactor = value;
             }
         }
 
@@ -130,11 +130,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.d;
+                return this.cropStartColumn;
             }
             set
             {
-                this.d = value;
+                this.cropStartColumn = value;
             }
         }
 
@@ -146,11 +146,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.e;
+                return this.cropStartRow;
             }
             set
             {
-                this.e = value;
+                this.cropStartRow = value;
             }
         }
 
@@ -162,11 +162,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.f;
+                return this.cropWidth;
             }
             set
             {
-                this.f = value;
+                this.cropWidth = value;
             }
         }
 
@@ -178,11 +178,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.g;
+                return this.cropHeight;
             }
             set
             {
-                this.g = value;
+                this.cropHeight = value;
             }
         }
 
@@ -258,13 +258,13 @@ namespace DeviceMessages
         {
             // The write order must match the read order in ParseBinaryStream below. Each TU64 is
             // written through its own ToBinaryStream.
-            CalrivoSerializeRoot.WriteEnum<Sensor>(this.a, writer);
-            this.b.ToBinaryStream(writer);
-            this.c.ToBinaryStream(writer);
-            this.d.ToBinaryStream(writer);
-            this.e.ToBinaryStream(writer);
-            this.f.ToBinaryStream(writer);
-            this.g.ToBinaryStream(writer);
+            CalrivoSerializeRoot.WriteEnum<Sensor>(this.cameraId, writer);
+            this.enable.ToBinaryStream(writer);
+            this.scaleFactor.ToBinaryStream(writer);
+            this.cropStartColumn.ToBinaryStream(writer);
+            this.cropStartRow.ToBinaryStream(writer);
+            this.cropWidth.ToBinaryStream(writer);
+            this.cropHeight.ToBinaryStream(writer);
         }
 
         /// <summary>
@@ -278,13 +278,13 @@ namespace DeviceMessages
             {
                 // The count argument is not checked against the expected size of the fields. A
                 // short stream throws out of the reader.
-                this.a = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                Globals.UnPack<TS32>(reader, out this.b);
-                Globals.UnPack<TU64>(reader, out this.c);
-                Globals.UnPack<TU64>(reader, out this.d);
-                Globals.UnPack<TU64>(reader, out this.e);
-                Globals.UnPack<TU64>(reader, out this.f);
-                Globals.UnPack<TU64>(reader, out this.g);
+                this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
+                Globals.UnPack<TS32>(reader, out this.enable);
+                Globals.UnPack<TU64>(reader, out this.scaleFactor);
+                Globals.UnPack<TU64>(reader, out this.cropStartColumn);
+                Globals.UnPack<TU64>(reader, out this.cropStartRow);
+                Globals.UnPack<TU64>(reader, out this.cropWidth);
+                Globals.UnPack<TU64>(reader, out this.cropHeight);
                 // This is reached only after all seven fields have been read. On failure, the
                 // fields read before the error keep their new values.
                 base.Parsed = ParsedStatus.Complete;

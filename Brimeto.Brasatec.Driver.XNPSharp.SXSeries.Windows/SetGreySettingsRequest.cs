@@ -17,8 +17,8 @@ namespace DeviceMessages
         /// <summary>
         /// The wire order is the camera, then a single flag that selects binary or 8-bit grey mode.
         /// </summary>
-        private Sensor a;
-        private TBool b;
+        private Sensor cameraId;
+        private TBool enable;
         /// <summary>
         /// Function ID of the device function to be used to create the request or processed by the response
         /// </summary>
@@ -33,8 +33,8 @@ namespace DeviceMessages
         {
             // Unlike the other requests in this set, the flag defaults to false. CameraId still
             // defaults to Sensor.None and must be set before sending.
-            this.a = Sensor.None;
-            this.b = new TBool(false);
+            this.cameraId = Sensor.None;
+            this.enable = new TBool(false);
         }
 
         /// <summary>
@@ -44,8 +44,8 @@ namespace DeviceMessages
         /// <param name="enable">Enable/disable binary or 8-bit grey mode</param>
         public SetGreySettingsRequest(Sensor cameraId, TBool enable)
         {
-            this.a = cameraId;
-            this.b = enable;
+            this.cameraId = cameraId;
+            this.enable = enable;
         }
         #endregion
 
@@ -58,11 +58,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.a;
+                return this.cameraId;
             }
             set
             {
-                this.a = value;
+                this.cameraId = value;
             }
         }
 
@@ -74,11 +74,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.b;
+                return this.enable;
             }
             set
             {
-                this.b = value;
+                this.enable = value;
             }
         }
 
@@ -153,8 +153,8 @@ namespace DeviceMessages
         public override void ToBinaryStream(BinaryWriter writer)
         {
             // The write order must match the read order in ParseBinaryStream below.
-            CalrivoSerializeRoot.WriteEnum<Sensor>(this.a, writer);
-            this.b.ToBinaryStream(writer);
+            CalrivoSerializeRoot.WriteEnum<Sensor>(this.cameraId, writer);
+            this.enable.ToBinaryStream(writer);
         }
 
         /// <summary>
@@ -168,8 +168,8 @@ namespace DeviceMessages
             {
                 // If either read throws, Parsed becomes ParseError and the exception propagates.
                 // The camera may already hold the newly read value at that point.
-                this.a = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                Globals.UnPack<TBool>(reader, out this.b);
+                this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
+                Globals.UnPack<TBool>(reader, out this.enable);
                 // This is reached only after both fields have been read without error.
                 base.Parsed = ParsedStatus.Complete;
             }

@@ -19,13 +19,13 @@ namespace DeviceMessages
         /// level, max low level, threshold 1, threshold 2, step. Adding or reordering fields
         /// changes the wire layout.
         /// </summary>
-        private Sensor a;
-        private TBool b;
-        private TU32 c;
-        private TU32 d;
-        private TU32 e;
-        private TU32 f;
-        private TU32 g;
+        private Sensor cameraId;
+        private TBool enable;
+        private TU32 minHighLevel;
+        private TU32 maxLowLevel;
+        private TU32 threshold1;
+        private TU32 threshold2;
+        private TU32 step;
         /// <summary>
         /// Function ID of the device function to be used to create the request or processed by the response
         /// </summary>
@@ -41,13 +41,13 @@ namespace DeviceMessages
             // With no arguments the request targets Sensor.None, with auto correction on, min high
             // level 15360, max low level 512, both thresholds 15000 and step 32. A caller must set
             // CameraId before sending.
-            this.a = Sensor.None;
-            this.b = new TBool(true);
-            this.c = new TU32(15360);
-            this.d = new TU32(512);
-            this.e = new TU32(15000);
-            this.f = new TU32(15000);
-            this.g = new TU32(32);
+            this.cameraId = Sensor.None;
+            this.enable = new TBool(true);
+            this.minHighLevel = new TU32(15360);
+            this.maxLowLevel = new TU32(512);
+            this.threshold1 = new TU32(15000);
+            this.threshold2 = new TU32(15000);
+            this.step = new TU32(32);
         }
 
         /// <summary>
@@ -64,13 +64,13 @@ namespace DeviceMessages
         {
             // The arguments are stored as passed, without range checks. A max low level above the
             // min high level, or a zero step, reaches the device unchanged.
-            this.a = cameraId;
-            this.b = enable;
-            this.c = minHighLevel;
-            this.d = maxLowLevel;
-            this.e = threshold1;
-            this.f = threshold2;
-            this.g = step;
+            this.cameraId = cameraId;
+            this.enable = enable;
+            this.minHighLevel = minHighLevel;
+            this.maxLowLevel = maxLowLevel;
+            this.threshold1 = threshold1;
+            this.threshold2 = threshold2;
+            this.step = step;
         }
         #endregion
 
@@ -83,11 +83,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.a;
+                return this.cameraId;
             }
             set
             {
-                this.a = value;
+                this.cameraId = value;
             }
         }
 
@@ -99,11 +99,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.b;
+                return this.enable;
             }
             set
             {
-                this.b = value;
+                this.enable = value;
             }
         }
 
@@ -115,11 +115,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.c;
+                return this.minHighLevel;
             }
             set
             {
-                this.c = value;
+                this.minHighLevel = value;
             }
         }
 
@@ -131,11 +131,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.d;
+                return this.maxLowLevel;
             }
             set
             {
-                this.d = value;
+                this.maxLowLevel = value;
             }
         }
 
@@ -147,11 +147,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.e;
+                return this.threshold1;
             }
             set
             {
-                this.e = value;
+                this.threshold1 = value;
             }
         }
 
@@ -163,11 +163,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.f;
+                return this.threshold2;
             }
             set
             {
-                this.f = value;
+                this.threshold2 = value;
             }
         }
 
@@ -179,11 +179,11 @@ namespace DeviceMessages
         {
             get
             {
-                return this.g;
+                return this.step;
             }
             set
             {
-                this.g = value;
+                this.step = value;
             }
         }
 
@@ -264,13 +264,13 @@ namespace DeviceMessages
         {
             // The field order here is the wire format. ParseBinaryStream reads fields in the same
             // order, so a change on one side needs the same change on the other.
-            CalrivoSerializeRoot.WriteEnum<Sensor>(this.a, writer);
-            this.b.ToBinaryStream(writer);
-            this.c.ToBinaryStream(writer);
-            this.d.ToBinaryStream(writer);
-            this.e.ToBinaryStream(writer);
-            this.f.ToBinaryStream(writer);
-            this.g.ToBinaryStream(writer);
+            CalrivoSerializeRoot.WriteEnum<Sensor>(this.cameraId, writer);
+            this.enable.ToBinaryStream(writer);
+            this.minHighLevel.ToBinaryStream(writer);
+            this.maxLowLevel.ToBinaryStream(writer);
+            this.threshold1.ToBinaryStream(writer);
+            this.threshold2.ToBinaryStream(writer);
+            this.step.ToBinaryStream(writer);
         }
 
         /// <summary>
@@ -284,13 +284,13 @@ namespace DeviceMessages
             {
                 // The count argument is not checked. The field sizes alone decide how many bytes
                 // are consumed, and a short stream throws out of the reader.
-                this.a = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
-                Globals.UnPack<TBool>(reader, out this.b);
-                Globals.UnPack<TU32>(reader, out this.c);
-                Globals.UnPack<TU32>(reader, out this.d);
-                Globals.UnPack<TU32>(reader, out this.e);
-                Globals.UnPack<TU32>(reader, out this.f);
-                Globals.UnPack<TU32>(reader, out this.g);
+                this.cameraId = (Sensor)CalrivoSerializeRoot.ReadEnum<Sensor>(reader);
+                Globals.UnPack<TBool>(reader, out this.enable);
+                Globals.UnPack<TU32>(reader, out this.minHighLevel);
+                Globals.UnPack<TU32>(reader, out this.maxLowLevel);
+                Globals.UnPack<TU32>(reader, out this.threshold1);
+                Globals.UnPack<TU32>(reader, out this.threshold2);
+                Globals.UnPack<TU32>(reader, out this.step);
                 // Parsed is set only after all seven fields have been read. A partial read leaves
                 // ParseError, even though the fields read before the failure have already been
                 // overwritten.
