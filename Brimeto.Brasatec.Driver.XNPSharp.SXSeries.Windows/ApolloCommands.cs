@@ -103,7 +103,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 14; }
+			{ return RectangularEstimateCommandId; }
 		}
 
 		public override string Func_Name
@@ -220,7 +220,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 14; }
+			{ return RectangularEstimateResponseId; }
 		}
 
 		public override string Func_Name
@@ -300,7 +300,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 15; }
+			{ return SuspendScanCommandId; }
 		}
 
 		public override string Func_Name
@@ -369,7 +369,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 15; }
+			{ return SuspendScanResponseId; }
 		}
 
 		public override string Func_Name
@@ -437,7 +437,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 16; }
+			{ return ResumeScanCommandId; }
 		}
 
 		public override string Func_Name
@@ -504,7 +504,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 16; }
+			{ return ResumeScanResponseId; }
 		}
 
 		public override string Func_Name
@@ -625,7 +625,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 17; }
+			{ return PolygonalStartScanCommandId; }
 		}
 
 		public override string Func_Name
@@ -712,7 +712,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 17; }
+			{ return PolygonalStartScanResponseId; }
 		}
 
 		public override string Func_Name
@@ -842,7 +842,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 18; }
+			{ return PolygonalEstimateCommandId; }
 		}
 
 		public override string Func_Name
@@ -923,7 +923,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 18; }
+			{ return PolygonalEstimateResponseId; }
 		}
 
 		public override string Func_Name
@@ -999,7 +999,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 19; }
+			{ return InstrumentLimitsCommandId; }
 		}
 
 		public override string Func_Name
@@ -1128,7 +1128,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 19; }
+			{ return InstrumentLimitsResponseId; }
 		}
 
 		public override string Func_Name
@@ -1210,7 +1210,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 23; }
+			{ return ActiveTargetCommandId; }
 		}
 
 		/// <summary>
@@ -1300,7 +1300,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 23; }
+			{ return ActiveTargetResponseId; }
 		}
 
 		public override string Func_Name
@@ -1414,7 +1414,7 @@ namespace DeviceMessages
 		public override byte Func_Id
 		{
 			get
-			{ return 24; }
+			{ return TurnToHorizontalAngleCommandId; }
 		}
 
 		/// <summary>

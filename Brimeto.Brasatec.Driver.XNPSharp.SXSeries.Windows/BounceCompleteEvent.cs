@@ -92,7 +92,7 @@ namespace DeviceMessages
         /// </summary>
         public override byte Func_Id
         {
-            get { return 2; }
+            get { return FuncId; }
         }
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal

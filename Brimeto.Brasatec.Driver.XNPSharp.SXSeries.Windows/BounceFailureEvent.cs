@@ -68,7 +68,7 @@ namespace DeviceMessages
         /// </summary>
         public override byte Func_Id
         {
-            get { return 1; }
+            get { return FuncId; }
         }
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal

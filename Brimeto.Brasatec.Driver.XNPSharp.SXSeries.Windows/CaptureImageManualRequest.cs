@@ -121,7 +121,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 1;
+				return CaptureFuncId;
 			}
 		}
 

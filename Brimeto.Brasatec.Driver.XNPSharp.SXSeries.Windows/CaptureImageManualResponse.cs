@@ -91,7 +91,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 1;
+				return CaptureFuncId;
 			}
 		}
 

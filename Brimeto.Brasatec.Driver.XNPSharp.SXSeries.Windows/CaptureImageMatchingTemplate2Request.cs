@@ -41,7 +41,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 4;
+				return RequestCode;
 			}
 		}
 

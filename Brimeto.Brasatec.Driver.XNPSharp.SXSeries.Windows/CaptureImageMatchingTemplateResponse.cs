@@ -27,7 +27,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 1;
+				return ResponseCode;
 			}
 		}
 

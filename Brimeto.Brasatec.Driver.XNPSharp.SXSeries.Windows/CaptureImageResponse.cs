@@ -66,7 +66,7 @@ namespace DeviceMessages
 	    // Methode DeviceResponse regards Func_ID als Pflichtmethode.
 	    public override byte Func_Id
 	    {
-		    get { return 4;}
+		    get { return FunctionId;}
 	    }
 
 	    // Methode DeviceResponse regards Func_Name als Pflichtmethode.

@@ -66,7 +66,7 @@ namespace DeviceMessages
         /// <summary>
         /// Hard-coded to match CommandId; changing one without the other breaks matching.
         /// </summary>
-        public override byte Func_Id { get { return 69; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "GetLaserPointerCollimationCalibration"; } }
 
@@ -200,7 +200,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 70; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "SetActiveTargetPrism2"; } }
 
@@ -297,7 +297,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 70; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "SetActiveTargetPrism2"; } }
 
@@ -384,7 +384,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 71; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "GetPrismTarget2"; } }
 
@@ -486,7 +486,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 71; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "GetPrismTarget2"; } }
 
@@ -601,7 +601,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal{get{return false;}}
 
-        public override byte Func_Id{get{return 72; }}
+        public override byte Func_Id{get{return CommandId; }}
 
         public override string Func_Name{get{return "SetTrunnionAxisError"; }}
 
@@ -694,7 +694,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 72; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "SetTrunnionAxisError"; } }
 
@@ -776,7 +776,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal{get{return false;}}
 
-        public override byte Func_Id{get{return 73; }}
+        public override byte Func_Id{get{return CommandId; }}
 
         public override string Func_Name{get{return "GetTrunnionAxisError"; }}
 
@@ -874,7 +874,7 @@ namespace DeviceMessages
         [System.ComponentModel.DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
 
-        public override byte Func_Id { get { return 73; } }
+        public override byte Func_Id { get { return CommandId; } }
 
         public override string Func_Name { get { return "GetTrunnionAxisError"; } }
 

@@ -417,7 +417,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return MessageId;
             }
         }
 
@@ -501,7 +501,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return MessageId;
             }
         }
 
@@ -579,7 +579,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return MessageId;
             }
         }
 
@@ -651,7 +651,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return MessageId;
             }
         }
 
@@ -723,7 +723,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return MessageId;
             }
         }
 
@@ -795,7 +795,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return MessageId;
             }
         }
 
@@ -907,7 +907,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 4;
+                return MessageId;
             }
         }
 
@@ -1015,7 +1015,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 4;
+                return MessageId;
             }
         }
 
@@ -1102,7 +1102,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5;
+                return MessageId;
             }
         }
 
@@ -1178,7 +1178,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5;
+                return MessageId;
             }
         }
 
@@ -1306,7 +1306,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6;
+                return MessageId;
             }
         }
 
@@ -1361,7 +1361,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6;
+                return MessageId;
             }
         }
 
@@ -1474,7 +1474,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 7;
+                return MessageId;
             }
         }
 

@@ -50,7 +50,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return RequestId;
             }
         }
 

@@ -31,7 +31,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 5;
+				return FunctionCode;
 			}
 		}
 

@@ -108,7 +108,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 12;
+                return MessageId;
             }
         }
 

@@ -55,7 +55,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 4;
+				return FunctionCode;
 			}
 		}
 

@@ -47,7 +47,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 4;
+                return FunctionCode;
             }
         }
 

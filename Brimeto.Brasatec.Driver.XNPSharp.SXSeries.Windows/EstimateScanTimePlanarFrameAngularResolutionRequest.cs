@@ -86,7 +86,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 59;
+				return CommandId;
 			}
 		}
 

@@ -54,7 +54,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 59;
+				return CommandId;
 			}
 		}
 

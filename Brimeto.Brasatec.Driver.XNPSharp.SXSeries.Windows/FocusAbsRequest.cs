@@ -57,7 +57,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 1;
+        return FocusAbsId;
       }
     }
     public override String Func_Name

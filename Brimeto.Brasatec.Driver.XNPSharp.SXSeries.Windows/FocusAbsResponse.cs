@@ -37,7 +37,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 1;
+        return FocusAbsResponseId;
       }
     }
     public override String Func_Name

@@ -82,7 +82,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 18;
+                return CommandCode;
             }
         }
 

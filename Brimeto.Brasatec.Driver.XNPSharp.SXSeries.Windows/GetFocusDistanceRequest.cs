@@ -60,7 +60,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 4;
+        return GetFocusDistanceId;
       }
     }
     public override String Func_Name

@@ -57,7 +57,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 4;
+        return GetFocusDistanceResponseId;
       }
     }
     public override String Func_Name

@@ -28,7 +28,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 29;
+        return CommandId;
       }
     }
 

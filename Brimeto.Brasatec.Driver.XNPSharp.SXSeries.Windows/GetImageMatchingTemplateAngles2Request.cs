@@ -69,7 +69,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 5;
+				return RequestCode;
 			}
 		}
 

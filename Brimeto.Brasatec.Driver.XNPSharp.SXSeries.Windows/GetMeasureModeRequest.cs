@@ -28,7 +28,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3;
+				return FunctionCode;
 			}
 		}
 

@@ -42,7 +42,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3;
+				return FunctionCode;
 			}
 		}
 

@@ -34,7 +34,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 9;
+        return GetMotorOffsetId;
       }
     }
     public override String Func_Name

@@ -58,7 +58,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 9;
+        return GetMotorOffsetResponseId;
       }
     }
     public override String Func_Name

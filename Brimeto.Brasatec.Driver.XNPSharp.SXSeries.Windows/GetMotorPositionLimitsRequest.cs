@@ -34,7 +34,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 7;
+        return GetMotorPositionLimitsId;
       }
     }
     public override String Func_Name

@@ -72,7 +72,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 7;
+        return GetMotorPositionLimitsResponseId;
       }
     }
     public override String Func_Name

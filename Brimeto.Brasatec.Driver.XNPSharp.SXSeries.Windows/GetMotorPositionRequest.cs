@@ -35,7 +35,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 6;
+        return GetMotorPositionId;
       }
     }
     public override String Func_Name

@@ -58,7 +58,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 6;
+        return GetMotorPositionResponseId;
       }
     }
     public override String Func_Name

@@ -41,7 +41,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3;
+				return RequestCode;
 			}
 		}
 

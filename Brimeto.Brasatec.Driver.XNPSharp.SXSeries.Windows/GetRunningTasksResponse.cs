@@ -58,7 +58,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 17;
+                return CommandCode;
             }
         }
 

@@ -32,7 +32,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return RequestId;
             }
         }
 

@@ -96,7 +96,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return ResponseId;
             }
         }
 

@@ -136,7 +136,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 27;
+        return CommandId;
       }
     }
 

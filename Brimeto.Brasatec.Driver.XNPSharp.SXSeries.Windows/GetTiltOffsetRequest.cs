@@ -54,7 +54,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 14;
+                return CommandCode;
             }
         }
 

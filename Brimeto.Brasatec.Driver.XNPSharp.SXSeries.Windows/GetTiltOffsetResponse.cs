@@ -36,7 +36,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 14;
+                return CommandCode;
             }
         }
 

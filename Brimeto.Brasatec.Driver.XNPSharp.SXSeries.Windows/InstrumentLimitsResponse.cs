@@ -124,7 +124,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 46;
+				return MessageId;
 			}
 		}
 

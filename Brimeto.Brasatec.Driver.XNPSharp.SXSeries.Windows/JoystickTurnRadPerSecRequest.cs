@@ -72,7 +72,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 16;
+                return CommandCode;
             }
         }
 

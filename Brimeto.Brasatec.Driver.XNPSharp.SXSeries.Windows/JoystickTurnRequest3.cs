@@ -65,7 +65,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 45;
+				return MessageId;
 			}
 		}
 

@@ -980,7 +980,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return FuncId;
             }
         }
 
@@ -1285,7 +1285,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return FuncId;
             }
         }
 
@@ -1446,7 +1446,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return FuncId;
             }
         }
 

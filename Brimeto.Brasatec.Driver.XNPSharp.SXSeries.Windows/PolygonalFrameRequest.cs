@@ -73,7 +73,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 48;
+				return MessageId;
 			}
 		}
 

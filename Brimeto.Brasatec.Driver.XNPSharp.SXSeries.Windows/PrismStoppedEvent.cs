@@ -23,7 +23,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return FunctionCode;
             }
         }
 

@@ -55,7 +55,7 @@ namespace DeviceMessages
 	    // Methode DeviceRequest regards Func_ID als Pflichtmethode.
 		public override byte Func_Id
 	    {
-		    get { return 9;}
+		    get { return FunctionId;}
 	    }
 
 	    // Methode DeviceRequest regards Func_Name als Pflichtmethode.

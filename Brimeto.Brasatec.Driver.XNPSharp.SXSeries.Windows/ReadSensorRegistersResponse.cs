@@ -46,7 +46,7 @@ namespace DeviceMessages
 	    // Methode DeviceResponse regards Func_ID als Pflichtmethode.
 	    public override byte Func_Id
 	    {
-		    get { return 9;}
+		    get { return FunctionId;}
 	    }
 
 	    // Methode DeviceResponse regards Func_Name als Pflichtmethode.

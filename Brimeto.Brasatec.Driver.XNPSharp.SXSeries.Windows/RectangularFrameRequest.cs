@@ -83,7 +83,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 47;
+				return MessageId;
 			}
 		}
 

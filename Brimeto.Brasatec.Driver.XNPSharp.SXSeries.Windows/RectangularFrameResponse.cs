@@ -33,7 +33,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 47;
+				return MessageId;
 			}
 		}
 

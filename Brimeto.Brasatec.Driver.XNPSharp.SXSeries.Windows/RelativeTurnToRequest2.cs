@@ -88,7 +88,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 56;
+				return CommandId;
 			}
 		}
 

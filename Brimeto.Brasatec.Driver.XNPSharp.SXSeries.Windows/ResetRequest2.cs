@@ -34,7 +34,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 8;
+        return ResetId;
       }
     }
     public override String Func_Name

@@ -81,7 +81,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 6;
+            return MessageId;
          }
       }
       
@@ -222,7 +222,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 6;
+            return MessageId;
          }
       }
       
@@ -402,7 +402,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 8;
+            return MessageId;
          }
       }
       
@@ -518,7 +518,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 8;
+            return MessageId;
          }
       }
       
@@ -633,7 +633,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 2;
+            return MessageId;
          }
       }
       
@@ -748,7 +748,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 2;
+            return MessageId;
          }
       }
       
@@ -889,7 +889,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 9;
+            return MessageId;
          }
       }
       
@@ -1022,7 +1022,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 9;
+            return MessageId;
          }
       }
       
@@ -1135,7 +1135,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 7;
+            return MessageId;
          }
       }
       
@@ -1276,7 +1276,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 7;
+            return MessageId;
          }
       }
       
@@ -1439,7 +1439,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 20;
+            return MessageId;
          }
       }
       
@@ -1575,7 +1575,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 20;
+            return MessageId;
          }
       }
       
@@ -1689,7 +1689,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 21;
+            return MessageId;
          }
       }
       
@@ -1803,7 +1803,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 21;
+            return MessageId;
          }
       }
       
@@ -1964,7 +1964,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 22;
+            return MessageId;
          }
       }
       
@@ -2076,7 +2076,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 22;
+            return MessageId;
          }
       }
       
@@ -2191,7 +2191,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 19;
+            return MessageId;
          }
       }
       
@@ -2387,7 +2387,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 19;
+            return MessageId;
          }
       }
       
@@ -2593,7 +2593,7 @@ namespace DeviceMessages
       {
          get
          {
-            return 24;
+            return MessageId;
          }
       }
       

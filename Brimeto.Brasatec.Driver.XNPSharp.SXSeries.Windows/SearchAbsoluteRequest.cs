@@ -68,7 +68,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 50;
+				return MessageId;
 			}
 		}
 

@@ -56,7 +56,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 4;
+				return FunctionCode;
 			}
 		}
 

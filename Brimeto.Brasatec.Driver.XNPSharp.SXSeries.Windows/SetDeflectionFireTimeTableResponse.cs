@@ -27,7 +27,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 4;
+				return FunctionCode;
 			}
 		}
 

@@ -103,7 +103,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 6;
+				return FunctionCode;
 			}
 		}
 

@@ -55,7 +55,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 5;
+        return SetFocusModeId;
       }
     }
     public override String Func_Name

@@ -37,7 +37,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 5;
+        return SetFocusModeResponseId;
       }
     }
     public override String Func_Name

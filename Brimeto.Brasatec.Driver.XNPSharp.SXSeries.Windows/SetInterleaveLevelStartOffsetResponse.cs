@@ -27,7 +27,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 6;
+				return FunctionCode;
 			}
 		}
 

@@ -71,7 +71,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 10;
+				return FunctionCode;
 			}
 		}
 

@@ -87,7 +87,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 7;
+				return FunctionCode;
 			}
 		}
 

@@ -27,7 +27,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 30;
+        return CommandId;
       }
     }
 

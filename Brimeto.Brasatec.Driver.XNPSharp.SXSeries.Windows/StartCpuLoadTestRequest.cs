@@ -54,7 +54,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 1;
+                return RequestId;
             }
         }
 

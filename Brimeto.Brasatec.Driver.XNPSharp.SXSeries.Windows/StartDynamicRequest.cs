@@ -55,7 +55,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return FunctionCode;
             }
         }
 

@@ -57,7 +57,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 8;
+                return FunctionCode;
             }
         }
 

@@ -32,7 +32,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 8;
+                return FunctionCode;
             }
         }
 

@@ -36,7 +36,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 10;
+                return CommandCode;
             }
         }
 

@@ -92,7 +92,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 58;
+				return CommandId;
 			}
 		}
 

@@ -43,7 +43,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 1;
+				return FunctionCode;
 			}
 		}
 

@@ -28,7 +28,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 1;
+				return FunctionCode;
 			}
 		}
 

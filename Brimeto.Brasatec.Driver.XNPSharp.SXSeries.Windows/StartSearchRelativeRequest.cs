@@ -68,7 +68,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 51;
+				return CommandId;
 			}
 		}
 

@@ -75,7 +75,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 2;
+				return StartFuncId;
 			}
 		}
 

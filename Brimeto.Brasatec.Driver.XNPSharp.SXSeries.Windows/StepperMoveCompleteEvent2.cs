@@ -90,7 +90,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 3;
+        return MessageCode;
       }
     }
     public override String Func_Name

@@ -70,7 +70,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 2;
+        return StepperMoveId;
       }
     }
     public override String Func_Name

@@ -37,7 +37,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 2;
+        return StepperMoveResponseId;
       }
     }
     public override String Func_Name

@@ -57,7 +57,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 3;
+        return StepperMoveToPosId;
       }
     }
     public override String Func_Name

@@ -37,7 +37,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 3;
+        return StepperMoveToPosResponseId;
       }
     }
     public override String Func_Name

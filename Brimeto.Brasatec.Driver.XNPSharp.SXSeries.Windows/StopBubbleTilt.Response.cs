@@ -27,7 +27,7 @@ namespace DeviceMessages
     {
       get
       {
-        return 31;
+        return CommandId;
       }
     }
 

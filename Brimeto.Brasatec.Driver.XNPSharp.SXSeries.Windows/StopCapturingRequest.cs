@@ -55,7 +55,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9;
+				return FunctionCode;
 			}
 		}
 

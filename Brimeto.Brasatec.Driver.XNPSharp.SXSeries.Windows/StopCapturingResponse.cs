@@ -31,7 +31,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9;
+				return FunctionCode;
 			}
 		}
 

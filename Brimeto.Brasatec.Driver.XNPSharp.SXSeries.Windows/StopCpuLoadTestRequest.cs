@@ -32,7 +32,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 2;
+                return RequestId;
             }
         }
 

@@ -35,7 +35,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 4;
+                return FunctionCode;
             }
         }
 

@@ -56,7 +56,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5;
+                return FunctionCode;
             }
         }
 

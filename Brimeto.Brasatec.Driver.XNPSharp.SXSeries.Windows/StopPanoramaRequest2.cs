@@ -33,7 +33,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 49;
+				return MessageId;
 			}
 		}
 

@@ -36,7 +36,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 11;
+                return CommandCode;
             }
         }
 

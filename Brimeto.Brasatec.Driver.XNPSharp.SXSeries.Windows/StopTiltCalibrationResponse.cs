@@ -35,7 +35,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 15;
+                return CommandCode;
             }
         }
 

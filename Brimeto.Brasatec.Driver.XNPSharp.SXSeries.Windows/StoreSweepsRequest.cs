@@ -46,7 +46,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 2;
+				return FunctionCode;
 			}
 		}
 

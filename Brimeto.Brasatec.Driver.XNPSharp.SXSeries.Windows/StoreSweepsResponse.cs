@@ -27,7 +27,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 2;
+				return FunctionCode;
 			}
 		}
 

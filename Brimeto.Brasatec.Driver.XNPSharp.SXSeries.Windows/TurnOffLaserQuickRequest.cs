@@ -41,7 +41,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9;
+				return FunctionCode;
 			}
 		}
 

@@ -27,7 +27,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9;
+				return FunctionCode;
 			}
 		}
 

@@ -70,7 +70,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return ResponseId;
             }
         }
 

@@ -206,7 +206,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 6;
+				return VideoFrameCode;
 			}
 		}
 

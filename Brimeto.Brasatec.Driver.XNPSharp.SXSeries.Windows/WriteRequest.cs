@@ -98,7 +98,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 3;
+                return RequestId;
             }
         }
 

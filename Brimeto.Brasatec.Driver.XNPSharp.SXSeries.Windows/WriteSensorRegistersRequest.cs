@@ -56,7 +56,7 @@ namespace DeviceMessages
 	    // Methode DeviceRequest regards Func_ID als Pflichtmethode.
 		public override byte Func_Id
 	    {
-		    get { return 8;}
+		    get { return FunctionId;}
 	    }
 
 	    // Methode DeviceRequest regards Func_Name als Pflichtmethode.

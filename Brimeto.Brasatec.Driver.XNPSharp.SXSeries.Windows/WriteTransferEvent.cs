@@ -46,7 +46,7 @@ namespace DeviceMessages
         /// EventCode and Func_Id must stay equal; both identify this event within interface 8.
         /// </summary>
         public const byte EventCode = 4;
-        public override byte Func_Id { get { return 4; } }
+        public override byte Func_Id { get { return EventCode; } }
         [DefaultValue(false)]
         public override bool IsInternal
         {
@@ -147,7 +147,7 @@ namespace DeviceMessages
         {
             get { return false; }
         }
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return RequestCode; } }
         public override string Func_Name { get { return "Open"; } }
         public override byte Func_InterfaceId { get { return 8; } }
 
@@ -213,7 +213,7 @@ namespace DeviceMessages
         {
             get { return false; }
         }
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return ResponseCode; } }
         public override string Func_Name { get { return "Open"; } }
         public override byte Func_InterfaceId { get { return 8; } }
 
@@ -282,7 +282,7 @@ namespace DeviceMessages
         {
             get { return false; }
         }
-        public override byte Func_Id { get { return 2; } }
+        public override byte Func_Id { get { return RequestCode; } }
         public override string Func_Name { get { return "Close"; } }
         public override byte Func_InterfaceId { get { return 8; } }
 
@@ -329,7 +329,7 @@ namespace DeviceMessages
         {
             get { return false; }
         }
-        public override byte Func_Id { get { return 2; } }
+        public override byte Func_Id { get { return ResponseCode; } }
         public override string Func_Name { get { return "Close"; } }
         public override byte Func_InterfaceId { get { return 8; } }
 
@@ -385,7 +385,7 @@ namespace DeviceMessages
         }
         public Pose TransformParams { get { return transformParams; } set { transformParams = value; } }
         public const byte EventCode = 1;
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return EventCode; } }
         [DefaultValue(false)]
         public override bool IsInternal
         {
@@ -465,7 +465,7 @@ namespace DeviceMessages
         /// are not written or read by code in this class.
         /// </summary>
         public const byte EventCode = 2;
-        public override byte Func_Id { get { return 2; } }
+        public override byte Func_Id { get { return EventCode; } }
         [DefaultValue(false)]
         public override bool IsInternal
         {

@@ -51,7 +51,7 @@ namespace DeviceMessages
 	    // Methode DeviceRequest regards Func_ID als Pflichtmethode.
 		public override byte Func_Id
 	    {
-		    get { return 6;}
+		    get { return FunctionId;}
 	    }
 
 	    // Methode DeviceRequest regards Func_Name als Pflichtmethode.

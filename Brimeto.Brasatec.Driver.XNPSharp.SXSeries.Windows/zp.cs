@@ -28,7 +28,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 13;
+                return CommandId;
             }
         }
 
@@ -127,7 +127,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 13;
+                return CommandId;
             }
         }
 

@@ -28,7 +28,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 7;
+                return CommandId;
             }
         }
 
@@ -128,7 +128,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 7;
+                return CommandId;
             }
         }
 

@@ -57,7 +57,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 10;
+                return CommandId;
             }
         }
 
@@ -143,7 +143,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 10;
+                return CommandId;
             }
         }
 
@@ -214,7 +214,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 11;
+                return CommandId;
             }
         }
 
@@ -306,7 +306,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 11;
+                return CommandId;
             }
         }
 

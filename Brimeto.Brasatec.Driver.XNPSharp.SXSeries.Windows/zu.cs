@@ -56,7 +56,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 20;
+                return CommandId;
             }
         }
 
@@ -136,7 +136,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 20;
+                return CommandId;
             }
         }
 
@@ -205,7 +205,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 21;
+                return CommandId;
             }
         }
 
@@ -274,7 +274,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 21;
+                return CommandId;
             }
         }
 
@@ -384,7 +384,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 22;
+                return CommandId;
             }
         }
 
@@ -467,7 +467,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 22;
+                return CommandId;
             }
         }
 

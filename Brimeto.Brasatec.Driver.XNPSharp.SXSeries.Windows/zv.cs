@@ -102,7 +102,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5;
+                return CommandId;
             }
         }
 
@@ -215,7 +215,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5;
+                return CommandId;
             }
         }
 
