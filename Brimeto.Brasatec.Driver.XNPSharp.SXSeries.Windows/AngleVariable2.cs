@@ -34,7 +34,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3596;
+				return AngleVariableCode;
 			}
 		}
 

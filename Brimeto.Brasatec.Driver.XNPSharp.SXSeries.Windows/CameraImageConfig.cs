@@ -75,7 +75,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 6914;
+				return TypeCode;
 			}
 		}
 

@@ -96,7 +96,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6916;
+                return ClassId;
             }
         }
 

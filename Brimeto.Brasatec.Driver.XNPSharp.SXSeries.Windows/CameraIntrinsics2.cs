@@ -135,7 +135,7 @@ namespace DeviceMessages
         /// This returns the same number as CameraIntrinsicsTypeId, and both have to change
         /// together.
         /// </summary>
-        public override ushort Type_Id { get { return 6924; } }
+        public override ushort Type_Id { get { return CameraIntrinsicsTypeId; } }
 
         /// <summary>
         /// A constant hash keeps it consistent with Equals while the fields stay mutable, but

@@ -96,7 +96,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 12545;
+                return TypeIdValue;
             }
         }
 

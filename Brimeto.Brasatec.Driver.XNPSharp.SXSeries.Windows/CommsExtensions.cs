@@ -992,7 +992,7 @@ namespace DeviceMessages
         /// <summary>
         /// Hard-coded to match VariableId.
         /// </summary>
-        public override ushort Variable_Id { get { return 3585; } }
+        public override ushort Variable_Id { get { return VariableId; } }
 
         public override ushort Category { get { return 1; } }
 
@@ -1242,7 +1242,7 @@ namespace DeviceMessages
         }
 
 
-        public override ushort Variable_Id { get { return 3586; } }
+        public override ushort Variable_Id { get { return VariableId; } }
 
         public override ushort Category { get { return 1; } }
 

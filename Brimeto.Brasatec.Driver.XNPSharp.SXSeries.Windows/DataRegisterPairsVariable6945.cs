@@ -45,7 +45,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6945;
+                return Id;
             }
         }
 

@@ -45,7 +45,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6946;
+                return Id;
             }
         }
 

@@ -45,7 +45,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6948;
+                return Id;
             }
         }
 

@@ -63,7 +63,7 @@ namespace DeviceMessages
         }
         public override ushort Type_Id
         {
-            get { return 11105; }
+            get { return SerialId; }
         }
 
         #endregion

@@ -50,7 +50,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3595;
+				return ArrayVariableCode;
 			}
 		}
 

@@ -65,7 +65,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 5645;
+                return VariableIdValue;
             }
         }
 

@@ -106,7 +106,7 @@ namespace DeviceMessages
 
 		public override ushort Variable_Id
 		{
-			get { return 5637; }
+			get { return VariableNumber; }
 		}
 
 		public override ushort Category

@@ -74,7 +74,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 5634;
+				return FocusDataTypeId;
 			}
 		}
 		

@@ -60,7 +60,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 5633;
+				return FocusPositionTypeId;
 			}
 		}
 		

@@ -55,7 +55,7 @@ namespace DeviceMessages
 
 		public override ushort Variable_Id
 		{
-			get { return 5636; }
+			get { return VariableNumber; }
 		}
 
 		public override ushort Category

@@ -67,7 +67,7 @@ namespace DeviceMessages
 
 		public override ushort Variable_Id
 		{
-			get { return 5639; }
+			get { return VariableNumber; }
 		}
 
 		public override ushort Category

@@ -54,7 +54,7 @@ namespace DeviceMessages
 
 		public override ushort Variable_Id
 		{
-			get { return 5638; }
+			get { return VariableNumber; }
 		}
 
 		public override ushort Category

@@ -95,7 +95,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6917;
+                return ClassId;
             }
         }
 

@@ -61,7 +61,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6915;
+                return ClassId;
             }
         }
 

@@ -60,7 +60,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 12296;
+				return TypeCode;
 			}
 		}
 

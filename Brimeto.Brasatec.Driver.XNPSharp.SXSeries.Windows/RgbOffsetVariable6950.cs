@@ -81,7 +81,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6950;
+                return Id;
             }
         }
 

@@ -93,7 +93,7 @@ namespace DeviceMessages
         {
             get
             {
-                return 6918;
+                return ClassId;
             }
         }
 

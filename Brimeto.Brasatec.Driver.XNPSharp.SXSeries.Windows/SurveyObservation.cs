@@ -156,7 +156,7 @@ namespace DeviceMessages
         }
         public override ushort Type_Id
         {
-            get { return 8523; }
+            get { return SerialId; }
         }
 
         #endregion

@@ -77,7 +77,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9474;
+				return DataTypeCode;
 			}
 		}
 

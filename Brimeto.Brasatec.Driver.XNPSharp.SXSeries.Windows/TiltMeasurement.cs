@@ -95,7 +95,7 @@ namespace DeviceMessages
         }
         public override ushort Type_Id
         {
-            get { return 29631; }
+            get { return SerialId; }
         }
 
         #endregion

@@ -147,7 +147,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 9473;
+				return DataTypeCode;
 			}
 		}
 

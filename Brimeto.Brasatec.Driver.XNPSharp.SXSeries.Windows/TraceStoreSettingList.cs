@@ -46,7 +46,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 4865;
+				return TraceSettingListVariableId;
 			}
 		}
 		

@@ -80,7 +80,7 @@ namespace DeviceMessages
 
 		public override ushort Variable_Id
 		{
-			get { return 5635; }
+			get { return VariableNumber; }
 		}
 
 		public override ushort Category

@@ -134,7 +134,7 @@ namespace DeviceMessages
 				public override ushort Variable_Id
 				{
 						get {
-								return 6980;
+								return VariableIdNumber;
 						}
 				}
 				public override ushort Category

@@ -64,7 +64,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3602;
+				return TypeIdentifier;
 			}
 		}
 
@@ -215,7 +215,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3603;
+				return TypeIdentifier;
 			}
 		}
 
@@ -342,7 +342,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3604;
+				return TypeIdentifier;
 			}
 		}
 
@@ -502,7 +502,7 @@ namespace DeviceMessages
 		{
 			get
 			{
-				return 3605;
+				return TypeIdentifier;
 			}
 		}
 
