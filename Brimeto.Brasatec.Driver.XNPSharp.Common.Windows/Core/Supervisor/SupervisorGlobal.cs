@@ -9,9 +9,9 @@ namespace Brimeto.Core.Supervisor
     [Request]
     internal class ReadDeviceTraceSettings_Request : DeviceRequest<ReadDeviceTraceSettings_Request>
     {
-        private TU8 a;
+        private TU8 _deviceType;
 
-        private TU32 b;
+        private TU32 _deviceSerial;
 
         /// <summary>
         /// Id duplicates Func_Id, so both must change together.
@@ -22,11 +22,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._deviceType;
             }
             set
             {
-                this.a = value;
+                this._deviceType = value;
             }
         }
 
@@ -34,24 +34,24 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.b;
+                return this._deviceSerial;
             }
             set
             {
-                this.b = value;
+                this._deviceSerial = value;
             }
         }
 
         public ReadDeviceTraceSettings_Request()
         {
-            this.a = new TU8();
-            this.b = new TU32();
+            this._deviceType = new TU8();
+            this._deviceSerial = new TU32();
         }
 
         public ReadDeviceTraceSettings_Request(TU8 deviceType, TU32 deviceSerial)
         {
-            this.a = deviceType;
-            this.b = deviceSerial;
+            this._deviceType = deviceType;
+            this._deviceSerial = deviceSerial;
         }
 
         /// <summary>
@@ -110,8 +110,8 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
-                this.b.ToBinaryStream(writer);
+                this._deviceType.ToBinaryStream(writer);
+                this._deviceSerial.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -126,7 +126,7 @@ namespace Brimeto.Core.Supervisor
     [Response]
     internal class ReadDeviceTraceSettings_Response : DeviceResponse<ReadDeviceTraceSettings_Response>
     {
-        private TArray<DeviceTraceChannelSettings> a;
+        private TArray<DeviceTraceChannelSettings> _deviceTraceChannelSettings;
 
         public const byte Id = 35;
 
@@ -138,11 +138,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._deviceTraceChannelSettings;
             }
             set
             {
-                this.a = value;
+                this._deviceTraceChannelSettings = value;
             }
         }
 
@@ -152,12 +152,12 @@ namespace Brimeto.Core.Supervisor
         /// </summary>
         public ReadDeviceTraceSettings_Response()
         {
-            this.a = new TArray<DeviceTraceChannelSettings>();
+            this._deviceTraceChannelSettings = new TArray<DeviceTraceChannelSettings>();
         }
 
         public ReadDeviceTraceSettings_Response(TArray<DeviceTraceChannelSettings> deviceTraceChannelSettings)
         {
-            this.a = deviceTraceChannelSettings;
+            this._deviceTraceChannelSettings = deviceTraceChannelSettings;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -205,7 +205,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
+                this._deviceTraceChannelSettings.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -223,7 +223,7 @@ namespace Brimeto.Core.Supervisor
             {
                 // The unpacked array replaces the field, so the array set by the default
                 // constructor is discarded once a reply has been parsed.
-                Globals.UnPack<TArray<DeviceTraceChannelSettings>>(reader, out this.a);
+                Globals.UnPack<TArray<DeviceTraceChannelSettings>>(reader, out this._deviceTraceChannelSettings);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -243,11 +243,11 @@ namespace Brimeto.Core.Supervisor
     [Request]
     internal class DeviceTraceMaskBitInformation_Request : DeviceRequest<DeviceTraceMaskBitInformation_Request>
     {
-        private TU8 a;
+        private TU8 _deviceType;
 
-        private TU32 b;
+        private TU32 _deviceSerial;
 
-        private TU16 c;
+        private TU16 _traceChannel;
 
         public const byte Id = 36;
 
@@ -255,11 +255,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._deviceType;
             }
             set
             {
-                this.a = value;
+                this._deviceType = value;
             }
         }
 
@@ -267,11 +267,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.b;
+                return this._deviceSerial;
             }
             set
             {
-                this.b = value;
+                this._deviceSerial = value;
             }
         }
 
@@ -279,26 +279,26 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.c;
+                return this._traceChannel;
             }
             set
             {
-                this.c = value;
+                this._traceChannel = value;
             }
         }
 
         public DeviceTraceMaskBitInformation_Request()
         {
-            this.a = new TU8();
-            this.b = new TU32();
-            this.c = new TU16();
+            this._deviceType = new TU8();
+            this._deviceSerial = new TU32();
+            this._traceChannel = new TU16();
         }
 
         public DeviceTraceMaskBitInformation_Request(TU8 deviceType, TU32 deviceSerial, TU16 traceChannel)
         {
-            this.a = deviceType;
-            this.b = deviceSerial;
-            this.c = traceChannel;
+            this._deviceType = deviceType;
+            this._deviceSerial = deviceSerial;
+            this._traceChannel = traceChannel;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -350,9 +350,9 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
-                this.b.ToBinaryStream(writer);
-                this.c.ToBinaryStream(writer);
+                this._deviceType.ToBinaryStream(writer);
+                this._deviceSerial.ToBinaryStream(writer);
+                this._traceChannel.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -363,7 +363,7 @@ namespace Brimeto.Core.Supervisor
     [Response]
     internal class DeviceTraceMaskBitInformation_Response : DeviceResponse<DeviceTraceMaskBitInformation_Response>
     {
-        private TArray<TraceBitInformation> a;
+        private TArray<TraceBitInformation> _bitDescriptionList;
 
         public const byte Id = 36;
 
@@ -371,22 +371,22 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._bitDescriptionList;
             }
             set
             {
-                this.a = value;
+                this._bitDescriptionList = value;
             }
         }
 
         public DeviceTraceMaskBitInformation_Response()
         {
-            this.a = new TArray<TraceBitInformation>();
+            this._bitDescriptionList = new TArray<TraceBitInformation>();
         }
 
         public DeviceTraceMaskBitInformation_Response(TArray<TraceBitInformation> bitDescriptionList)
         {
-            this.a = bitDescriptionList;
+            this._bitDescriptionList = bitDescriptionList;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -434,7 +434,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
+                this._bitDescriptionList.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -450,7 +450,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                Globals.UnPack<TArray<TraceBitInformation>>(reader, out this.a);
+                Globals.UnPack<TArray<TraceBitInformation>>(reader, out this._bitDescriptionList);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -467,11 +467,11 @@ namespace Brimeto.Core.Supervisor
     [Request]
     internal class StoreDeviceTraceStartSettings_Request : DeviceRequest<StoreDeviceTraceStartSettings_Request>
     {
-        private TU8 a;
+        private TU8 _deviceType;
 
-        private TU32 b;
+        private TU32 _deviceSerial;
 
-        private TArray<TraceStoreStartSetting> c;
+        private TArray<TraceStoreStartSetting> _traceStoreStartSettings;
 
         public const byte Id = 37;
 
@@ -479,11 +479,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._deviceType;
             }
             set
             {
-                this.a = value;
+                this._deviceType = value;
             }
         }
 
@@ -491,11 +491,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.b;
+                return this._deviceSerial;
             }
             set
             {
-                this.b = value;
+                this._deviceSerial = value;
             }
         }
 
@@ -503,21 +503,21 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.c;
+                return this._traceStoreStartSettings;
             }
             set
             {
-                this.c = value;
+                this._traceStoreStartSettings = value;
             }
         }
 
         public StoreDeviceTraceStartSettings_Request()
         {
-            this.a = new TU8();
-            this.b = new TU32();
+            this._deviceType = new TU8();
+            this._deviceSerial = new TU32();
             // Uses an empty array rather than null so that ToBinaryStream can always write the
             // array, even when no settings are given.
-            this.c = new TArray<TraceStoreStartSetting>();
+            this._traceStoreStartSettings = new TArray<TraceStoreStartSetting>();
         }
 
         /// <summary>
@@ -526,9 +526,9 @@ namespace Brimeto.Core.Supervisor
         /// </summary>
         public StoreDeviceTraceStartSettings_Request(TU8 deviceType, TU32 deviceSerial, TArray<TraceStoreStartSetting> traceStoreStartSettings)
         {
-            this.a = deviceType;
-            this.b = deviceSerial;
-            this.c = traceStoreStartSettings;
+            this._deviceType = deviceType;
+            this._deviceSerial = deviceSerial;
+            this._traceStoreStartSettings = traceStoreStartSettings;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -580,9 +580,9 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
-                this.b.ToBinaryStream(writer);
-                this.c.ToBinaryStream(writer);
+                this._deviceType.ToBinaryStream(writer);
+                this._deviceSerial.ToBinaryStream(writer);
+                this._traceStoreStartSettings.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -675,9 +675,9 @@ namespace Brimeto.Core.Supervisor
     [Request]
     internal class ClearDeviceStoredTraceSettings_Request : DeviceRequest<ClearDeviceStoredTraceSettings_Request>
     {
-        private TU8 a;
+        private TU8 _deviceType;
 
-        private TU32 b;
+        private TU32 _deviceSerial;
 
         public const byte Id = 38;
 
@@ -685,11 +685,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._deviceType;
             }
             set
             {
-                this.a = value;
+                this._deviceType = value;
             }
         }
 
@@ -697,24 +697,24 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.b;
+                return this._deviceSerial;
             }
             set
             {
-                this.b = value;
+                this._deviceSerial = value;
             }
         }
 
         public ClearDeviceStoredTraceSettings_Request()
         {
-            this.a = new TU8();
-            this.b = new TU32();
+            this._deviceType = new TU8();
+            this._deviceSerial = new TU32();
         }
 
         public ClearDeviceStoredTraceSettings_Request(TU8 deviceType, TU32 deviceSerial)
         {
-            this.a = deviceType;
-            this.b = deviceSerial;
+            this._deviceType = deviceType;
+            this._deviceSerial = deviceSerial;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -762,8 +762,8 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
-                this.b.ToBinaryStream(writer);
+                this._deviceType.ToBinaryStream(writer);
+                this._deviceSerial.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -779,8 +779,8 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                Globals.UnPack<TU8>(reader, out this.a);
-                Globals.UnPack<TU32>(reader, out this.b);
+                Globals.UnPack<TU8>(reader, out this._deviceType);
+                Globals.UnPack<TU32>(reader, out this._deviceSerial);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -867,7 +867,7 @@ namespace Brimeto.Core.Supervisor
     [Request]
     internal class GetLinkAdapters_Request : DeviceRequest<GetLinkAdapters_Request>
     {
-        private LinkTypes a;
+        private LinkTypes _filter;
 
         public const byte Id = 39;
 
@@ -875,11 +875,11 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._filter;
             }
             set
             {
-                this.a = value;
+                this._filter = value;
             }
         }
 
@@ -889,12 +889,12 @@ namespace Brimeto.Core.Supervisor
         /// </summary>
         public GetLinkAdapters_Request()
         {
-            this.a = LinkTypes.Any;
+            this._filter = LinkTypes.Any;
         }
 
         public GetLinkAdapters_Request(LinkTypes filter)
         {
-            this.a = filter;
+            this._filter = filter;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -946,7 +946,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                CalrivoSerializeRoot.WriteEnum<LinkTypes>(this.a, writer);
+                CalrivoSerializeRoot.WriteEnum<LinkTypes>(this._filter, writer);
             }
             catch (Exception)
             {
@@ -961,7 +961,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a = (LinkTypes)CalrivoSerializeRoot.ReadEnum<LinkTypes>(reader);
+                this._filter = (LinkTypes)CalrivoSerializeRoot.ReadEnum<LinkTypes>(reader);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -978,7 +978,7 @@ namespace Brimeto.Core.Supervisor
     [Response]
     internal class GetLinkAdapters_Response : DeviceResponse<GetLinkAdapters_Response>
     {
-        private TArray<LinkTypeInstance> a;
+        private TArray<LinkTypeInstance> _adapters;
 
         public const byte Id = 39;
 
@@ -986,22 +986,22 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._adapters;
             }
             set
             {
-                this.a = value;
+                this._adapters = value;
             }
         }
 
         public GetLinkAdapters_Response()
         {
-            this.a = new TArray<LinkTypeInstance>();
+            this._adapters = new TArray<LinkTypeInstance>();
         }
 
         public GetLinkAdapters_Response(TArray<LinkTypeInstance> adapters)
         {
-            this.a = adapters;
+            this._adapters = adapters;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -1049,7 +1049,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
+                this._adapters.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -1061,7 +1061,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                Globals.UnPack<TArray<LinkTypeInstance>>(reader, out this.a);
+                Globals.UnPack<TArray<LinkTypeInstance>>(reader, out this._adapters);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -1079,7 +1079,7 @@ namespace Brimeto.Core.Supervisor
     [Obsolete]
     internal class SetActiveRadio_Request : DeviceRequest<SetActiveRadio_Request>
     {
-        private TArray<LinkTypeWrap> a;
+        private TArray<LinkTypeWrap> _radios;
 
         public const byte Id = 40;
 
@@ -1087,22 +1087,22 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._radios;
             }
             set
             {
-                this.a = value;
+                this._radios = value;
             }
         }
 
         public SetActiveRadio_Request()
         {
-            this.a = new TArray<LinkTypeWrap>();
+            this._radios = new TArray<LinkTypeWrap>();
         }
 
         public SetActiveRadio_Request(TArray<LinkTypeWrap> radios)
         {
-            this.a = radios;
+            this._radios = radios;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -1154,7 +1154,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
+                this._radios.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -1169,7 +1169,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                Globals.UnPack<TArray<LinkTypeWrap>>(reader, out this.a);
+                Globals.UnPack<TArray<LinkTypeWrap>>(reader, out this._radios);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
@@ -1332,7 +1332,7 @@ namespace Brimeto.Core.Supervisor
     [Obsolete]
     internal class GetActiveRadio_Response : DeviceResponse<GetActiveRadio_Response>
     {
-        private TArray<LinkTypeWrap> a;
+        private TArray<LinkTypeWrap> _radios;
 
         public const byte Id = 41;
 
@@ -1340,22 +1340,22 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return this.a;
+                return this._radios;
             }
             set
             {
-                this.a = value;
+                this._radios = value;
             }
         }
 
         public GetActiveRadio_Response()
         {
-            this.a = new TArray<LinkTypeWrap>();
+            this._radios = new TArray<LinkTypeWrap>();
         }
 
         public GetActiveRadio_Response(TArray<LinkTypeWrap> radios)
         {
-            this.a = radios;
+            this._radios = radios;
         }
 
         [System.ComponentModel.DefaultValue(false)]
@@ -1403,7 +1403,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                this.a.ToBinaryStream(writer);
+                this._radios.ToBinaryStream(writer);
             }
             catch (Exception)
             {
@@ -1419,7 +1419,7 @@ namespace Brimeto.Core.Supervisor
         {
             try
             {
-                Globals.UnPack<TArray<LinkTypeWrap>>(reader, out this.a);
+                Globals.UnPack<TArray<LinkTypeWrap>>(reader, out this._radios);
                 this.Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
