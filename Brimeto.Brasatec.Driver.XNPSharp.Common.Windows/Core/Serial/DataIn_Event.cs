@@ -10,9 +10,9 @@ namespace Brimeto.Core.Serial {
 	 */
 	[ClientEvent]
 	internal class DataIn_Event : DeviceEventFromClient<DataIn_Event> {
-		private TU8 a;		/**< The output port. */
-		private TU16 b;		/**< The sequence number. */
-		private TBlob c;		/**< Serial data received. */
+		private TU8 _port;		/**< The output port. */
+		private TU16 _sequenceNumber;		/**< The sequence number. */
+		private TBlob _data;		/**< Serial data received. */
 
 		/// <summary>
 		/// Matches Func_Id below; the two must stay equal.
@@ -22,9 +22,9 @@ namespace Brimeto.Core.Serial {
 		public DataIn_Event()
 			:
 base() {
-			a = new TU8();
-			b = new TU16();
-			c = new TBlob();
+			_port = new TU8();
+			_sequenceNumber = new TU16();
+			_data = new TBlob();
 		}
 
 		public DataIn_Event(TU8 port
@@ -32,9 +32,9 @@ base() {
 			, TBlob data)
 			:
 base() {
-			a = port;
-			b = sequenceNumber;
-			c = data;
+			_port = port;
+			_sequenceNumber = sequenceNumber;
+			_data = data;
 		}
 		#region Properties
 
@@ -43,8 +43,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TU8 Port {
-			get { return a; }
-			set { a = value; }
+			get { return _port; }
+			set { _port = value; }
 		}
 
 		/**
@@ -52,8 +52,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TU16 SequenceNumber {
-			get { return b; }
-			set { b = value; }
+			get { return _sequenceNumber; }
+			set { _sequenceNumber = value; }
 		}
 
 		/**
@@ -61,8 +61,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TBlob Data {
-			get { return c; }
-			set { c = value; }
+			get { return _data; }
+			set { _data = value; }
 		}
 
 		public override byte Func_Id {
@@ -99,12 +99,12 @@ base() {
 			try {
 				// Wire order is port, sequence number, then data; reordering these reads breaks
 				// decoding.
-				Globals.UnPack(reader, out a);
+				Globals.UnPack(reader, out _port);
 
-				Globals.UnPack(reader, out b);
+				Globals.UnPack(reader, out _sequenceNumber);
 
 				// The blob comes last, so it is the only field whose size varies.
-				Globals.UnPack(reader, out c);
+				Globals.UnPack(reader, out _data);
 
 				// If any read throws, the fields already read keep their new values and the status
 				// becomes Failed.
