@@ -11,8 +11,8 @@ namespace Brimeto.Core.Supervisor {
 	 */
 [Variable]
 	internal class ChangeRadioRetryCount : VariableType {
-		private TU32 fk;
-		private TU32 fl;
+		private TU32 _sameRadioRetryNumber;
+		private TU32 _changeRadioRetryNumber;
 
 		public const ushort VariableId = 0xff18;
 
@@ -20,27 +20,27 @@ namespace Brimeto.Core.Supervisor {
 			:
 base() {
 			// Defaults are 0 retries on the same radio and 3 after changing radio.
-			fk = new TU32(0);
-			fl = new TU32(3);
+			_sameRadioRetryNumber = new TU32(0);
+			_changeRadioRetryNumber = new TU32(3);
 		}
 
 		public ChangeRadioRetryCount(TU32 sameRadioRetryNumber
 			, TU32 changeRadioRetryNumber)
 			:
 base() {
-			fk = sameRadioRetryNumber;
-			fl = changeRadioRetryNumber;
+			_sameRadioRetryNumber = sameRadioRetryNumber;
+			_changeRadioRetryNumber = changeRadioRetryNumber;
 		}
 		#region Properties
 
 		public TU32 SameRadioRetryNumber {
-			get { return fk; }
-			set { fk = value; }
+			get { return _sameRadioRetryNumber; }
+			set { _sameRadioRetryNumber = value; }
 		}
 
 		public TU32 ChangeRadioRetryNumber {
-			get { return fl; }
-			set { fl = value; }
+			get { return _changeRadioRetryNumber; }
+			set { _changeRadioRetryNumber = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -74,8 +74,8 @@ base() {
 				return base.Equals(obj);
 			}
 			ChangeRadioRetryCount compareObj = (ChangeRadioRetryCount)obj;
-			if (!this.fk.Equals(compareObj.fk)) return false;
-			if (!this.fl.Equals(compareObj.fl)) return false;
+			if (!this._sameRadioRetryNumber.Equals(compareObj._sameRadioRetryNumber)) return false;
+			if (!this._changeRadioRetryNumber.Equals(compareObj._changeRadioRetryNumber)) return false;
 			return true;
 		}
 
@@ -111,9 +111,9 @@ base() {
 			try {
 				// Field order on the wire is same-radio count, then change-radio count;
 				// ParseBinaryStream reads them in this order, so the two must change together.
-				fk.ToBinaryStream(writer);
+				_sameRadioRetryNumber.ToBinaryStream(writer);
 
-				fl.ToBinaryStream(writer);
+				_changeRadioRetryNumber.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -134,12 +134,12 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// Must mirror the write order in ToBinaryStream or the two counts swap.
-				Globals.UnPack(reader, out fk);
+				Globals.UnPack(reader, out _sameRadioRetryNumber);
 
-				Globals.UnPack(reader, out fl);
+				Globals.UnPack(reader, out _changeRadioRetryNumber);
 
-				// Set only after both values are read; a short stream throws part way, leaving fk
-				// updated and fl unchanged with the status Failed.
+				// Set only after both values are read; a short stream throws part way, leaving _sameRadioRetryNumber
+				// updated and _changeRadioRetryNumber unchanged with the status Failed.
 				Parsed = ParsedStatus.Complete;
 			}
 			catch (Exception exception) {

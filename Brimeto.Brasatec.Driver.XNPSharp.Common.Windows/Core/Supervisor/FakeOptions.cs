@@ -13,7 +13,7 @@ namespace Brimeto.Core.Supervisor {
 	 */
 [Variable]
 	internal class FakeOptions : VariableType {
-		private TBool dc;		/**< True means that any command sent TO the device that requires an ACK to be sent back will be consumed without returning an ACK. */
+		private TBool _enabled;		/**< True means that any command sent TO the device that requires an ACK to be sent back will be consumed without returning an ACK. */
 
 		public const ushort VariableId = 0xff17;
 
@@ -22,13 +22,13 @@ namespace Brimeto.Core.Supervisor {
 base() {
 			// Defaults to true, so a parameterless instance asks the device to swallow ACKs rather
 			// than send them.
-			dc = new TBool(true);
+			_enabled = new TBool(true);
 		}
 
 		public FakeOptions(TBool enabled)
 			:
 base() {
-			dc = enabled;
+			_enabled = enabled;
 		}
 		#region Properties
 
@@ -37,8 +37,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TBool Enabled {
-			get { return dc; }
-			set { dc = value; }
+			get { return _enabled; }
+			set { _enabled = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -75,7 +75,7 @@ base() {
 				return base.Equals(obj);
 			}
 			FakeOptions compareObj = (FakeOptions)obj;
-			if (!this.dc.Equals(compareObj.dc)) return false;
+			if (!this._enabled.Equals(compareObj._enabled)) return false;
 			return true;
 		}
 
@@ -113,7 +113,7 @@ base() {
 			try {
 				// The wire payload is this single boolean; the byte count depends on how TBool
 				// writes itself.
-				dc.ToBinaryStream(writer);
+				_enabled.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -133,7 +133,7 @@ base() {
 		public override void ParseBinaryStream(System.IO.BinaryReader reader, int count) {
 #pragma warning disable RECS0022
 			try {
-				Globals.UnPack(reader, out dc);
+				Globals.UnPack(reader, out _enabled);
 
 				// Marked complete only after the read succeeds; a throw leaves the status Failed
 				// and rethrows the original exception.

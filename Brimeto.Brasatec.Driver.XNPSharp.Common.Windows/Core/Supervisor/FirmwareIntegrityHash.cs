@@ -9,7 +9,7 @@ namespace Brimeto.Core.Supervisor {
 		/// <summary>
 		/// One 32-bit value; ToBinaryStream and ParseBinaryStream handle only this field.
 		/// </summary>
-		private TU32 fq;		/**< The hash value of all the installed firmware for the GNSS receiver. */
+		private TU32 _hashValue;		/**< The hash value of all the installed firmware for the GNSS receiver. */
 
 		public const ushort VariableId = 0xff1d;
 
@@ -17,13 +17,13 @@ namespace Brimeto.Core.Supervisor {
 			:
 base() {
 			// Created with no argument, so the starting value is whatever TU32 chooses.
-			fq = new TU32();
+			_hashValue = new TU32();
 		}
 
 		public FirmwareIntegrityHash(TU32 hashValue)
 			:
 base() {
-			fq = hashValue;
+			_hashValue = hashValue;
 		}
 		#region Properties
 
@@ -32,8 +32,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TU32 HashValue {
-			get { return fq; }
-			set { fq = value; }
+			get { return _hashValue; }
+			set { _hashValue = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -69,7 +69,7 @@ base() {
 			}
 			FirmwareIntegrityHash compareObj = (FirmwareIntegrityHash)obj;
 			// Two instances are equal only when their 32-bit values match.
-			if (!this.fq.Equals(compareObj.fq)) return false;
+			if (!this._hashValue.Equals(compareObj._hashValue)) return false;
 			return true;
 		}
 
@@ -104,7 +104,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// Writes only the 32-bit value with no framing.
-				fq.ToBinaryStream(writer);
+				_hashValue.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -125,7 +125,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// Reads one TU32; count is ignored.
-				Globals.UnPack(reader, out fq);
+				Globals.UnPack(reader, out _hashValue);
 
 				Parsed = ParsedStatus.Complete;
 			}

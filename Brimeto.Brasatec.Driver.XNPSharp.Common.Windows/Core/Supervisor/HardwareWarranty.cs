@@ -11,7 +11,7 @@ namespace Brimeto.Core.Supervisor {
 		/// A zero time means no warranty, so expiry checks must treat zero as a separate case, not
 		/// as a past date.
 		/// </summary>
-		private TSyncTime fp;		/**< UTC time when hardware warrenty expires. If zero, then there is no warrenty. */
+		private TSyncTime _warrantyDate;		/**< UTC time when hardware warrenty expires. If zero, then there is no warrenty. */
 
 		public const ushort VariableId = 0xff1c;
 
@@ -19,13 +19,13 @@ namespace Brimeto.Core.Supervisor {
 			:
 base() {
 			// Defaults to a new TSyncTime when no date is given.
-			fp = new TSyncTime();
+			_warrantyDate = new TSyncTime();
 		}
 
 		public HardwareWarranty(TSyncTime warrantyDate)
 			:
 base() {
-			fp = warrantyDate;
+			_warrantyDate = warrantyDate;
 		}
 		#region Properties
 
@@ -34,8 +34,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TSyncTime WarrantyDate {
-			get { return fp; }
-			set { fp = value; }
+			get { return _warrantyDate; }
+			set { _warrantyDate = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -70,7 +70,7 @@ base() {
 			}
 			HardwareWarranty compareObj = (HardwareWarranty)obj;
 			// Equality compares only the warranty time.
-			if (!this.fp.Equals(compareObj.fp)) return false;
+			if (!this._warrantyDate.Equals(compareObj._warrantyDate)) return false;
 			return true;
 		}
 
@@ -106,7 +106,7 @@ base() {
 			try {
 				// The same single-TSyncTime layout as MaintenanceNextService; only the variable id
 				// 0xff1c differs.
-				fp.ToBinaryStream(writer);
+				_warrantyDate.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -127,7 +127,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// On failure the status is Failed and the exception propagates unchanged.
-				Globals.UnPack(reader, out fp);
+				Globals.UnPack(reader, out _warrantyDate);
 
 				Parsed = ParsedStatus.Complete;
 			}

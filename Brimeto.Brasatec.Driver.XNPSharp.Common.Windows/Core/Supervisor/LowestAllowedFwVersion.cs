@@ -22,7 +22,7 @@ namespace Brimeto.Core.Supervisor {
 		/// Protocol variable 0xff1a in category 0x02 on interface 0xff; the value is a single
 		/// PackageVersion.
 		/// </summary>
-		private PackageVersion fn;		/**< The minimum software version allowed to load onto this GNSS board. This is an identifier used for determining regression issues in firmware. */
+		private PackageVersion _current;		/**< The minimum software version allowed to load onto this GNSS board. This is an identifier used for determining regression issues in firmware. */
 
 		public const ushort VariableId = 0xff1a;
 
@@ -31,7 +31,7 @@ namespace Brimeto.Core.Supervisor {
 base() {
 			// A freshly constructed PackageVersion is the default, so an unset instance still
 			// serializes a full version.
-			fn = new PackageVersion();
+			_current = new PackageVersion();
 		}
 
 		public LowestAllowedFwVersion(PackageVersion current)
@@ -39,7 +39,7 @@ base() {
 base() {
 			// The parameter is named current but sets the lowest allowed version; the reference is
 			// stored as given.
-			fn = current;
+			_current = current;
 		}
 		#region Properties
 
@@ -48,8 +48,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public PackageVersion Current {
-			get { return fn; }
-			set { fn = value; }
+			get { return _current; }
+			set { _current = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -85,7 +85,7 @@ base() {
 			}
 			LowestAllowedFwVersion compareObj = (LowestAllowedFwVersion)obj;
 			// Equality rests entirely on PackageVersion.Equals.
-			if (!this.fn.Equals(compareObj.fn)) return false;
+			if (!this._current.Equals(compareObj._current)) return false;
 			return true;
 		}
 
@@ -121,7 +121,7 @@ base() {
 			try {
 				// The byte layout is whatever PackageVersion writes; this class adds no header or
 				// length.
-				fn.ToBinaryStream(writer);
+				_current.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -143,7 +143,7 @@ base() {
 			try {
 				// Reads exactly one PackageVersion; the count argument is ignored, so trailing
 				// bytes are left in the reader.
-				Globals.UnPack(reader, out fn);
+				Globals.UnPack(reader, out _current);
 
 				Parsed = ParsedStatus.Complete;
 			}

@@ -10,7 +10,7 @@ namespace Brimeto.Core.Supervisor {
 		/// <summary>
 		/// A zero time means no service is scheduled, so zero must not be treated as a real date.
 		/// </summary>
-		private TSyncTime fo;		/**< UTC time when maintenance service is scheduled. If zero, then no next service is scheduled. */
+		private TSyncTime _nextServiceDate;		/**< UTC time when maintenance service is scheduled. If zero, then no next service is scheduled. */
 
 		public const ushort VariableId = 0xff1b;
 
@@ -18,13 +18,13 @@ namespace Brimeto.Core.Supervisor {
 			:
 base() {
 			// The default TSyncTime is what gets sent when no date is supplied.
-			fo = new TSyncTime();
+			_nextServiceDate = new TSyncTime();
 		}
 
 		public MaintenanceNextService(TSyncTime nextServiceDate)
 			:
 base() {
-			fo = nextServiceDate;
+			_nextServiceDate = nextServiceDate;
 		}
 		#region Properties
 
@@ -33,8 +33,8 @@ base() {
 		&SupportedVersionMin 0,0,0,0
 		**/
 		public TSyncTime NextServiceDate {
-			get { return fo; }
-			set { fo = value; }
+			get { return _nextServiceDate; }
+			set { _nextServiceDate = value; }
 		}
 
 		public override ushort Variable_Id {
@@ -69,7 +69,7 @@ base() {
 			}
 			MaintenanceNextService compareObj = (MaintenanceNextService)obj;
 			// Two instances match when their TSyncTime values are equal.
-			if (!this.fo.Equals(compareObj.fo)) return false;
+			if (!this._nextServiceDate.Equals(compareObj._nextServiceDate)) return false;
 			return true;
 		}
 
@@ -104,7 +104,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// The payload is just the time value in TSyncTime's own encoding.
-				fo.ToBinaryStream(writer);
+				_nextServiceDate.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -125,7 +125,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// The count argument is unused; TSyncTime decides how many bytes are read.
-				Globals.UnPack(reader, out fo);
+				Globals.UnPack(reader, out _nextServiceDate);
 
 				// Only reached when the read did not throw.
 				Parsed = ParsedStatus.Complete;

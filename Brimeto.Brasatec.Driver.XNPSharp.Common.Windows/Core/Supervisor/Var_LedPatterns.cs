@@ -10,7 +10,7 @@ namespace Brimeto.Core.Supervisor {
 		/// The 16-entry limit in this field's doc is not checked here; callers have to trim the
 		/// array before sending.
 		/// </summary>
-		private TArray<LedPatternPair> fm;		/**< Array containing status LED names and the LED color that represents the state. The maximum size of this array cannot be larger than 16 to ensure backwards compatibility with devices with smaller capacity. If a device has more than 16 LED indicators, there will be a subset of LED indicator names that are left out of reporting. */
+		private TArray<LedPatternPair> _patterns;		/**< Array containing status LED names and the LED color that represents the state. The maximum size of this array cannot be larger than 16 to ensure backwards compatibility with devices with smaller capacity. If a device has more than 16 LED indicators, there will be a subset of LED indicator names that are left out of reporting. */
 
 		public const ushort VariableId = 0xff19;
 
@@ -18,13 +18,13 @@ namespace Brimeto.Core.Supervisor {
 			:
 base() {
 			// Starts empty, so a default instance writes an empty array.
-			fm = new TArray<LedPatternPair>();
+			_patterns = new TArray<LedPatternPair>();
 		}
 
 		public Var_LedPatterns(TArray<LedPatternPair> patterns)
 			:
 base() {
-			fm = patterns;
+			_patterns = patterns;
 		}
 		#region Properties
 
@@ -35,8 +35,8 @@ base() {
 		public LedPatternPair[] Patterns {
 			// Each get or set goes through the TArray conversion operators; whether that copies
 			// the elements depends on TArray.
-			get { return (LedPatternPair[])fm; }
-			set { fm = (TArray<LedPatternPair>)value; }
+			get { return (LedPatternPair[])_patterns; }
+			set { _patterns = (TArray<LedPatternPair>)value; }
 		}
 
 		public override ushort Variable_Id {
@@ -73,7 +73,7 @@ base() {
 			Var_LedPatterns compareObj = (Var_LedPatterns)obj;
 			// Equality is delegated to TArray.Equals; element-wise comparison depends on that
 			// type.
-			if (!this.fm.Equals(compareObj.fm)) return false;
+			if (!this._patterns.Equals(compareObj._patterns)) return false;
 			return true;
 		}
 
@@ -108,7 +108,7 @@ base() {
 #pragma warning disable RECS0022
 			try {
 				// The array writes its own framing, so no separate length is written here.
-				fm.ToBinaryStream(writer);
+				_patterns.ToBinaryStream(writer);
 
 			}
 			catch (Exception exception) {
@@ -130,7 +130,7 @@ base() {
 			try {
 				// The count argument is not used; the array's own encoding decides how many bytes
 				// are read.
-				Globals.UnPack(reader, out fm);
+				Globals.UnPack(reader, out _patterns);
 
 				Parsed = ParsedStatus.Complete;
 			}
