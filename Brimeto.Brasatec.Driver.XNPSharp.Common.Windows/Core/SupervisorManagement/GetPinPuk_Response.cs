@@ -156,14 +156,10 @@ namespace Brimeto.Core.SupervisorManagement
         {
             try
             {
-                TStringA pin4;
                 // Each field is assigned right after its own UnPack, so a failure on the PUK still
                 // leaves the newly read PIN stored.
-                Globals.UnPack(reader, out pin4);
-                pin = pin4;
-                TStringA puk5;
-                Globals.UnPack(reader, out puk5);
-                puk = puk5;
+                Globals.UnPack(reader, out pin);
+                Globals.UnPack(reader, out puk);
                 Parsed = ParsedStatus.Complete;
             }
             catch (Exception)

@@ -142,11 +142,9 @@ namespace Brimeto.Core.SupervisorManagement
         {
             try
             {
-                TStringA code1;
-                Globals.UnPack(reader, out code1);
                 // The field is replaced only once UnPack succeeds; on failure code keeps its
                 // earlier value.
-                code = code1;
+                Globals.UnPack(reader, out code);
                 Parsed = ParsedStatus.Complete;
             }
             catch (Exception)

@@ -194,12 +194,10 @@ namespace Brimeto.Core.Variables
         {
             try
             {
-                TArray<TU32> value3;
                 // The count argument is not used; UnPack decides how much to read from the stream.
-                Globals.UnPack(reader, out value3);
                 // The field is replaced only after UnPack returns, so a failed parse leaves the
                 // previous array in place.
-                _value = value3;
+                Globals.UnPack(reader, out _value);
                 Parsed = ParsedStatus.Complete;
             }
             catch (Exception)
