@@ -22,7 +22,7 @@ namespace Brimeto.Core.FileTransfer
         /// Func_Id.
         /// </summary>
         public const byte Id = 1;
-        #region constructor/avulex
+        #region constructor/destructor
         /// <summary>
         /// Empty strings instead of null let a default-built request be serialized immediately.
         /// </summary>
@@ -156,7 +156,7 @@ namespace Brimeto.Core.FileTransfer
     internal class CopyFile_Response : Brimeto.Types.Devices.DeviceResponse<CopyFile_Response>
     {
         public const byte Id = 1;
-        #region constructor/avulex
+        #region constructor/destructor
         public CopyFile_Response()
         {
         }

@@ -22,7 +22,7 @@ namespace Brimeto.Core.FileTransfer
         /// same value, so the two must change together.
         /// </summary>
         public const byte Id = 8;
-        #region constructor/avulex
+        #region constructor/destructor
         /// <summary>
         /// The names start as new empty strings rather than null, so a request built this way can
         /// be serialized without a NullReferenceException.
@@ -162,7 +162,7 @@ namespace Brimeto.Core.FileTransfer
     internal class CopyFolder_Response : Brimeto.Types.Devices.DeviceResponse<CopyFolder_Response>
     {
         public const byte Id = 8;
-        #region constructor/avulex
+        #region constructor/destructor
         public CopyFolder_Response()
         {
         }

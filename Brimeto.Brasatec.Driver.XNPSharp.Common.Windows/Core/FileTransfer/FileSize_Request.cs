@@ -19,7 +19,7 @@ namespace Brimeto.Core.FileTransfer
         /// Function number shared with FileSize_Response.
         /// </summary>
         public const byte Id = 20;
-        #region constructor/avulex
+        #region constructor/destructor
         /// <summary>
         /// An empty name instead of null keeps ToBinaryStream from throwing on a default-built
         /// request.
@@ -150,7 +150,7 @@ namespace Brimeto.Core.FileTransfer
         Brimeto.Types.TU8 fSizeG;
         Brimeto.Types.TU8 fSizeH;
         public const byte Id = 20;
-        #region constructor/avulex
+        #region constructor/destructor
         /// <summary>
         /// All eight bytes start as new objects, so serialization never hits a null field.
         /// </summary>

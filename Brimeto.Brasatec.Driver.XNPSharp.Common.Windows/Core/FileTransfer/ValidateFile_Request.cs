@@ -20,7 +20,7 @@ namespace Brimeto.Core.FileTransfer
         /// Function number shared with ValidateFile_Response through its Func_Id.
         /// </summary>
         public const byte Id = 19;
-        #region constructor/avulex
+        #region constructor/destructor
         /// <summary>
         /// The name and checksum start as fresh objects, so serialization never meets a null field.
         /// </summary>
@@ -133,7 +133,7 @@ namespace Brimeto.Core.FileTransfer
         /// </summary>
         Brimeto.Types.TU32 fCalculated;
         public const byte Id = 19;
-        #region constructor/avulex
+        #region constructor/destructor
         public ValidateFile_Response()
         {
             this.fEqual = new Brimeto.Types.TBool();
