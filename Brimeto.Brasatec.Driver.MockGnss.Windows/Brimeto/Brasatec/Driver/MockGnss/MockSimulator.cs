@@ -125,7 +125,7 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
                 // The counter is static, so all instances share it. Satellite lists go out on
                 // every 5th tick.
                 if (_updateCounter % 5 == 0) {
-                    SatelliteContainer container2 = new SatelliteContainer();
+                    SatelliteContainer satelliteContainer = new SatelliteContainer();
                     if (_satellitesRunning) {
                         foreach (var s in _fakeSatellites) {
                             // Elevation is in radians and the limit is in degrees. The default of
@@ -144,9 +144,9 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
                                || s.SatelliteType == SatelliteType.Sbas)) {//if disabled, unselect it from list, but raise event....
                                 continue;
                             }
-                            container2.Add(s);
+                            satelliteContainer.Add(s);
                         }
-                        NewSatelliteValues(this, new SatelliteUpdateEventArgs(container2));
+                        NewSatelliteValues(this, new SatelliteUpdateEventArgs(satelliteContainer));
                     }
                 }
                 // Every multiple of 20 is also a multiple of 5, so on these ticks the list is
