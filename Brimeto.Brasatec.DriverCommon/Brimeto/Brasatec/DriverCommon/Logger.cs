@@ -52,20 +52,20 @@ namespace Brimeto.Brasatec.DriverCommon
 
 		public Logger(string sensorName)
 		{
-			string text = "";
+			string logFolder = "";
 			if (!string.IsNullOrEmpty(DriverManager.DriverLogFilePath))
 			{
-				text = DriverManager.DriverLogFilePath;
+				logFolder = DriverManager.DriverLogFilePath;
 			}
 			logQueue = null;
 			// Without an existing folder there is no queue and no worker, and entries are dropped.
-			if (!Directory.Exists(text))
+			if (!Directory.Exists(logFolder))
 			{
 				return;
 			}
 			logQueue = new BlockingCollection<string>(new ConcurrentQueue<string>());
-			string text2 = string.Format("BRASATEC-{0}-{1:yyyy-MM-dd-HH.mm.ss}.log", sensorName, DateTime.Now);
-			logFile = Path.Combine(text, text2);
+			string logFileName = string.Format("BRASATEC-{0}-{1:yyyy-MM-dd-HH.mm.ss}.log", sensorName, DateTime.Now);
+			logFile = Path.Combine(logFolder, logFileName);
 			new Thread((ThreadStart)delegate
 			{
 				// Keep a local reference so the loop keeps draining this queue after Dispose sets
@@ -95,10 +95,10 @@ namespace Brimeto.Brasatec.DriverCommon
 						}
 						catch (Exception ex)
 						{
-							string text3 = "Exception:Accessing Log File" + Environment.NewLine + ex.Message + Environment.NewLine + ex.StackTrace;
+							string message = "Exception:Accessing Log File" + Environment.NewLine + ex.Message + Environment.NewLine + ex.StackTrace;
 							if (stdLog != null)
 							{
-								stdLog.WriteError("Log", text3);
+								stdLog.WriteError("Log", message);
 							}
 						}
 					}
@@ -108,10 +108,10 @@ namespace Brimeto.Brasatec.DriverCommon
 						// a normal shutdown.
 						if (!queue.IsCompleted)
 						{
-							string text4 = "Exception:Accessing Log Queue" + Environment.NewLine + ex2.Message + Environment.NewLine + ex2.StackTrace;
+							string message = "Exception:Accessing Log Queue" + Environment.NewLine + ex2.Message + Environment.NewLine + ex2.StackTrace;
 							if (stdLog != null)
 							{
-								stdLog.WriteError("Log", text4);
+								stdLog.WriteError("Log", message);
 							}
 						}
 					}
