@@ -28,9 +28,7 @@ namespace CalibrationHosting
             // is returned without any delay.
             _Sensor.ThrowSensorErrors(true);
 
-            var brightness = _brightness;
-
-            return brightness;
+            return _brightness;
         }
 
         /// <inheritdoc />
