@@ -22,7 +22,7 @@ namespace Brimeto.Core.Battery{
 #region Header
         public const byte Id = 1;
         
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return Id; } }
 
                 [DefaultValue(false)]
             public override bool IsInternal

@@ -42,7 +42,7 @@ namespace Brimeto.Core.Battery{
 	        get {return false; }
         }
 
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return "BatteryStatus"; } }
         public override byte Func_InterfaceId { get { return (byte)96; } }
         public override TU16 DefaultTimeOut { get { return (TU16)2; } }

@@ -28,7 +28,7 @@ namespace Brimeto.Core.Battery{
 #endregion
 #region Header
 
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return Id; } }
         [DefaultValue(false)]
         public override bool IsInternal
         {

@@ -99,7 +99,7 @@ namespace Brimeto.Core.CmdMgr {
 
         #endregion 
     #region Header
-                public override byte Func_Id { get { return 3; } }
+                public override byte Func_Id { get { return Id; } }
     public const byte Id = 3;
 
             [DefaultValue(false)]

@@ -360,7 +360,7 @@ namespace Brimeto.Core.CommonDiagnostics
         /// Matches the Id constant and the Func_Id of the response of the same name, which pair a
         /// request with its reply.
         /// </summary>
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetTemperatures";} }
         /// <summary>
         /// All messages in this file use interface 32.
@@ -436,7 +436,7 @@ namespace Brimeto.Core.CommonDiagnostics
         public Temperature[] Temperatures { get { return (Temperature[])_temperatures; } set { _temperatures = (TArray<Temperature>)value; } }
         [DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
-        public override byte Func_Id { get { return 1; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetTemperatures";} }
         public override byte Func_InterfaceId { get { return 32; } }
         public override TU16 DefaultTimeOut { get { return (TU16)(ushort)2; } }
@@ -495,7 +495,7 @@ namespace Brimeto.Core.CommonDiagnostics
         /// <summary>
         /// Matches the Id constant and the GetAdValues response Func_Id.
         /// </summary>
-        public override byte Func_Id { get { return 2; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetAdValues";} }
         public override byte Func_InterfaceId { get { return 32; } }
         public override TU16 DefaultTimeOut { get { return (TU16)(ushort)2; } }
@@ -562,7 +562,7 @@ namespace Brimeto.Core.CommonDiagnostics
         public AdConverter[] AdConverters { get { return (AdConverter[])_adConverters; } set { _adConverters = (TArray<AdConverter>)value; } }
         [DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
-        public override byte Func_Id { get { return 2; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetAdValues";} }
         public override byte Func_InterfaceId { get { return 32; } }
         public override TU16 DefaultTimeOut { get { return (TU16)(ushort)2; } }
@@ -619,7 +619,7 @@ namespace Brimeto.Core.CommonDiagnostics
         /// <summary>
         /// Matches the Id constant and the GetSysInfo response Func_Id.
         /// </summary>
-        public override byte Func_Id { get { return 3; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetSysInfo";} }
         public override byte Func_InterfaceId { get { return 32; } }
         public override TU16 DefaultTimeOut { get { return (TU16)(ushort)2; } }
@@ -685,7 +685,7 @@ namespace Brimeto.Core.CommonDiagnostics
         public TU32 ProductOsBuild { get { return _productOsBuild; } set { _productOsBuild = value; } }
         [DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
-        public override byte Func_Id { get { return 3; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "GetSysInfo";} }
         public override byte Func_InterfaceId { get { return 32; } }
         public override TU16 DefaultTimeOut { get { return (TU16)(ushort)2; } }
@@ -758,7 +758,7 @@ namespace Brimeto.Core.CommonDiagnostics
         public TU16 CapabilityId { get { return _capabilityId; } set { _capabilityId = value; } }
         [DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
-        public override byte Func_Id { get { return 4; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "SimCapabilityError";} }
         public override byte Func_InterfaceId { get { return 32; } }
         /// <summary>
@@ -818,7 +818,7 @@ namespace Brimeto.Core.CommonDiagnostics
         
         [DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
-        public override byte Func_Id { get { return 4; } }
+        public override byte Func_Id { get { return Id; } }
         public override string Func_Name { get { return  "SimCapabilityError";} }
         public override byte Func_InterfaceId { get { return 32; } }
         /// <summary>

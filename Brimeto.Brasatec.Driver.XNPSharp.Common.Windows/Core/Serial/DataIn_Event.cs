@@ -15,7 +15,7 @@ namespace Brimeto.Core.Serial {
 		private TBlob _data;		/**< Serial data received. */
 
 		/// <summary>
-		/// Matches Func_Id below; the two must stay equal.
+		/// Func_Id below returns this Id.
 		/// </summary>
 		public const byte Id = 0x65;
 
@@ -66,7 +66,7 @@ base() {
 		}
 
 		public override byte Func_Id {
-			get { return 0x65; }
+			get { return Id; }
 		}
 
 		[DefaultValue(false)]

@@ -16,8 +16,8 @@ namespace Brimeto.Core.Supervisor
     class Log_Event : DeviceEventFromServer<Log_Event>
     {
         /// <summary>
-        /// Wire identifier for this event, repeated as the literal returned by Func_Id. Both must
-        /// stay equal, as must the Ids of the other events in this file.
+        /// Wire identifier for this event, returned by Func_Id like the Ids of the other events in
+        /// this file.
         /// </summary>
         public const byte Id = 2;
 
@@ -60,7 +60,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 2; }
+            get { return Id; }
         }
 
         [DefaultValue(false)]
@@ -173,7 +173,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 3; }
+            get { return Id; }
         }
 
         [DefaultValue(false)]
@@ -264,7 +264,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 4; }
+            get { return Id; }
         }
 
         [DefaultValue(false)]
@@ -374,7 +374,7 @@ namespace Brimeto.Core.Supervisor
         /// </summary>
         public override byte Func_Id
         {
-            get { return 5; }
+            get { return Id; }
         }
   
         /// <summary>
@@ -490,7 +490,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 6; }
+            get { return Id; }
         }
 
         [DefaultValue(false)]
@@ -614,7 +614,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 7; }
+            get { return Id; }
         }
 
         [DefaultValue(false)]

@@ -102,7 +102,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 1; }
+            get { return Id; }
         }
 
         public override string Func_Name
@@ -193,7 +193,7 @@ namespace Brimeto.Core.Supervisor
 
         public override byte Func_Id
         {
-            get { return 1; }
+            get { return Id; }
         }
 
         public override string Func_Name

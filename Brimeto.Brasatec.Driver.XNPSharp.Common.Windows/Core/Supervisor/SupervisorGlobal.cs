@@ -14,7 +14,7 @@ namespace Brimeto.Core.Supervisor
         private TU32 _deviceSerial;
 
         /// <summary>
-        /// Id duplicates Func_Id, so both must change together.
+        /// Func_Id returns this Id.
         /// </summary>
         public const byte Id = 35;
 
@@ -70,7 +70,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 35;
+                return Id;
             }
         }
 
@@ -173,7 +173,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 35;
+                return Id;
             }
         }
 
@@ -314,7 +314,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 36;
+                return Id;
             }
         }
 
@@ -402,7 +402,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 36;
+                return Id;
             }
         }
 
@@ -544,7 +544,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 37;
+                return Id;
             }
         }
 
@@ -615,7 +615,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 37;
+                return Id;
             }
         }
 
@@ -730,7 +730,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 38;
+                return Id;
             }
         }
 
@@ -815,7 +815,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 38;
+                return Id;
             }
         }
 
@@ -910,7 +910,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 39;
+                return Id;
             }
         }
 
@@ -1017,7 +1017,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 39;
+                return Id;
             }
         }
 
@@ -1118,7 +1118,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 40;
+                return Id;
             }
         }
 
@@ -1205,7 +1205,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 40;
+                return Id;
             }
         }
 
@@ -1276,7 +1276,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 41;
+                return Id;
             }
         }
 
@@ -1371,7 +1371,7 @@ namespace Brimeto.Core.Supervisor
         {
             get
             {
-                return 41;
+                return Id;
             }
         }
 

@@ -35,7 +35,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		public override bool IsInternal { get { return false; } }
 
 
-		public override byte Func_Id { get { return 16; } }
+		public override byte Func_Id { get { return Id; } }
 
 		public override string Func_Name { get { return "ClearOwireCache"; } }
 

@@ -66,7 +66,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 10.</summary>
-        public override byte Func_Id { get { return 10; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: GetDeviceHandlerStates.</summary>
         public override string Func_Name { get { return "GetDeviceHandlerStates"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -175,7 +175,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this response is defined as: 10.</summary>
-        public override byte Func_Id { get { return 10; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this response is defined as: GetDeviceHandlerStates.</summary>
         public override string Func_Name { get { return "GetDeviceHandlerStates"; } }
         /// <summary>The interface id in which this response has as part of its definition: 254.</summary>
@@ -254,7 +254,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 11.</summary>
-        public override byte Func_Id { get { return 11; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: GetInternalCapabilitiesV2.</summary>
         public override string Func_Name { get { return "GetInternalCapabilitiesV2"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -340,7 +340,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this response is defined as: 11.</summary>
-        public override byte Func_Id { get { return 11; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this response is defined as: GetInternalCapabilitiesV2.</summary>
         public override string Func_Name { get { return "GetInternalCapabilitiesV2"; } }
         /// <summary>The interface id in which this response has as part of its definition: 254.</summary>
@@ -462,7 +462,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 12.</summary>
-        public override byte Func_Id { get { return 12; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: VerifyDeviceStates.</summary>
         public override string Func_Name { get { return "VerifyDeviceStates"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -569,7 +569,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this response is defined as: 12.</summary>
-        public override byte Func_Id { get { return 12; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this response is defined as: VerifyDeviceStates.</summary>
         public override string Func_Name { get { return "VerifyDeviceStates"; } }
         /// <summary>The interface id in which this response has as part of its definition: 254.</summary>
@@ -683,7 +683,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 13.</summary>
-        public override byte Func_Id { get { return 13; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: SetDeviceTestMode.</summary>
         public override string Func_Name { get { return "SetDeviceTestMode"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -768,7 +768,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 13.</summary>
-        public override byte Func_Id { get { return 13; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: SetDeviceTestMode.</summary>
         public override string Func_Name { get { return "SetDeviceTestMode"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -863,7 +863,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this request is defined as: 14.</summary>
-        public override byte Func_Id { get { return 14; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this request is defined as: GetDeviceTestMode.</summary>
         public override string Func_Name { get { return "GetDeviceTestMode"; } }
         /// <summary>The interface id in which this request has as part of its definition: 254.</summary>
@@ -963,7 +963,7 @@ namespace Brimeto.Core.SupervisorDiagnostic
 		[DefaultValue(false)]
         public override bool IsInternal { get { return false; } }
         /// <summary>The method id for this response is defined as: 14.</summary>
-        public override byte Func_Id { get { return 14; } }
+        public override byte Func_Id { get { return Id; } }
         /// <summary>The method name for this response is defined as: GetDeviceTestMode.</summary>
         public override string Func_Name { get { return "GetDeviceTestMode"; } }
         /// <summary>The interface id in which this response has as part of its definition: 254.</summary>

@@ -44,10 +44,9 @@ namespace Brimeto.Core.SupervisorDiagnostic
 
 
 		/// <summary>
-		/// Func_Id repeats the Id constant and the two must stay equal, since request and response
-		/// are paired by this number.
+		/// Func_Id returns the Id constant, since request and response are paired by this number.
 		/// </summary>
-		public override byte Func_Id { get { return 15; } }
+		public override byte Func_Id { get { return Id; } }
 
 		public override string Func_Name { get { return "SetDevicePowerState"; } }
 

@@ -90,7 +90,7 @@ namespace Brimeto.Core.SupervisorManagement
         /// <value>byte</value>
         public override byte Func_Id
         {
-            get { return 2; }
+            get { return Id; }
         }
 
         /// <summary>

@@ -87,7 +87,7 @@ namespace Brimeto.Core.WirelessNetworking
         public override byte Func_Id
         {
             get {
-                return 7;
+                return Id;
             }
         }
         

@@ -111,7 +111,7 @@ namespace Brimeto.Core.WirelessNetworking
         public override byte Func_Id
         {
             get {
-                return 4;
+                return Id;
             }
         }
         

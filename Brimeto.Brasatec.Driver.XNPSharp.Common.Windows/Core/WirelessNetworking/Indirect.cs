@@ -426,7 +426,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 1;
+				return Id;
 			}
 		}
 
@@ -532,7 +532,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 1;
+				return Id;
 			}
 		}
 
@@ -659,7 +659,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 2;
+				return Id;
 			}
 		}
 
@@ -750,7 +750,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 2;
+				return Id;
 			}
 		}
 
@@ -879,7 +879,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 3;
+				return Id;
 			}
 		}
 
@@ -978,7 +978,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 3;
+				return Id;
 			}
 		}
 

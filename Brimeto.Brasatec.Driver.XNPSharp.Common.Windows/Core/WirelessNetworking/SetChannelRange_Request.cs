@@ -94,7 +94,7 @@ namespace Brimeto.Core.WirelessNetworking
         {
             get
             {
-                return 6;
+                return Id;
             }
         }
         

@@ -29,7 +29,7 @@ namespace Brimeto.Core.WirelessNetworking
         public override byte Func_Id
         {
             get {
-                return 6;
+                return Id;
             }
         }
         

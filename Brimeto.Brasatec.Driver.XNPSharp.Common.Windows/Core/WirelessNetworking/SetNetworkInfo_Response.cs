@@ -30,7 +30,7 @@ namespace Brimeto.Core.WirelessNetworking
         public override byte Func_Id
         {
             get {
-                return 5;
+                return Id;
             }
         }
         

@@ -33,7 +33,7 @@ namespace Brimeto.Core.WirelessNetworking
         {
             get
             {
-                return 241;
+                return Id;
             }
         }
         

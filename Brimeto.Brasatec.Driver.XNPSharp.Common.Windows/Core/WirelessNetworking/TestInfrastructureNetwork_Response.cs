@@ -71,7 +71,7 @@ namespace Brimeto.Core.WirelessNetworking
         public override byte Func_Id
         {
             get {
-                return 241;
+                return Id;
             }
         }
         
