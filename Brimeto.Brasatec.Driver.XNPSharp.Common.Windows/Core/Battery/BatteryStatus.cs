@@ -184,7 +184,7 @@ namespace Brimeto.Core.Battery{
             set { m_batteryChemistry = value; }
         }
 
-        public override ushort Type_Id { get { return 0x6001; } }
+        public override ushort Type_Id { get { return TypeId; } }
 
     #endregion 
         

@@ -84,9 +84,9 @@ namespace Brimeto.Core.CommonDiagnostics
             public TD64 Value { get { return _value; } set { _value = value;} }
 
             /// <summary>
-            /// Returns the same number as the TypeId constant; both must change together.
+            /// Returns the TypeId constant.
             /// </summary>
-            public override ushort Type_Id { get { return 4354; } }
+            public override ushort Type_Id { get { return TypeId; } }
 
         /// <summary>
         /// Every instance returns the same hash, so objects that are equal always share a hash.
@@ -222,9 +222,9 @@ namespace Brimeto.Core.CommonDiagnostics
         public AdChannelData[] ChannelData { get { return (AdChannelData[])_channelData; } set { _channelData = (TArray<AdChannelData>)value;} }
 
         /// <summary>
-        /// Returns the same number as the TypeId constant; both must change together.
+        /// Returns the TypeId constant.
         /// </summary>
-        public override ushort Type_Id { get { return 4355; } }
+        public override ushort Type_Id { get { return TypeId; } }
 
         /// <summary>
         /// Every instance returns the same hash, which keeps the hash consistent with the

@@ -49,7 +49,7 @@ namespace Brimeto.Core.CommonTypes
 		public const ushort TypeId = 66;
 		public override ushort Type_Id
 		{
-			get { return 66; }
+			get { return TypeId; }
 		}
 		/// <summary>
 		/// A constant hash keeps equal instances hashing alike despite their mutable fields.

@@ -62,7 +62,7 @@ namespace Brimeto.Core.CommonTypes
 		public const ushort TypeId = 65;
 		public override ushort Type_Id
 		{
-			get { return 65; }
+			get { return TypeId; }
 		}
 		/// <summary>
 		/// Every instance hashes to zero, so equal instances always share a hash even after their

@@ -48,7 +48,7 @@ namespace Brimeto.Core.CommonTypes
 		public const ushort TypeId = 67;
 		public override ushort Type_Id
 		{
-			get { return 67; }
+			get { return TypeId; }
 		}
 		/// <summary>
 		/// All instances hash to zero, which stays consistent with the field-by-field Equals.

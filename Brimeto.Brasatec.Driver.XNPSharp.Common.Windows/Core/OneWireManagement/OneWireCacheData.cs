@@ -49,13 +49,13 @@ namespace Brimeto.Core.OneWireManagement
 		/// </summary>
 		public TU32 Position { get { return _position; } set { _position = value; } }
 		/// <summary>
-		/// Must equal the TypeId constant 6145.
+		/// Returns the TypeId constant 6145.
 		/// </summary>
 		public override ushort Type_Id 
 		{
         	get 
         	{
-        		 return 6145; 
+        		 return TypeId; 
         	}
 		}
 				

@@ -74,7 +74,7 @@ namespace Brimeto.Core.Variables
         /// <value>ushort</value>
         public override ushort Variable_Id
         {
-            get { return 6404; }
+            get { return VariableId; }
         }
         /// <summary>
         /// TestVariable4 - Auto Generated Category property

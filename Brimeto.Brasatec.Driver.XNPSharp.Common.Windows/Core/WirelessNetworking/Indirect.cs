@@ -18,8 +18,7 @@ namespace Brimeto.Core.WirelessNetworking
 		 AuthenticationMode authentication;
 		 EncryptionType encryption;
 		/// <summary>
-		/// This must stay equal to the value returned by Type_Id, which repeats the literal instead
-		/// of referring to this constant.
+		/// Type_Id returns this constant.
 		/// </summary>
 		public const ushort TypeId = 64769;
 
@@ -93,7 +92,7 @@ namespace Brimeto.Core.WirelessNetworking
 		{
 			get
 			{
-				return 64769;
+				return TypeId;
 			}
 		}
 

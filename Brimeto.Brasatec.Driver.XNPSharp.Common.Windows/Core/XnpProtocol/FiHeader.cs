@@ -145,7 +145,7 @@ namespace Brimeto.Core.XnpProtocol
     }
 
     /// <summary>
-    /// This must stay equal to the value returned by Type_Id. The constant lets callers use the id
+    /// Type_Id returns this value. The constant lets callers use the id
     /// without an instance, and the property gives it from an instance.
     /// </summary>
     public const ushort TypeId = 44514;
@@ -154,7 +154,7 @@ namespace Brimeto.Core.XnpProtocol
     {
       get
       {
-        return 44514;
+        return TypeId;
       }
     }
 

@@ -69,7 +69,7 @@ namespace Brimeto.Core.XnpProtocol
     {
       get
       {
-        return 56178;
+        return TypeId;
       }
     }
 

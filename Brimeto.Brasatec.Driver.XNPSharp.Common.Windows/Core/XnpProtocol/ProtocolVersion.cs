@@ -69,7 +69,7 @@ namespace Brimeto.Core.XnpProtocol
     {
       get
       {
-        return 45267;
+        return TypeId;
       }
     }
 

@@ -78,8 +78,7 @@ namespace Brimeto.Core.XnpProtocol
     }
 
     /// <summary>
-    /// Must match the value returned by Type_Id. The two are kept as separate literals, so changing
-    /// one means changing both.
+    /// Type_Id returns this value.
     /// </summary>
     public const ushort TypeId = 62684;
 
@@ -87,7 +86,7 @@ namespace Brimeto.Core.XnpProtocol
     {
       get
       {
-        return 62684;
+        return TypeId;
       }
     }
 
