@@ -566,7 +566,7 @@ namespace Brimeto.Xnp.Wrapper
             /*
              * Set the callbacks to the specified binary link.
              */
-            IntPtr traceEvenCallbacktFuncPtr = IntPtr.Zero;
+            IntPtr traceEventCallbackFuncPtr = IntPtr.Zero;
             IntPtr isTraceActiveCallbackFuncPtr;
             int result = -1;
 
@@ -576,11 +576,11 @@ namespace Brimeto.Xnp.Wrapper
             }
 
             isTraceActiveCallbackFuncPtr = Marshal.GetFunctionPointerForDelegate(this.isTraceActiveCallbackDelegate);
-            traceEvenCallbacktFuncPtr = Marshal.GetFunctionPointerForDelegate(this.traceEventCallbackDelegate);
+            traceEventCallbackFuncPtr = Marshal.GetFunctionPointerForDelegate(this.traceEventCallbackDelegate);
 
             // A non-zero result is an error. The handle is stored only after success, so a failure
             // leaves the handler unbound.
-            result = XnpClientApi.SetClientTraceCallbacks(linkHandle, isTraceActiveCallbackFuncPtr, traceEvenCallbacktFuncPtr);
+            result = XnpClientApi.SetClientTraceCallbacks(linkHandle, isTraceActiveCallbackFuncPtr, traceEventCallbackFuncPtr);
             if (result != 0)
             {
                 throw new Exception(string.Format("XnpClientApi.SetClientTraceCallbacks call failed: {0}", XnpClientApi.ParseXnpClientResult(result)));

@@ -532,17 +532,17 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             var getRootCauseRequestData = new Brimeto.Core.Supervisor.CapabilityRootCause_Request(statusType);
 
 
-            Brimeto.Core.Supervisor.CapabilityRootCause_Response getRootCauseReponse;
-            var requestInfo = this.SendRequestWithInfo(getRootCauseRequestData, this.xnpClient.SupervisorHandler, out getRootCauseReponse);
+            Brimeto.Core.Supervisor.CapabilityRootCause_Response getRootCauseResponse;
+            var requestInfo = this.SendRequestWithInfo(getRootCauseRequestData, this.xnpClient.SupervisorHandler, out getRootCauseResponse);
             if (!requestInfo.IsOk)
             {
                 throw this._instrument.MapToException(requestInfo.Status, requestInfo.ErrorInfo, "CapabilityRootCause failed;", RootCauses);
             }
 
-            var size = getRootCauseReponse.RootCauses.Length;
+            var size = getRootCauseResponse.RootCauses.Length;
             for (var i = 0; i < size; i++)
             {
-                var rootCauseId = getRootCauseReponse.RootCauses[i];
+                var rootCauseId = getRootCauseResponse.RootCauses[i];
                 // Both lists are kept free of duplicates, because several status types can report
                 // the same cause or capability. A null list is skipped.
                 if (rootCauses != null && !rootCauses.Contains((ushort)rootCauseId))
@@ -551,10 +551,10 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
                 }
             }
 
-            var capabilitySize = getRootCauseReponse.MainCapabilities.Length;
+            var capabilitySize = getRootCauseResponse.MainCapabilities.Length;
             for (var i = 0; i < capabilitySize; i++)
             {
-                var capabilityId = getRootCauseReponse.MainCapabilities[i];
+                var capabilityId = getRootCauseResponse.MainCapabilities[i];
                 if (mainCapabilities != null && !mainCapabilities.Contains((ushort) capabilityId))
                 {
                     mainCapabilities.Add((ushort)capabilityId);
@@ -812,9 +812,9 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             {
                 return;
             }
-            var batterStatusRequest = new Brimeto.Core.Battery.BatteryStatus_Request();
-            Brimeto.Core.Battery.BatteryStatus_Response batterStatusResponse;
-            var requestInfo = this.SendRequestWithInfo(batterStatusRequest, this.xnpClient.SupervisorHandler, out batterStatusResponse);
+            var batteryStatusRequest = new Brimeto.Core.Battery.BatteryStatus_Request();
+            Brimeto.Core.Battery.BatteryStatus_Response batteryStatusResponse;
+            var requestInfo = this.SendRequestWithInfo(batteryStatusRequest, this.xnpClient.SupervisorHandler, out batteryStatusResponse);
             if (!requestInfo.IsOk)
             {
                 // A failure after the connection has gone away is ignored silently, because
@@ -836,7 +836,7 @@ namespace Brimeto.Brasatec.Driver.XNPCommon
             }
             if (this.BatteryUpdated != null)
             {
-                this.BatteryUpdated(this, new BatteryStatusUpdateEventArgs(batterStatusResponse.Status));
+                this.BatteryUpdated(this, new BatteryStatusUpdateEventArgs(batteryStatusResponse.Status));
             }
         }
 
