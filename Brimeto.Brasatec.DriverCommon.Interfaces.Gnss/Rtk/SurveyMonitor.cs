@@ -132,26 +132,26 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
                     return ConnectResult.Error;
                 }
 
-                var direcotry = new Digest();
-                direcotry.username = user;
-                direcotry.realm = mountpoint;
-                direcotry.qop = "auth";
-                direcotry.algorithm = "MD5";
-                direcotry.uri = "/" + mountpoint;
+                var digest = new Digest();
+                digest.username = user;
+                digest.realm = mountpoint;
+                digest.qop = "auth";
+                digest.algorithm = "MD5";
+                digest.uri = "/" + mountpoint;
                 // The nonce is taken from sourceTable, which UpdateSourceTable sets to null, so
                 // the nonce must be filled in while the first reply is handled or the digest is
                 // computed over an empty nonce.
-                direcotry.nonce = this.sourceTable;
-                direcotry.nc = "00000001";
+                digest.nonce = this.sourceTable;
+                digest.nc = "00000001";
                 // A tick count from the local clock serves as the client nonce; it only has to
                 // differ between requests, together with the fixed nc of 00000001.
-                direcotry.cnonce = DateTime.Now.Ticks.ToString(CultureInfo.InvariantCulture);
-                direcotry.response = Md5(direcotry, pwd);
+                digest.cnonce = DateTime.Now.Ticks.ToString(CultureInfo.InvariantCulture);
+                digest.response = Md5(digest, pwd);
 
                 //Connect to caster only allow connection with NTRIP2.0, no 1.0
                 line = "GET " + url + "/" + mountpoint + " HTTP/1.1\r\n";
                 line = line + "Host: " + this.host + ":" + this.port.ToString() + "\r\n";
-                line = line + ToString(direcotry) + "\r\n";
+                line = line + ToString(digest) + "\r\n";
                 line += "User-Agent: NTRIP TPSDK Client/2.0.0\r\n";
                 line += "Accept: */*\r\n";
                 line = line + "Ntrip-GGA: " + gga + "\r\n";
@@ -160,7 +160,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
 
                 // The Authorization header is masked in the log so the digest response and nonce
                 // are never written to the debug output.
-                this.sensorBase.DebugLog("SurveyMonitor.Connect", "Sending: {0}", line.Replace(ToString(direcotry), "Authorization: Digest <hidden>"));
+                this.sensorBase.DebugLog("SurveyMonitor.Connect", "Sending: {0}", line.Replace(ToString(digest), "Authorization: Digest <hidden>"));
                 //send digest connection command
                 tcpCommunicator.PushMessage(Encoding.ASCII.GetBytes(line));
 
