@@ -254,10 +254,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
 
             string r = string.Format(CultureInfo.InvariantCulture, "{0}:{1}:{2}:{3}:{4}:{5}",
                 ha1, digest.nonce, digest.nc, digest.cnonce, digest.qop, ha2);
-            input = Md5(r);
-
-
-            return input;
+            return Md5(r);
 
         }
 
