@@ -18,9 +18,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss
         {
             // Integer division splits off the degrees, so 1230.0 gives 12 and 30 minutes.
             var degree = (int)degreeMinuteSecond / 100;
-            var minutes = degreeMinuteSecond - (double)(degree * 100);
-            var radian = ((double)degree + minutes / 60.0) / factor;
-            return radian;
+            var minutes = degreeMinuteSecond - degree * 100;
+            return (degree + minutes / 60.0) / factor;
         }
     }
 }
