@@ -13,7 +13,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Antenna
       /// Stays null when one of the two shorter constructors is used, so
       /// ListSupportedMeasurementMethods then returns null rather than an empty sequence.
       /// </summary>
-      private readonly IEnumerable<MeasurementMethod> _measurmentMethod;
+      private readonly IEnumerable<MeasurementMethod> _measurementMethods;
 
       /// <summary>
       /// SerialNumber stays null and HeightConfiguration keeps its default value with this
@@ -37,7 +37,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Antenna
          HeightConfiguration = antennaHeight;
          // The caller's sequence is stored as given, so later changes to it, or a lazy query
          // behind it, show up in every listing.
-         _measurmentMethod = measurementMethods;
+         _measurementMethods = measurementMethods;
          TrueAntennaHeight = trueAntennaHeight;
       }
 
@@ -92,7 +92,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Antenna
       {
          // Derived classes that override this must decide for themselves what to return when no
          // methods were passed in.
-         return _measurmentMethod;
+         return _measurementMethods;
       }
 
       #endregion
