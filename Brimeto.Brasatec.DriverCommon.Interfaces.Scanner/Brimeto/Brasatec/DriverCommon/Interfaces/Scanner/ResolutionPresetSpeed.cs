@@ -55,9 +55,9 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Scanner
 				// The frequency is set before the vertical speed and the preset is stored last. If
 				// either range check throws, the preset type stays unchanged but an earlier value
 				// may already have changed.
-				Tuple<double, double> speidAndVspeed = this._getPresetSpeed(value);
-				this.Frequency = speidAndVspeed.Item1;
-				this.VerticalSpeed = speidAndVspeed.Item2;
+				Tuple<double, double> frequencyAndVerticalSpeed = this._getPresetSpeed(value);
+				this.Frequency = frequencyAndVerticalSpeed.Item1;
+				this.VerticalSpeed = frequencyAndVerticalSpeed.Item2;
 				this._presetType = value;
 			}
 		}
