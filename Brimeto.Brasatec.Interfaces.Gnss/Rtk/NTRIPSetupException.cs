@@ -2,7 +2,7 @@ namespace Brimeto.Brasatec.Interfaces.Gnss.Rtk
 {
     /// <summary>
     /// The NTRIP caster refused the receiver's correction stream: the setup failed, the login was
-    /// refused or the mount point is not offered (043 raises it from the native NTRIP setup callback).
+    /// refused or the mount point is not offered (the GNSS driver proxy raises it from the native NTRIP setup callback).
     /// </summary>
     public class NTRIPSetupException : BrasatecException
     {
