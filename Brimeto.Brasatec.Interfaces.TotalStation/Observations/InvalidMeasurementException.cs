@@ -46,20 +46,19 @@ namespace Brimeto.Brasatec.Interfaces.TotalStation.Observations
         private static string GetErrorDescription(bool isTiltOutOfRange, bool isStdDevNotReached, 
             bool isWrongTargetDistance, bool multipleReflectiveObjectsDetected)
         {
-            // Despite the name, this is a list of phrases that are joined at the end.
-            var sb = new List<String>();
+            var reasons = new List<String>();
             if (isTiltOutOfRange) 
-            { sb.Add("Tilt is out of range"); }
+            { reasons.Add("Tilt is out of range"); }
             if (isStdDevNotReached) 
-            { sb.Add("Standard deviation is not reached"); }
+            { reasons.Add("Standard deviation is not reached"); }
             if (isWrongTargetDistance) 
-            { sb.Add("Wrong target distance"); }
+            { reasons.Add("Wrong target distance"); }
             if (multipleReflectiveObjectsDetected)
-            { sb.Add("Multiple reflective objects detected"); }
+            { reasons.Add("Multiple reflective objects detected"); }
             // Joined with ";" and no space. For example, tilt and wrong distance give "Tilt is out
             // of range;Wrong target distance". With no flags set the result is empty, giving
             // "Measurement is not valid ()".
-            return string.Join(";", sb.ToArray());
+            return string.Join(";", reasons.ToArray());
         }
        
         /// <summary>
