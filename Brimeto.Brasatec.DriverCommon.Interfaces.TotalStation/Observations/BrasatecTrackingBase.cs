@@ -30,7 +30,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Observations
     /// <summary>
     ///   Provides notification that a set of observations are available to the client.
     /// </summary>
-    private EventHandler<TrackingObservationsEventArgs> newTrackingObservation;
+    private EventHandler<TrackingObservationsEventArgs> newTrackingObservations;
 
     /// <summary>
     ///   Provides notification that the TrackingState has changed to a new value.
@@ -48,11 +48,11 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Observations
     /// </summary>
     public virtual event EventHandler<TrackingObservationsEventArgs> NewTrackingObservations
     {
-      // The backing field is named in the singular but serves the plural NewTrackingObservations
+      // The backing field serves the NewTrackingObservations
       // event; both raisers read these fields directly, so an override of the accessors must still
       // go through them or subscribers will never be called.
-      add { newTrackingObservation += value; }
-      remove { newTrackingObservation -= value; }
+      add { newTrackingObservations += value; }
+      remove { newTrackingObservations -= value; }
     }
 
     #endregion
@@ -335,7 +335,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Observations
     {
       // Local copy for the same reason as in OnTrackingStateChanged, guarding against a concurrent
       // unsubscribe.
-      var handler = newTrackingObservation;
+      var handler = newTrackingObservations;
       if (handler != null)
       {
         // Subclasses call this when they have new measurements; handlers run on the calling thread
