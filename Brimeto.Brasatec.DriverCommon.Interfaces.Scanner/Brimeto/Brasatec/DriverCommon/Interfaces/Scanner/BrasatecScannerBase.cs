@@ -39,32 +39,32 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Scanner
         {
             add
             {
-                EventHandler<ScanDataEventArgs> eventHandler;
+                EventHandler<ScanDataEventArgs> oldHandler;
                 // Lock-free subscribe: build the combined delegate from a snapshot and publish it
                 // only if the field still holds that snapshot; otherwise retry with the value that
                 // won. Delegates are immutable, so no subscriber is lost when two threads add at
                 // once.
-                EventHandler<ScanDataEventArgs> obj = m_ScanData;
+                EventHandler<ScanDataEventArgs> handler = m_ScanData;
                 do
                 {
-                    eventHandler = obj;
-                    EventHandler<ScanDataEventArgs> eventHandler2 = eventHandler + value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanData, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    oldHandler = handler;
+                    EventHandler<ScanDataEventArgs> newHandler = oldHandler + value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanData, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
             remove
             {
-                EventHandler<ScanDataEventArgs> eventHandler;
+                EventHandler<ScanDataEventArgs> oldHandler;
                 // Same retry loop as add. Removing a handler that is not subscribed leaves the
                 // list unchanged, and removing the last one sets the field to null.
-                EventHandler<ScanDataEventArgs> obj = m_ScanData;
+                EventHandler<ScanDataEventArgs> handler = m_ScanData;
                 do
                 {
-                    eventHandler = obj;
+                    oldHandler = handler;
                     // ReSharper disable once DelegateSubtraction
-                    EventHandler<ScanDataEventArgs> eventHandler2 = eventHandler - value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanData, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    EventHandler<ScanDataEventArgs> newHandler = oldHandler - value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanData, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
         }
         /// <summary>
@@ -74,26 +74,26 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Scanner
         {
             add
             {
-                EventHandler<ScanProgressEventArgs> eventHandler;
-                EventHandler<ScanProgressEventArgs> obj = m_ScanProgress;
+                EventHandler<ScanProgressEventArgs> oldHandler;
+                EventHandler<ScanProgressEventArgs> handler = m_ScanProgress;
                 do
                 {
-                    eventHandler = obj;
-                    EventHandler<ScanProgressEventArgs> eventHandler2 = eventHandler + value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanProgress, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    oldHandler = handler;
+                    EventHandler<ScanProgressEventArgs> newHandler = oldHandler + value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanProgress, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
             remove
             {
-                EventHandler<ScanProgressEventArgs> eventHandler;
-                EventHandler<ScanProgressEventArgs> obj = m_ScanProgress;
+                EventHandler<ScanProgressEventArgs> oldHandler;
+                EventHandler<ScanProgressEventArgs> handler = m_ScanProgress;
                 do
                 {
-                    eventHandler = obj;
+                    oldHandler = handler;
                     // ReSharper disable once DelegateSubtraction
-                    EventHandler<ScanProgressEventArgs> eventHandler2 = eventHandler - value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanProgress, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    EventHandler<ScanProgressEventArgs> newHandler = oldHandler - value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanProgress, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
         }
         /// <summary>
@@ -103,26 +103,26 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Scanner
         {
             add
             {
-                EventHandler<ScanStateChangeEventArgs> eventHandler;
-                EventHandler<ScanStateChangeEventArgs> obj = m_ScanStateChanged;
+                EventHandler<ScanStateChangeEventArgs> oldHandler;
+                EventHandler<ScanStateChangeEventArgs> handler = m_ScanStateChanged;
                 do
                 {
-                    eventHandler = obj;
-                    EventHandler<ScanStateChangeEventArgs> eventHandler2 = eventHandler + value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanStateChanged, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    oldHandler = handler;
+                    EventHandler<ScanStateChangeEventArgs> newHandler = oldHandler + value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanStateChanged, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
             remove
             {
-                EventHandler<ScanStateChangeEventArgs> eventHandler;
-                EventHandler<ScanStateChangeEventArgs> obj = m_ScanStateChanged;
+                EventHandler<ScanStateChangeEventArgs> oldHandler;
+                EventHandler<ScanStateChangeEventArgs> handler = m_ScanStateChanged;
                 do
                 {
-                    eventHandler = obj;
+                    oldHandler = handler;
                     // ReSharper disable once DelegateSubtraction
-                    EventHandler<ScanStateChangeEventArgs> eventHandler2 = eventHandler - value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanStateChanged, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    EventHandler<ScanStateChangeEventArgs> newHandler = oldHandler - value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanStateChanged, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
         }
 
@@ -133,26 +133,26 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Scanner
         {
             add
             {
-                EventHandler<ScanFileEventArgs> eventHandler;
-                EventHandler<ScanFileEventArgs> obj = m_ScanFile;
+                EventHandler<ScanFileEventArgs> oldHandler;
+                EventHandler<ScanFileEventArgs> handler = m_ScanFile;
                 do
                 {
-                    eventHandler = obj;
-                    EventHandler<ScanFileEventArgs> eventHandler2 = eventHandler + value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanFile, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    oldHandler = handler;
+                    EventHandler<ScanFileEventArgs> newHandler = oldHandler + value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanFile, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
             remove
             {
-                EventHandler<ScanFileEventArgs> eventHandler;
-                EventHandler<ScanFileEventArgs> obj = m_ScanFile;
+                EventHandler<ScanFileEventArgs> oldHandler;
+                EventHandler<ScanFileEventArgs> handler = m_ScanFile;
                 do
                 {
-                    eventHandler = obj;
+                    oldHandler = handler;
                     // ReSharper disable once DelegateSubtraction
-                    EventHandler<ScanFileEventArgs> eventHandler2 = eventHandler - value;
-                    obj = System.Threading.Interlocked.CompareExchange(ref m_ScanFile, eventHandler2, eventHandler);
-                } while (obj != eventHandler);
+                    EventHandler<ScanFileEventArgs> newHandler = oldHandler - value;
+                    handler = System.Threading.Interlocked.CompareExchange(ref m_ScanFile, newHandler, oldHandler);
+                } while (handler != oldHandler);
             }
         }
 
