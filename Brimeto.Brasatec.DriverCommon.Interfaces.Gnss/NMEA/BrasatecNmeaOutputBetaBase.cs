@@ -21,32 +21,32 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.NMEA
         {
             add
             {
-                EventHandler<NmeaOutputEventArgs> handler2;
+                EventHandler<NmeaOutputEventArgs> oldHandler;
                 // The add and remove accessors update the delegate without a lock: a snapshot is
                 // combined with the new handler and swapped in only if the field still holds that
                 // snapshot, otherwise the loop retries with the newer value.
                 EventHandler<NmeaOutputEventArgs> nmeaOutputEvent = this._NmeaOutputEvent;
                 do
                 {
-                    handler2 = nmeaOutputEvent;
-                    EventHandler<NmeaOutputEventArgs> handler3 = (EventHandler<NmeaOutputEventArgs>)Delegate.Combine(handler2, value);
-                    nmeaOutputEvent = Interlocked.CompareExchange<EventHandler<NmeaOutputEventArgs>>(ref this._NmeaOutputEvent, handler3, handler2);
+                    oldHandler = nmeaOutputEvent;
+                    EventHandler<NmeaOutputEventArgs> newHandler = (EventHandler<NmeaOutputEventArgs>)Delegate.Combine(oldHandler, value);
+                    nmeaOutputEvent = Interlocked.CompareExchange<EventHandler<NmeaOutputEventArgs>>(ref this._NmeaOutputEvent, newHandler, oldHandler);
                 }
-                while (nmeaOutputEvent != handler2);
+                while (nmeaOutputEvent != oldHandler);
             }
             remove
             {
-                EventHandler<NmeaOutputEventArgs> handler2;
+                EventHandler<NmeaOutputEventArgs> oldHandler;
                 EventHandler<NmeaOutputEventArgs> nmeaOutputEvent = this._NmeaOutputEvent;
                 do
                 {
-                    handler2 = nmeaOutputEvent;
+                    oldHandler = nmeaOutputEvent;
                     // Removing a handler that was never added leaves the list unchanged, and the
                     // exchange still succeeds.
-                    EventHandler< NmeaOutputEventArgs> handler3 = (EventHandler<NmeaOutputEventArgs>)Delegate.Remove(handler2, value);
-                    nmeaOutputEvent = Interlocked.CompareExchange<EventHandler<NmeaOutputEventArgs>>(ref this._NmeaOutputEvent, handler3, handler2);
+                    EventHandler< NmeaOutputEventArgs> newHandler = (EventHandler<NmeaOutputEventArgs>)Delegate.Remove(oldHandler, value);
+                    nmeaOutputEvent = Interlocked.CompareExchange<EventHandler<NmeaOutputEventArgs>>(ref this._NmeaOutputEvent, newHandler, oldHandler);
                 }
-                while (nmeaOutputEvent != handler2);
+                while (nmeaOutputEvent != oldHandler);
             }
         }
 
