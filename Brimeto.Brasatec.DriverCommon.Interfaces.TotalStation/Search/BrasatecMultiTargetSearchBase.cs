@@ -34,12 +34,12 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				// stored, so no concurrent add or remove is lost.
 				while (true)
 				{
-					EventHandler<SearchStateChangedEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchStateChangedEventArgs> value2 = (EventHandler<SearchStateChangedEventArgs>)Delegate.Combine(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref SearchStateChangedImpl, value2, eventHandler2);
+					EventHandler<SearchStateChangedEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchStateChangedEventArgs> newHandler = (EventHandler<SearchStateChangedEventArgs>)Delegate.Combine(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref SearchStateChangedImpl, newHandler, oldHandler);
 					// Reference comparison: the exchange succeeded only when the field still held
 					// the snapshot this pass was built from.
-					if ((object)eventHandler == eventHandler2)
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
@@ -52,10 +52,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				// unchanged and still ends after one pass.
 				while (true)
 				{
-					EventHandler<SearchStateChangedEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchStateChangedEventArgs> value2 = (EventHandler<SearchStateChangedEventArgs>)Delegate.Remove(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref SearchStateChangedImpl, value2, eventHandler2);
-					if ((object)eventHandler == eventHandler2)
+					EventHandler<SearchStateChangedEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchStateChangedEventArgs> newHandler = (EventHandler<SearchStateChangedEventArgs>)Delegate.Remove(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref SearchStateChangedImpl, newHandler, oldHandler);
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
@@ -70,10 +70,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				EventHandler<SearchObservationsEventArgs> eventHandler = NewSearchObservationsImpl;
 				while (true)
 				{
-					EventHandler<SearchObservationsEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchObservationsEventArgs> value2 = (EventHandler<SearchObservationsEventArgs>)Delegate.Combine(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref NewSearchObservationsImpl, value2, eventHandler2);
-					if ((object)eventHandler == eventHandler2)
+					EventHandler<SearchObservationsEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchObservationsEventArgs> newHandler = (EventHandler<SearchObservationsEventArgs>)Delegate.Combine(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref NewSearchObservationsImpl, newHandler, oldHandler);
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
@@ -84,10 +84,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				EventHandler<SearchObservationsEventArgs> eventHandler = NewSearchObservationsImpl;
 				while (true)
 				{
-					EventHandler<SearchObservationsEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchObservationsEventArgs> value2 = (EventHandler<SearchObservationsEventArgs>)Delegate.Remove(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref NewSearchObservationsImpl, value2, eventHandler2);
-					if ((object)eventHandler == eventHandler2)
+					EventHandler<SearchObservationsEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchObservationsEventArgs> newHandler = (EventHandler<SearchObservationsEventArgs>)Delegate.Remove(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref NewSearchObservationsImpl, newHandler, oldHandler);
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
@@ -102,10 +102,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				EventHandler<SearchProgressEventArgs> eventHandler = NewSearchProgressImpl;
 				while (true)
 				{
-					EventHandler<SearchProgressEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchProgressEventArgs> value2 = (EventHandler<SearchProgressEventArgs>)Delegate.Combine(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref NewSearchProgressImpl, value2, eventHandler2);
-					if ((object)eventHandler == eventHandler2)
+					EventHandler<SearchProgressEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchProgressEventArgs> newHandler = (EventHandler<SearchProgressEventArgs>)Delegate.Combine(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref NewSearchProgressImpl, newHandler, oldHandler);
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
@@ -116,10 +116,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.Search
 				EventHandler<SearchProgressEventArgs> eventHandler = NewSearchProgressImpl;
 				while (true)
 				{
-					EventHandler<SearchProgressEventArgs> eventHandler2 = eventHandler;
-					EventHandler<SearchProgressEventArgs> value2 = (EventHandler<SearchProgressEventArgs>)Delegate.Remove(eventHandler2, value);
-					eventHandler = Interlocked.CompareExchange(ref NewSearchProgressImpl, value2, eventHandler2);
-					if ((object)eventHandler == eventHandler2)
+					EventHandler<SearchProgressEventArgs> oldHandler = eventHandler;
+					EventHandler<SearchProgressEventArgs> newHandler = (EventHandler<SearchProgressEventArgs>)Delegate.Remove(oldHandler, value);
+					eventHandler = Interlocked.CompareExchange(ref NewSearchProgressImpl, newHandler, oldHandler);
+					if ((object)eventHandler == oldHandler)
 					{
 						break;
 					}
