@@ -38,8 +38,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
                     // CompareExchange stores newValue only if the field still holds original; a
                     // different return value means another thread won the race, so the loop runs
                     // again.
-                    var value2 = System.Threading.Interlocked.CompareExchange(ref _dialInStatusChanged, newValue, original);
-                    if (value2 == original)
+                    var found = System.Threading.Interlocked.CompareExchange(ref _dialInStatusChanged, newValue, original);
+                    if (found == original)
                     {
                         return;
                     }
@@ -51,8 +51,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Rtk
                 {
                     var original = _dialInStatusChanged;
                     var newValue = (EventHandler<DialInStatusChangedEventArgs>)Delegate.Remove(original, value);
-                    var value2 = System.Threading.Interlocked.CompareExchange(ref _dialInStatusChanged, newValue, original);
-                    if (value2 == original)
+                    var found = System.Threading.Interlocked.CompareExchange(ref _dialInStatusChanged, newValue, original);
+                    if (found == original)
                     {
                         return;
                     }
