@@ -45,14 +45,14 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Servo
         
         private void OnTurnToStateChanged(object sender, TurnToStateChangedEventArgs e)
         {
-            EventHandler<TurnToStateChangedEventArgs> tmp;
+            EventHandler<TurnToStateChangedEventArgs> handler;
 
             // A local copy is taken so that a handler unsubscribing on another thread between the
             // null check and the call cannot cause a NullReferenceException.
-            tmp = TurnToStateChanged;
+            handler = TurnToStateChanged;
 
-            if (tmp != null)
-                tmp(sender, e);        
+            if (handler != null)
+                handler(sender, e);        
         }
 
         /// <summary>
