@@ -71,7 +71,7 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
         currentObject = null;
     }
   }
-  private HandleRef cs;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
   /// <summary>
   /// cMemoryOwn decides whether Dispose deletes the native vector; pass false for a pointer owned
@@ -79,12 +79,12 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   /// </summary>
   public HaVaAnglesVector(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    cs = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
   public static HandleRef getCPtr(HaVaAnglesVector obj) {
     // A null wrapper maps to a null native pointer, so methods taking another vector forward null
     // to native code.
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.cs;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 /// <summary>
 /// Finalizer path: frees the native vector only if this wrapper owns it, via the same Dispose used
@@ -97,16 +97,16 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
     // Locks so a concurrent Dispose and finalizer cannot both see a non-zero handle and delete the
     // native vector twice.
     lock(this) {
-      if(cs.Handle != IntPtr.Zero) {
+      if(swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           // Ownership is cleared before the native delete so a re-entrant Dispose cannot free the
           // same memory again.
           swigCMemOwn = false;
-          BrimetoBrasatecCommonPINVOKE.delete_HaVaAnglesVector(cs);
+          BrimetoBrasatecCommonPINVOKE.delete_HaVaAnglesVector(swigCPtr);
         }
         // The handle is zeroed even when not owned, so later calls pass a null native pointer
         // instead of a borrowed one.
-        cs = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       // Suppressed after any Dispose, so an explicit call means the finalizer never runs.
       System.GC.SuppressFinalize(this);
@@ -210,31 +210,31 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   }
 
   public void Clear() {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Clear(cs);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Clear(swigCPtr);
     // Native errors are queued by the P/Invoke layer rather than thrown across the boundary; each
     // call checks and rethrows them here.
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void Add(HaVaAnglesProxy x) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Add(cs, HaVaAnglesProxy.getCPtr(x));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Add(swigCPtr, HaVaAnglesProxy.getCPtr(x));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   private uint size() {
-    uint ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_size(cs);
+    uint ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_size(swigCPtr);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   private uint capacity() {
-    uint ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_capacity(cs);
+    uint ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_capacity(swigCPtr);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   private void reserve(uint n) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_reserve(cs, n);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_reserve(swigCPtr, n);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
@@ -254,7 +254,7 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   }
 
   private HaVaAnglesProxy getitemcopy(int index) {
-    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_getitemcopy(cs, index);
+    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_getitemcopy(swigCPtr, index);
     // A null native pointer yields a null proxy; the proxy does not own the copied element it
     // points to.
     HaVaAnglesProxy ret = (cPtr == IntPtr.Zero) ? null : new HaVaAnglesProxy(cPtr, false);
@@ -263,24 +263,24 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   }
 
   private HaVaAnglesProxy getitem(int index) {
-    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_getitem(cs, index);
+    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_getitem(swigCPtr, index);
     HaVaAnglesProxy ret = (cPtr == IntPtr.Zero) ? null : new HaVaAnglesProxy(cPtr, false);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   private void setitem(int index, HaVaAnglesProxy val) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_setitem(cs, index, HaVaAnglesProxy.getCPtr(val));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_setitem(swigCPtr, index, HaVaAnglesProxy.getCPtr(val));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void AddRange(HaVaAnglesVector values) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_AddRange(cs, HaVaAnglesVector.getCPtr(values));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_AddRange(swigCPtr, HaVaAnglesVector.getCPtr(values));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public HaVaAnglesVector GetRange(int index, int count) {
-    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_GetRange(cs, index, count);
+    IntPtr cPtr = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_GetRange(swigCPtr, index, count);
     // The new vector owns its native memory, so the caller must dispose it to free the range.
     HaVaAnglesVector ret = (cPtr == IntPtr.Zero) ? null : new HaVaAnglesVector(cPtr, true);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
@@ -288,22 +288,22 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   }
 
   public void Insert(int index, HaVaAnglesProxy x) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Insert(cs, index, HaVaAnglesProxy.getCPtr(x));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Insert(swigCPtr, index, HaVaAnglesProxy.getCPtr(x));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void InsertRange(int index, HaVaAnglesVector values) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_InsertRange(cs, index, HaVaAnglesVector.getCPtr(values));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_InsertRange(swigCPtr, index, HaVaAnglesVector.getCPtr(values));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void RemoveAt(int index) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_RemoveAt(cs, index);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_RemoveAt(swigCPtr, index);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void RemoveRange(int index, int count) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_RemoveRange(cs, index, count);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_RemoveRange(swigCPtr, index, count);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
@@ -316,40 +316,40 @@ public class HaVaAnglesVector : global::System.IDisposable, global::System.Colle
   }
 
   public void Reverse() {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Reverse__SWIG_0(cs);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Reverse__SWIG_0(swigCPtr);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void Reverse(int index, int count) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Reverse__SWIG_1(cs, index, count);
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Reverse__SWIG_1(swigCPtr, index, count);
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public void SetRange(int index, HaVaAnglesVector values) {
-    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_SetRange(cs, index, HaVaAnglesVector.getCPtr(values));
+    BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_SetRange(swigCPtr, index, HaVaAnglesVector.getCPtr(values));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
   }
 
   public bool Contains(HaVaAnglesProxy value) {
-    bool ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Contains(cs, HaVaAnglesProxy.getCPtr(value));
+    bool ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Contains(swigCPtr, HaVaAnglesProxy.getCPtr(value));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   public int IndexOf(HaVaAnglesProxy value) {
-    int ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_IndexOf(cs, HaVaAnglesProxy.getCPtr(value));
+    int ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_IndexOf(swigCPtr, HaVaAnglesProxy.getCPtr(value));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   public int LastIndexOf(HaVaAnglesProxy value) {
-    int ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_LastIndexOf(cs, HaVaAnglesProxy.getCPtr(value));
+    int ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_LastIndexOf(swigCPtr, HaVaAnglesProxy.getCPtr(value));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }
 
   public bool Remove(HaVaAnglesProxy value) {
-    bool ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Remove(cs, HaVaAnglesProxy.getCPtr(value));
+    bool ret = BrimetoBrasatecCommonPINVOKE.HaVaAnglesVector_Remove(swigCPtr, HaVaAnglesProxy.getCPtr(value));
     if (BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Pending) throw BrimetoBrasatecCommonPINVOKE.SWIGPendingException.Retrieve();
     return ret;
   }

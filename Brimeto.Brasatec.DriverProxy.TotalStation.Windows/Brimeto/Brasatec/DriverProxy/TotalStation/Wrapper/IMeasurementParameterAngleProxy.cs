@@ -8,14 +8,14 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// upcast pointer, while this class keeps the derived pointer for its own native calls.
 /// </summary>
 public class IMeasurementParameterAngleProxy : global::Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper.IMeasurementParameterProxy {
-  private HandleRef bay;
+  private HandleRef swigCPtr;
 
   internal IMeasurementParameterAngleProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterAngleProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    bay = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetCPtr(IMeasurementParameterAngleProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bay;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~IMeasurementParameterAngleProxy() {
@@ -28,14 +28,14 @@ public class IMeasurementParameterAngleProxy : global::Brimeto.Brasatec.DriverPr
   /// </summary>
   public override void Dispose() {
    lock(this) {
-    if (bay.Handle != IntPtr.Zero) {
+    if (swigCPtr.Handle != IntPtr.Zero) {
       // Only an owning wrapper deletes; clearing the flag first keeps a second call from freeing
       // the native object twice.
       if (swigCMemOwn) {
         swigCMemOwn = false;
-        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterAngleProxy(bay);
+        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterAngleProxy(swigCPtr);
       }
-      bay = new HandleRef(null, IntPtr.Zero);
+      swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
     GC.SuppressFinalize(this);
     base.Dispose();
@@ -45,7 +45,7 @@ public class IMeasurementParameterAngleProxy : global::Brimeto.Brasatec.DriverPr
   public override bool Equals(object obj) {
       bool equal = false;
       if (obj is IMeasurementParameterAngleProxy) {
-          equal = (((IMeasurementParameterAngleProxy)obj).bay.Handle == bay.Handle);
+          equal = (((IMeasurementParameterAngleProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       }
       return equal;
   }
@@ -55,12 +55,12 @@ public class IMeasurementParameterAngleProxy : global::Brimeto.Brasatec.DriverPr
   /// always give equal hashes, consistent with Equals.
   /// </summary>
   public override int GetHashCode() {
-    return (int)this.bay.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   public virtual Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy getAngles() {
     // The returned angles wrapper owns its native copy and frees it when disposed.
-    Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy ret = new Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterAngleProxy_getAngles(bay), true);
+    Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy ret = new Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterAngleProxy_getAngles(swigCPtr), true);
     // Native errors are stored rather than thrown across the boundary, so each call checks and
     // rethrows them here.
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
@@ -68,7 +68,7 @@ public class IMeasurementParameterAngleProxy : global::Brimeto.Brasatec.DriverPr
   }
 
   public virtual void setAngles(Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy angles) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterAngleProxy_setAngles(bay, Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy.getCPtr(angles));
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterAngleProxy_setAngles(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.SphericalAnglesProxy.getCPtr(angles));
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 

@@ -8,14 +8,14 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// standard deviation but does not check values against it itself.
 /// </summary>
 public class IMeasurementParameterDistancePrecisionProxy : global::Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper.IMeasurementParameterProxy {
-  private HandleRef baz;
+  private HandleRef swigCPtr;
 
   internal IMeasurementParameterDistancePrecisionProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    baz = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetCPtr(IMeasurementParameterDistancePrecisionProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.baz;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~IMeasurementParameterDistancePrecisionProxy() {
@@ -28,12 +28,12 @@ public class IMeasurementParameterDistancePrecisionProxy : global::Brimeto.Brasa
   /// </summary>
   public override void Dispose() {
    lock(this) {
-    if (baz.Handle != IntPtr.Zero) {
+    if (swigCPtr.Handle != IntPtr.Zero) {
       if (swigCMemOwn) {
         swigCMemOwn = false;
-        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterDistancePrecisionProxy(baz);
+        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterDistancePrecisionProxy(swigCPtr);
       }
-      baz = new HandleRef(null, IntPtr.Zero);
+      swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
     GC.SuppressFinalize(this);
     // The base release runs last, after this level's handle is already zeroed.
@@ -48,13 +48,13 @@ public class IMeasurementParameterDistancePrecisionProxy : global::Brimeto.Brasa
   public override bool Equals(object obj) {
       bool equal = false;
       if (obj is IMeasurementParameterDistancePrecisionProxy) {
-          equal = (((IMeasurementParameterDistancePrecisionProxy)obj).baz.Handle == baz.Handle);
+          equal = (((IMeasurementParameterDistancePrecisionProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       }
       return equal;
   }
 
   public override int GetHashCode() {
-    return (int)this.baz.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -62,12 +62,12 @@ public class IMeasurementParameterDistancePrecisionProxy : global::Brimeto.Brasa
   /// pending exception thrown after the call.
   /// </summary>
   public virtual void setStandardDeviation(double standardDeviation) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_setStandardDeviation(baz, standardDeviation);
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_setStandardDeviation(swigCPtr, standardDeviation);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual double getStandardDeviation() {
-    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviation(baz);
+    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviation(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -77,13 +77,13 @@ public class IMeasurementParameterDistancePrecisionProxy : global::Brimeto.Brasa
   /// cached.
   /// </summary>
   public virtual double getStandardDeviationMinLimit() {
-    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviationMinLimit(baz);
+    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviationMinLimit(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual double getStandardDeviationMaxLimit() {
-    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviationMaxLimit(baz);
+    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistancePrecisionProxy_getStandardDeviationMaxLimit(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }

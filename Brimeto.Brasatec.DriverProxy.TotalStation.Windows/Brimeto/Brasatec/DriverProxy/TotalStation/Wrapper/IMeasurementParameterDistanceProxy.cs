@@ -8,14 +8,14 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// passed straight through.
 /// </summary>
 public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper.IMeasurementParameterProxy {
-  private HandleRef bba;
+  private HandleRef swigCPtr;
 
   internal IMeasurementParameterDistanceProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    bba = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetCPtr(IMeasurementParameterDistanceProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bba;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~IMeasurementParameterDistanceProxy() {
@@ -28,12 +28,12 @@ public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.Drive
   /// </summary>
   public override void Dispose() {
    lock(this) {
-    if (bba.Handle != IntPtr.Zero) {
+    if (swigCPtr.Handle != IntPtr.Zero) {
       if (swigCMemOwn) {
         swigCMemOwn = false;
-        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterDistanceProxy(bba);
+        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterDistanceProxy(swigCPtr);
       }
-      bba = new HandleRef(null, IntPtr.Zero);
+      swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
     GC.SuppressFinalize(this);
     base.Dispose();
@@ -43,7 +43,7 @@ public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.Drive
   public override bool Equals(object obj) {
       bool equal = false;
       if (obj is IMeasurementParameterDistanceProxy) {
-          equal = (((IMeasurementParameterDistanceProxy)obj).bba.Handle == bba.Handle);
+          equal = (((IMeasurementParameterDistanceProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       }
       return equal;
   }
@@ -53,7 +53,7 @@ public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.Drive
   /// alike.
   /// </summary>
   public override int GetHashCode() {
-    return (int)this.bba.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -61,12 +61,12 @@ public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.Drive
   /// below.
   /// </summary>
   public virtual void setSlopeDistance(double slopeDistance) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_setSlopeDistance(bba, slopeDistance);
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_setSlopeDistance(swigCPtr, slopeDistance);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual double getSlopeDistance() {
-    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_getSlopeDistance(bba);
+    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_getSlopeDistance(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -76,12 +76,12 @@ public class IMeasurementParameterDistanceProxy : global::Brimeto.Brasatec.Drive
   /// between them.
   /// </summary>
   public virtual void setTolerance(double tolerance) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_setTolerance(bba, tolerance);
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_setTolerance(swigCPtr, tolerance);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual double getTolerance() {
-    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_getTolerance(bba);
+    double ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterDistanceProxy_getTolerance(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }

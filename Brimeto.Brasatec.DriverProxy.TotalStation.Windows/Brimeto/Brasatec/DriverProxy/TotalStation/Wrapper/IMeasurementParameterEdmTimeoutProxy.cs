@@ -8,14 +8,14 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// object.
 /// </summary>
 public class IMeasurementParameterEdmTimeoutProxy : global::Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper.IMeasurementParameterProxy {
-  private HandleRef bbb;
+  private HandleRef swigCPtr;
 
   internal IMeasurementParameterEdmTimeoutProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    bbb = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetCPtr(IMeasurementParameterEdmTimeoutProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bbb;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~IMeasurementParameterEdmTimeoutProxy() {
@@ -28,12 +28,12 @@ public class IMeasurementParameterEdmTimeoutProxy : global::Brimeto.Brasatec.Dri
   /// </summary>
   public override void Dispose() {
    lock(this) {
-    if (bbb.Handle != IntPtr.Zero) {
+    if (swigCPtr.Handle != IntPtr.Zero) {
       if (swigCMemOwn) {
         swigCMemOwn = false;
-        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterEdmTimeoutProxy(bbb);
+        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterEdmTimeoutProxy(swigCPtr);
       }
-      bbb = new HandleRef(null, IntPtr.Zero);
+      swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
     GC.SuppressFinalize(this);
     base.Dispose();
@@ -46,13 +46,13 @@ public class IMeasurementParameterEdmTimeoutProxy : global::Brimeto.Brasatec.Dri
   public override bool Equals(object obj) {
       bool equal = false;
       if (obj is IMeasurementParameterEdmTimeoutProxy) {
-          equal = (((IMeasurementParameterEdmTimeoutProxy)obj).bbb.Handle == bbb.Handle);
+          equal = (((IMeasurementParameterEdmTimeoutProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       }
       return equal;
   }
 
   public override int GetHashCode() {
-    return (int)this.bbb.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -60,12 +60,12 @@ public class IMeasurementParameterEdmTimeoutProxy : global::Brimeto.Brasatec.Dri
   /// as a pending exception.
   /// </summary>
   public virtual void setEdmTimeout(int edmTimeout) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_setEdmTimeout(bbb, edmTimeout);
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_setEdmTimeout(swigCPtr, edmTimeout);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 
   public virtual int getEdmTimeout() {
-    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeout(bbb);
+    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeout(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -75,13 +75,13 @@ public class IMeasurementParameterEdmTimeoutProxy : global::Brimeto.Brasatec.Dri
   /// setting.
   /// </summary>
   public virtual int getEdmTimeoutMinLimit() {
-    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeoutMinLimit(bbb);
+    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeoutMinLimit(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual int getEdmTimeoutMaxLimit() {
-    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeoutMaxLimit(bbb);
+    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterEdmTimeoutProxy_getEdmTimeoutMaxLimit(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }

@@ -7,14 +7,14 @@ namespace Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper {
 /// Wraps the native measurement mode parameter; modes cross the boundary as plain ints.
 /// </summary>
 public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverProxy.TotalStation.Wrapper.IMeasurementParameterProxy {
-  private HandleRef bbc;
+  private HandleRef swigCPtr;
 
   internal IMeasurementParameterModeProxy(IntPtr cPtr, bool cMemoryOwn) : base(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    bbc = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetCPtr(IMeasurementParameterModeProxy obj) {
-    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.bbc;
+    return (obj == null) ? new HandleRef(null, IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~IMeasurementParameterModeProxy() {
@@ -27,12 +27,12 @@ public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverPro
   /// </summary>
   public override void Dispose() {
    lock(this) {
-    if (bbc.Handle != IntPtr.Zero) {
+    if (swigCPtr.Handle != IntPtr.Zero) {
       if (swigCMemOwn) {
         swigCMemOwn = false;
-        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterModeProxy(bbc);
+        global::TotalStationCalibration.NativeBindings.CSharp_delete_IMeasurementParameterModeProxy(swigCPtr);
       }
-      bbc = new HandleRef(null, IntPtr.Zero);
+      swigCPtr = new HandleRef(null, IntPtr.Zero);
     }
     GC.SuppressFinalize(this);
     base.Dispose();
@@ -42,13 +42,13 @@ public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverPro
   public override bool Equals(object obj) {
       bool equal = false;
       if (obj is IMeasurementParameterModeProxy) {
-          equal = (((IMeasurementParameterModeProxy)obj).bbc.Handle == bbc.Handle);
+          equal = (((IMeasurementParameterModeProxy)obj).swigCPtr.Handle == swigCPtr.Handle);
       }
       return equal;
   }
 
   public override int GetHashCode() {
-    return (int)this.bbc.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   /// <summary>
@@ -56,14 +56,14 @@ public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverPro
   /// finalizer.
   /// </summary>
   public virtual MeasurementModeVector listSupportedMeasurementModes() {
-    MeasurementModeVector ret = new MeasurementModeVector(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_listSupportedMeasurementModes(bbc), true);
+    MeasurementModeVector ret = new MeasurementModeVector(global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_listSupportedMeasurementModes(swigCPtr), true);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public virtual bool isMeasurementModeSupported(MeasurementModeProxy measurementMode) {
     // The enum is cast to int, so an undefined enum value still reaches native code unchanged.
-    bool ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_isMeasurementModeSupported(bbc, (int)measurementMode);
+    bool ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_isMeasurementModeSupported(swigCPtr, (int)measurementMode);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return ret;
   }
@@ -71,7 +71,7 @@ public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverPro
   public virtual MeasurementModeProxy getMode() {
     // The native int is cast back unchecked; a value without a matching enum member still converts
     // without error.
-    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_getMode(bbc);
+    int ret = global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_getMode(swigCPtr);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
     return (MeasurementModeProxy)ret;
   }
@@ -81,7 +81,7 @@ public class IMeasurementParameterModeProxy : global::Brimeto.Brasatec.DriverPro
   /// rely on the native pending exception.
   /// </summary>
   public virtual void setMode(MeasurementModeProxy measurementMode) {
-    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_setMode(bbc, (int)measurementMode);
+    global::TotalStationCalibration.NativeBindings.CSharp_IMeasurementParameterModeProxy_setMode(swigCPtr, (int)measurementMode);
     if (global::TotalStationCalibration.NativeBindings.PendingException.HasPendingException) throw global::TotalStationCalibration.NativeBindings.PendingException.TakePendingException();
   }
 

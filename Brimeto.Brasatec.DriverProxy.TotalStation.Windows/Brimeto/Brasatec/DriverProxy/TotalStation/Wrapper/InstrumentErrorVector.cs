@@ -11,18 +11,18 @@ using System.Runtime.InteropServices;
 
 public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable, System.Collections.Generic.IList<Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy>
     {
-  private HandleRef bbl;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal InstrumentErrorVector(IntPtr cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    bbl = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef GetHandle(InstrumentErrorVector obj) {
     // A null vector is passed to native calls as a zero handle rather than raising a managed
     // exception.
-    if (obj != null) return obj.bbl; return new HandleRef(null, IntPtr.Zero);
+    if (obj != null) return obj.swigCPtr; return new HandleRef(null, IntPtr.Zero);
   }
 
   ~InstrumentErrorVector() {
@@ -33,16 +33,16 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
     // Locking on the instance keeps a concurrent Dispose and finalizer from both reaching the
     // native delete.
     lock(this) {
-      if(bbl.Handle != IntPtr.Zero) {
+      if(swigCPtr.Handle != IntPtr.Zero) {
         if (swigCMemOwn) {
           // The ownership flag is cleared before the native delete, so a second Dispose cannot
           // free the same storage twice.
           swigCMemOwn = false;
-          NativeBindings.delete_InstrumentErrorVector(bbl);
+          NativeBindings.delete_InstrumentErrorVector(swigCPtr);
         }
         // The handle is zeroed whether or not this object owned the storage, so a non-owning
         // wrapper simply forgets the pointer.
-        bbl = new HandleRef(null, IntPtr.Zero);
+        swigCPtr = new HandleRef(null, IntPtr.Zero);
       }
       // Suppressing finalization here means an explicit Dispose leaves nothing for the finalizer
       // to do.
@@ -230,31 +230,31 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   public void Clear() {
-    NativeBindings.InstrumentErrorVector_Clear(bbl);
+    NativeBindings.InstrumentErrorVector_Clear(swigCPtr);
     // Every native call is followed by this check: a native failure is recorded as a pending
     // exception and rethrown here, after the call returns.
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void Add(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy x) {
-    NativeBindings.InstrumentErrorVector_Add(bbl, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(x));
+    NativeBindings.InstrumentErrorVector_Add(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(x));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   private uint size() {
-    uint ret = NativeBindings.InstrumentErrorVector_size(bbl);
+    uint ret = NativeBindings.InstrumentErrorVector_size(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   private uint capacity() {
-    uint ret = NativeBindings.InstrumentErrorVector_capacity(bbl);
+    uint ret = NativeBindings.InstrumentErrorVector_capacity(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   private void reserve(uint n) {
-    NativeBindings.InstrumentErrorVector_reserve(bbl, n);
+    NativeBindings.InstrumentErrorVector_reserve(swigCPtr, n);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
@@ -277,7 +277,7 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   private Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy getitemcopy(int index) {
-    IntPtr cPtr = NativeBindings.InstrumentErrorVector_getitemcopy(bbl, index);
+    IntPtr cPtr = NativeBindings.InstrumentErrorVector_getitemcopy(swigCPtr, index);
     // The proxy is built with false as its second argument, so it does not take ownership of the
     // native element; a zero pointer comes back as null.
     Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy ret = (cPtr == IntPtr.Zero) ? null : new Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy(cPtr, false);
@@ -286,7 +286,7 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   private Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy getitem(int index) {
-    IntPtr cPtr = NativeBindings.InstrumentErrorVector_getitem(bbl, index);
+    IntPtr cPtr = NativeBindings.InstrumentErrorVector_getitem(swigCPtr, index);
     // Like getitemcopy, this wraps the native pointer without taking ownership.
     Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy ret = (cPtr == IntPtr.Zero) ? null : new Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy(cPtr, false);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
@@ -294,17 +294,17 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   private void setitem(int index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy val) {
-    NativeBindings.InstrumentErrorVector_setitem(bbl, index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(val));
+    NativeBindings.InstrumentErrorVector_setitem(swigCPtr, index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(val));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void AddRange(InstrumentErrorVector values) {
-    NativeBindings.InstrumentErrorVector_AddRange(bbl, InstrumentErrorVector.GetHandle(values));
+    NativeBindings.InstrumentErrorVector_AddRange(swigCPtr, InstrumentErrorVector.GetHandle(values));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public InstrumentErrorVector GetRange(int index, int count) {
-    IntPtr cPtr = NativeBindings.InstrumentErrorVector_GetRange(bbl, index, count);
+    IntPtr cPtr = NativeBindings.InstrumentErrorVector_GetRange(swigCPtr, index, count);
     // The returned range is a new native vector owned by the wrapper created here; a zero pointer
     // yields null.
     InstrumentErrorVector ret = (cPtr == IntPtr.Zero) ? null : new InstrumentErrorVector(cPtr, true);
@@ -313,22 +313,22 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   public void Insert(int index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy x) {
-    NativeBindings.InstrumentErrorVector_Insert(bbl, index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(x));
+    NativeBindings.InstrumentErrorVector_Insert(swigCPtr, index, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(x));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void InsertRange(int index, InstrumentErrorVector values) {
-    NativeBindings.InstrumentErrorVector_InsertRange(bbl, index, InstrumentErrorVector.GetHandle(values));
+    NativeBindings.InstrumentErrorVector_InsertRange(swigCPtr, index, InstrumentErrorVector.GetHandle(values));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void RemoveAt(int index) {
-    NativeBindings.InstrumentErrorVector_RemoveAt(bbl, index);
+    NativeBindings.InstrumentErrorVector_RemoveAt(swigCPtr, index);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void RemoveRange(int index, int count) {
-    NativeBindings.InstrumentErrorVector_RemoveRange(bbl, index, count);
+    NativeBindings.InstrumentErrorVector_RemoveRange(swigCPtr, index, count);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
@@ -341,40 +341,40 @@ public class InstrumentErrorVector : IDisposable, System.Collections.IEnumerable
   }
 
   public void Reverse() {
-    NativeBindings.InstrumentErrorVector_Reverse__SWIG_0(bbl);
+    NativeBindings.InstrumentErrorVector_Reverse__SWIG_0(swigCPtr);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void Reverse(int index, int count) {
-    NativeBindings.InstrumentErrorVector_Reverse__SWIG_1(bbl, index, count);
+    NativeBindings.InstrumentErrorVector_Reverse__SWIG_1(swigCPtr, index, count);
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public void SetRange(int index, InstrumentErrorVector values) {
-    NativeBindings.InstrumentErrorVector_SetRange(bbl, index, InstrumentErrorVector.GetHandle(values));
+    NativeBindings.InstrumentErrorVector_SetRange(swigCPtr, index, InstrumentErrorVector.GetHandle(values));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
   }
 
   public bool Contains(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy value) {
-    bool ret = NativeBindings.InstrumentErrorVector_Contains(bbl, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
+    bool ret = NativeBindings.InstrumentErrorVector_Contains(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public int IndexOf(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy value) {
-    int ret = NativeBindings.InstrumentErrorVector_IndexOf(bbl, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
+    int ret = NativeBindings.InstrumentErrorVector_IndexOf(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public int LastIndexOf(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy value) {
-    int ret = NativeBindings.InstrumentErrorVector_LastIndexOf(bbl, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
+    int ret = NativeBindings.InstrumentErrorVector_LastIndexOf(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }
 
   public bool Remove(Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy value) {
-    bool ret = NativeBindings.InstrumentErrorVector_Remove(bbl, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
+    bool ret = NativeBindings.InstrumentErrorVector_Remove(swigCPtr, Brimeto.Brasatec.DriverProxy.Common.Wrapper.IInstrumentErrorProxy.getCPtr(value));
     if (NativeBindings.PendingException.HasPendingException) throw NativeBindings.PendingException.TakePendingException();
     return ret;
   }

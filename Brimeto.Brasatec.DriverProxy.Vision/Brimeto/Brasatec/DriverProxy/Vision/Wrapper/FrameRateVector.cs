@@ -14,16 +14,16 @@ using CameraFeatures;
 /// cached on the managed side.
 /// </summary>
 public class FrameRateVector : System.Collections.Generic.IEnumerable<FrameRateProxy>, System.Collections.IEnumerable {
-  private HandleRef sa;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal FrameRateVector(nint cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    sa = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef getCPtr(FrameRateVector obj) {
-    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.sa;
+    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~FrameRateVector() {
@@ -36,14 +36,14 @@ public class FrameRateVector : System.Collections.Generic.IEnumerable<FrameRateP
   /// </summary>
   public virtual void Dispose() {
     lock(this) {
-      if(sa.Handle != System.IntPtr.Zero) {
+      if(swigCPtr.Handle != System.IntPtr.Zero) {
         if (swigCMemOwn) {
           // Ownership is cleared before the delete so a second Dispose (for example from the
           // finalizer) cannot free the native object twice.
           swigCMemOwn = false;
-          NativeMethods.delete_FrameRateVector(sa);
+          NativeMethods.delete_FrameRateVector(swigCPtr);
         }
-        sa = new HandleRef(null, System.IntPtr.Zero);
+        swigCPtr = new HandleRef(null, System.IntPtr.Zero);
       }
       // Runs even when the handle was already zero, so a disposed wrapper never reaches the
       // finalizer.
@@ -138,7 +138,7 @@ public class FrameRateVector : System.Collections.Generic.IEnumerable<FrameRateP
     }
   }
   public uint size() {
-    uint ret = (uint)NativeMethods.FrameRateVector_size(sa);
+    uint ret = (uint)NativeMethods.FrameRateVector_size(swigCPtr);
     // Native errors are raised through a pending state that must be checked after every call, or
     // the next call would surface them.
     if (NativeMethods.ErrorState.Pending) throw NativeMethods.ErrorState.Retrieve();
@@ -146,7 +146,7 @@ public class FrameRateVector : System.Collections.Generic.IEnumerable<FrameRateP
   }
 
   public FrameRateProxy getitem(int index) {
-    int ret = (int)NativeMethods.FrameRateVector_getitem(sa, index);
+    int ret = (int)NativeMethods.FrameRateVector_getitem(swigCPtr, index);
     if (NativeMethods.ErrorState.Pending) throw NativeMethods.ErrorState.Retrieve();
     // The native value arrives as an int and is cast straight to the enum, so unknown values pass
     // through unchecked.

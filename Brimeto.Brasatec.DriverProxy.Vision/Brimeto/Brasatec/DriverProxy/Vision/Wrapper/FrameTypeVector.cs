@@ -14,16 +14,16 @@ using CameraFeatures;
 /// vector.
 /// </summary>
 public class FrameTypeVector : System.Collections.Generic.IEnumerable<Brimeto.Brasatec.DriverProxy.Common.Wrapper.FrameTypeProxy>, System.Collections.IEnumerable {
-  private HandleRef sb;
+  private HandleRef swigCPtr;
   protected bool swigCMemOwn;
 
   internal FrameTypeVector(nint cPtr, bool cMemoryOwn) {
     swigCMemOwn = cMemoryOwn;
-    sb = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef getCPtr(FrameTypeVector obj) {
-    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.sb;
+    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~FrameTypeVector() {
@@ -36,14 +36,14 @@ public class FrameTypeVector : System.Collections.Generic.IEnumerable<Brimeto.Br
   /// </summary>
   public virtual void Dispose() {
     lock(this) {
-      if(sb.Handle != System.IntPtr.Zero) {
+      if(swigCPtr.Handle != System.IntPtr.Zero) {
         if (swigCMemOwn) {
           // Clearing ownership first keeps a repeated Dispose or the finalizer from deleting the
           // native vector twice.
           swigCMemOwn = false;
-          NativeMethods.delete_FrameTypeVector(sb);
+          NativeMethods.delete_FrameTypeVector(swigCPtr);
         }
-        sb = new HandleRef(null, System.IntPtr.Zero);
+        swigCPtr = new HandleRef(null, System.IntPtr.Zero);
       }
       // Called even on an already-disposed wrapper so the finalizer never runs afterwards.
       System.GC.SuppressFinalize(this);
@@ -136,7 +136,7 @@ public class FrameTypeVector : System.Collections.Generic.IEnumerable<Brimeto.Br
     }
   }
   public uint size() {
-    uint ret = (uint)NativeMethods.FrameTypeVector_size(sb);
+    uint ret = (uint)NativeMethods.FrameTypeVector_size(swigCPtr);
     // The error state must be checked after each native call so a failure is raised here and not
     // later.
     if (NativeMethods.ErrorState.Pending) throw NativeMethods.ErrorState.Retrieve();
@@ -144,7 +144,7 @@ public class FrameTypeVector : System.Collections.Generic.IEnumerable<Brimeto.Br
   }
 
   public Brimeto.Brasatec.DriverProxy.Common.Wrapper.FrameTypeProxy getitem(int index) {
-    int ret = (int)NativeMethods.FrameTypeVector_getitem(sb, index);
+    int ret = (int)NativeMethods.FrameTypeVector_getitem(swigCPtr, index);
     if (NativeMethods.ErrorState.Pending) throw NativeMethods.ErrorState.Retrieve();
     // The int from native code is cast directly to the enum with no range check.
     return (Brimeto.Brasatec.DriverProxy.Common.Wrapper.FrameTypeProxy)ret;

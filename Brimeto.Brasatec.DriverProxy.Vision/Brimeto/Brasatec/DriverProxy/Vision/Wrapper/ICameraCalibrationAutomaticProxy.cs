@@ -14,14 +14,14 @@ using CameraFeatures;
 /// the two addresses may differ.
 /// </summary>
 public class ICameraCalibrationAutomaticProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationContainerProxy {
-  private HandleRef sc;
+  private HandleRef swigCPtr;
 
   internal ICameraCalibrationAutomaticProxy(nint cPtr, bool cMemoryOwn) : base(NativeMethods.ICameraCalibrationAutomaticProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    sc = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef getCPtr(ICameraCalibrationAutomaticProxy obj) {
-    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.sc;
+    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~ICameraCalibrationAutomaticProxy() {
@@ -30,14 +30,14 @@ public class ICameraCalibrationAutomaticProxy : Brimeto.Brasatec.DriverProxy.Com
 
   public override void Dispose() {
     lock(this) {
-      if(sc.Handle != System.IntPtr.Zero) {
+      if(swigCPtr.Handle != System.IntPtr.Zero) {
         // swigCMemOwn is shared with the base; clearing it here stops base.Dispose from deleting
         // the same object again.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeMethods.delete_ICameraCalibrationAutomaticProxy(sc);
+          NativeMethods.delete_ICameraCalibrationAutomaticProxy(swigCPtr);
         }
-        sc = new HandleRef(null, System.IntPtr.Zero);
+        swigCPtr = new HandleRef(null, System.IntPtr.Zero);
       }
       System.GC.SuppressFinalize(this);
       // Base cleanup runs after this handle is released, and sees ownership already cleared.
@@ -51,14 +51,14 @@ public class ICameraCalibrationAutomaticProxy : Brimeto.Brasatec.DriverProxy.Com
       return false;
     // Equality is identity of the native object, so two wrappers over the same pointer compare
     // equal.
-    return ((ICameraCalibrationAutomaticProxy)obj).sc.Handle.ToInt64() == this.sc.Handle.ToInt64();
+    return ((ICameraCalibrationAutomaticProxy)obj).swigCPtr.Handle.ToInt64() == this.swigCPtr.Handle.ToInt64();
   }
 
   public override int GetHashCode()
   {
     // On 64-bit the pointer is truncated to its low 32 bits; equal handles still give equal
     // hashes.
-    return (int)this.sc.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   public static ICameraCalibrationAutomaticProxy getCameraCalibrationAutomatic(Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationContainerProxy iObj) {

@@ -13,14 +13,14 @@ using CameraFeatures;
 /// Holds the derived native pointer apart from the upcast pointer kept by the base.
 /// </summary>
 public class ICameraCalibrationResetProxy : Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationContainerProxy {
-  private HandleRef sd;
+  private HandleRef swigCPtr;
 
   internal ICameraCalibrationResetProxy(nint cPtr, bool cMemoryOwn) : base(NativeMethods.ICameraCalibrationResetProxy_SWIGUpcast(cPtr), cMemoryOwn) {
-    sd = new HandleRef(this, cPtr);
+    swigCPtr = new HandleRef(this, cPtr);
   }
 
   internal static HandleRef getCPtr(ICameraCalibrationResetProxy obj) {
-    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.sd;
+    return (obj == null) ? new HandleRef(null, System.IntPtr.Zero) : obj.swigCPtr;
   }
 
   ~ICameraCalibrationResetProxy() {
@@ -29,14 +29,14 @@ public class ICameraCalibrationResetProxy : Brimeto.Brasatec.DriverProxy.Common.
 
   public override void Dispose() {
     lock(this) {
-      if(sd.Handle != System.IntPtr.Zero) {
+      if(swigCPtr.Handle != System.IntPtr.Zero) {
         // Ownership flag is shared with the base, so clearing it here prevents a second delete in
         // base.Dispose.
         if (swigCMemOwn) {
           swigCMemOwn = false;
-          NativeMethods.delete_ICameraCalibrationResetProxy(sd);
+          NativeMethods.delete_ICameraCalibrationResetProxy(swigCPtr);
         }
-        sd = new HandleRef(null, System.IntPtr.Zero);
+        swigCPtr = new HandleRef(null, System.IntPtr.Zero);
       }
       System.GC.SuppressFinalize(this);
       // Base cleanup runs last, once this handle has been released.
@@ -49,13 +49,13 @@ public class ICameraCalibrationResetProxy : Brimeto.Brasatec.DriverProxy.Common.
     if (obj == null || !(obj is ICameraCalibrationResetProxy))
       return false;
     // Compares native addresses, so separate wrappers around one native object are equal.
-    return ((ICameraCalibrationResetProxy)obj).sd.Handle.ToInt64() == this.sd.Handle.ToInt64();
+    return ((ICameraCalibrationResetProxy)obj).swigCPtr.Handle.ToInt64() == this.swigCPtr.Handle.ToInt64();
   }
 
   public override int GetHashCode()
   {
     // Low 32 bits of the pointer; consistent with Equals because equal handles hash alike.
-    return (int)this.sd.Handle.ToInt64();
+    return (int)this.swigCPtr.Handle.ToInt64();
   }
 
   public static ICameraCalibrationResetProxy getCameraCalibrationReset(Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationContainerProxy iObj) {
