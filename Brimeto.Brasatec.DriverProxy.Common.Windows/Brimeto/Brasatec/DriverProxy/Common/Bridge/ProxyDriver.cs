@@ -94,16 +94,16 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
 			get
 			{
 				// Created lazily on first access and then reused.
-				if (c == null)
+				if (driverManager == null)
 				{
-					c = BrimetoBrasatecDriverManagement.getDriverManagerInstance();
+					driverManager = BrimetoBrasatecDriverManagement.getDriverManagerInstance();
 				}
 
 				// Runs on every access so the native log path follows changes made through the
 				// managed setting.
 				UpdateNativeDriverLogFilePath();
 
-				return c;
+				return driverManager;
 			}
 		}
 
@@ -117,15 +117,15 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
 			if (!string.IsNullOrEmpty(Brimeto.Brasatec.DriverManagement.DriverManager.DriverLogFilePath))
 			{
 				// Only proceed if the C++ api driver log file path is different from the C# api one.
-				if (c.getDriverLogFilePath() != Brimeto.Brasatec.DriverManagement.DriverManager.DriverLogFilePath)
+				if (driverManager.getDriverLogFilePath() != Brimeto.Brasatec.DriverManagement.DriverManager.DriverLogFilePath)
 				{
-					c.setDriverLogFilePath(Brimeto.Brasatec.DriverManagement.DriverManager.DriverLogFilePath);
+					driverManager.setDriverLogFilePath(Brimeto.Brasatec.DriverManagement.DriverManager.DriverLogFilePath);
 				}
 			}
 			else
 			{
 				// Otherwise, disable the logs.
-				c.setDriverLogFilePath(string.Empty);
+				driverManager.setDriverLogFilePath(string.Empty);
 			}
 		}
 
@@ -134,7 +134,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
 		/// </summary>
 		private static Dictionary<WeakReference<IApplicationLicense>, WeakReference<IApplicationLicenseProxy>> dictionary = new Dictionary<WeakReference<IApplicationLicense>, WeakReference<IApplicationLicenseProxy>>();
 
-		private static IDriverManagerProxy c;
+		private static IDriverManagerProxy driverManager;
 
 		/// <inheritdoc/>
 		protected override IDriverInformation CreateDriverInformation()
