@@ -132,7 +132,7 @@ namespace TotalStationCalibration
 				bitmapStream.Position = 0L;
 				// Everything after the header counts as pixel data.
 				int dataSize = (int)bitmapStream.Length - dataOffset;
-				cl reader = new cl(bitmapStream, dataOffset, dataSize);
+				BitmapPixelDataReader reader = new BitmapPixelDataReader(bitmapStream, dataOffset, dataSize);
 				byte[] data = new byte[dataSize];
 				if (signedHeight >= 0)
 				{

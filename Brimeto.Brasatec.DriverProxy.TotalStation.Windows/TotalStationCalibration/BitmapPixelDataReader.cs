@@ -7,12 +7,12 @@ namespace TotalStationCalibration
     /// Reads the pixel data of a bitmap stream: a window of the stream that starts at the data
     /// offset and holds the given number of bytes, read front to back.
     /// </summary>
-    internal class cl
+    internal class BitmapPixelDataReader
     {
         private readonly Stream stream;
         private int remaining;
 
-        public cl(Stream stream, int start, int length)
+        public BitmapPixelDataReader(Stream stream, int start, int length)
         {
             this.stream = stream;
             this.stream.Position = start;
