@@ -25,7 +25,7 @@ namespace App.Gnss
         }
 	}
 
-	internal class RadioConfigurationGnss2 : BrimetoRadioConfiguration,
+	internal class PacificCrestRadioConfiguration : BrimetoRadioConfiguration,
 		IRadioConfigurationPacificCrest,
 		IRadioConfigurationBrimeto,
 		IRadioConfigurationOutputPower,
@@ -35,7 +35,7 @@ namespace App.Gnss
 		IRadioConfigurationForwardErrorCorrection,
 		IRadioConfigurationSensitivity
 	{
-		public RadioConfigurationGnss2(IRadioConfigurationGnssProxy proxyObject, RadioProtocolType radioProtocol)
+		public PacificCrestRadioConfiguration(IRadioConfigurationGnssProxy proxyObject, RadioProtocolType radioProtocol)
 : base(proxyObject, radioProtocol)
 		{
 		}

@@ -9,7 +9,7 @@ namespace App.Gnss
     /// Marker subclass for the Transparent protocol. It adds no members and only fixes the
     /// interface type callers can cast to after CreateSubType.
     /// </summary>
-    internal class TransparentRadioConfiguration : RadioConfigurationGnss2,
+    internal class TransparentRadioConfiguration : PacificCrestRadioConfiguration,
         IRadioConfigurationTransparent
     {
         public TransparentRadioConfiguration(IRadioConfigurationGnssProxy proxyObject, RadioProtocolType radioProtocol) : base(proxyObject, radioProtocol)
@@ -20,7 +20,7 @@ namespace App.Gnss
     /// Marker subclass for the TransparentFST protocol. Like Transparent, it adds nothing beyond
     /// its interface type.
     /// </summary>
-    internal class TransparentFstRadioConfiguration : RadioConfigurationGnss2,
+    internal class TransparentFstRadioConfiguration : PacificCrestRadioConfiguration,
         IRadioConfigurationTransparentFST
     {
         public TransparentFstRadioConfiguration(IRadioConfigurationGnssProxy proxyObject, RadioProtocolType radioProtocol) : base(proxyObject, radioProtocol)
