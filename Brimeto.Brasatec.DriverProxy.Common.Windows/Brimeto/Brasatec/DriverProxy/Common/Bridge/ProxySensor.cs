@@ -283,7 +283,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
           }
           if (typeof (T) == typeof (IBrasatecStartupConfiguration))
           {
-            StartupConfiguration2 brasatecStartupConfigurationImpl = new StartupConfiguration2(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecStartupConfiguration));
+            BrasatecStartupConfiguration brasatecStartupConfigurationImpl = new BrasatecStartupConfiguration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IT_BrasatecStartupConfiguration));
             this._interfaceDictionary.Add(typeof (IBrasatecStartupConfiguration), brasatecStartupConfigurationImpl);
             return (T) (object) brasatecStartupConfigurationImpl;
           }

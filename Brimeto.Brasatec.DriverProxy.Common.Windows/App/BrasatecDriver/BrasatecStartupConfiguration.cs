@@ -14,7 +14,7 @@ namespace App.BrasatecDriver
 	/// Startup mode access for a connected instrument; get and set share one lock so they do not
 	/// interleave.
 	/// </summary>
-	internal class StartupConfiguration2 : BrasatecStartupConfigurationBase
+	internal class BrasatecStartupConfiguration : BrasatecStartupConfigurationBase
 	{
 		#region private classes
 
@@ -30,7 +30,7 @@ namespace App.BrasatecDriver
 		/// Throws NotConnectedException before requesting the startup configuration proxy if the
 		/// instrument is disconnected.
 		/// </summary>
-		public StartupConfiguration2(ProxySensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
+		public BrasatecStartupConfiguration(ProxySensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
 		{
 			this.proxySensor_ = proxySensor;
 			if (this.proxySensor_.ConnectionState == ConnectionState.Disconnected)
