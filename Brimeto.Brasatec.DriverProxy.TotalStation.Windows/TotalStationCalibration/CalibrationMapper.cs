@@ -29,7 +29,7 @@ namespace TotalStationCalibration
 			switch (calibrationContainerProxy.getType())
 			{
 				case CalibrationTypeProxy.totalStationAutolockAutomaticCalibration:
-					return new AutolockCalibration2(this.proxySensor, IAutolockAutomaticCalibrationProxy.getAutolockAutomaticCalibration(calibrationContainerProxy));
+					return new AutolockAutomaticCalibrationAdapter(this.proxySensor, IAutolockAutomaticCalibrationProxy.getAutolockAutomaticCalibration(calibrationContainerProxy));
 				case CalibrationTypeProxy.totalStationAutolockCalibration:
 					return new AutolockCalibrationAdapter(this.proxySensor, IAutolockCalibrationProxy.getAutolockCalibration(calibrationContainerProxy));
 				case CalibrationTypeProxy.totalStationAutolockCalibrationReset:

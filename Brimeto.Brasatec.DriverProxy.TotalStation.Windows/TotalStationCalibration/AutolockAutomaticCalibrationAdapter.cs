@@ -11,7 +11,7 @@ namespace TotalStationCalibration
 {
     using Brimeto.Brasatec.DriverCommon;
 
-    class AutolockCalibration2 : AutolockCalibrationAutomatic
+    class AutolockAutomaticCalibrationAdapter : AutolockCalibrationAutomatic
     {
         private readonly IAutolockAutomaticCalibrationProxy _autolockAutomaticCalibrationProxy;
         private readonly CalibrationStepMapper _stepMapper;
@@ -24,7 +24,7 @@ namespace TotalStationCalibration
 
         private readonly ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener> _calibrationStepChangedListenerBridgeContainer;
 
-        public AutolockCalibration2(ProxySensor proxySensor, IAutolockAutomaticCalibrationProxy proxy)
+        public AutolockAutomaticCalibrationAdapter(ProxySensor proxySensor, IAutolockAutomaticCalibrationProxy proxy)
         {
             _autolockAutomaticCalibrationProxy = proxy;
             _stepMapper = new CalibrationStepMapper(proxySensor);
