@@ -117,10 +117,9 @@ namespace TotalStationCalibration
                 supportedTypes = new List<SearchParameterType>();
                 foreach (SearchParameterTypeProxy typeProxy in typeVector)
                 {
-                    SearchParameterTypeProxy muInput = typeProxy;
                     // Proxy types with no entry in the shared mapping table cannot be converted,
                     // so mapping fails for them.
-                    supportedTypes.Add(SearchProxy.SearchParameterTypeMapping.Map.MapValueToKey(muInput));
+                    supportedTypes.Add(SearchProxy.SearchParameterTypeMapping.Map.MapValueToKey(typeProxy));
                 }
                 return supportedTypes;
             }
