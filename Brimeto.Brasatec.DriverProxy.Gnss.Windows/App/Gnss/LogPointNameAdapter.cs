@@ -46,12 +46,12 @@ namespace App.Gnss
         base.Name = value;
         ILogPointNameParameterProxy proxyObject = LogPointNameParameterProxy;
 
-        string str1 = value;
+        string nativeName = value;
         // A null name is sent to the native layer as an empty string.
         if (value == null)
-          str1 = string.Empty;
+          nativeName = string.Empty;
         
-        proxyObject.setName(str1);
+        proxyObject.setName(nativeName);
       }
     }
 
