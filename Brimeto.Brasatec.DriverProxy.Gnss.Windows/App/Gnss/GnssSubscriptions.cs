@@ -32,18 +32,18 @@ namespace App.Gnss
 		{
 			/// <summary>
 			/// Base entries are filled first, then the receiver-specific types are added; each pair
-			/// is cast through int, so the proxy enum must keep the same numeric values.
+			/// is cast by its numeric value, so the proxy enums must keep the same numeric values.
 			/// </summary>
 			protected override void Fill()
 			{
 				base.Fill();
-				this.Add((SubscriptionType)SubscriptionTypeGnss.xFill, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.Fill);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RTXFast, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RTXFast);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RangePointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.RangePointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.ViewPointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.ViewPointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.FieldPointRTX, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.FieldPointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.PPP, (SubscriptionTypeProxy)(int)SubscriptionTypeGnssProxy.PPP);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.xFill, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.Fill);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RTXFast, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTXFast);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.RangePointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RangePointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.ViewPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.ViewPointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.FieldPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.FieldPointRTX);
+				this.Add((SubscriptionType)SubscriptionTypeGnss.PPP, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.PPP);
 			}
 
 			/// <summary>
