@@ -65,117 +65,117 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Bridge
 							// Each branch fetches the matching native interface, wraps it, caches
 							// it under the requested interface type and returns it; the cache key
 							// must equal typeof(T) or the next call would build a second adapter.
-							GnssSensorProperties proxyBrasatec2 = new GnssSensorProperties(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SensorProperties));
-							this._interfaceDictionary.Add(typeof(IBrasatecSensorProperties), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							GnssSensorProperties adapter = new GnssSensorProperties(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SensorProperties));
+							this._interfaceDictionary.Add(typeof(IBrasatecSensorProperties), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecPositioning))
 						{
-							PositioningDriver proxyBrasatec2 = new PositioningDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Positioning));
-							this._interfaceDictionary.Add(typeof(IBrasatecPositioning), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							PositioningDriver adapter = new PositioningDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Positioning));
+							this._interfaceDictionary.Add(typeof(IBrasatecPositioning), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSatellites))
 						{
-							SatelliteSensor proxyBrasatec2 = new SatelliteSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Satellites));
-							this._interfaceDictionary.Add(typeof(IBrasatecSatellites), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							SatelliteSensor adapter = new SatelliteSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Satellites));
+							this._interfaceDictionary.Add(typeof(IBrasatecSatellites), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecDataLogSurvey))
 						{
-							GnssSurveyLog proxyBrasatec2 = new GnssSurveyLog(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_DataLog));
-							this._interfaceDictionary.Add(typeof(IBrasatecDataLogSurvey), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							GnssSurveyLog adapter = new GnssSurveyLog(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_DataLog));
+							this._interfaceDictionary.Add(typeof(IBrasatecDataLogSurvey), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecReceiverFiles))
 						{
-							ReceiverFileService proxyBrasatec2 = new ReceiverFileService(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ReceiverFiles));
-							this._interfaceDictionary.Add(typeof(IBrasatecReceiverFiles), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							ReceiverFileService adapter = new ReceiverFileService(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ReceiverFiles));
+							this._interfaceDictionary.Add(typeof(IBrasatecReceiverFiles), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtkSurvey))
 						{
-							GnssRtkDriver proxyBrasatec2 = new GnssRtkDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkSurvey));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtkSurvey), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							GnssRtkDriver adapter = new GnssRtkDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkSurvey));
+							this._interfaceDictionary.Add(typeof(IBrasatecRtkSurvey), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecAntenna))
 						{
-							ProxyGnssAntenna proxyBrasatec2 = new ProxyGnssAntenna(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Antenna));
-							this._interfaceDictionary.Add(typeof(IBrasatecAntenna), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							ProxyGnssAntenna adapter = new ProxyGnssAntenna(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Antenna));
+							this._interfaceDictionary.Add(typeof(IBrasatecAntenna), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecElectronicBubble))
 						{
-							ElectronicBubbleSensor proxyBrasatec2 = new ElectronicBubbleSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ElectronicBubble));
-							this._interfaceDictionary.Add(typeof(IBrasatecElectronicBubble), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							ElectronicBubbleSensor adapter = new ElectronicBubbleSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ElectronicBubble));
+							this._interfaceDictionary.Add(typeof(IBrasatecElectronicBubble), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtxQuickStartBeta))
 						{
-							RtxQuickStartSensor proxyBrasatec2 = new RtxQuickStartSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtxQuickStart));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtxQuickStartBeta), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							RtxQuickStartSensor adapter = new RtxQuickStartSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtxQuickStart));
+							this._interfaceDictionary.Add(typeof(IBrasatecRtxQuickStartBeta), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecTiltedMeasurementBeta))
 						{
-							TiltedMeasurementDriver proxyBrasatec2 = new TiltedMeasurementDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_TiltedMeasurement));
-							this._interfaceDictionary.Add(typeof(IBrasatecTiltedMeasurementBeta), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							TiltedMeasurementDriver adapter = new TiltedMeasurementDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_TiltedMeasurement));
+							this._interfaceDictionary.Add(typeof(IBrasatecTiltedMeasurementBeta), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecNmeaOutputBeta))
 						{
-							NmeaOutputSensor proxyBrasatec2 = new NmeaOutputSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_NMEAOutput));
-							this._interfaceDictionary.Add(typeof(IBrasatecNmeaOutputBeta), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							NmeaOutputSensor adapter = new NmeaOutputSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_NMEAOutput));
+							this._interfaceDictionary.Add(typeof(IBrasatecNmeaOutputBeta), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecOptionCode))
 						{
-							OptionCodeInstaller proxyBrasatec2 = new OptionCodeInstaller(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_OptionCodes));
-							this._interfaceDictionary.Add(typeof(IBrasatecOptionCode), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							OptionCodeInstaller adapter = new OptionCodeInstaller(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_OptionCodes));
+							this._interfaceDictionary.Add(typeof(IBrasatecOptionCode), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtkInitialization))
 						{
-							RtkInitializationFeature proxyBrasatec2 = new RtkInitializationFeature(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkInitialization));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtkInitialization), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							RtkInitializationFeature adapter = new RtkInitializationFeature(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkInitialization));
+							this._interfaceDictionary.Add(typeof(IBrasatecRtkInitialization), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSubscriptions))
 						{
-							GnssSubscriptions proxyBrasatec2 = new GnssSubscriptions(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Subscriptions));
-							this._interfaceDictionary.Add(typeof(IBrasatecSubscriptions), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							GnssSubscriptions adapter = new GnssSubscriptions(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Subscriptions));
+							this._interfaceDictionary.Add(typeof(IBrasatecSubscriptions), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSessionInfo))
 						{
-							SessionInfoAdapter proxyBrasatec2 = new SessionInfoAdapter(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SessionInfo));
-							this._interfaceDictionary.Add(typeof(IBrasatecSessionInfo), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							SessionInfoAdapter adapter = new SessionInfoAdapter(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SessionInfo));
+							this._interfaceDictionary.Add(typeof(IBrasatecSessionInfo), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRadioConfigurationGnss))
 						{
-							BrasatecRadioConfigurationGnss proxyBrasatec2 = new BrasatecRadioConfigurationGnss(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RadioConfigurationGnss));
-							this._interfaceDictionary.Add(typeof(IBrasatecRadioConfigurationGnss), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							BrasatecRadioConfigurationGnss adapter = new BrasatecRadioConfigurationGnss(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RadioConfigurationGnss));
+							this._interfaceDictionary.Add(typeof(IBrasatecRadioConfigurationGnss), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecInertialNavigation))
 						{
-							InertialNavigationSensor proxyBrasatec2 = new InertialNavigationSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_InertialNavigation));
-							this._interfaceDictionary.Add(typeof(IBrasatecInertialNavigation), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							InertialNavigationSensor adapter = new InertialNavigationSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_InertialNavigation));
+							this._interfaceDictionary.Add(typeof(IBrasatecInertialNavigation), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecCalibration))
 						{
-							SensorCalibration proxyBrasatec2 = new SensorCalibration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Calibration));
-							this._interfaceDictionary.Add(typeof(IBrasatecCalibration), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							SensorCalibration adapter = new SensorCalibration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Calibration));
+							this._interfaceDictionary.Add(typeof(IBrasatecCalibration), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecCorrectionValues))
 						{
-							SensorCorrectionValues proxyBrasatec2 = new SensorCorrectionValues(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Corrections));
-							this._interfaceDictionary.Add(typeof(IBrasatecCorrectionValues), (IBrasatecInterface)proxyBrasatec2);
-							return (T)(IBrasatecInterface)proxyBrasatec2;
+							SensorCorrectionValues adapter = new SensorCorrectionValues(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Corrections));
+							this._interfaceDictionary.Add(typeof(IBrasatecCorrectionValues), (IBrasatecInterface)adapter);
+							return (T)(IBrasatecInterface)adapter;
 						}
 						// Supported types with no branch above fall through to the base class.
 						return base.GetInterface<T>();
