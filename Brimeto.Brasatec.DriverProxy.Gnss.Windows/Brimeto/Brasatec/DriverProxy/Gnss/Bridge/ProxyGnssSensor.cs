@@ -33,7 +33,7 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Bridge
 	public class ProxyGnssSensor : ProxySensor
 	{
 		public ProxyGnssSensor(IDriverProxy driverProxy)
-		  : base(driverProxy, (InterfaceTypeMap)InterfaceTypeMap.Map)
+		  : base(driverProxy, InterfaceTypeMap.Map)
 		{
 		}
 
@@ -66,115 +66,115 @@ namespace Brimeto.Brasatec.DriverProxy.Gnss.Bridge
 							// it under the requested interface type and returns it; the cache key
 							// must equal typeof(T) or the next call would build a second adapter.
 							GnssSensorProperties adapter = new GnssSensorProperties(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SensorProperties));
-							this._interfaceDictionary.Add(typeof(IBrasatecSensorProperties), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecSensorProperties), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecPositioning))
 						{
 							PositioningDriver adapter = new PositioningDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Positioning));
-							this._interfaceDictionary.Add(typeof(IBrasatecPositioning), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecPositioning), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSatellites))
 						{
 							SatelliteSensor adapter = new SatelliteSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Satellites));
-							this._interfaceDictionary.Add(typeof(IBrasatecSatellites), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecSatellites), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecDataLogSurvey))
 						{
 							GnssSurveyLog adapter = new GnssSurveyLog(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_DataLog));
-							this._interfaceDictionary.Add(typeof(IBrasatecDataLogSurvey), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecDataLogSurvey), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecReceiverFiles))
 						{
 							ReceiverFileService adapter = new ReceiverFileService(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ReceiverFiles));
-							this._interfaceDictionary.Add(typeof(IBrasatecReceiverFiles), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecReceiverFiles), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtkSurvey))
 						{
 							GnssRtkDriver adapter = new GnssRtkDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkSurvey));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtkSurvey), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecRtkSurvey), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecAntenna))
 						{
 							ProxyGnssAntenna adapter = new ProxyGnssAntenna(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Antenna));
-							this._interfaceDictionary.Add(typeof(IBrasatecAntenna), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecAntenna), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecElectronicBubble))
 						{
 							ElectronicBubbleSensor adapter = new ElectronicBubbleSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_ElectronicBubble));
-							this._interfaceDictionary.Add(typeof(IBrasatecElectronicBubble), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecElectronicBubble), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtxQuickStartBeta))
 						{
 							RtxQuickStartSensor adapter = new RtxQuickStartSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtxQuickStart));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtxQuickStartBeta), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecRtxQuickStartBeta), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecTiltedMeasurementBeta))
 						{
 							TiltedMeasurementDriver adapter = new TiltedMeasurementDriver(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_TiltedMeasurement));
-							this._interfaceDictionary.Add(typeof(IBrasatecTiltedMeasurementBeta), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecTiltedMeasurementBeta), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecNmeaOutputBeta))
 						{
 							NmeaOutputSensor adapter = new NmeaOutputSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_NMEAOutput));
-							this._interfaceDictionary.Add(typeof(IBrasatecNmeaOutputBeta), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecNmeaOutputBeta), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecOptionCode))
 						{
 							OptionCodeInstaller adapter = new OptionCodeInstaller(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_OptionCodes));
-							this._interfaceDictionary.Add(typeof(IBrasatecOptionCode), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecOptionCode), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRtkInitialization))
 						{
 							RtkInitializationFeature adapter = new RtkInitializationFeature(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RtkInitialization));
-							this._interfaceDictionary.Add(typeof(IBrasatecRtkInitialization), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecRtkInitialization), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSubscriptions))
 						{
 							GnssSubscriptions adapter = new GnssSubscriptions(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Subscriptions));
-							this._interfaceDictionary.Add(typeof(IBrasatecSubscriptions), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecSubscriptions), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecSessionInfo))
 						{
 							SessionInfoAdapter adapter = new SessionInfoAdapter(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_SessionInfo));
-							this._interfaceDictionary.Add(typeof(IBrasatecSessionInfo), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecSessionInfo), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecRadioConfigurationGnss))
 						{
 							BrasatecRadioConfigurationGnss adapter = new BrasatecRadioConfigurationGnss(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_RadioConfigurationGnss));
-							this._interfaceDictionary.Add(typeof(IBrasatecRadioConfigurationGnss), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecRadioConfigurationGnss), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecInertialNavigation))
 						{
 							InertialNavigationSensor adapter = new InertialNavigationSensor(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_InertialNavigation));
-							this._interfaceDictionary.Add(typeof(IBrasatecInertialNavigation), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecInertialNavigation), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecCalibration))
 						{
 							SensorCalibration adapter = new SensorCalibration(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Calibration));
-							this._interfaceDictionary.Add(typeof(IBrasatecCalibration), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecCalibration), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						if (typeof(T) == typeof(IBrasatecCorrectionValues))
 						{
 							SensorCorrectionValues adapter = new SensorCorrectionValues(this, this._sensorProxy.getInterface(BrasatecInterfaceTypeProxy.sp_InterfaceType_Corrections));
-							this._interfaceDictionary.Add(typeof(IBrasatecCorrectionValues), (IBrasatecInterface)adapter);
+							this._interfaceDictionary.Add(typeof(IBrasatecCorrectionValues), adapter);
 							return (T)(IBrasatecInterface)adapter;
 						}
 						// Supported types with no branch above fall through to the base class.
