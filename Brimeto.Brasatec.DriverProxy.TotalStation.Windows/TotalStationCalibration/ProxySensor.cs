@@ -64,11 +64,10 @@ namespace TotalStationCalibration
                         // Interfaces might be new or if not they are not TS-concerned
                         if (typeof(T) == typeof(IBrasatecIdleAngles))
                         {
-                            // The explicit cast throws InvalidCastException if _sensorProxy does
-                            // not implement IBrasatecInterfaceProviderProxy. The BrasatecInterfaceTypeProxy
+                            // The BrasatecInterfaceTypeProxy
                             // member passed in must match the requested interface, or the created
                             // object wraps the wrong feature.
-                            IdleAnglesSource _proxyInterface = new IdleAnglesSource(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.IdleAngles));
+                            IdleAnglesSource _proxyInterface = new IdleAnglesSource(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IdleAngles));
 
                             // The key must be the same type tested in the branch condition.
                             // Otherwise the ContainsKey check never matches, and the next request
@@ -85,14 +84,14 @@ namespace TotalStationCalibration
                         {
                             // Same pattern as above: create once, store under the requested type,
                             // then cast to T.
-                            FaceControl _proxyInterface = new FaceControl(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Face));
+                            FaceControl _proxyInterface = new FaceControl(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Face));
 
                             _interfaceDictionary.Add(typeof(IBrasatecFace), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecJoystick))
                         {
-                            JoystickInterface _proxyInterface = new JoystickInterface(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Joystick));
+                            JoystickInterface _proxyInterface = new JoystickInterface(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Joystick));
 
                             _interfaceDictionary.Add(typeof(IBrasatecJoystick), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -103,7 +102,7 @@ namespace TotalStationCalibration
                             // The measurement object is stored under IBrasatecMeasurement only. Asking
                             // for any other interface it may also implement does not find this
                             // entry.
-                            TotalStationMeasurement _proxyInterface = new TotalStationMeasurement(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Measurement));
+                            TotalStationMeasurement _proxyInterface = new TotalStationMeasurement(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Measurement));
 
                             _interfaceDictionary.Add(typeof(IBrasatecMeasurement), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -111,14 +110,14 @@ namespace TotalStationCalibration
 
                         else if (typeof(T) == typeof(IBrasatecMeasurePoints))
                         {
-                            MeasurePointsSensor _proxyInterface = new MeasurePointsSensor(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.MeasurePoints));
+                            MeasurePointsSensor _proxyInterface = new MeasurePointsSensor(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.MeasurePoints));
 
                             _interfaceDictionary.Add(typeof(IBrasatecMeasurePoints), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecSearchAndMeasure))
                         {
-                            SearchAndMeasureInterface _proxyInterface = new SearchAndMeasureInterface(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.SearchAndMeasure));
+                            SearchAndMeasureInterface _proxyInterface = new SearchAndMeasureInterface(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.SearchAndMeasure));
 
                             _interfaceDictionary.Add(typeof(IBrasatecSearchAndMeasure), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -128,21 +127,21 @@ namespace TotalStationCalibration
                             // Search and search-and-measure are separate branches with separate
                             // keys. Each has its own object even if they share one device
                             // connection.
-                            SearchProxy _proxyInterface = new SearchProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Search));
+                            SearchProxy _proxyInterface = new SearchProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Search));
 
                             _interfaceDictionary.Add(typeof(IBrasatecSearch), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecMultiTargetSearch))
                         {
-                            MultiTargetSearch _proxyInterface = new MultiTargetSearch(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.MultiTargetSearch));
+                            MultiTargetSearch _proxyInterface = new MultiTargetSearch(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.MultiTargetSearch));
 
                             _interfaceDictionary.Add(typeof(IBrasatecMultiTargetSearch), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecServo))
                         {
-                            ServoProxy _proxyInterface = new ServoProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Servo));
+                            ServoProxy _proxyInterface = new ServoProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Servo));
 
                             _interfaceDictionary.Add(typeof(IBrasatecServo), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -152,28 +151,28 @@ namespace TotalStationCalibration
                             // Focus and advanced focus are cached independently. Requesting both
                             // creates two objects, each bound to its own BrasatecInterfaceTypeProxy
                             // member.
-                            ServoFocusAdapter _proxyInterface = new ServoFocusAdapter(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.ServoFocus));
+                            ServoFocusAdapter _proxyInterface = new ServoFocusAdapter(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.ServoFocus));
 
                             _interfaceDictionary.Add(typeof(IBrasatecServoFocus), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTargets))
                         {
-                            BrasatecTargets _proxyInterface = new BrasatecTargets(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Targets));
+                            BrasatecTargets _proxyInterface = new BrasatecTargets(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Targets));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTargets), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTracking))
                         {
-                            TrackingProxy _proxyInterface = new TrackingProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Tracking));
+                            TrackingProxy _proxyInterface = new TrackingProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Tracking));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTracking), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTrackLight))
                         {
-                            TrackLightProxy _proxyInterface = new TrackLightProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.TrackLight));
+                            TrackLightProxy _proxyInterface = new TrackLightProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.TrackLight));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTrackLight), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -182,84 +181,84 @@ namespace TotalStationCalibration
                         {
                             // Tilt and tilt compensator use different BrasatecInterfaceTypeProxy
                             // members and different keys. Keep them paired correctly when editing.
-                            TiltSensor _proxyInterface = new TiltSensor(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Tilt));
+                            TiltSensor _proxyInterface = new TiltSensor(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Tilt));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTilt), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecServiceInfo))
                         {
-                            TotalStationServiceInfo _proxyInterface = new TotalStationServiceInfo(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.ServiceInfo));
+                            TotalStationServiceInfo _proxyInterface = new TotalStationServiceInfo(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.ServiceInfo));
 
                             _interfaceDictionary.Add(typeof(IBrasatecServiceInfo), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecPpmCorrectionParameter))
                         {
-                            PpmCorrectionBridge _proxyInterface = new PpmCorrectionBridge(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.PpmCorrectionParameter));
+                            PpmCorrectionBridge _proxyInterface = new PpmCorrectionBridge(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.PpmCorrectionParameter));
 
                             _interfaceDictionary.Add(typeof(IBrasatecPpmCorrectionParameter), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecPressure))
                         {
-                            PressureSensorBridge _proxyInterface = new PressureSensorBridge(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Pressure));
+                            PressureSensorBridge _proxyInterface = new PressureSensorBridge(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Pressure));
 
                             _interfaceDictionary.Add(typeof(IBrasatecPressure), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTiltCompensator))
                         {
-                            TiltCompensator _proxyInterface = new TiltCompensator(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.TiltCompensator));
+                            TiltCompensator _proxyInterface = new TiltCompensator(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.TiltCompensator));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTiltCompensator), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecReticle))
                         {
-                            ReticleProxy _proxyInterface = new ReticleProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Reticle));
+                            ReticleProxy _proxyInterface = new ReticleProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Reticle));
 
                             _interfaceDictionary.Add(typeof(IBrasatecReticle), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTargetAimingBeta))
                         {
-                            TargetAimer _proxyInterface = new TargetAimer(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.TargetAimingBeta));
+                            TargetAimer _proxyInterface = new TargetAimer(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.TargetAimingBeta));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTargetAimingBeta), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecTargetIdScanning))
                         {
-                            TargetIdScanner _proxyInterface = new TargetIdScanner(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.TargetIdScanning));
+                            TargetIdScanner _proxyInterface = new TargetIdScanner(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.TargetIdScanning));
 
                             _interfaceDictionary.Add(typeof(IBrasatecTargetIdScanning), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecCalibration))
                         {
-                            CalibrationMapper _proxyInterface = new CalibrationMapper(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Calibration));
+                            CalibrationMapper _proxyInterface = new CalibrationMapper(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Calibration));
 
                             _interfaceDictionary.Add(typeof(IBrasatecCalibration), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecCorrectionValues))
                         {
-                            CorrectionValues _proxyInterface = new CorrectionValues(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.CorrectionValues));
+                            CorrectionValues _proxyInterface = new CorrectionValues(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.CorrectionValues));
 
                             _interfaceDictionary.Add(typeof(IBrasatecCorrectionValues), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecRadioConfigurationTS))
                         {
-                            RadioConfigurationTSProxy _proxyInterface = new RadioConfigurationTSProxy(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.RadioConfigurationTS));
+                            RadioConfigurationTSProxy _proxyInterface = new RadioConfigurationTSProxy(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.RadioConfigurationTS));
 
                             _interfaceDictionary.Add(typeof(IBrasatecRadioConfigurationTS), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecVision))
                         {
-                            BrasatecVision _proxyInterface = new BrasatecVision(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Vision));
+                            BrasatecVision _proxyInterface = new BrasatecVision(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Vision));
 
                             _interfaceDictionary.Add(typeof(IBrasatecVision), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
@@ -267,70 +266,70 @@ namespace TotalStationCalibration
                         else if (typeof(T) == typeof(IBrasatecScanner))
                         {
                             // The scanner has its own implementation
-                            BrasatecScanner _proxyInterface = new BrasatecScanner(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Scanner));
+                            BrasatecScanner _proxyInterface = new BrasatecScanner(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Scanner));
 
                             _interfaceDictionary.Add(typeof(IBrasatecScanner), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecDisplayBeta))
                         {
-                            TotalStationDisplay _proxyInterface = new TotalStationDisplay(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.DisplayBeta));
+                            TotalStationDisplay _proxyInterface = new TotalStationDisplay(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.DisplayBeta));
 
                             _interfaceDictionary.Add(typeof(IBrasatecDisplayBeta), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecStatusLight))
                         {
-                            StatusLightSensor _proxyInterface = new StatusLightSensor(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.StatusLight));
+                            StatusLightSensor _proxyInterface = new StatusLightSensor(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.StatusLight));
 
                             _interfaceDictionary.Add(typeof(IBrasatecStatusLight), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecLaserPlummet))
                         {
-                            LaserPlummetInterface _proxyInterface = new LaserPlummetInterface(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.LaserPlummet));
+                            LaserPlummetInterface _proxyInterface = new LaserPlummetInterface(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.LaserPlummet));
 
                             _interfaceDictionary.Add(typeof(IBrasatecLaserPlummet), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecHorizontalAngleAdjustment))
                         {
-                            HorizontalAngleAdjuster _proxyInterface = new HorizontalAngleAdjuster(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.HorizontalAngleAdjustment));
+                            HorizontalAngleAdjuster _proxyInterface = new HorizontalAngleAdjuster(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.HorizontalAngleAdjustment));
 
                             _interfaceDictionary.Add(typeof(IBrasatecHorizontalAngleAdjustment), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecServoFocusAdvanced))
                         {
-                            ServoFocusAdvancedAdapter _proxyInterface = new ServoFocusAdvancedAdapter(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.ServoFocusAdvanced));
+                            ServoFocusAdvancedAdapter _proxyInterface = new ServoFocusAdvancedAdapter(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.ServoFocusAdvanced));
 
                             _interfaceDictionary.Add(typeof(IBrasatecServoFocusAdvanced), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecInstrumentAccuracies))
                         {
-                            SensorInstrumentAccuracies _proxyInterface = new SensorInstrumentAccuracies(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.InstrumentAccuracies));
+                            SensorInstrumentAccuracies _proxyInterface = new SensorInstrumentAccuracies(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.InstrumentAccuracies));
 
                             _interfaceDictionary.Add(typeof(IBrasatecInstrumentAccuracies), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecInstrumentEdmRange))
                         {
-                            InstrumentEdmRangeInterface _proxyInterface = new InstrumentEdmRangeInterface(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.InstrumentEdmRange));
+                            InstrumentEdmRangeInterface _proxyInterface = new InstrumentEdmRangeInterface(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.InstrumentEdmRange));
 
                             _interfaceDictionary.Add(typeof(IBrasatecInstrumentEdmRange), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecIdleData))
                         {
-                            IdleDataSource _proxyInterface = new IdleDataSource(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.IdleData));
+                            IdleDataSource _proxyInterface = new IdleDataSource(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.IdleData));
 
                             _interfaceDictionary.Add(typeof(IBrasatecIdleData), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
                         }
                         else if (typeof(T) == typeof(IBrasatecSubscriptions))
                         {
-                            SubscriptionManager _proxyInterface = new SubscriptionManager(this, ((IBrasatecInterfaceProviderProxy)_sensorProxy).getInterface(BrasatecInterfaceTypeProxy.Subscriptions));
+                            SubscriptionManager _proxyInterface = new SubscriptionManager(this, _sensorProxy.getInterface(BrasatecInterfaceTypeProxy.Subscriptions));
 
                             _interfaceDictionary.Add(typeof(IBrasatecSubscriptions), _proxyInterface);
                             brasatecInterface = (T)(object)_proxyInterface;
