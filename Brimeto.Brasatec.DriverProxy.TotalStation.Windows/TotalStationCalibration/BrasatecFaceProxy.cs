@@ -24,7 +24,7 @@ namespace TotalStationCalibration
         public FaceControl(CachingSensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
         {
             sensor = proxySensor;
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
@@ -38,7 +38,7 @@ namespace TotalStationCalibration
         /// </summary>
         public override IEnumerable<InstrumentFace> ListSupportedInstrumentFaces()
         {
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
@@ -60,7 +60,7 @@ namespace TotalStationCalibration
         {
             lock (syncRoot)
             {
-                if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+                if (sensor.ConnectionState != ConnectionState.Connected)
                 {
                     throw new NotConnectedException();
                 }
@@ -71,7 +71,7 @@ namespace TotalStationCalibration
 
         public override void ChangeFace()
         {
-            if (((SensorBase)this.sensor).ConnectionState != ConnectionState.Connected)
+            if (this.sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }

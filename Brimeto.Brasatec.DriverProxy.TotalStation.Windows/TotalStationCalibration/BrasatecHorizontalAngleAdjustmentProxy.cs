@@ -26,7 +26,7 @@ namespace TotalStationCalibration
 
         public override double GetHorizontalAngleOffset()
         {
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
@@ -37,7 +37,7 @@ namespace TotalStationCalibration
 
         public override void SetHorizontalAngleOffset(double horizontalAngleOffset)
         {
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }

@@ -26,7 +26,7 @@ namespace TotalStationCalibration
         public IdleAnglesSource(CachingSensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
         {
             sensor = proxySensor;
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
@@ -50,7 +50,7 @@ namespace TotalStationCalibration
         {
             // Checked on every call as well as in the constructor, since the connection can drop
             // after this object is created.
-            var connectionState = ((SensorBase)sensor).ConnectionState;
+            var connectionState = sensor.ConnectionState;
             if (connectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
@@ -67,7 +67,7 @@ namespace TotalStationCalibration
         {
             lock (syncRoot)
             {
-                if (((SensorBase)this.sensor).ConnectionState != ConnectionState.Connected)
+                if (this.sensor.ConnectionState != ConnectionState.Connected)
                 {
                     throw new NotConnectedException();
                 }
@@ -93,7 +93,7 @@ namespace TotalStationCalibration
         {
             lock (syncRoot)
             {
-                if (((SensorBase)this.sensor).ConnectionState != ConnectionState.Connected)
+                if (this.sensor.ConnectionState != ConnectionState.Connected)
                 {
                     throw new NotConnectedException();
                 }

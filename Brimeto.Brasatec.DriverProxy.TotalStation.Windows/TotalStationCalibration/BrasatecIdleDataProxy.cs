@@ -27,7 +27,7 @@ namespace TotalStationCalibration
         public IdleDataSource(CachingSensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
         {
             sensor = proxySensor;
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
@@ -53,7 +53,7 @@ namespace TotalStationCalibration
             // interleaving their state transitions.
             lock (syncRoot)
             {
-                if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+                if (sensor.ConnectionState != ConnectionState.Connected)
                 {
                     throw new NotConnectedException();
                 }
@@ -78,7 +78,7 @@ namespace TotalStationCalibration
         {
             lock (syncRoot)
             {
-                if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+                if (sensor.ConnectionState != ConnectionState.Connected)
                 {
                     throw new NotConnectedException();
                 }

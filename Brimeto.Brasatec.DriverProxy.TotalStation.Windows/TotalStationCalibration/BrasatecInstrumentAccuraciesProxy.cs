@@ -23,7 +23,7 @@ namespace TotalStationCalibration
         public SensorInstrumentAccuracies(ProxySensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
         {
             sensor = proxySensor;
-            if (((SensorBase)sensor).ConnectionState != ConnectionState.Connected)
+            if (sensor.ConnectionState != ConnectionState.Connected)
             {
                 throw new NotConnectedException();
             }
