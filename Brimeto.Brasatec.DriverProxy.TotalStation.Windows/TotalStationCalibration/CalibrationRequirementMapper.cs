@@ -10,10 +10,8 @@ namespace TotalStationCalibration
 	{
 		protected override void Fill()
 		{
-			// The total station enum value is cast to the common requirement type, so both enums
-			// must keep the same underlying values.
-			Add((Brimeto.Brasatec.Interfaces.Calibration.CalibrationRequirementType)Brimeto.Brasatec.Interfaces.TotalStation.Calibration.CalibrationRequirementTypeTotalstation.SlopeDistance, Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationRequirementTypeProxy.SlopeDistance );
-			Add((Brimeto.Brasatec.Interfaces.Calibration.CalibrationRequirementType)Brimeto.Brasatec.Interfaces.TotalStation.Calibration.CalibrationRequirementTypeTotalstation.VerticalAngle, Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationRequirementTypeProxy.VerticalAngle );
+			Add(Brimeto.Brasatec.Interfaces.TotalStation.Calibration.CalibrationRequirementTypeTotalstation.SlopeDistance, Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationRequirementTypeProxy.SlopeDistance );
+			Add(Brimeto.Brasatec.Interfaces.TotalStation.Calibration.CalibrationRequirementTypeTotalstation.VerticalAngle, Brimeto.Brasatec.DriverProxy.Common.Wrapper.CalibrationRequirementTypeProxy.VerticalAngle );
 		}
 
 		public Brimeto.Brasatec.Interfaces.Calibration.ICalibrationRequirement ToCalibrationRequirement(Brimeto.Brasatec.DriverProxy.Common.Wrapper.ICalibrationRequirementProxy calibrationRequirementProxy)

@@ -45,9 +45,7 @@ namespace TotalStationCalibration
       {
         // The base types are added first, and then the instrument type is added on top.
         base.Fill();
-        // The total station enum value is cast to the common subscription type so it fits the
-        // shared map.
-        Add((SubscriptionType)Brimeto.Brasatec.Interfaces.TotalStation.Subscriptions.SubscriptionTypeTs.Instrument, SubscriptionTypeProxy.ST_Instrument);
+        Add(Brimeto.Brasatec.Interfaces.TotalStation.Subscriptions.SubscriptionTypeTs.Instrument, SubscriptionTypeProxy.ST_Instrument);
       }
     }
   }

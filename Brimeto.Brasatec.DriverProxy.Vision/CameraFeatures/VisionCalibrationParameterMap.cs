@@ -14,9 +14,7 @@ namespace CameraFeatures
         protected override void Fill()
         {
             base.Fill();
-            // The vision enum value is cast to the common parameter type so it fits the base
-            // table's key type.
-            base.Add((CalibrationParameterType)CalibrationParameterTypeVision.CameraInformation, CalibrationParameterTypeProxy.CPCV_CameraInformation);
+            base.Add(CalibrationParameterTypeVision.CameraInformation, CalibrationParameterTypeProxy.CPCV_CameraInformation);
         }
     }
 }

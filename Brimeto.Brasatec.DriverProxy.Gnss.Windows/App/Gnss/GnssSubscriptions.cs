@@ -19,7 +19,7 @@ namespace App.Gnss
 		private readonly ProxyGnssSensor _gnssSensor;
 
 		public GnssSubscriptions(ProxyGnssSensor proxySensor, IBrasatecInterfaceProxy interfaceProxy)
-		  : base((Brimeto.Brasatec.DriverProxy.Common.Bridge.ProxySensor)proxySensor, interfaceProxy, GnssSubscriptionTypeMap.DefaultSubscriptionTypes)
+		  : base(proxySensor, interfaceProxy, GnssSubscriptionTypeMap.DefaultSubscriptionTypes)
 		{
 			this._gnssSensor = proxySensor;
 			// Construction fails unless the sensor is connected, so an instance is never built
@@ -32,24 +32,24 @@ namespace App.Gnss
 		{
 			/// <summary>
 			/// Base entries are filled first, then the receiver-specific types are added; each pair
-			/// is cast by its numeric value, so the proxy enums must keep the same numeric values.
+			/// has its proxy value cast by number, so the proxy enums must keep the same numeric values.
 			/// </summary>
 			protected override void Fill()
 			{
 				base.Fill();
-				this.Add((SubscriptionType)SubscriptionTypeGnss.xFill, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.Fill);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RTXFast, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTXFast);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.RangePointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RangePointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.ViewPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.ViewPointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.FieldPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.FieldPointRTX);
-				this.Add((SubscriptionType)SubscriptionTypeGnss.PPP, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.PPP);
+				this.Add(SubscriptionTypeGnss.xFill, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.Fill);
+				this.Add(SubscriptionTypeGnss.RTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTX);
+				this.Add(SubscriptionTypeGnss.RTXFast, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RTXFast);
+				this.Add(SubscriptionTypeGnss.RangePointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.RangePointRTX);
+				this.Add(SubscriptionTypeGnss.ViewPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.ViewPointRTX);
+				this.Add(SubscriptionTypeGnss.FieldPointRTX, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.FieldPointRTX);
+				this.Add(SubscriptionTypeGnss.PPP, (SubscriptionTypeProxy)SubscriptionTypeGnssProxy.PPP);
 			}
 
 			/// <summary>
 			/// Built once per process and shared by every GnssSubscriptions instance.
 			/// </summary>
-			public static readonly SubscriptionTypeMap DefaultSubscriptionTypes = (SubscriptionTypeMap)new GnssSubscriptionTypeMap();
+			public static readonly SubscriptionTypeMap DefaultSubscriptionTypes = new GnssSubscriptionTypeMap();
 		}
 	}
 }
