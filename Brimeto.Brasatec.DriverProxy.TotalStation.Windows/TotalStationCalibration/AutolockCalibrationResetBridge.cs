@@ -47,7 +47,7 @@ namespace TotalStationCalibration
             }
           }
         }
-        return (IEnumerable<ICalibrationStep>) this._steps;
+        return this._steps;
       }
     }
 
@@ -58,7 +58,7 @@ namespace TotalStationCalibration
         this._listenerBridgeContainer.Add(value);
         // Each subscription re-applies the step mapper to the shared listener, so step-change
         // notifications are translated with the same mapper that built Steps.
-        this._listenerBridgeContainer.GetListener().SetStepMapper((Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration.StepMapper) this._stepMapper);
+        this._listenerBridgeContainer.GetListener().SetStepMapper(this._stepMapper);
       }
       remove
       {
@@ -76,7 +76,7 @@ namespace TotalStationCalibration
         while (enumerator.MoveNext())
         {
           CalibrationParameterTypeProxy current = enumerator.Current;
-          yield return ((MappingTable<CalibrationParameterMap, CalibrationParameterType, CalibrationParameterTypeProxy>) CalibrationParameterMap.Map).MapValueToKey(current);
+          yield return CalibrationParameterMap.Map.MapValueToKey(current);
         }
       }
       finally
@@ -92,7 +92,7 @@ namespace TotalStationCalibration
       // IgnoreWarning is the only type this method can create; any other type throws
       // NotSupportedException, even one listed as supported.
       if (type == CalibrationParameterType.IgnoreWarning)
-        return (ICalibrationParameter) new CalibrationParameterIgnoreWarning(this._autolockCalibrationResetProxy.createParameter(((MappingTable<CalibrationParameterMap, CalibrationParameterType, CalibrationParameterTypeProxy>) CalibrationParameterMap.Map).MapKeyToValue(type)));
+        return new CalibrationParameterIgnoreWarning(this._autolockCalibrationResetProxy.createParameter(CalibrationParameterMap.Map.MapKeyToValue(type)));
       throw new NotSupportedException("Calibration parameter type is not supported");
     }
 

@@ -336,9 +336,7 @@ namespace TotalStationCalibration
                     return;
                 }
 
-                // The explicit cast narrows the proxy progress value to int, since the public
-                // arguments take an int.
-                queue.Enqueue(new SearchProgressEventArgs((int)arg0.getSearchProgress()));
+                queue.Enqueue(new SearchProgressEventArgs(arg0.getSearchProgress()));
             }
         }
     }

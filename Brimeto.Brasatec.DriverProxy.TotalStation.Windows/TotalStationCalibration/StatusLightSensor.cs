@@ -101,7 +101,7 @@ namespace TotalStationCalibration
         list.Add(MappingTable<StatusLightStateMap, StatusLightState, StatusLightStateProxy>.Map.MapValueToKey(statusLightStateVector.getitem(i)));
       // Type, brightness, current state and supported states are all read from the driver, so the
       // result mirrors the instrument rather than any earlier request.
-      return (IStatusLightConfiguration)new StatusLightConfiguration(MappingTable<StatusLightTypeMap, StatusLightType, StatusLightTypeProxy>.Map.MapValueToKey(proxy.getLightType()), proxy.getBrightness(), MappingTable<StatusLightStateMap, StatusLightState, StatusLightStateProxy>.Map.MapValueToKey(proxy.getLightState()), (IEnumerable<StatusLightState>)list);
+      return new StatusLightConfiguration(MappingTable<StatusLightTypeMap, StatusLightType, StatusLightTypeProxy>.Map.MapValueToKey(proxy.getLightType()), proxy.getBrightness(), MappingTable<StatusLightStateMap, StatusLightState, StatusLightStateProxy>.Map.MapValueToKey(proxy.getLightState()), list);
     }
 
     /// <summary>
