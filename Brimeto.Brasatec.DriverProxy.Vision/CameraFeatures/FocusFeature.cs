@@ -134,7 +134,7 @@ namespace CameraFeatures
             // Each native FocusModeProxy in the vector is mapped back to the public enum. Select
             // is lazy, so the mapping runs only when the caller enumerates.
             FocusModeVectorVision supFocusModeProxy = _proxy.listSupportedFocusModes();
-            return ((IEnumerable<FocusModeProxy>)supFocusModeProxy).Select(supportedFocusMode => FocusModeMap2.Map.MapValueToKey(supportedFocusMode));
+            return supFocusModeProxy.Select(supportedFocusMode => FocusModeMap2.Map.MapValueToKey(supportedFocusMode));
         }
 
 

@@ -223,8 +223,7 @@ namespace CameraFeatures
         /// </summary>
         public Int32 Width
         {
-            // The driver's width and height are cast to int; this is an unchecked cast.
-            get { return (int)_iImageCapture.getWidth(); }
+            get { return _iImageCapture.getWidth(); }
         }
 
         /// <summary>
@@ -232,7 +231,7 @@ namespace CameraFeatures
         /// </summary>
         public Int32 Height
         {
-            get { return (int)_iImageCapture.getHeight(); }
+            get { return _iImageCapture.getHeight(); }
         }
 
         /// <summary>

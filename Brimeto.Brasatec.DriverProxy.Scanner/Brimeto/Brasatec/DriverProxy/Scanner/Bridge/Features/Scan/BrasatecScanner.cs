@@ -199,10 +199,9 @@ namespace Brimeto.Brasatec.DriverProxy.Scanner.Bridge.Features.Scan
                         {
                             case PointFormatTypeProxy.PointFormat_CartesianCoordinatesAndLuminance:
                                 Cartesian3DPointProxy cartesianPoint = I3DPointProxy.getCartesian3DPoint(point);
-                                // Luminance and colour are read through I2DPointProxy, so every
-                                // point in these formats must implement it, or the cast throws
-                                // during enumeration.
-                                ILuminanceProxy luminance = I2DPointProxy.getLuminance((I2DPointProxy) point);
+                                // Luminance and colour are read through I2DPointProxy, the base
+                                // of I3DPointProxy.
+                                ILuminanceProxy luminance = I2DPointProxy.getLuminance(point);
                                 yield return
                                     new Cartesian3DPointAndLuminance(cartesianPoint.getX(), cartesianPoint.getY(),
                                                                      cartesianPoint.getZ(),
@@ -212,8 +211,8 @@ namespace Brimeto.Brasatec.DriverProxy.Scanner.Bridge.Features.Scan
                                 break;
                             case PointFormatTypeProxy.PointFormat_CartesianCoordinatesLuminanceRGB:
                                 Cartesian3DPointProxy cartesianPoint2 = I3DPointProxy.getCartesian3DPoint(point);
-                                ILuminanceProxy luminance2 = I2DPointProxy.getLuminance((I2DPointProxy) point);
-                                IRGBColorModelProxy color = IColorProxy.getRGBColorModel(I2DPointProxy.getColor((I2DPointProxy) point));
+                                ILuminanceProxy luminance2 = I2DPointProxy.getLuminance(point);
+                                IRGBColorModelProxy color = IColorProxy.getRGBColorModel(I2DPointProxy.getColor(point));
                                 // The luminance is taken in its one-byte form here as well; colour
                                 // comes from the RGB model of the point's colour.
                                 yield return new Cartesian3DPointLuminanceRgb(cartesianPoint2.getX(), cartesianPoint2.getY(), cartesianPoint2.getZ(), ILuminanceProxy.getOneByteLuminance(luminance2).getLuminance(), color.getRed(), color.getGreen(), color.getBlue());
