@@ -298,11 +298,11 @@ namespace CameraFeatures
     /// <summary>
     /// Exposes image size and principal point values from a cached intrinsic contract property.
     /// </summary>
-    internal class IntrinsicProperty2 : ImagingPropertyBase, Brimeto.Brasatec.Interfaces.Vision.Property.IImagePropertyIntrinsic, Brimeto.Brasatec.Interfaces.Vision.Property.IImagingProperty, Brimeto.Contracts.SpatialImaging.IIntrinsicProperty, Brimeto.Contracts.SpatialImaging.ISpatialImagingProperty
+    internal class IntrinsicPropertyAdapter : ImagingPropertyBase, Brimeto.Brasatec.Interfaces.Vision.Property.IImagePropertyIntrinsic, Brimeto.Brasatec.Interfaces.Vision.Property.IImagingProperty, Brimeto.Contracts.SpatialImaging.IIntrinsicProperty, Brimeto.Contracts.SpatialImaging.ISpatialImagingProperty
     {
         private readonly IntrinsicProperty intrinsicProperty;
         
-        public IntrinsicProperty2(Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IImagePropertyIntrinsicProxy proxy)
+        public IntrinsicPropertyAdapter(Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IImagePropertyIntrinsicProxy proxy)
             : base(proxy)
         {
             // Built once; the size and principal point getters read this cached wrapper and only
@@ -352,11 +352,11 @@ namespace CameraFeatures
     /// <summary>
     /// Exposes lens type and distortion coefficients from a cached contract property.
     /// </summary>
-    internal class IntrinsicDistortionProperty2 : ImagingPropertyBase, Brimeto.Brasatec.Interfaces.Vision.Property.IImagePropertyIntrinsicDistortion, Brimeto.Brasatec.Interfaces.Vision.Property.IImagingProperty, Brimeto.Contracts.SpatialImaging.IIntrinsicDistortionProperty, Brimeto.Contracts.SpatialImaging.IOptionalSpatialImagingProperty, Brimeto.Contracts.SpatialImaging.ISpatialImagingProperty
+    internal class IntrinsicDistortionPropertyAdapter : ImagingPropertyBase, Brimeto.Brasatec.Interfaces.Vision.Property.IImagePropertyIntrinsicDistortion, Brimeto.Brasatec.Interfaces.Vision.Property.IImagingProperty, Brimeto.Contracts.SpatialImaging.IIntrinsicDistortionProperty, Brimeto.Contracts.SpatialImaging.IOptionalSpatialImagingProperty, Brimeto.Contracts.SpatialImaging.ISpatialImagingProperty
     {
         private readonly IntrinsicDistortionProperty distortionProperty;
         
-        public IntrinsicDistortionProperty2(Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IImagePropertyIntrinsicDistortionProxy proxy)
+        public IntrinsicDistortionPropertyAdapter(Brimeto.Brasatec.DriverProxy.Vision.Wrapper.IImagePropertyIntrinsicDistortionProxy proxy)
             : base(proxy)
         {
             // Built once; all distortion coefficients below come from this wrapper and change only

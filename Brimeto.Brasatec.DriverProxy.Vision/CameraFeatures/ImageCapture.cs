@@ -120,7 +120,7 @@ namespace CameraFeatures
             }
             else if (type == ImagingPropertyType.Intrinsic)
             {
-                return new IntrinsicProperty2(IImagingPropertyProxy.getImagePropertyIntrinsic(propertyProxy));
+                return new IntrinsicPropertyAdapter(IImagingPropertyProxy.getImagePropertyIntrinsic(propertyProxy));
             }
             else if (type == ImagingPropertyType.IntrinsicImage)
             {
@@ -129,7 +129,7 @@ namespace CameraFeatures
             }
             else if (type == ImagingPropertyType.Distortion)
             {
-                return new IntrinsicDistortionProperty2(IImagingPropertyProxy.getImagePropertyIntrinsicDistortion(propertyProxy));
+                return new IntrinsicDistortionPropertyAdapter(IImagingPropertyProxy.getImagePropertyIntrinsicDistortion(propertyProxy));
             }
             else if (type == ImagingPropertyType.CameraRelativeToTelescope)
             {
