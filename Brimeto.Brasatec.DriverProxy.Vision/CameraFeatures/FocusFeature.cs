@@ -114,7 +114,7 @@ namespace CameraFeatures
                 {
                     throw new NotConnectedException();
                 }
-                return FocusModeMap2.Map.MapValueToKey(_proxy.getFocusMode());
+                return AutoSensitivityFocusModeMap.Map.MapValueToKey(_proxy.getFocusMode());
             }
             set
             {
@@ -122,9 +122,9 @@ namespace CameraFeatures
                 {
                     throw new NotConnectedException();
                 }
-                // FocusModeMap2 holds only the four auto-sensitivity modes; a FocusMode outside
+                // AutoSensitivityFocusModeMap holds only the four auto-sensitivity modes; a FocusMode outside
                 // those has no entry to map to.
-                _proxy.setFocusMode(FocusModeMap2.Map.MapKeyToValue(value));
+                _proxy.setFocusMode(AutoSensitivityFocusModeMap.Map.MapKeyToValue(value));
             }
         }
 
@@ -134,7 +134,7 @@ namespace CameraFeatures
             // Each native FocusModeProxy in the vector is mapped back to the public enum. Select
             // is lazy, so the mapping runs only when the caller enumerates.
             FocusModeVectorVision supFocusModeProxy = _proxy.listSupportedFocusModes();
-            return supFocusModeProxy.Select(supportedFocusMode => FocusModeMap2.Map.MapValueToKey(supportedFocusMode));
+            return supFocusModeProxy.Select(supportedFocusMode => AutoSensitivityFocusModeMap.Map.MapValueToKey(supportedFocusMode));
         }
 
 
@@ -278,7 +278,7 @@ namespace CameraFeatures
         /// <summary>
         ///     Mapping of focus mode-values between interface and proxy.
         /// </summary>
-        public class FocusModeMap2 : MappingTable<FocusModeMap2, FocusMode, FocusModeProxy>
+        public class AutoSensitivityFocusModeMap : MappingTable<AutoSensitivityFocusModeMap, FocusMode, FocusModeProxy>
         {
             /// <summary>Mapping of focus mode-values between interface and proxy.</summary>
             protected override void Fill()
