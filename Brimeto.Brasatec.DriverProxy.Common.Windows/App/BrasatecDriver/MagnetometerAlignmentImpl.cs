@@ -35,7 +35,7 @@ namespace App.BrasatecDriver
             _stepMapper = new StepMapper(proxySensor);
             // Reading Steps here fills the step cache during construction, so _stepMapper must be
             // assigned first. Step1Rotate is null when no step is manual.
-            Step1Rotate = (this as Brimeto.Brasatec.Interfaces.Calibration.CalibrationContainer).Steps.FirstOrDefault(step => step.Type == CalibrationStepType.CST_Manual) as ICalibrationStepManual;
+            Step1Rotate = Steps.FirstOrDefault(step => step.Type == CalibrationStepType.CST_Manual) as ICalibrationStepManual;
             _calibrationStepChangedListener = new ListenerBridgeContainer<CalibrationStepChangedEventArgs, CalibrationStepChangedListener>(proxySensor,
                 _proxyObject.addCalibrationStepChangedListener, _proxyObject.removeCalibrationStepChangedListener);
         }

@@ -202,7 +202,7 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge
       if (!MappingTable<ProxySensor.ConnectionTypeMap, ConnectionType, ConnectionTypeProxy>.Map.HasValueForKey(connectionType))
         throw new ArgumentException("Unsupported Connection Type");
       ConnectionTypeProxy connectionTypeProxy = MappingTable<ProxySensor.ConnectionTypeMap, ConnectionType, ConnectionTypeProxy>.Map.MapKeyToValue(connectionType);
-      if (!((IEnumerable<ConnectionTypeProxy>) this._sensorProxy.listSupportedConnectionTypes()).Contains<ConnectionTypeProxy>(connectionTypeProxy))
+      if (!this._sensorProxy.listSupportedConnectionTypes().Contains<ConnectionTypeProxy>(connectionTypeProxy))
         throw new ArgumentException("Unsupported Connection Type");
       foreach (ConnectionParameterTypeProxy parameterTypeProxy in this._sensorProxy.listSupportedConnectionParameterTypes(connectionTypeProxy))
       {
