@@ -164,15 +164,15 @@ Public Class GNSS_South_Galaxy_G1
         Log_Verbindung.Verbindung_Start()
 
         Cursor_Waitcursor()
-        Dim xx = Schnittstelle_öffnen()
-        If xx Then
+        Dim Verbindung_OK = Schnittstelle_öffnen()
+        If Verbindung_OK Then
             Log_Verbindung.Log("Antennenverbindung OK", False)
         Else
             Log_Verbindung.Log("Antenne konnte nicht verbunden werden!", True)
         End If
         Log_Verbindung.Verbindung_Ende()
 
-        If xx Then
+        If Verbindung_OK Then
 
             'Hinweis: Ohne Wartezeit kein Start nach permanenter Verbindungstrennung
             Threading.Thread.Sleep(250)
@@ -248,25 +248,25 @@ Public Class GNSS_South_Galaxy_G1
         If Leser_aktiv Then AutoReceive(False)
         If _CheckbatteryStatus_STOP_START_NMEA Then Stop_NMEA()
 
-        Dim xx As String = Schreibe_mit_Rückgabe("#sic,,get,device.power_level", Timeout, "power_level")
+        Dim Antwort As String = Schreibe_mit_Rückgabe("#sic,,get,device.power_level", Timeout, "power_level")
         ' Other output may precede the reply, so the text is cut from "@SIC" up to the first CR.
         ' Without "@SIC", IndexOf gives -1 and Substring throws. The swallowed error leaves the
         ' old battery value.
-        If xx.StartsWith("@SIC") = False Then
+        If Antwort.StartsWith("@SIC") = False Then
             Try
-                xx = xx.Substring(xx.IndexOf("@SIC"))
-                If xx.Contains(Environment.NewLine) Then
-                    xx = xx.Split(CChar(Environment.NewLine))(0)
+                Antwort = Antwort.Substring(Antwort.IndexOf("@SIC"))
+                If Antwort.Contains(Environment.NewLine) Then
+                    Antwort = Antwort.Split(CChar(Environment.NewLine))(0)
                 End If
             Catch ex As Exception
             End Try
         End If
 
-        If xx.StartsWith("@SIC") Then
-            Dim yy() As String = xx.Split(","c)
-            If yy.Length = 6 Then
-                If yy(5).Contains("*") Then
-                    Dim Akkustatus As String = yy(5).Substring(0, yy(5).IndexOf("*"))
+        If Antwort.StartsWith("@SIC") Then
+            Dim Felder() As String = Antwort.Split(","c)
+            If Felder.Length = 6 Then
+                If Felder(5).Contains("*") Then
+                    Dim Akkustatus As String = Felder(5).Substring(0, Felder(5).IndexOf("*"))
                     If IsNumeric(Akkustatus) Then
                         ' The reply must split into exactly six fields. Field 5 holds the
                         ' percentage before the checksum, e.g. "85*" plus checksum gives 0.85.
@@ -294,38 +294,38 @@ Public Class GNSS_South_Galaxy_G1
         _Signalstärke = -1
         Try
 
-            Dim xx As String = Schreibe_mit_Rückgabe("#sic,,get,network.csq", 2500, "csq")
+            Dim Antwort As String = Schreibe_mit_Rückgabe("#sic,,get,network.csq", 2500, "csq")
 
-            If xx.ToUpper.Contains("CSQ") Then
+            If Antwort.ToUpper.Contains("CSQ") Then
 
-                Dim xxx() As String = xx.Split(CChar(Environment.NewLine))
+                Dim Zeilen() As String = Antwort.Split(CChar(Environment.NewLine))
 
-                For i = 0 To xxx.Length - 1
+                For i = 0 To Zeilen.Length - 1
 
-                    If xxx(i).Contains("@SIC") AndAlso xxx(i).Contains("CSQ") Then
-                        Log_Verbindung.Log(xxx(i), False)
+                    If Zeilen(i).Contains("@SIC") AndAlso Zeilen(i).Contains("CSQ") Then
+                        Log_Verbindung.Log(Zeilen(i), False)
 
-                        Dim yyy() As String = xxx(i).Split(","c)
+                        Dim Felder() As String = Zeilen(i).Split(","c)
 
-                        If yyy.Length >= 6 Then
-                            Dim s As String = yyy(5)
+                        If Felder.Length >= 6 Then
+                            Dim s As String = Felder(5)
 
                             If s.Contains("*") Then
                                 s = s.Substring(0, s.IndexOf("*")).Trim
                             End If
 
                             If IsNumeric(s) Then
-                                Dim qq As Integer = CInt(s)
+                                Dim CSQ_Wert As Integer = CInt(s)
 
-                                If qq >= 0 AndAlso qq <= 31 Then
+                                If CSQ_Wert >= 0 AndAlso CSQ_Wert <= 31 Then
                                     ' Values 0 to 31 are scaled to percent, e.g. 20 gives
                                     ' CInt(64.5) = 65 and a stored 0.65. A result of 33 % or less
                                     ' is logged as an error entry.
-                                    Dim intSignalstärke As Integer = CInt(100 / 31 * qq)
+                                    Dim intSignalstärke As Integer = CInt(100 / 31 * CSQ_Wert)
                                     Log_Verbindung.Log("Signalstärke: " & intSignalstärke & "%", intSignalstärke <= 33)
                                     _Signalstärke = CSng(intSignalstärke / 100)
 
-                                ElseIf qq >= 99 Then
+                                ElseIf CSQ_Wert >= 99 Then
                                     _Signalstärke = 0
                                 Else
                                     _Signalstärke = -1
@@ -553,7 +553,7 @@ Public Class GNSS_South_Galaxy_G1
 
             AutoReceive(False)
             'Erst einmal NMEA stoppen:
-            Dim xxzz = Schreibe_mit_Rückgabe("#sic,,set,device.sic_version,sic_1.2", 1000, "sic")
+            Schreibe_mit_Rückgabe("#sic,,set,device.sic_version,sic_1.2", 1000, "sic")
             If Stop_NMEA() = False Then
                 Messagebox_mit_Standardbuttons_anzeigen("Keine Rückmeldung von der Antenne erhalten - bitte Verbindung prüfen!", MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, MessageBoxIcon.Information, MessageBoxDefaultButton.Button3)
                 ' Passing True stops only the reader and closes the port. A plain Antenne_trennen
@@ -674,24 +674,24 @@ lblEndeVerbindungAufbauen:
 
     Private Function Stop_NMEA() As Boolean
 
-        Dim xz = Schreibe_mit_Rückgabe("#sic,,unlog,all", 3000, "unlog,all")
-        Dim az = Schreibe_mit_Rückgabe("#sic,,set,gnss.psic.sicaat,off", 5000, "sicaat")
+        Dim Antwort = Schreibe_mit_Rückgabe("#sic,,unlog,all", 3000, "unlog,all")
+        Schreibe_mit_Rückgabe("#sic,,set,gnss.psic.sicaat,off", 5000, "sicaat")
 
         ' Success is judged only by a non-empty reply to unlog; the sicaat reply is ignored. PSIC
         ' tilt output is switched off as well.
-        Return xz.Trim <> String.Empty
+        Return Antwort.Trim <> String.Empty
 
     End Function
 
     Private Sub Start_NMEA()
-        Dim asas = Schreibe_mit_Rückgabe("#sic,,log,gga,ontime,1", 5000, "gga")
-        asas = Schreibe_mit_Rückgabe("#sic,,log,gst,ontime,1", 5000, "gst")
-        asas = Schreibe_mit_Rückgabe("#sic,,log,gsa,ontime,1", 5000, "gsa")
-        asas = Schreibe_mit_Rückgabe("#sic,,log,gsv,ontime,1", 5000, "gsv")
+        Schreibe_mit_Rückgabe("#sic,,log,gga,ontime,1", 5000, "gga")
+        Schreibe_mit_Rückgabe("#sic,,log,gst,ontime,1", 5000, "gst")
+        Schreibe_mit_Rückgabe("#sic,,log,gsa,ontime,1", 5000, "gsa")
+        Schreibe_mit_Rückgabe("#sic,,log,gsv,ontime,1", 5000, "gsv")
         ' PSIC tilt and heading output is switched back on along with the four NMEA sentence
         ' types.
-        asas = Schreibe_mit_Rückgabe("#sic,,set,gnss.psic.sicaat,onchanged", 5000, "sicaat")
-        asas = Schreibe_mit_Rückgabe("#sic,,log,nmea", 5000, "nmea")
+        Schreibe_mit_Rückgabe("#sic,,set,gnss.psic.sicaat,onchanged", 5000, "sicaat")
+        Schreibe_mit_Rückgabe("#sic,,log,nmea", 5000, "nmea")
     End Sub
 
     Private Function Diff_Type_String_aus_Einstellungen() As String
@@ -896,18 +896,18 @@ lblEndeVerbindungAufbauen:
 
         WarteDialogPerformStep(1)
 
-        Dim xxzz = Schreibe_mit_Rückgabe("#sic,,set,device.sic_version,sic_1.2", 1000, "sic")
+        Schreibe_mit_Rückgabe("#sic,,set,device.sic_version,sic_1.2", 1000, "sic")
 
         Stop_NMEA()
         WarteDialogPerformStep(1)
 
-        Dim asas = Schreibe_mit_Rückgabe("#sic,,set,device.cur_datalink,network", 5000, "cur_datalink")
+        Schreibe_mit_Rückgabe("#sic,,set,device.cur_datalink,network", 5000, "cur_datalink")
         ' Only the caster address and port are set. network.init and network.close precede the
         ' sourcetable request.
-        asas = Schreibe_mit_Rückgabe("#sic,,set,network.addr," & Einstellungen.Mountpointliste_ermitteln_NtripIpAdresse, 5000, "addr")
-        asas = Schreibe_mit_Rückgabe("#sic,,set,network.port," & Einstellungen.Mountpointliste_ermitteln_NtripPort, 5000, "port")
-        asas = Schreibe_mit_Rückgabe("#sic,,set,network.init", 5000, "init")
-        asas = Schreibe_mit_Rückgabe("#sic,,set,network.close", 5000, "network")
+        Schreibe_mit_Rückgabe("#sic,,set,network.addr," & Einstellungen.Mountpointliste_ermitteln_NtripIpAdresse, 5000, "addr")
+        Schreibe_mit_Rückgabe("#sic,,set,network.port," & Einstellungen.Mountpointliste_ermitteln_NtripPort, 5000, "port")
+        Schreibe_mit_Rückgabe("#sic,,set,network.init", 5000, "init")
+        Schreibe_mit_Rückgabe("#sic,,set,network.close", 5000, "network")
 
         WarteDialogPerformStep(1)
 
