@@ -32,7 +32,7 @@ Public Class Alrinor_United_SDK
     Public Overrides Function Verbunden() As Boolean
         Try
             ' Any error reading the state counts as not connected.
-            If _Device IsNot Nothing Then Return _Device.ConnectionState = CType(1, ConnectionState)
+            If _Device IsNot Nothing Then Return _Device.ConnectionState = ConnectionState.Connected
         Catch ex As Exception
         End Try
         Return False
@@ -50,16 +50,16 @@ Public Class Alrinor_United_SDK
             OnVerbindungsstatus_geändert(eVerbindungsstatus.Getrennt)
         Else
             If ConnectionState Is Nothing Then ConnectionState = _Device.ConnectionState
-            If ConnectionState = CType(6, Enums.ConnectionState) OrElse
-               ConnectionState = CType(0, Enums.ConnectionState) Then
+            If ConnectionState = Enums.ConnectionState.Reconnecting OrElse
+               ConnectionState = Enums.ConnectionState.Connecting Then
                 OnVerbindungsstatus_geändert(eVerbindungsstatus.WirdVerbunden)
-            ElseIf ConnectionState = CType(1, Enums.ConnectionState) Then
+            ElseIf ConnectionState = Enums.ConnectionState.Connected Then
                 OnVerbindungsstatus_geändert(eVerbindungsstatus.Verbunden)
-            ElseIf ConnectionState = CType(2, Enums.ConnectionState) OrElse
-                 ConnectionState = CType(5, Enums.ConnectionState) OrElse
-                 ConnectionState = CType(4, Enums.ConnectionState) Then
+            ElseIf ConnectionState = Enums.ConnectionState.Disconnected OrElse
+                 ConnectionState = Enums.ConnectionState.InterfaceOffline OrElse
+                 ConnectionState = Enums.ConnectionState.LostConnection Then
                 OnVerbindungsstatus_geändert(eVerbindungsstatus.Getrennt)
-            ElseIf ConnectionState = CType(3, Enums.ConnectionState) Then
+            ElseIf ConnectionState = Enums.ConnectionState.Disconnecting Then
                 OnVerbindungsstatus_geändert(eVerbindungsstatus.WirdGetrennt)
             End If
         End If
