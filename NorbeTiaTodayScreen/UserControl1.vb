@@ -3,7 +3,7 @@ Public Class UserControl1
 
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub UserControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
         NorbeTia_starten()
         Refresh()
     End Sub
