@@ -24,9 +24,9 @@ Public Class UserControl1
             oLogo, _
             New System.Drawing.Rectangle( _
                 CType(Bounds.Width / 4, Integer), _
-                CType(0, Integer), _
+                0, _
                 CType(Bounds.Width / 2, Integer), _
-                CType(Bounds.Height, Integer) _
+                Bounds.Height _
                 ), _
             0, 0, _
             oLogo.Width, _
