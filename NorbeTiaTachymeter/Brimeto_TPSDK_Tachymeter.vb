@@ -432,7 +432,7 @@ Public MustInherit Class Brimeto_TPSDK_Tachymeter
 
                         Dim PrismTarget = CType(BrasatecTargets.CreateTarget(TargetType.Prism3DTarget), Targets.IPrismAdvancedTarget)
                         PrismTarget.WorkingMode = Targets.WorkingMode.NoCompensation
-                        BrasatecTargets.SetTarget(CType(PrismTarget, Targets.ITarget))
+                        BrasatecTargets.SetTarget(PrismTarget)
                     End If
                 End If
             End If
@@ -1249,23 +1249,23 @@ Public MustInherit Class Brimeto_TPSDK_Tachymeter
                         ' The target is sent even when only the laser mode changes, because
                         ' the mode takes effect through SetTarget.
                         LaserTarget.OperationMode = If(Einschalten, Targets.LaserPointerOperationMode.On, Targets.LaserPointerOperationMode.Off)
-                        BrasatecTargets.SetTarget(CType(LaserTarget, Targets.ITarget))
+                        BrasatecTargets.SetTarget(LaserTarget)
                     Else
                         ' This changes the cached target object in place before sending it.
                         ' The cache holds the new mode even if SetTarget throws.
                         With CType(myTarget, Targets.ILaserPointerAdvancedTarget)
                             .OperationMode = If(Einschalten, Targets.LaserPointerOperationMode.On, Targets.LaserPointerOperationMode.Off)
-                            BrasatecTargets.SetTarget(CType(myTarget, Targets.ITarget))
+                            BrasatecTargets.SetTarget(myTarget)
                         End With
                     End If
                 Else
                     If myTarget Is Nothing OrElse Not myTarget.TargetType = TargetType.DirectReflexTarget Then
                         Dim ReflexTarget = CType(BrasatecTargets.CreateTarget(TargetType.DirectReflexTarget), Targets.IDirectReflexTarget)
                         ReflexTarget.UseLaserPointer = Einschalten
-                        BrasatecTargets.SetTarget(CType(ReflexTarget, Targets.ITarget))
+                        BrasatecTargets.SetTarget(ReflexTarget)
                     Else
                         CType(myTarget, Targets.IDirectReflexTarget).UseLaserPointer = Einschalten
-                        BrasatecTargets.SetTarget(CType(myTarget, Targets.ITarget))
+                        BrasatecTargets.SetTarget(myTarget)
                     End If
                 End If
             End If

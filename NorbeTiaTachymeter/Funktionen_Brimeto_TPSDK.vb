@@ -157,7 +157,7 @@ Public Class Funktionen_Brimeto_TPSDK
                         ' batteries are averaged instead. For example, 80 and 60 give 140 / 2 /
                         ' 100 = 0.7.
                         For Each bat As IInternalBattery In DirectCast(Sensor, IBrasatecInterfaceProvider).GetInterface(Of IBrasatecPower).GetPowerSources(Of IInternalBattery)()
-                            summ += CType(bat, IBattery).Level
+                            summ += bat.Level
                             count += 1
                         Next
                     End If
@@ -188,7 +188,7 @@ Public Class Funktionen_Brimeto_TPSDK
                     Dim param As IConnectionParameterRadioCommonSettings = CType(Sensor.CreateConnectionParameter(ConnectionParameterType.RadioCommon), IConnectionParameterRadioCommonSettings)
                     param.Channel = CInt(Parameter.Verbindung.Funk_Kanal)
                     param.NetworkId = CInt(Parameter.Verbindung.Funk_NetzwerkID)
-                    LocalRadioParameters.Add(CType(param, IConnectionParameter))
+                    LocalRadioParameters.Add(param)
                     Dim serParam As IConnectionParameterSerialSettings = CType(Sensor.CreateConnectionParameter(ConnectionParameterType.SerialSettings), IConnectionParameterSerialSettings)
                     serParam.Port = CInt(Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.BRIMETO_Funk_COM_Port))
                     LocalRadioParameters.Add(serParam)
@@ -200,7 +200,7 @@ Public Class Funktionen_Brimeto_TPSDK
                     Dim param As IConnectionParameterRadioCommonSettings = CType(Sensor.CreateConnectionParameter(ConnectionParameterType.RadioCommon), IConnectionParameterRadioCommonSettings)
                     param.Channel = CInt(Parameter.Verbindung.Funk_Kanal)
                     param.NetworkId = CInt(Parameter.Verbindung.Funk_NetzwerkID)
-                    LocalRadioParameters.Add(CType(param, IConnectionParameter))
+                    LocalRadioParameters.Add(param)
                     Dim bluetoothsocketParam As IConnectionParameterBluetoothSocketSettings = CType(Sensor.CreateConnectionParameter(ConnectionParameterType.BluetoothSocketSettings), IConnectionParameterBluetoothSocketSettings)
                     ' Verbindungsparameter1 must be the Bluetooth address as a decimal number. A
                     ' non-numeric string makes CULng throw.
