@@ -141,11 +141,11 @@ Partial Public Class frmMain
 
             ' Colours are stored as decimal "R,G,B" without alpha. The default Color.Green gives
             ' "0,128,0".
-            Speichere_INI_Wert(Config, "GST_Farbe1", CStr(cmdGST_Farbe_1.BackColor.R & "," & cmdGST_Farbe_1.BackColor.G & "," & cmdGST_Farbe_1.BackColor.B), CStr(Color.Green.R & "," & Color.Green.G & "," & Color.Green.B))
-            Speichere_INI_Wert(Config, "GST_Farbe2", CStr(cmdGST_Farbe_2.BackColor.R & "," & cmdGST_Farbe_2.BackColor.G & "," & cmdGST_Farbe_2.BackColor.B), CStr(Color.Orange.R & "," & Color.Orange.G & "," & Color.Orange.B))
-            Speichere_INI_Wert(Config, "GST_Farbe3", CStr(cmdGST_Farbe_3.BackColor.R & "," & cmdGST_Farbe_3.BackColor.G & "," & cmdGST_Farbe_3.BackColor.B), CStr(Color.Red.R & "," & Color.Red.G & "," & Color.Red.B))
-            Speichere_INI_Wert(Config, "GST_Farbe4", CStr(cmdGST_Farbe_4.BackColor.R & "," & cmdGST_Farbe_4.BackColor.G & "," & cmdGST_Farbe_4.BackColor.B), CStr(Color.White.R & "," & Color.White.G & "," & Color.White.B))
-            Speichere_INI_Wert(Config, "GST_Farbe5", CStr(cmdGST_Farbe_5.BackColor.R & "," & cmdGST_Farbe_5.BackColor.G & "," & cmdGST_Farbe_5.BackColor.B), CStr(Color.White.R & "," & Color.White.G & "," & Color.White.B))
+            Speichere_INI_Wert(Config, "GST_Farbe1", cmdGST_Farbe_1.BackColor.R & "," & cmdGST_Farbe_1.BackColor.G & "," & cmdGST_Farbe_1.BackColor.B, Color.Green.R & "," & Color.Green.G & "," & Color.Green.B)
+            Speichere_INI_Wert(Config, "GST_Farbe2", cmdGST_Farbe_2.BackColor.R & "," & cmdGST_Farbe_2.BackColor.G & "," & cmdGST_Farbe_2.BackColor.B, Color.Orange.R & "," & Color.Orange.G & "," & Color.Orange.B)
+            Speichere_INI_Wert(Config, "GST_Farbe3", cmdGST_Farbe_3.BackColor.R & "," & cmdGST_Farbe_3.BackColor.G & "," & cmdGST_Farbe_3.BackColor.B, Color.Red.R & "," & Color.Red.G & "," & Color.Red.B)
+            Speichere_INI_Wert(Config, "GST_Farbe4", cmdGST_Farbe_4.BackColor.R & "," & cmdGST_Farbe_4.BackColor.G & "," & cmdGST_Farbe_4.BackColor.B, Color.White.R & "," & Color.White.G & "," & Color.White.B)
+            Speichere_INI_Wert(Config, "GST_Farbe5", cmdGST_Farbe_5.BackColor.R & "," & cmdGST_Farbe_5.BackColor.G & "," & cmdGST_Farbe_5.BackColor.B, Color.White.R & "," & Color.White.G & "," & Color.White.B)
 
             Speichere_INI_Wert(Config, "DES_Farbe1_Werte", txtDES_Farbe_1.Text, String.Empty)
             Speichere_INI_Wert(Config, "DES_Farbe2_Werte", txtDES_Farbe_2.Text, String.Empty)
@@ -153,11 +153,11 @@ Partial Public Class frmMain
             Speichere_INI_Wert(Config, "DES_Farbe4_Werte", txtDES_Farbe_4.Text, String.Empty)
             Speichere_INI_Wert(Config, "DES_Farbe5_Werte", txtDES_Farbe_5.Text, String.Empty)
 
-            Speichere_INI_Wert(Config, "DES_Farbe1", CStr(cmdDES_Farbe_1.BackColor.R & "," & cmdDES_Farbe_1.BackColor.G & "," & cmdDES_Farbe_1.BackColor.B), CStr(Color.Green.R & "," & Color.Green.G & "," & Color.Green.B))
-            Speichere_INI_Wert(Config, "DES_Farbe2", CStr(cmdDES_Farbe_2.BackColor.R & "," & cmdDES_Farbe_2.BackColor.G & "," & cmdDES_Farbe_2.BackColor.B), CStr(Color.Orange.R & "," & Color.Orange.G & "," & Color.Orange.B))
-            Speichere_INI_Wert(Config, "DES_Farbe3", CStr(cmdDES_Farbe_3.BackColor.R & "," & cmdDES_Farbe_3.BackColor.G & "," & cmdDES_Farbe_3.BackColor.B), CStr(Color.Red.R & "," & Color.Red.G & "," & Color.Red.B))
-            Speichere_INI_Wert(Config, "DES_Farbe4", CStr(cmdDES_Farbe_4.BackColor.R & "," & cmdDES_Farbe_4.BackColor.G & "," & cmdDES_Farbe_4.BackColor.B), CStr(Color.White.R & "," & Color.White.G & "," & Color.White.B))
-            Speichere_INI_Wert(Config, "DES_Farbe5", CStr(cmdDES_Farbe_5.BackColor.R & "," & cmdDES_Farbe_5.BackColor.G & "," & cmdDES_Farbe_5.BackColor.B), CStr(Color.White.R & "," & Color.White.G & "," & Color.White.B))
+            Speichere_INI_Wert(Config, "DES_Farbe1", cmdDES_Farbe_1.BackColor.R & "," & cmdDES_Farbe_1.BackColor.G & "," & cmdDES_Farbe_1.BackColor.B, Color.Green.R & "," & Color.Green.G & "," & Color.Green.B)
+            Speichere_INI_Wert(Config, "DES_Farbe2", cmdDES_Farbe_2.BackColor.R & "," & cmdDES_Farbe_2.BackColor.G & "," & cmdDES_Farbe_2.BackColor.B, Color.Orange.R & "," & Color.Orange.G & "," & Color.Orange.B)
+            Speichere_INI_Wert(Config, "DES_Farbe3", cmdDES_Farbe_3.BackColor.R & "," & cmdDES_Farbe_3.BackColor.G & "," & cmdDES_Farbe_3.BackColor.B, Color.Red.R & "," & Color.Red.G & "," & Color.Red.B)
+            Speichere_INI_Wert(Config, "DES_Farbe4", cmdDES_Farbe_4.BackColor.R & "," & cmdDES_Farbe_4.BackColor.G & "," & cmdDES_Farbe_4.BackColor.B, Color.White.R & "," & Color.White.G & "," & Color.White.B)
+            Speichere_INI_Wert(Config, "DES_Farbe5", cmdDES_Farbe_5.BackColor.R & "," & cmdDES_Farbe_5.BackColor.G & "," & cmdDES_Farbe_5.BackColor.B, Color.White.R & "," & Color.White.G & "," & Color.White.B)
 
             Speichere_INI_Wert(Config, "AUTOGRAF_SY_31", txtSY31.Text, "31")
             Speichere_INI_Wert(Config, "AUTOGRAF_SY_32", txtSY32.Text, "32")
