@@ -72,7 +72,7 @@ Partial Public Class frmMain
         Me.OfficeFormAdorner1.OfficeColorScheme = Farbe
         Me.UiPanelManager1.OfficeColorScheme = Farbe
 
-        initialisiere_JanusFarbe(CType(Me, System.Windows.Forms.Control), Farbe)
+        initialisiere_JanusFarbe(Me, Farbe)
     End Sub
 
     ''' <summary>
