@@ -901,37 +901,37 @@ Public MustInherit Class GNSS_Antenne_Basis
     ''' </summary>
     Public Shared Function Schrägmesswerte_in_GGA_eintragen(GGA As String, Optional Latitude As Double = Double.NaN, Optional Longitude As Double = Double.NaN, Optional ellipsoidische_Höhe As Double = Double.NaN) As String
 
-        Dim szenen() As String = GGA.Split(New Char() {","c})
+        Dim Felder() As String = GGA.Split(New Char() {","c})
 
-        If szenen.Length > 9 Then
+        If Felder.Length > 9 Then
             If Not Double.IsNaN(Latitude) Then
                 ' Format and the conversion follow the current culture, so a decimal comma is
                 ' turned into the point NMEA expects. Fields 3 and 5, the hemisphere letters, are
                 ' left as they are.
-                szenen(2) = ConvertDecimalToDegreeMinutesString(Latitude).Replace(",", ".")
+                Felder(2) = ConvertDecimalToDegreeMinutesString(Latitude).Replace(",", ".")
             End If
 
             If Not Double.IsNaN(Longitude) Then
-                szenen(4) = ConvertDecimalToDegreeMinutesString(Longitude).Replace(",", ".")
+                Felder(4) = ConvertDecimalToDegreeMinutesString(Longitude).Replace(",", ".")
             End If
 
             If Not Double.IsNaN(ellipsoidische_Höhe) Then
                 ' Field 9 of GGA holds height above the geoid, so the geoid separation in field 11
                 ' is subtracted. For example, 352.1234 m ellipsoidal minus 47.5 m separation gives
                 ' "304.6234". This step needs at least 12 fields.
-                szenen(9) = Format(ellipsoidische_Höhe - StringToDouble(szenen(11)), "0.0000").Replace(",", ".")
+                Felder(9) = Format(ellipsoidische_Höhe - StringToDouble(Felder(11)), "0.0000").Replace(",", ".")
             End If
 
             GGA = String.Empty
 
-            For i As Integer = 0 To szenen.Length - 1
-                If i = szenen.Length - 1 Then
+            For i As Integer = 0 To Felder.Length - 1
+                If i = Felder.Length - 1 Then
                     ' The last field must contain "*", otherwise Substring throws. Everything
                     ' after "*", including the old checksum and any line ending, is dropped, and
                     ' the checksum is recomputed below.
-                    GGA &= szenen(i).Substring(0, szenen(i).IndexOf("*"))
+                    GGA &= Felder(i).Substring(0, Felder(i).IndexOf("*"))
                 Else
-                    GGA &= szenen(i) & ","
+                    GGA &= Felder(i) & ","
                 End If
             Next
 
