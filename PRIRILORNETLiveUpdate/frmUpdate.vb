@@ -1351,16 +1351,16 @@ Public Class frmUpdate
         End Try
 
         Try
-            Dim svont As Boolean = False
+            Dim Verfügbar As Boolean = False
             If Software = Ixritra_Produkt.GEO Then
-                svont = True
+                Verfügbar = True
             Else
                 'Prüfen, ob die Version vorhanden ist und nicht gerade Neu aufgespielt wird.
                 If Not File.Exists(IO.Path.Combine("Programm", VersionOnline)) Then
-                    svont = True
+                    Verfügbar = True
                 End If
             End If
-            Return svont
+            Return Verfügbar
         Catch ex As Exception
             MessageBox.Show(ex.Message, "IXRITRA Live Update Start", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log(ex.Message)
