@@ -82,7 +82,7 @@ Public NotInheritable Class Geradenschnitt
         Dim r As Polar  'Winkel- und Streckenart
         Dim Ungenauigkeit As Double     'Gon je Radiant
         ' 200/π, so gon divided by this gives radians; 20 gon becomes 0.314 rad.
-        Ungenauigkeit = 63.66197723675813
+        Ungenauigkeit = Helfer.cRohGon
         Lot = False
         'Sicherstellen dass Geraden tatsächlich schneiden
         ' m = 0 gibt Math Error!!

@@ -54,7 +54,7 @@ Public NotInheritable Class KreisBogenschnitt
         ' Any runtime error is passed on to the caller.
         On Error GoTo 0
         Status = InitCodes.OK
-        Ungenauigkeit = 63.66197723675813
+        Ungenauigkeit = Helfer.cRohGon
         'Winkeloptionen definieren
         If WO <> WinkelOptionen.Links Then
             WO = WinkelOptionen.Rechts
