@@ -80,9 +80,9 @@ Public NotInheritable Class Geradenschnitt
 
     Public Sub Init()
         Dim r As Polar  'Winkel- und Streckenart
-        Dim Ungenauigkeit As Double     'Gon je Radiant
+        Dim GonJeRadiant As Double     'Gon je Radiant
         ' 200/π, so gon divided by this gives radians; 20 gon becomes 0.314 rad.
-        Ungenauigkeit = Helfer.cRohGon
+        GonJeRadiant = Helfer.cRohGon
         Lot = False
         'Sicherstellen dass Geraden tatsächlich schneiden
         ' m = 0 gibt Math Error!!
@@ -137,12 +137,12 @@ Public NotInheritable Class Geradenschnitt
         SchnittGüte = Math.Sin(WinkelZwischenGeraden)
 
         '20 gon
-        If SchnittGüte < Math.Sin(20 / Ungenauigkeit) Then
+        If SchnittGüte < Math.Sin(20 / GonJeRadiant) Then
             InitStatus = InitCodes.SchleifenderSchnitt
-            If SchnittGüte < Math.Sin(5 / Ungenauigkeit) Then
+            If SchnittGüte < Math.Sin(5 / GonJeRadiant) Then
                 InitStatus = InitCodes.BerechnungTrotzFehler  'Warnung es sind Messfehler oder Listenfehler vorhanden
             End If
-            If SchnittGüte < Math.Sin(0.1 / Ungenauigkeit) Then InitStatus = InitCodes.KeinSchnittmöglich
+            If SchnittGüte < Math.Sin(0.1 / GonJeRadiant) Then InitStatus = InitCodes.KeinSchnittmöglich
         End If
         ' Abs comes after the threshold checks, so they see the signed sine; the published
         ' SchnittGüte is never negative.

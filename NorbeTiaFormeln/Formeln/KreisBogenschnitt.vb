@@ -49,12 +49,12 @@ Public NotInheritable Class KreisBogenschnitt
     Public Sub Rechnen()
         Dim a, b As Double, tmp As Polar
         Dim StrA, StRequad, StZquad As Double
-        Dim Ungenauigkeit As Double        'Gon je Radiant
+        Dim GonJeRadiant As Double        'Gon je Radiant
         tmp = New Polar
         ' Any runtime error is passed on to the caller.
         On Error GoTo 0
         Status = InitCodes.OK
-        Ungenauigkeit = Helfer.cRohGon
+        GonJeRadiant = Helfer.cRohGon
         'Winkeloptionen definieren
         If WO <> WinkelOptionen.Links Then
             WO = WinkelOptionen.Rechts
@@ -90,9 +90,9 @@ Public NotInheritable Class KreisBogenschnitt
                 SchnittGüte = Math.Sin(SchnittWinkel)
 
                 '20 gon
-                If SchnittGüte < Math.Sin(20 / Ungenauigkeit) Then
+                If SchnittGüte < Math.Sin(20 / GonJeRadiant) Then
                     Status = InitCodes.SchleifenderSchnitt
-                    If SchnittGüte < Math.Sin(5 / Ungenauigkeit) Then
+                    If SchnittGüte < Math.Sin(5 / GonJeRadiant) Then
                         Status = InitCodes.BerechnungTrotzFehler
                     End If
                 End If
