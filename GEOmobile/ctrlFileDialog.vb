@@ -187,21 +187,21 @@ Public Class ctrlFileDialog
 
                 For I As Integer = 0 To Tree_Verzeichnisse.Nodes(0).Nodes.Count - 1
                     If Tree_Verzeichnisse.Nodes(0).Nodes(I).Text.ToLower = LW_Pfad_Abschnitte(0).ToLower Then
-                        Dim treeClyde As TreeNode = Tree_Verzeichnisse.Nodes(0).Nodes(I)
+                        Dim treeChild As TreeNode = Tree_Verzeichnisse.Nodes(0).Nodes(I)
 
                         ' J runs up to Length so the last matched node is also expanded and
                         ' selected. Expanding fills children through BeforeExpand before the next
                         ' level is searched. If a segment is missing, the deepest match stays
                         ' selected.
                         For J As Integer = 1 To LW_Pfad_Abschnitte.Length
-                            treeClyde.Expand()
-                            Tree_Verzeichnisse.SelectedNode = treeClyde
+                            treeChild.Expand()
+                            Tree_Verzeichnisse.SelectedNode = treeChild
                             If J = LW_Pfad_Abschnitte.Length Then Exit For
 
                             Dim TextGefunden As Boolean = False
-                            For K As Integer = 0 To treeClyde.Nodes.Count - 1
-                                If treeClyde.Nodes(K).Text.ToLower = LW_Pfad_Abschnitte(J).ToLower Then
-                                    treeClyde = treeClyde.Nodes(K)
+                            For K As Integer = 0 To treeChild.Nodes.Count - 1
+                                If treeChild.Nodes(K).Text.ToLower = LW_Pfad_Abschnitte(J).ToLower Then
+                                    treeChild = treeChild.Nodes(K)
                                     TextGefunden = True
                                     Exit For
                                 End If
