@@ -249,7 +249,7 @@ Partial Public NotInheritable Class Funktionen
     ''' <param name="Altpunkt_ausgewählt">Wird hier eine Variable übergeben, ist das Ergebnis in dieser Variable markiert, ob ein Altpunkt bei der Auswahl ausgewählt wurde oder ein Neupunkt.</param>
     ''' <returns>Die gewählte Punktnummer. Bei Abbruch und Null_bei_Abbruch "0", ohne Treffer der Suchwert selbst.</returns>
     Public Shared Function Ermittle_Ähnliche_PNR(ByVal Suchwert As String, Optional ByVal Punktliste As List(Of Punkt) = Nothing, Optional ByVal auf_aktuelle_Projekt_LSTs_prüfen As Boolean = True, Optional ByVal Liste_erzwingen As Boolean = False, Optional ByVal Null_bei_Abbruch As Boolean = True, Optional ByVal prüfe_auf_bestimmten_LST As String = "", Optional ByVal übereinstimmende_PNR_auch_ohne_passenden_LST_listen As Boolean = False, Optional ByRef Altpunkt_ausgewählt As Boolean = False) As String
-        ' These seven lists stay parallel with passenderPunktGefunden_inky. Every listed point
+        ' These seven lists stay parallel with passenderPunktGefunden_Liste. Every listed point
         ' adds one row per found Lage to each of them, or one placeholder row when no Lage was
         ' found, so one index addresses the same row everywhere. Adding to one list without the
         ' others shifts every later row. The unverändert_komplett list only collects shortened
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class Funktionen
 
         Altpunkt_ausgewählt = False
 
-        Dim passenderPunktGefunden_inky As New List(Of Boolean)
+        Dim passenderPunktGefunden_Liste As New List(Of Boolean)
 
         If Punktliste.Count > 0 Then
             ' Above 2000 points the wait cursor is set. DoEvents lets it show before the loop
@@ -383,7 +383,7 @@ Partial Public NotInheritable Class Funktionen
                             For l = 0 To gefilterteLagenstatus.Count - 1
                                 Punkt_Listeneinträge_mit_A_oder_N_Prefix.Add(gefilterteLagenstatus.Item(l) & Punktliste(i).Punktnummer)
                                 Punktdaten_Listeneinträge_parallel.Add(Punktliste(i))
-                                passenderPunktGefunden_inky.Add(passenderPunktGefunden)
+                                passenderPunktGefunden_Liste.Add(passenderPunktGefunden)
                             Next
                         End If
 
@@ -449,7 +449,7 @@ Partial Public NotInheritable Class Funktionen
 
                             Punkt_Listeneinträge_mit_A_oder_N_Prefix.Add(gefilterteLagenstatus.Item(l) & Punktliste(i).Punktnummer)
                             Punktdaten_Listeneinträge_parallel.Add(Punktliste(i))
-                            passenderPunktGefunden_inky.Add(passenderPunktGefunden)
+                            passenderPunktGefunden_Liste.Add(passenderPunktGefunden)
 
                         Next
 
@@ -461,8 +461,8 @@ Partial Public NotInheritable Class Funktionen
 
         ' Only flagged rows count. With no hit, the search value is returned unchanged.
         Dim anzahl_gefundene_ähnliche As Integer = 0
-        For i = 0 To passenderPunktGefunden_inky.Count - 1
-            If passenderPunktGefunden_inky.Item(i) Then anzahl_gefundene_ähnliche += 1
+        For i = 0 To passenderPunktGefunden_Liste.Count - 1
+            If passenderPunktGefunden_Liste.Item(i) Then anzahl_gefundene_ähnliche += 1
         Next
 
         'Ermittle Standardanzahl für Einzeilige Liste oder Theoretische Breite für Mehrzeilige Liste
@@ -499,7 +499,7 @@ Partial Public NotInheritable Class Funktionen
                 End If
 
                 Spaltenüberschrift_PNR = "PNR"
-                myfrmAuswahlhilfe.init_eigene_Werteliste(Punkt_Listeneinträge_mit_A_oder_N_Prefix, "", "Punkt wählen", Y_Datensätze_ABSTAPELN, X_Datensätze_ABSTAPELN, LST_Datensätze_ABSTAPELN, Spaltenüberschrift_PNR, "Y", "X", "LST", Punktdaten_Listeneinträge_parallel, GefundeneLagestatus, GefundeneHöhenstatus, passenderPunktGefunden_inky, True, "alle Punkte", "gefilterte Punkte")
+                myfrmAuswahlhilfe.init_eigene_Werteliste(Punkt_Listeneinträge_mit_A_oder_N_Prefix, "", "Punkt wählen", Y_Datensätze_ABSTAPELN, X_Datensätze_ABSTAPELN, LST_Datensätze_ABSTAPELN, Spaltenüberschrift_PNR, "Y", "X", "LST", Punktdaten_Listeneinträge_parallel, GefundeneLagestatus, GefundeneHöhenstatus, passenderPunktGefunden_Liste, True, "alle Punkte", "gefilterte Punkte")
                 myfrmAuswahlhilfe.TopMost = True
                 If myfrmAuswahlhilfe.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Angezeigte_Bezeichnung = myfrmAuswahlhilfe.Gewählte_Bezeichnung()
@@ -511,7 +511,7 @@ Partial Public NotInheritable Class Funktionen
                         ' F, T and index 1 give row 3.
                         Dim counter_gefilterte_indexing As Integer = 0
                         For i = 0 To Punkt_Listeneinträge_mit_A_oder_N_Prefix.Count - 1
-                            If passenderPunktGefunden_inky.Item(i) Then
+                            If passenderPunktGefunden_Liste.Item(i) Then
                                 If counter_gefilterte_indexing = myfrmAuswahlhilfe.Gewählter_Index() Then
                                     If GefundeneLagestatus(i) Is Nothing Then Altpunkt_ausgewählt = False Else Altpunkt_ausgewählt = GefundeneLagestatus(i).ist_Alt_Lage
                                     Exit For
@@ -529,8 +529,8 @@ Partial Public NotInheritable Class Funktionen
             Else 'Quasi kein Auswahlfenster
                 ' Exactly one hit is taken without a dialog. A placeholder row leaves
                 ' Altpunkt_ausgewählt False.
-                For i = 0 To passenderPunktGefunden_inky.Count - 1
-                    If passenderPunktGefunden_inky.Item(i) Then
+                For i = 0 To passenderPunktGefunden_Liste.Count - 1
+                    If passenderPunktGefunden_Liste.Item(i) Then
                         Angezeigte_Bezeichnung = Punkt_Listeneinträge_mit_A_oder_N_Prefix.Item(i) : If GefundeneLagestatus(i) Is Nothing Then Exit For
                         Altpunkt_ausgewählt = GefundeneLagestatus(i).ist_Alt_Lage
                         Exit For
@@ -555,7 +555,7 @@ Partial Public NotInheritable Class Funktionen
                 Else
                     Dim counter_gefilterte_Bezeichnung As Integer = 0
                     For i = 0 To Punkt_Listeneinträge_mit_A_oder_N_Prefix.Count - 1
-                        If passenderPunktGefunden_inky.Item(i) Then
+                        If passenderPunktGefunden_Liste.Item(i) Then
                             If counter_gefilterte_Bezeichnung = myfrmAuswahlhilfe.Gewählter_Index() Then
                                 If Punktdaten_Listeneinträge_parallel.Item(i) Is Nothing Then Exit For
                                 Angezeigte_Bezeichnung = Punktdaten_Listeneinträge_parallel.Item(i).Punktnummer : gefunden = True
