@@ -683,12 +683,12 @@ Partial Public Class frmStreckenberechnung
 
         Dim txtPNR_1_lokal As String = txtPNR_1.Value
         Dim txtPNR_2_lokal As String = txtPNR_2.Value
-        Dim txtPNR_1_IstZulässigeEntated As Boolean = Not txtPNR_1_lokal Is Nothing AndAlso txtPNR_1_lokal <> "0" AndAlso txtPNR_1_lokal <> String.Empty
+        Dim txtPNR_1_IstZulässigeEingabe As Boolean = Not txtPNR_1_lokal Is Nothing AndAlso txtPNR_1_lokal <> "0" AndAlso txtPNR_1_lokal <> String.Empty
         ' If a start point is already set, the matrix opens with it preselected so the user picks
         ' the end point. The returned list then holds both points, which is why index 0 still goes
         ' to txtPNR_1.
-        myfrmPunktmatrix.ReInit(Punkte, 2, True, True, True, New String() {"A", "E"}, If(txtPNR_1_IstZulässigeEntated, 1, 0), Berechnung.Typdefinitionen.Dateibeginn)
-        If txtPNR_1_IstZulässigeEntated Then
+        myfrmPunktmatrix.ReInit(Punkte, 2, True, True, True, New String() {"A", "E"}, If(txtPNR_1_IstZulässigeEingabe, 1, 0), Berechnung.Typdefinitionen.Dateibeginn)
+        If txtPNR_1_IstZulässigeEingabe Then
             myfrmPunktmatrix.Punktwahl_Gewählten_Punkt_hinzufügen(txtPNR_1_lokal)
             If Not txtPNR_2_lokal Is Nothing AndAlso txtPNR_2_lokal <> "0" AndAlso txtPNR_2_lokal <> String.Empty Then myfrmPunktmatrix.Punktwahl_Gewählten_Punkt_hinzufügen(txtPNR_2_lokal)
             myfrmPunktmatrix.picGrafik.CtrlPunktmatrix1.Punktwahl_neu_zeichnen(1)
