@@ -310,12 +310,12 @@ Public Class frmGPS_Messung_Punktverschub
 
     Private Sub Berechnen()
         Dim dY, dX, Richtung, StandardAbweichung As Double
-        Dim Punktverschub_Punktorkunde As List(Of Funktionen.GPS.Punktverschub_Einzelergebnis) = Nothing
-        Funktionen.GPS.Punktverschub(PNR_Auswahl(), dX, dY, StandardAbweichung, Richtung, Punktverschub_Punktorkunde)
+        Dim Punktverschub_Einzelergebnisse As List(Of Funktionen.GPS.Punktverschub_Einzelergebnis) = Nothing
+        Funktionen.GPS.Punktverschub(PNR_Auswahl(), dX, dY, StandardAbweichung, Richtung, Punktverschub_Einzelergebnisse)
 
         ' An empty selection gives an empty per-point list. The headers then show "-" instead of a
         ' zero shift.
-        If Punktverschub_Punktorkunde.Count > 0 Then
+        If Punktverschub_Einzelergebnisse.Count > 0 Then
             HeaderdY.Text = dY.ToString("0.000")
             HeaderdX.Text = dX.ToString("0.000")
             HeaderRichtung.Text = String.Empty
