@@ -172,7 +172,7 @@ End Sub
 
         Dim DatumTest As Date
 
-        Dim Dateien_Filtri As List(Of String)
+        Dim Dateien_gefiltert As List(Of String)
 
         Dim BerechnungsdateiName As String
         Dim BerechnungsdateiÜbertragungsdatum As DateTime
@@ -299,7 +299,7 @@ End Sub
         If DateiListe_Projekt.Count > 0 Then
             For p = 0 To DateiListe_Projekt.Count - 1
 
-                Dateien_Filtri = New List(Of String)
+                Dateien_gefiltert = New List(Of String)
                 Dim Bearbeitungsdaten As New List(Of DateTime)
                 Dim hProjektnamen As New List(Of String)
                 Dim hÜbertragungsdaten As New List(Of DateTime)
@@ -382,7 +382,7 @@ End Sub
 
                                             If mAnzahl_gülltige_Datensätze > 0 Then
                                                 'nur die gültigen Datensätze hinzufügen
-                                                Dateien_Filtri.Add(reader.GetString(0))
+                                                Dateien_gefiltert.Add(reader.GetString(0))
 
 
                                                 Dim datum_sql As New SQLiteCommand("SELECT MAX(DATUM) FROM BERECHNUNGEN WHERE LOWER(DATEI) = @DATEI", DB_connection)
@@ -398,9 +398,9 @@ End Sub
                                                     Catch ex3 As Exception
                                                         Fehler_Log_Datei_schreiben(ex3, "", False)
                                                         ' When the date cannot be read, the batch just added
-                                                        ' to Dateien_Filtri is taken out again, so it gets
+                                                        ' to Dateien_gefiltert is taken out again, so it gets
                                                         ' no date entry.
-                                                        Dateien_Filtri.RemoveAt(Dateien_Filtri.Count - 1)
+                                                        Dateien_gefiltert.RemoveAt(Dateien_gefiltert.Count - 1)
                                                         Continue While
                                                     End Try
                                                 End Using
@@ -488,7 +488,7 @@ End Sub
                 '**************************************************************************
                 'gültige Meßstapel in der Oberfläche eintragen
                 '**************************************************************************
-                If Dateien_Filtri.Count > 0 Then
+                If Dateien_gefiltert.Count > 0 Then
 
                     'Projektzeile eintragen
                     _Geo8_Export_TreeDataset.Tables("PROJEKTE").Rows.Add(New Object() {True,
@@ -499,10 +499,10 @@ End Sub
                     'zusätzlich als Bemerkung mitliefern
 
 
-                    For j = 0 To Dateien_Filtri.Count - 1
+                    For j = 0 To Dateien_gefiltert.Count - 1
                         ' Bearbeitungsdaten, hProjektnamen and hÜbertragungsdaten are read with
-                        ' the same index j as Dateien_Filtri, so each list has to hold exactly one
-                        ' entry per batch in Dateien_Filtri and in the same order.
+                        ' the same index j as Dateien_gefiltert, so each list has to hold exactly one
+                        ' entry per batch in Dateien_gefiltert and in the same order.
                         _Geo8_Export_TreeDataset.Tables("MESSSTAPEL").Rows.Add(New Object() {
                                                                                             (DateDiff(DateInterval.Day, Endedatum.AddDays(-seit_n_Tagen), Bearbeitungsdaten(j).Date) >= 0),
                                                                                             j + 1,
