@@ -353,7 +353,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
             Dim PNR As String = Neupunkt.PNR
             Dim BerechnungsschrittID As Integer = Neupunkt.Berechnungsschritt_ID
             Dim Mittelung_Prüfen_Fehler_vorhanden As Boolean = False
-            Dim OrdHinweisgebungAusSein As Boolean = False
+            Dim Antwort_Mittelung_Differenzen_Speichern As Boolean = False
             If Not Funktionen.Mittelung_prüfen(PNR,
                                           BerechnungsschrittID,
                                           Neupunkt.Y,
@@ -361,7 +361,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
                                           Neupunkt.Z,
                                           If(_Bearbeiten_Modus, False, Neupunkt_geändert),
                                           Mittelung_Prüfen_Fehler_vorhanden,
-                                          OrdHinweisgebungAusSein) Then
+                                          Antwort_Mittelung_Differenzen_Speichern) Then
                 If Neupunkt_geändert OrElse Not alle_Punkte_Prüfen Then
                     If Neupunkt.PNR <> "" AndAlso Neupunkt.PNR <> "0" AndAlso
                    Neupunkt.Punktcode = 0 AndAlso _Bearbeiten_Modus = False Then
@@ -405,8 +405,8 @@ Partial Public Class frmKreis_Geraden_Schnitt
         ' flag reports a change.
         If Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Kontrollpunkt AndAlso _Bearbeiten_Modus = False AndAlso
                wurde_aktueller_Punkt_geändert(Neupunkt_zuvor, Neupunkt, True) Then
-            Dim OrdHinweisgebungAusSein As Boolean = False
-            Funktionen.Kontrollpunkt_Differenzen_prüfen(Neupunkt.PNR, Parameter.LST, Parameter.HST, Neupunkt.Y, Neupunkt.X, Neupunkt.Z, OrdHinweisgebungAusSein)
+            Dim Antwort_Mittelung_Differenzen_Speichern As Boolean = False
+            Funktionen.Kontrollpunkt_Differenzen_prüfen(Neupunkt.PNR, Parameter.LST, Parameter.HST, Neupunkt.Y, Neupunkt.X, Neupunkt.Z, Antwort_Mittelung_Differenzen_Speichern)
         End If
 
         ' A point is saved only if it changed or not all points are being checked, and only if it
