@@ -312,50 +312,50 @@ Partial Public NotInheritable Class Datenaustausch
                                         Next
 
                                         ' Aufbau einer Beschriftungszeile : T|:|ABM1|:|7401400.55|:|21410890.95|:|151.0000|:|ABM|:|0.0000|:|0.0000
-                                        Dim taxt As New Import_Daten
-                                        taxt.Beschriftung = New Beschriftung_aus_Datenbank
+                                        Dim beschriftungsobjekt As New Import_Daten
+                                        beschriftungsobjekt.Beschriftung = New Beschriftung_aus_Datenbank
 
-                                        taxt.Beschriftung.Text = werte(1)
+                                        beschriftungsobjekt.Beschriftung.Text = werte(1)
 
                                         Try
 
-                                            taxt.Beschriftung.Y = CDbl(werte(2).Replace(".", ","))
-                                            taxt.Beschriftung.X = CDbl(werte(3).Replace(".", ","))
+                                            beschriftungsobjekt.Beschriftung.Y = CDbl(werte(2).Replace(".", ","))
+                                            beschriftungsobjekt.Beschriftung.X = CDbl(werte(3).Replace(".", ","))
 
                                         Catch ex As Exception
 
                                             ' An unreadable position becomes 0, which makes the
                                             ' check below drop the label. An unreadable angle is
                                             ' not caught here and ends the import.
-                                            taxt.Beschriftung.Y = 0
-                                            taxt.Beschriftung.X = 0
+                                            beschriftungsobjekt.Beschriftung.Y = 0
+                                            beschriftungsobjekt.Beschriftung.X = 0
 
                                         End Try
 
-                                        taxt.Beschriftung.Winkel = CDbl(werte(4).Replace(".", ","))
+                                        beschriftungsobjekt.Beschriftung.Winkel = CDbl(werte(4).Replace(".", ","))
 
-                                        taxt.Beschriftung.Art = werte(5)
+                                        beschriftungsobjekt.Beschriftung.Art = werte(5)
 
                                         If werte.Length >= 7 Then
 
                                             Try
 
-                                                taxt.Beschriftung.Y_Ziel = CDbl(werte(6).Replace(".", ","))
-                                                taxt.Beschriftung.X_Ziel = CDbl(werte(7).Replace(".", ","))
+                                                beschriftungsobjekt.Beschriftung.Y_Ziel = CDbl(werte(6).Replace(".", ","))
+                                                beschriftungsobjekt.Beschriftung.X_Ziel = CDbl(werte(7).Replace(".", ","))
 
                                             Catch ex As Exception
 
                                                 ' Unreadable target coordinates fall back to 0
                                                 ' without dropping the label.
-                                                taxt.Beschriftung.Y_Ziel = 0
-                                                taxt.Beschriftung.X_Ziel = 0
+                                                beschriftungsobjekt.Beschriftung.Y_Ziel = 0
+                                                beschriftungsobjekt.Beschriftung.X_Ziel = 0
 
                                             End Try
 
                                         End If
 
-                                        If taxt.Beschriftung.Text <> "" AndAlso taxt.Beschriftung.X <> 0 AndAlso taxt.Beschriftung.Y <> 0 Then
-                                            daten.Add(taxt)
+                                        If beschriftungsobjekt.Beschriftung.Text <> "" AndAlso beschriftungsobjekt.Beschriftung.X <> 0 AndAlso beschriftungsobjekt.Beschriftung.Y <> 0 Then
+                                            daten.Add(beschriftungsobjekt)
                                             ok_Punktwerte = True
                                         End If
 
