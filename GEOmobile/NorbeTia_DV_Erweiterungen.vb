@@ -426,7 +426,7 @@ Public NotInheritable Class ItemLink_MideVo
         If _Rechtsklick_möglich Then
             Dim dreieckFarbe As Color = Color.Black
 
-            Using bruh As New SolidBrush(dreieckFarbe)
+            Using Pinsel As New SolidBrush(dreieckFarbe)
                 Dim border As Integer = 2
                 ' The marker size scales with Skalierungsfaktor_X and is stored as an Integer.
                 ' For example, a factor of 1.5 gives 9 px.
@@ -439,7 +439,7 @@ Public NotInheritable Class ItemLink_MideVo
                 puffer_shape(0) = New Point(textBounds.Left + textBounds.Width - dreieck1 - border, textBounds.Top + Me.Height - border)
                 puffer_shape(1) = New Point(textBounds.Left + textBounds.Width - border, textBounds.Top + Me.Height - border)
                 puffer_shape(2) = New Point(textBounds.Left + textBounds.Width - border, textBounds.Top + Me.Height - dreieck1 - border)
-                gr.FillPolygon(bruh, puffer_shape)
+                gr.FillPolygon(Pinsel, puffer_shape)
             End Using
         End If
     End Sub
