@@ -77,7 +77,7 @@ Auswahl_anzeigen:
                         End If
                         If _Filter_Modus = True Then
                             If Filter_Punkte.Count = 0 Then
-                                GoTo Outposte
+                                GoTo Beenden
                             Else
                                 'prüfen welcher punkt im fiter genau gelöscht wurde
 
@@ -318,7 +318,7 @@ Auswahl_anzeigen:
                         Cursor_Default()
                         Me.Enabled = True
                         System.Windows.Forms.Application.DoEvents()
-                        GoTo Outposte
+                        GoTo Beenden
                     End If
                 End If
             End If
@@ -342,7 +342,7 @@ Auswahl_anzeigen:
                 Dim Punkt_ID As Integer = Punkt_aktuell.ID
                 If _Filter_Modus = True Then
                     If Filter_Punkte.Count = 0 Then
-                        GoTo Outposte
+                        GoTo Beenden
                     Else
                         If Punkt_ID > 0 Then
                             For z = 0 To Filter_Punkte.Count - 1
@@ -405,7 +405,7 @@ Auswahl_anzeigen:
 
 
                     If Filter_Punkte.Count = 0 Then
-                        GoTo Outposte
+                        GoTo Beenden
                     Else
                         If Punkt_ID > 0 Then
                             For z = 0 To Filter_Punkte.Count - 1
@@ -452,7 +452,7 @@ Auswahl_anzeigen:
                 End If
             End If
         End If
-Outposte:
+Beenden:
     End Sub
 
     ''' <summary>
