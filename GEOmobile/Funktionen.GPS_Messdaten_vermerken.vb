@@ -317,10 +317,10 @@ Partial Public NotInheritable Class Funktionen
                         Dim Varianz_Entfernung_2D = Double.MinValue
                         Dim Varianz_Entfernung_3D = Double.MinValue
                         Koordinaten_aus_Messdaten(Messung_GGA, Nothing, Nothing, Nothing, 0, False, Grenz_Ost, Grenz_Nord, Grenz_Hoch, Grenz_Raum, Varianz_Nord, Varianz_Ost, Nothing, False, Varianz_Entfernung_2D, Varianz_Entfernung_3D)
-                        If Varianz_Entfernung_2D > Messung_max_Abweichung_Epochen Then Messung_max_Abweichung_Epochen = CType(Varianz_Entfernung_2D, Double)
+                        If Varianz_Entfernung_2D > Messung_max_Abweichung_Epochen Then Messung_max_Abweichung_Epochen = Varianz_Entfernung_2D
                         ' Messung_max_Abweichung_Mittel keeps the largest 3D value and
                         ' Messung_max_Abweichung_Epochen the largest 2D value.
-                        If Varianz_Entfernung_3D > Messung_max_Abweichung_Mittel Then Messung_max_Abweichung_Mittel = CType(Varianz_Entfernung_3D, Double)
+                        If Varianz_Entfernung_3D > Messung_max_Abweichung_Mittel Then Messung_max_Abweichung_Mittel = Varianz_Entfernung_3D
                     Else
                         Messung_max_Abweichung_Epochen = 0
                         Messung_max_Abweichung_Mittel = 0
