@@ -282,7 +282,7 @@ Abbruch:
          ' The overlay is shown without a modal loop, so this polling loop holds the method
          ' until the control sets a non-zero DialogResult. Any result other than OK leaves all
          ' Parameter values unchanged.
-         While _ctrlGNSS_allgemeine_Einstellungen.DialogResult = 0
+         While _ctrlGNSS_allgemeine_Einstellungen.DialogResult = Windows.Forms.DialogResult.None
             Threading.Thread.Sleep(10)
             Application.DoEvents()
          End While
