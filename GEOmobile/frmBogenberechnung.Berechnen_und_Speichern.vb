@@ -422,7 +422,7 @@ Partial Public Class frmBogenberechnung
 
                         ' Points are written to the database only when the point code index is 0.
                         ' The second argument is True for points that have no database ID yet.
-                        If Punktcode_in_Combobox = 0 Then
+                        If Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                             Funktionen.Punkt_Global_aktualisieren(Punkt_vorhanden, (Punkt_vorhanden.ID <= 0))
                         End If
                     End If

@@ -79,7 +79,7 @@ Partial Public Class frmBogenschnitt
                                     If DetailView1.SelectedItem Is txtPNR_1 OrElse DetailView1.SelectedItem Is txtPNR_2 OrElse DetailView1.SelectedItem Is txtPNR_N Then
                                         ' The fourth completion flag is True only for the new
                                         ' point field, and only when Punktcode_in_Combobox is 0.
-                                        If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = 0 Then
+                                        If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                                             PNR_Vervollständigen(True, False, True, True)
                                         Else
                                             PNR_Vervollständigen(True, False, True, False)

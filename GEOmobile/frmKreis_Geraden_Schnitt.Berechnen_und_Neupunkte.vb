@@ -364,7 +364,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
                                           Antwort_Mittelung_Differenzen_Speichern) Then
                 If Neupunkt_geändert OrElse Not alle_Punkte_Prüfen Then
                     If Neupunkt.PNR <> "" AndAlso Neupunkt.PNR <> "0" AndAlso
-                   Neupunkt.Punktcode = 0 AndAlso _Bearbeiten_Modus = False Then
+                   Neupunkt.Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso _Bearbeiten_Modus = False Then
                         'Nur wenn eine Punktnummer eingetragen ist und sich an den Werten etwas geändert hat.
                         '---------------------------------------------------------------------------------------------
                         If Neupunkt.X <> 0 OrElse Neupunkt.Y <> 0 OrElse Neupunkt.Z <> 0 Then

@@ -69,7 +69,7 @@ Partial Public Class frmKreis_Geraden_Schnitt
             ' still runs afterwards.
             If e.KeyData = Keys.Tab Then
                 If DetailView1.Focused AndAlso (DetailView1.SelectedItem Is txtPNR_1 OrElse DetailView1.SelectedItem Is txtPNR_2 OrElse DetailView1.SelectedItem Is txtPNR_3 OrElse DetailView1.SelectedItem Is txtPNR_N) Then
-                    If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = 0 Then
+                    If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then
                         PNR_Vervollständigen(True, False, True, True)
                     Else
                         PNR_Vervollständigen(True, False, True, False)

@@ -33,7 +33,7 @@ Partial Public Class frmMesswerte_Editieren
                                 ' The stored code is converted with CInt, so a non-numeric value
                                 ' throws here.
                                 Punktcode = CInt(l_Berechnungsschritte(i).hole_Wert(Berechnungsschritt.mögliche_Eigenschaften.Punktcode_Index))
-                                If Punktcode = 0 OrElse Punktcode = Berechnungsschritt.mögliche_Punktcodes.Kanalprisma Then
+                                If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung OrElse Punktcode = Berechnungsschritt.mögliche_Punktcodes.Kanalprisma Then
                                     berechneter_Punkt = True
                                 End If
                             End If
@@ -492,7 +492,7 @@ Partial Public Class frmMesswerte_Editieren
 
                         ' Only points with code 0 that passed the averaging and difference check
                         ' are stored; a Nothing result is dropped.
-                        If Punktcode = 0 AndAlso Not punkt Is Nothing Then
+                        If Punktcode = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung AndAlso Not punkt Is Nothing Then
                             'Falls keine fehlerhafte Doppelmessung und keine Abweichung auftrat! (bei ganzer Messung unwichtig, aber bei Neuauswertung relevant
                             If punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "" OrElse punkt.Lagen(0).ALKIS_Genauigkeitsstufe = "0" Then punkt.Lagen(0).ALKIS_Genauigkeitsstufe = Genauigkeitsstufe
                             Punkt_Global_aktualisieren(punkt, False, False, -1)

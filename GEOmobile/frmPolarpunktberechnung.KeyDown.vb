@@ -236,7 +236,7 @@ Partial Public Class frmPolarpunktberechnung
 
                         If DetailView1.SelectedItem Is txtPNR_1 OrElse DetailView1.SelectedItem Is txtPNR_N OrElse DetailView1.SelectedItem Is txtSG_Punkt_A OrElse DetailView1.SelectedItem Is txtSG_Punkt_E OrElse DetailView1.SelectedItem Is txtPNR_Absteckung Then
 
-                            If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = 0 Then 'Als nächstes zur Eingabe der Punktcodes im N Feld springen
+                            If DetailView1.SelectedItem Is txtPNR_N AndAlso Punktcode_in_Combobox = Berechnungsschritt.mögliche_Punktcodes.Neubestimmung Then 'Als nächstes zur Eingabe der Punktcodes im N Feld springen
                                 PNR_Vervollständigen(True, False, True, True)
                             Else
                                 PNR_Vervollständigen(True, False, True, False)
