@@ -75,7 +75,7 @@ namespace IXRITRA.Funktionen.JsonRpc
 
         private bool ValidateClientCertificate(object sender, X509Certificate certificate, X509Chain chain, SslPolicyErrors sslPolicyErrors)
         {
-            return true;
+            return sslPolicyErrors == SslPolicyErrors.None;
         }
 
         /// <summary>
