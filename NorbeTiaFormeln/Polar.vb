@@ -12,7 +12,8 @@ Public NotInheritable Class Polar
 
     ''' <summary> Berechnen aus Ortho </summary>
     Public Sub New(ByVal Ortho As Ortho)
-        ' Zenit stays 0 here, so Deltah returns the full Strecke.
+        ' StreckeOert is a horizontal length, so the zenith angle is horizontal.
+        Me.Zenit = Helfer.PIHalbe
         Me.Strecke = Ortho.StreckeOert
         Me.Richtung = Ortho.Richtung
     End Sub

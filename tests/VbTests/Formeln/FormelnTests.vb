@@ -157,6 +157,14 @@ Namespace FormelnTests
             Assert.Equal(-100.0, F.Fläche, 6)
         End Sub
 
+        <Fact>
+        Public Sub Polar_aus_Ortho_ist_horizontal()
+            ' A coordinate difference (Y 30, X 40) gives a horizontal length of 50 and no height difference.
+            Dim P As New Polar(New Ortho(30, 40, 0))
+            Assert.Equal(50.0 / Rechenparameter.QStr, P.StreckeHor, 6)
+            Assert.Equal(0.0, P.Deltah, 6)
+        End Sub
+
     End Class
 
 End Namespace
