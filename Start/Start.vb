@@ -52,6 +52,14 @@ Module Start
 
         Vollbildmodus_deaktivieren()
 
+        If GEO_mobile.Globale_Objekte.Neustart_nach_Beenden Then
+            Dim startinfo = New ProcessStartInfo()
+            startinfo.FileName = System.IO.Path.Combine(GEO_mobile.Globale_Objekte.ProgrammPfad, "Softlock.exe")
+            startinfo.Arguments = "restart"
+            startinfo.WorkingDirectory = GEO_mobile.Globale_Objekte.ProgrammPfad
+            Process.Start(startinfo)
+        End If
+
         Select Case NorbeTia.Platforminfo.Platforminfo.Gerätetyp
             Case NorbeTia.Platforminfo.Platforminfo.mögliche_Gerätetypen.MC7090 _
                 , NorbeTia.Platforminfo.Platforminfo.mögliche_Gerätetypen.IND1100 _
@@ -63,19 +71,10 @@ Module Start
                 ' auch nach Beenden der Debug-Session nicht beendet wird, muss die oberste Zeile auskommeniert werden! NorbeTia
                 ' wird dann aber nicht korrekt beendbar sein!
                 If Not System.Diagnostics.Debugger.IsAttached Then
-                    ' Kill ends the process here, so on these models the restart below runs only
-                    ' with a debugger attached.
+                    ' Kill ends the process here, after a requested restart has been started above.
                     Process.GetCurrentProcess.Kill()
                 End If
         End Select
-
-        If GEO_mobile.Globale_Objekte.Neustart_nach_Beenden Then
-            Dim startinfo = New ProcessStartInfo()
-            startinfo.FileName = System.IO.Path.Combine(GEO_mobile.Globale_Objekte.ProgrammPfad, "Softlock.exe")
-            startinfo.Arguments = "restart"
-            startinfo.WorkingDirectory = GEO_mobile.Globale_Objekte.ProgrammPfad
-            Process.Start(startinfo)
-        End If
     End Sub
 
     Public Function IsInstanceRunning() As Boolean
