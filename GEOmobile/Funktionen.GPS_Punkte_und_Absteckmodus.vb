@@ -42,7 +42,7 @@ Partial Public NotInheritable Class Funktionen
                         Logdatei_Ausgabe(GPS_Koordinaten_Log_Dateiname, "", eLogdatei_Datumsausgabe.NIE)
                     End If
 
-                    Koordinaten_aus_Messdaten(Messdaten_GGA, Y, X, Z, 0, False, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, 0, Geoid <> 0, -1, Double.MinValue)
+                    Koordinaten_aus_Messdaten(Messdaten_GGA, Y, X, Z, 0, False, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Geoid, False, -1, Double.MinValue)
 
                     Punkt.X_Koordinate_GPS = X
                     Punkt.Y_Koordinate_GPS = Y

@@ -199,5 +199,43 @@ Namespace GEOmobile
                    End Sub)
             Assert.InRange(Richtung, 9.99, 10.01)
         End Sub
+
+        ''' <summary>G9's height with a geoid table open (undulation 47,000 m all around the point):
+        ''' the point made from the GGA epochs keeps that undulation and its height is the ellipsoidal
+        ''' 72,201 m less the antenna of 1,5 m and the undulation, 23,701 m.</summary>
+        <Fact>
+        Public Sub Punkthöhe_wird_um_die_Geoidundulation_reduziert()
+            Einrichten("G9Geoid", NMEA_Epochen("0.009", "0.012"))
+            Dim Raster = Path.Combine(Geo.Ordner, "Geoid_Test.txt")
+            Dim Zeilen As New List(Of String)
+            For i = 0 To 14
+                For j = 0 To 10
+                    Zeilen.Add((51.4 + i / 60).ToString(Globalization.CultureInfo.InvariantCulture) & " " & (6.2 + j / 40).ToString(Globalization.CultureInfo.InvariantCulture) & " 47.0")
+                Next
+            Next
+            File.WriteAllLines(Raster, Zeilen)
+            Dim GGA = NMEA_Epochen("0.009", "0.012").Where(Function(z) z.StartsWith("$GPGGA")).Take(15).Select(Function(z) New Global.NorbeTia.GNSS.GNSS_Datensatz(z)).ToList
+            Dim Leer As New List(Of Global.NorbeTia.GNSS.GNSS_Datensatz)
+            Dim P As New GPS_Punkt(0)
+            Dim Lizenz_Geoid = Globale_Objekte.Lizenz.Modul_Geoid
+            Geo.UI(Sub()
+                       Dim Tabelle = Path.Combine(Globale_Objekte.Undulationstabellenpfad, "Undulation_Test.db")
+                       Dim HST = Globale_Objekte.Parameter.Höhenstatus_aktuell, Tabelle_HST = HST.Undulationstabelle
+                       Globale_Objekte.Lizenz.Modul_Geoid = Softlock.Lizenz.eModulstatus.Vollversion
+                       HST.Undulationstabelle = "Undulation_Test"
+                       Try
+                           Geoid_Höhen_SQLite.SQL_DB_erstellen(Tabelle, New List(Of String) From {Raster})
+                           Geoid_Höhen_SQLite.Geoid_DB_öffnen("Undulation_Test.db")
+                           Funktionen.GPS.GPS_Messdaten_zu_Punkteigenschaften(P, Leer, GGA, Leer, Leer, Leer, "8", 1.5, 0)
+                       Finally
+                           Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                           Globale_Objekte.Lizenz.Modul_Geoid = Lizenz_Geoid
+                           HST.Undulationstabelle = Tabelle_HST
+                           File.Delete(Tabelle)
+                       End Try
+                   End Sub)
+            Assert.Equal(47.0, P.Geoidundulation, 3)
+            Assert.Equal(23.701, P.Z_Koordinate, 3)
+        End Sub
     End Class
 End Namespace
