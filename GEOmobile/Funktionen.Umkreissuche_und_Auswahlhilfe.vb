@@ -233,7 +233,7 @@ Partial Public NotInheritable Class Funktionen
         If strFeldbezeichnung = String.Empty Then Return New List(Of String)
 
         'Alle Einträge aus der Registry lesen
-        Return NorbeTia.Basis.Funktionen.String_zu_Generic_List(RegRead_MIDEVO("Auswahlhilfe_Recent", strFeldbezeichnung, ""), ",")
+        Return NorbeTia.Basis.Funktionen.String_zu_Generic_List(RegRead_MIDEVO("Auswahlhilfe_Recent", strFeldbezeichnung, ""), ", ")
 
     End Function
 

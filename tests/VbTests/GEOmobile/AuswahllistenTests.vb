@@ -20,5 +20,24 @@ Namespace GEOmobile
             Dim Prisma = Listen(Funktionen_Auswahlhilfe.Typ.Prismen)(0)
             Assert.Equal({"Rundprisma", "0"}, {Prisma.Kennung, Prisma.Bezeichnung})
         End Sub
+
+        ''' <summary>The picks a pick list remembers (the setting is on by default): picking A, B and A
+        ''' again keeps A and B once each, read back without a leading space.</summary>
+        <Fact>
+        Public Sub Gemerkte_Auswahl_ohne_Doppelte()
+            Dim Stelle = "T" & Guid.NewGuid.ToString("N")
+            Dim Werte As List(Of String) = Nothing
+            Geo.UI(Sub()
+                       Try
+                           For Each Wert In {"A", "B", "A"}
+                               Funktionen.Auswahlhilfe_Merke_gewählten_Wert(Funktionen_Auswahlhilfe.Typ.Abmarkungsarten, Wert, Stelle)
+                           Next
+                           Werte = Funktionen.Auswahlhilfe_zuletzt_gewählte_Werte(Funktionen_Auswahlhilfe.Typ.Abmarkungsarten, Stelle)
+                       Finally
+                           Funktionen.RegDelete_GEOINT("Auswahlhilfe_Recent", "ABM_" & Stelle)
+                       End Try
+                   End Sub)
+            Assert.Equal({"A", "B"}, Werte)
+        End Sub
     End Class
 End Namespace
