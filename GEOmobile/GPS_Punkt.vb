@@ -65,6 +65,11 @@ Public NotInheritable Class GPS_Punkt
 
 #Region "Funktionen"
 
+    ''' <summary>A shallow copy: its lists (data, photos, line captures) are shared with this point.</summary>
+    Public Function Kopie() As GPS_Punkt
+        Return CType(MemberwiseClone(), GPS_Punkt)
+    End Function
+
     ''' <summary>
     ''' Gibt zurück, ob GPS-Koordinaten vorhanden sind (d.h. GPS-Koordinaten nicht 0)
     ''' </summary>

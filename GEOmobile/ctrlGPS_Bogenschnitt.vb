@@ -1358,9 +1358,8 @@ Public Class ctrlGPS_Bogenschnitt
     End Sub
 
     ''' <summary>
-    ''' The result is P1 itself, not a copy: GPS_Punkt is a class, so the New instance is replaced
-    ''' by a reference to _GPS_Punkt1 and every assignment below changes P1. A second read therefore
-    ''' starts from coordinates that were already moved, and on the sun path adds the offset again.
+    ''' The result is a shallow copy of P1: the assignments below leave P1 unchanged, so each read
+    ''' starts from P1's own coordinates. The lists (line captures, data, photos) are shared with P1.
     ''' </summary>
     Public ReadOnly Property GPS_Punkt_nach_Schnitt() As GPS_Punkt
         Get
@@ -1369,7 +1368,7 @@ Public Class ctrlGPS_Bogenschnitt
             Dim akt_GPS_Y As Double
             Dim akt_GPS_X As Double
 
-            GPS_Punkt = _GPS_Punkt1
+            GPS_Punkt = _GPS_Punkt1.Kopie()
             ' P1's coordinates are kept here, before any change, so the "[alt: Y / X]" note at the
             ' end records the position before the shift.
             akt_GPS_Y = GPS_Punkt.Y_Koordinate_GPS

@@ -237,5 +237,31 @@ Namespace GEOmobile
             Assert.Equal(47.0, P.Geoidundulation, 3)
             Assert.Equal(23.701, P.Z_Koordinate, 3)
         End Sub
+
+        ''' <summary>G9's arc intersection, second page (sun direction, 10 m): reading the resulting
+        ''' point leaves P1 at its measured position, and a second read gives the same point.</summary>
+        <Fact>
+        Public Sub Bogenschnitt_Ergebnis_verschiebt_P1_nicht()
+            Geo.Projekt_anlegen("G9Bs")
+            Dim P1 As New GPS_Punkt(0) With {.Y_Koordinate_GPS = 32314027.081, .X_Koordinate_GPS = 5710717.42}
+            Dim Erstes As GPS_Punkt = Nothing, Zweites As GPS_Punkt = Nothing
+            Geo.UI(Sub()
+                       Dim Messung As New frmGPS_Messung
+                       Dim Bs As New ctrlGPS_Bogenschnitt(Messung, P1)
+                       Geo.Element(Of Object)(Bs, "DetailView_MideVo1").CurrentPageIndex = 1
+                       Geo.Element(Of Object)(Bs, "cmbReferenz").SelectedIndex = 0
+                       Geo.Element(Of Object)(Bs, "txtStrecke").Value = 10
+                       Erstes = Bs.GPS_Punkt_nach_Schnitt
+                       Zweites = Bs.GPS_Punkt_nach_Schnitt
+                       Bs.Schließen_und_Aufräumen()
+                       Bs.Dispose()
+                       Messung.Dispose()
+                   End Sub)
+            Assert.Equal(32314027.081, P1.Y_Koordinate_GPS, 3)
+            Assert.Equal(5710717.42, P1.X_Koordinate_GPS, 3)
+            Assert.Equal(10.0, Math.Sqrt((Erstes.Y_Koordinate_GPS - 32314027.081) ^ 2 + (Erstes.X_Koordinate_GPS - 5710717.42) ^ 2), 2)
+            Assert.Equal(Erstes.Y_Koordinate_GPS, Zweites.Y_Koordinate_GPS, 2)
+            Assert.Equal(Erstes.X_Koordinate_GPS, Zweites.X_Koordinate_GPS, 2)
+        End Sub
     End Class
 End Namespace
