@@ -1848,7 +1848,13 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                         If LO.Parallelmaß <> 0 Then
                             For Each PointnummerParallele In LO.PNR
                                 Dim PunktKoord = Punkt_zu_PNR(Convert.ToDecimal(PointnummerParallele.Replace(".", ",")))
-                                LO.PNRKoordinaten.Add(New NorbeTia.Formeln.Ortho(PunktKoord.Y_Koordinate_LST, PunktKoord.X_Koordinate_LST, 0))
+                                If Not PunktKoord Is Nothing Then
+                                    LO.PNRKoordinaten.Add(New NorbeTia.Formeln.Ortho(PunktKoord.Y_Koordinate_LST, PunktKoord.X_Koordinate_LST, 0))
+                                Else
+                                    LO.Parallelmaß = 0
+                                    LO.PNRKoordinaten.Clear()
+                                    Exit For
+                                End If
                             Next
                         End If
                         _Linien.Add(Linie)

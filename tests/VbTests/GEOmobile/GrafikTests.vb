@@ -140,5 +140,29 @@ Namespace GEOmobile
             Assert.StartsWith("P-G25_", Fotos(0))
             Assert.True(File.Exists(Path.Combine(Funktionen.Fotopfad_zum_aktuellen_Projekt, Fotos(0))))
         End Sub
+
+        ''' <summary>G24: a captured line with a parallel offset of 1 m whose spline names point 9, which
+        ''' the project does not hold, is still drawn through points 1, 2 and 3, without an error.</summary>
+        <Fact>
+        Public Sub Linie_mit_Parallele_und_fehlendem_Punkt_wird_gezeichnet()
+            Geo.Projekt_anlegen("G24par", "1,100.000,200.000,0", "2,105.000,203.000,0", "3,110.000,200.000,0")
+            Dim Splines As Integer = -1
+            Geo.UI(Sub()
+                       Dim B As New Berechnung("", Berechnung.Typdefinitionen.Bogenschnitt)
+                       Globale_Objekte.SQL_Datenbankzugriff.setBerechnung(B)
+                       For Each p In {New With {.PNR = "1", .B = Linienerfassung.eBogenfunktion.Bogenanfang}, New With {.PNR = "2", .B = Linienerfassung.eBogenfunktion.ohne},
+                                      New With {.PNR = "9", .B = Linienerfassung.eBogenfunktion.ohne}, New With {.PNR = "3", .B = Linienerfassung.eBogenfunktion.Bogenende}}
+                           Dim S As New Berechnungsschritt(B.ID, Berechnungsschritt.Typdefinitionen_BS.Bogenschnitt)
+                           S.setze_Wert(Berechnungsschritt.mögliche_Eigenschaften.PNR1, p.PNR)
+                           S.setze_Wert(Berechnungsschritt.mögliche_Eigenschaften.Linienerfassungen, Linienerfassung.ToXMLString(New List(Of Linienerfassung) From {
+                                        New Linienerfassung With {.Linienfunktion = Linienerfassung.eLinienfunktion.Linienpunkt, .Bogenfunktion = p.B, .Linienart = "Zaun", .Parallele = True, .Parallelmaß = 1.0}}))
+                           Globale_Objekte.SQL_Datenbankzugriff.setBerechnungsschritt(S)
+                       Next
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f) Splines = Grafik(f).Linien.Where(Function(l) l.LinienArt = Punktmatrix.Linie.mögliche_Linienarten.AUTOGRAF_Spline).Count)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True(Splines = 1, Splines & " " & String.Join(" | ", Geo.Meldungen))
+            Assert.DoesNotContain(Geo.Meldungen, Function(m) m.Contains("Fehler bei der Initialisierung der Linien"))
+        End Sub
     End Class
 End Namespace
