@@ -145,5 +145,25 @@ Namespace GEOmobile
             Assert.True(dQ = "0,000", dQ & " / " & dL & " || " & String.Join(" | ", Geo.Meldungen))
             Assert.InRange(Math.Abs(CDbl(dL)), 0.0, 3.02)
         End Sub
+
+        ''' <summary>G7 without an instrument: the measure button's right-click (or long press) on the
+        ''' polar screen shows no menu and raises no error.</summary>
+        <Fact>
+        Public Sub Rechtsklick_ohne_Tachymetertreiber()
+            Geo.Projekt_anlegen("G7ot", "1,100.000,200.000,50.000")
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPolarpunktberechnung)(Sub(f)
+                                                               Dim Treiber = Globale_Objekte.Tachymetertreiber
+                                                               Globale_Objekte.Tachymetertreiber = Nothing
+                                                               Try
+                                                                   Geo.Rufe(f, "cmdAbsteckung_I_Rechtsklick", Geo.Element(Of Object)(f, "cmdMessung_I"))
+                                                               Finally
+                                                                   Globale_Objekte.Tachymetertreiber = Treiber
+                                                               End Try
+                                                           End Sub)
+                       Geo.Menü(0, 2)
+                   End Sub)
+            Assert.DoesNotContain(Geo.Meldungen, Function(m) m.StartsWith("SKRIPTFEHLER") OrElse m.StartsWith("AUSNAHME"))
+        End Sub
     End Class
 End Namespace
