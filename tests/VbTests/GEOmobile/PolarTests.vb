@@ -165,5 +165,44 @@ Namespace GEOmobile
                    End Sub)
             Assert.DoesNotContain(Geo.Meldungen, Function(m) m.StartsWith("SKRIPTFEHLER") OrElse m.StartsWith("AUSNAHME"))
         End Sub
+
+        ''' <summary>G7 with heights: tie target 2 has a position but no height and is measured first,
+        ''' then 3 (height 50) with the mock; the mean station height comes from 3 alone, not from a
+        ''' height of 0 taken for 2 (whose warning is ignored).</summary>
+        <Fact>
+        Public Sub Standpunkthöhe_ohne_Anschluss_ohne_Höhe()
+            Geo.Projekt_anlegen("G7h", "1,100.000,200.000,50.000", "2,200.000,200.000,0", "3,100.000,300.000,50.000")
+            Mock_einstellen()
+            Dim Standpunkthöhe As String = Nothing
+            Geo.UI(Sub()
+                       Dim P = Funktionen.Ermittle_Punkt_zu_PNR("2", -1)
+                       P.Höhen.Clear()
+                       P.Speichern()
+                   End Sub)
+            Geo.Antwort("Keine Höhe", 0)
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPolarpunktberechnung)(Sub(f)
+                                                               Treiber_auf_Mock_DLL()
+                                                               Geo.Element(Of Object)(f, "chkMitHöhenberechnung").Checked = True
+                                                               Geo.Eingabe(f, "txtPNR_1", "1")
+                                                               Geo.Element(Of Object)(f, "DetailView1").Pages(1).Show()
+                                                               Messen(f, "2", Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, "cmdMessung_R")
+                                                               Geo.Rufe(f, "cmdHinzu_Click", Nothing, EventArgs.Empty)
+                                                               Messen(f, "3", Berechnungsschritt.mögliche_Punktcodes.Anschluss_YXZ, "cmdMessung_R")
+                                                               Geo.Rufe(f, "cmdHinzu_Click", Nothing, EventArgs.Empty)
+                                                               Messen(f, "4", Berechnungsschritt.mögliche_Punktcodes.Neubestimmung, "cmdMessung_R")
+                                                           End Sub)
+                       For i = 1 To 3
+                           Geo.Bei(Of frmPolarpunktberechnung_Orientierung)(Sub(f)
+                                                                                  Standpunkthöhe = CStr(Geo.Element(Of Object)(f, "itmStandpunkthöhe").Text)
+                                                                                  Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                                              End Sub)
+                       Next
+                       Geo.Menü(0, 2)
+                   End Sub)
+            Assert.True(Standpunkthöhe IsNot Nothing, String.Join(" | ", Geo.Meldungen))
+            Dim H = CDbl(Standpunkthöhe.Replace(" m", ""))
+            Assert.True(H > 45 AndAlso H < 55, Standpunkthöhe & " || " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
