@@ -212,8 +212,8 @@ Partial Public Class frmPolarpunktberechnung
             StpY = 1000
             StpH = 100
         End If
-        ' Ortho is built with Y first, so its X field holds the Y coordinate, as the swap below
-        ' relies on.
+        ' Ortho is built with Y first (New Ortho(Y, X, Z)); the free-stationing block below hands
+        ' X and Y crosswise to the inverse mivimextion and puts its result back the same way.
         Stp_Lage = New NorbeTia.Formeln.Ortho(StpY, StpX, StpH)
         If _Absteckpunkt_Höhe IsNot Nothing Then
             Puwe_Lage = New NorbeTia.Formeln.Ortho(_Absteckpunkt_Lage.Y, _Absteckpunkt_Lage.X, _Absteckpunkt_Höhe.cs)
