@@ -457,7 +457,7 @@ Partial Public Class frmGPS_Messung
                 Dim X As Double
                 Dim Höhe As Double
                 Dim Ds As Double = 0
-                Koordinaten_aus_Messdaten(_Messung_GGA, Y, X, Höhe, Antennenhöhe_Absteckung, False, 0, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, 0, Ds <> 0, Double.MinValue, Double.MinValue)
+                Koordinaten_aus_Messdaten(_Messung_GGA, Y, X, Höhe, Antennenhöhe_Absteckung, False, 0, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Double.MinValue, Ds, False, Double.MinValue, Double.MinValue)
                 Dim Rw As Double
                 Dim dZ As Double
                 If Parameter.Geoidundulation_SQLite_anbringen = False Then Ds = 0

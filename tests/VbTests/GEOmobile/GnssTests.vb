@@ -263,5 +263,54 @@ Namespace GEOmobile
             Assert.Equal(Erstes.Y_Koordinate_GPS, Zweites.Y_Koordinate_GPS, 2)
             Assert.Equal(Erstes.X_Koordinate_GPS, Zweites.X_Koordinate_GPS, 2)
         End Sub
+
+        ''' <summary>G9's stake-out with a geoid table open (undulation 47,000 m all around the
+        ''' target): after start and stop on the stake-out page the result dZ is the ellipsoidal
+        ''' 72,201 m less the antenna of 1,5 m and the undulation, 23,701 m, against the target's
+        ''' 24,701 m.</summary>
+        <Fact>
+        Public Sub Absteckergebnis_dZ_wird_um_die_Geoidundulation_reduziert()
+            Einrichten("G9AbstGeoid", NMEA_Epochen("0.009", "0.012", "5131.01528235"))
+            Geo.Importieren("G9AbstGeoid", {"200,32314030.081,5710721.420,24.701"})
+            Dim Raster = Path.Combine(Geo.Ordner, "Geoid_Test.txt")
+            Dim Zeilen As New List(Of String)
+            For i = 0 To 14
+                For j = 0 To 10
+                    Zeilen.Add((51.4 + i / 60).ToString(Globalization.CultureInfo.InvariantCulture) & " " & (6.2 + j / 40).ToString(Globalization.CultureInfo.InvariantCulture) & " 47.0")
+                Next
+            Next
+            File.WriteAllLines(Raster, Zeilen)
+            Dim dZ As String = Nothing
+            Dim Lizenz_Geoid = Globale_Objekte.Lizenz.Modul_Geoid
+            Geo.UI(Sub()
+                       Dim Tabelle = Path.Combine(Globale_Objekte.Undulationstabellenpfad, "Undulation_Test.db")
+                       Dim HST = Globale_Objekte.Parameter.Höhenstatus_aktuell, Tabelle_HST = HST.Undulationstabelle
+                       Globale_Objekte.Lizenz.Modul_Geoid = Softlock.Lizenz.eModulstatus.Vollversion
+                       HST.Undulationstabelle = "Undulation_Test"
+                       Try
+                           Geoid_Höhen_SQLite.SQL_DB_erstellen(Tabelle, New List(Of String) From {Raster})
+                           Geo.Bei(Of frmGPS_Messung)(Sub(f)
+                                                          ' The screen opens its own table as it loads.
+                                                          Geoid_Höhen_SQLite.Geoid_DB_öffnen("Undulation_Test.db")
+                                                          Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                          Warten(Function() Geo.Element(Of Boolean)(f, "_GPS_Daten_Übertragung_aktiv"))
+                                                          Geo.Element(Of Object)(f, "DetailView1").CurrentPageIndex = 2
+                                                          Geo.Element(Of Object)(f, "txtAbsteckung_Antennenhöhe").Value = 1.5
+                                                          Geo.Eingabe(f, "txtPNR_Absteckung", "200")
+                                                          Geo.Rufe(f, "cmdMessung_StartStop_Absteckung_Click", Nothing, EventArgs.Empty)
+                                                          Warten(Function() Not Geo.Element(Of Boolean)(f, "Messung_läuft"))
+                                                          dZ = CStr(Geo.Element(Of Object)(f, "ItemAbsteckung_Ergebnis_dZ").Text)
+                                                          Geo.Klick(f, "cmdGPS_Antenne_verbinden_Clicked")
+                                                      End Sub)
+                           Geo.Menü(0, 3)
+                       Finally
+                           Geoid_Höhen_SQLite.Geoid_DB_schließen()
+                           Globale_Objekte.Lizenz.Modul_Geoid = Lizenz_Geoid
+                           HST.Undulationstabelle = Tabelle_HST
+                           File.Delete(Tabelle)
+                       End Try
+                   End Sub)
+            Assert.True("-1,000m" = dZ, dZ & " | " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
