@@ -206,14 +206,7 @@ Namespace GEOmobile
         <Fact>
         Public Sub Punkthöhe_wird_um_die_Geoidundulation_reduziert()
             Einrichten("G9Geoid", NMEA_Epochen("0.009", "0.012"))
-            Dim Raster = Path.Combine(Geo.Ordner, "Geoid_Test.txt")
-            Dim Zeilen As New List(Of String)
-            For i = 0 To 14
-                For j = 0 To 10
-                    Zeilen.Add((51.4 + i / 60).ToString(Globalization.CultureInfo.InvariantCulture) & " " & (6.2 + j / 40).ToString(Globalization.CultureInfo.InvariantCulture) & " 47.0")
-                Next
-            Next
-            File.WriteAllLines(Raster, Zeilen)
+            Dim Raster = Geoid_Raster()
             Dim GGA = NMEA_Epochen("0.009", "0.012").Where(Function(z) z.StartsWith("$GPGGA")).Take(15).Select(Function(z) New Global.NorbeTia.GNSS.GNSS_Datensatz(z)).ToList
             Dim Leer As New List(Of Global.NorbeTia.GNSS.GNSS_Datensatz)
             Dim P As New GPS_Punkt(0)
@@ -272,14 +265,7 @@ Namespace GEOmobile
         Public Sub Absteckergebnis_dZ_wird_um_die_Geoidundulation_reduziert()
             Einrichten("G9AbstGeoid", NMEA_Epochen("0.009", "0.012", "5131.01528235"))
             Geo.Importieren("G9AbstGeoid", {"200,32314030.081,5710721.420,24.701"})
-            Dim Raster = Path.Combine(Geo.Ordner, "Geoid_Test.txt")
-            Dim Zeilen As New List(Of String)
-            For i = 0 To 14
-                For j = 0 To 10
-                    Zeilen.Add((51.4 + i / 60).ToString(Globalization.CultureInfo.InvariantCulture) & " " & (6.2 + j / 40).ToString(Globalization.CultureInfo.InvariantCulture) & " 47.0")
-                Next
-            Next
-            File.WriteAllLines(Raster, Zeilen)
+            Dim Raster = Geoid_Raster()
             Dim dZ As String = Nothing
             Dim Lizenz_Geoid = Globale_Objekte.Lizenz.Modul_Geoid
             Geo.UI(Sub()
@@ -312,5 +298,18 @@ Namespace GEOmobile
                    End Sub)
             Assert.True("-1,000m" = dZ, dZ & " | " & String.Join(" | ", Geo.Meldungen))
         End Sub
+
+        ''' <summary>A geoid grid file around the replayed position, undulation 47,0 m throughout.</summary>
+        Private Function Geoid_Raster() As String
+            Dim Raster = Path.Combine(Geo.Ordner, "Geoid_Test.txt")
+            Dim Zeilen As New List(Of String)
+            For i = 0 To 14
+                For j = 0 To 10
+                    Zeilen.Add((51.4 + i / 60).ToString(Globalization.CultureInfo.InvariantCulture) & " " & (6.2 + j / 40).ToString(Globalization.CultureInfo.InvariantCulture) & " 47.0")
+                Next
+            Next
+            File.WriteAllLines(Raster, Zeilen)
+            Return Raster
+        End Function
     End Class
 End Namespace
