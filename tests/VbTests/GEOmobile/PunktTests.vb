@@ -77,5 +77,22 @@ Namespace GEOmobile
             Dim Bereich = Gefunden("6,5", "7,5", "")
             Assert.True("7 7.1" = Bereich, Bereich & " || " & String.Join(" | ", Geo.Meldungen))
         End Sub
+
+        ''' <summary>G5: a point with a height, its height status emptied while Z keeps 55,5; asked to
+        ''' choose a status or empty Z, "Höhe verwerfen" empties Z, so 55,5 is not stored again.</summary>
+        <Fact>
+        Public Sub Punkt_ohne_Höhenstatus_Höhe_verwerfen()
+            Geo.Projekt_anlegen("G5Hoehe", "9,10.000,20.000,55.500")
+            Dim Höhe = Function() Funktionen.Ermittle_Punkt_zu_PNR("9", -1).Höhen(0).cs
+            Assert.True(55.5 = Höhe(), String.Join(" | ", Geo.Meldungen))
+            Geo.Antwort("leeren das Feld 'Z'", 1)
+            In_der_Punktübersicht("GridPunkte_DoubleClick", Sub(f)
+                               Geo.Rufe(f, "Toolbar_bearbeiten")
+                               Geo.Element(Of Object)(f, "cmbHST").SelectedIndex = 0
+                               Geo.Rufe(f, "Toolbar_ok")
+                           End Sub)
+            Assert.True(Geo.Meldungen.Any(Function(m) m.Contains("leeren das Feld 'Z'")), String.Join(" | ", Geo.Meldungen))
+            Assert.True(0.0 = Höhe(), Höhe() & " || " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
