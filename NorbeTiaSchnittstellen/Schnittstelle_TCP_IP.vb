@@ -236,7 +236,10 @@ Public NotInheritable Class Schnittstelle_TCP_IP
     Private Sub Thread_Empfange_Daten()
         Try
             Dim byData(255) As Byte
-            _Schnittstelle.GetStream.Read(byData, 0, 256)
+            Dim Anzahl As Integer = _Schnittstelle.GetStream.Read(byData, 0, 256)
+            'Ende des Datenstroms: Die Gegenstelle hat die Verbindung beendet!
+            If Anzahl = 0 Then Exit Sub
+            ReDim Preserve byData(Anzahl - 1)
             _Thread_Daten = Funktionen.ByteArrayToString(byData)
             _Thread_erfolgreich_beendet = True
         Catch ex As Exception

@@ -59,6 +59,33 @@ Namespace SchnittstellenTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub TCP_Gegenstelle_beendet_Verbindung()
+            ' The peer answers "OK" and closes the connection: the reply arrives, the next receive
+            ' fails instead of reporting an empty reply as received.
+            Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+            Listener.Start()
+            Dim Port As Integer = CType(Listener.LocalEndpoint, IPEndPoint).Port
+            Dim Gegenstelle = Task.Run(Sub()
+                                           Using Client As TcpClient = Listener.AcceptTcpClient()
+                                               Client.GetStream.Write(Encoding.ASCII.GetBytes("OK"), 0, 2)
+                                           End Using
+                                       End Sub)
+            Dim TCP As New Schnittstelle_TCP_IP
+            Try
+                Assert.True(TCP.Öffnen("127.0.0.1", Port))
+                Gegenstelle.Wait()
+                Dim Daten As String = Nothing
+                Assert.True(TCP.Empfange_Daten(Daten, -1, 2000))
+                Assert.Equal("OK", Daten)
+                Assert.False(TCP.Empfange_Daten(Daten, -1, 2000))
+                Assert.Equal("", Daten)
+            Finally
+                TCP.Schließen()
+                Listener.Stop()
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
