@@ -903,9 +903,8 @@ Public MustInherit Class Tachymeter_Basis
 
                             Statusmeldung(eStatusmeldung.Schnittstelle_Öffnen)
 
-                            ' Opens with this host and port whatever the stored connection
-                            ' settings say.
-                            If Schnittstelle_TCP_IP.Öffnen("127.0.0.1", 50000) Then ' für Tests 127.0.0.1 / 50000 / Local
+                            ' Opens with the host and port of the stored connection settings.
+                            If Schnittstelle_TCP_IP.Öffnen(Parameter.Verbindung.TCP_IP_Adresse, Parameter.Verbindung.TCP_IP_Port) Then
 
                                 Schnittstelle_wurde_geöffnet = True
                                 _SchnittstellenManager_empfange_Daten_letzter_Status = True

@@ -9,9 +9,10 @@ Imports NorbeTia.Tachymeter
 Namespace TachymeterTests
 
     ''' <summary>
-    ''' A total station on 127.0.0.1:50000, the port of the drivers' TCP path. It answers each request
-    ''' line (ended by CR LF, e.g. GeoCOM's "%R1Q,...") with the reply given for it, sent in parts split
-    ''' at "|" with 100 ms between them, and stays silent on any other request.
+    ''' A total station on 127.0.0.1:50000, where the tests' connection settings point the drivers' TCP
+    ''' path. It answers each request line (ended by CR LF, e.g. GeoCOM's "%R1Q,...") with the reply
+    ''' given for it, sent in parts split at "|" with 100 ms between them, and stays silent on any
+    ''' other request.
     ''' </summary>
     Friend NotInheritable Class Zeilen_Gegenstelle
         Implements IDisposable
@@ -94,6 +95,8 @@ Namespace TachymeterTests
             Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
             AddHandler NorbeTia.Basis.Funktionen.EventMessagebox, _Handler
             Parameter.Verbindung.Verbindungsart = Parameter.Verbindung.eVerbindungsart.TCP_IP
+            Parameter.Verbindung.TCP_IP_Adresse = "127.0.0.1"
+            Parameter.Verbindung.TCP_IP_Port = 50000
             ' ATR on for prism measurements, without asking the instrument.
             Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.ALRINOR_ATR_Modus) = "1"
             ' No prism search before a measurement (a GEO mobile project switches it on).
@@ -264,6 +267,23 @@ Namespace TachymeterTests
                 Assert.False(Ergebnis)
                 Assert.Equal(0.0, R)
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub TCP_Verbindung_zur_eingestellten_Adresse()
+            ' An instrument on another port than 50000, as the connection settings give it: the
+            ' driver opens the connection there.
+            Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+            Listener.Start()
+            Try
+                Parameter.Verbindung.TCP_IP_Port = CType(Listener.LocalEndpoint, IPEndPoint).Port
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Alrinor_TPS_1200_Serie)
+                Assert.True(Treiber.SchnittstellenManager_Öffnen())
+                Assert.True(Listener.Pending())
+                Assert.Empty(_Meldungen)
+            Finally
+                Listener.Stop()
+            End Try
         End Sub
 
     End Class

@@ -74,6 +74,8 @@ Namespace TachymeterTests
             Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
             AddHandler NorbeTia.Basis.Funktionen.EventMessagebox, _Handler
             Parameter.Verbindung.Verbindungsart = Parameter.Verbindung.eVerbindungsart.TCP_IP
+            Parameter.Verbindung.TCP_IP_Adresse = "127.0.0.1"
+            Parameter.Verbindung.TCP_IP_Port = 50000
             Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.automatisch_Einloggen) = "0"
         End Sub
 
