@@ -4,7 +4,12 @@ using System.Threading;
 using System.Threading.Tasks;
 using Alrinor.Sdk.Common.Public.Enums;
 using Alrinor.Sdk.Common.Public.Exceptions.Bluetooth;
+using Alrinor.Sdk.Common.Internal.Communication;
+using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Abstractions;
+using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.Enums;
+using Alrinor.Sdk.Common.Internal.Device.NativeWrappers.EventArgs;
 using Alrinor.Sdk.Communication.Discovery.Bluetooth;
+using Alrinor.Sdk.Core.Communication.Bluetooth;
 using Alrinor.Sdk.Core.Communication.ConnectionStates;
 using Alrinor.Sdk.Core.Communication.DeviceChannels;
 using Alrinor.Sdk.Core.Communication.DeviceInfo;
@@ -66,6 +71,45 @@ namespace CsTests.AlrinorSdk
             Assert.IsType<ReconnectingState>(channel.ConnectionState);
             channel.ConnectionState.Next(true);
             Assert.IsType<DisconnectingState>(channel.ConnectionState);
+        }
+
+        private class QuickReplyHandler : ITransmissionHandler
+        {
+            public event EventHandler TransmissionFinished;
+            public Task TransmissionStart(string command, TimeSpan timeout) => Task.CompletedTask;
+            public void Finish() => TransmissionFinished?.Invoke(this, EventArgs.Empty);
+        }
+
+        private class QuickReplyCharacteristic : IGattCharacteristic
+        {
+            private readonly QuickReplyHandler _handler;
+            public QuickReplyCharacteristic(QuickReplyHandler handler) { _handler = handler; }
+            public event EventHandler<GattCharacteristicValueChangedEventArgs> ValueChanged { add { } remove { } }
+            public string Id => "DS_COMMAND";
+            public GattCharacteristicProperties CharacteristicProperties => default(GattCharacteristicProperties);
+
+            public Task<GattCommunicationStatus> WriteValueAsync(byte[] bytes)
+            {
+                // The device answers before the write call has returned.
+                _handler.Finish();
+                return Task.FromResult(GattCommunicationStatus.Success);
+            }
+
+            public Task<IGattReadResult> ReadValueAsync(BluetoothCacheMode uncached) => throw new NotSupportedException();
+            public Task WriteCharacteristicConfigurationDescriptorAsync(GattClientCharacteristicConfigurationDescriptorValue value) => Task.CompletedTask;
+        }
+
+        [Fact]
+        public async Task CommandAnsweredDuringItsWriteReturnsWithoutWaitingForTheTimeout()
+        {
+            var handler = new QuickReplyHandler();
+            var characteristics = new Dictionary<string, IGattCharacteristic> { { "DS_COMMAND", new QuickReplyCharacteristic(handler) } };
+            var executor = new BluetoothCommandExecutor(characteristics, handler);
+
+            var send = executor.SendCommand("Distance", new byte[] { 0x67 }, TimeSpan.FromSeconds(10), "DS_COMMAND");
+
+            Assert.Same(send, await Task.WhenAny(send, Task.Delay(3000)));
+            await send;
         }
     }
 }

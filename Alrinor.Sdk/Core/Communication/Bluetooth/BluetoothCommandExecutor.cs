@@ -46,8 +46,10 @@ namespace Alrinor.Sdk.Core.Communication.Bluetooth
                 await _transmissionHandler.TransmissionStart(commandName, timeout);
                 // An unknown characteristicId throws here and goes through the catch below.
                 var commandCharacteristic = _characteristics[characteristicId];
-                await SendInChunks(payload, commandCharacteristic);
+                // Made before writing, so a reply that finishes while the payload is still being
+                // written already sets it.
                 _mre = new ManualResetEvent(false);
+                await SendInChunks(payload, commandCharacteristic);
                 await _mre.WaitOneAsync(timeout);
                 commandCharacteristic = null;
             }
