@@ -7,6 +7,7 @@ using Alrinor.Sdk.Common.Internal.Communication.Response.RawResponse;
 using Alrinor.Sdk.Common.Public.Communication.Response.Response;
 using Alrinor.Sdk.Common.Public.Enums;
 using Alrinor.Sdk.Core.Commands;
+using Alrinor.Sdk.Core.Communication.Wifi;
 using Xunit;
 
 namespace CsTests.AlrinorSdk
@@ -68,6 +69,23 @@ namespace CsTests.AlrinorSdk
             var battery = Assert.IsType<BatteryStatusResponse>(response);
             Assert.Equal(3.7f, battery.BatteryVoltage);
             Assert.Equal(BatteryStatusEnum.ThreeQuarters, battery.BatteryStatus);
+        }
+
+        [Fact]
+        public void WifiImageFollowUpIsDeliveredWithItsFirstPart()
+        {
+            // An image reply comes in two messages from one sender: the image text runs on into
+            // the second one, and both reach the parser as one reply.
+            var delivered = new List<WifiRawResponse>();
+            var handler = new WifiMessageHandler((r, sender) => delivered.Add(r), (critical, e) => { });
+
+            handler.NewMessage(new WifiMessage("192.168.4.1", Encoding.UTF8.GetBytes("31:1.25 204:#abc")));
+            handler.NewMessage(new WifiMessage("192.168.4.1", Encoding.UTF8.GetBytes("def#\r\n")));
+
+            var reply = Assert.Single(delivered);
+            Assert.Equal("31:1.25 204:#abcdef#\r\n", Encoding.UTF8.GetString(reply.Data));
+            var measured = Assert.IsType<MeasurementsWifiResponse>(Parsers().Parse(reply, new ResponseContext("S910")));
+            Assert.Equal("abcdef", measured.Image);
         }
     }
 }

@@ -41,9 +41,9 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
                             return;
                         }
 
-                        // Read the sender before disposal and clearing.
+                        // Read the sender and the gathered data before disposal and clearing.
                         var sender = _currentTransmission.Sender;
-                        var confirmation = new WifiRawResponse(message.Data);
+                        var confirmation = new WifiRawResponse(_currentTransmission.Data);
 
                         // The field is cleared before the events are raised, so a message handled
                         // from inside them can open a new transmission.

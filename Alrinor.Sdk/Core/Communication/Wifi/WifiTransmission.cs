@@ -28,7 +28,7 @@ namespace Alrinor.Sdk.Core.Communication.Wifi
         }
 
         private CancellationTokenSource Cts { get; }
-        private byte[] Data { get; set; }
+        internal byte[] Data { get; private set; }
 
         /// <summary>
         /// False after Finish or after the deadline, whichever comes first.
