@@ -1,6 +1,10 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
+using Brimeto.Brasatec.Driver.MockBase;
+using Brimeto.Brasatec.Driver.MockGnss;
 using Brimeto.Brasatec.Interfaces.Gnss;
 using Brimeto.Brasatec.Interfaces.Gnss.Positioning;
 using Brimeto.Brasatec.Interfaces.Gnss.Satellites;
@@ -53,6 +57,33 @@ namespace CsTests.MockDrivers
 
                 Assert.False(satellites.GetSatelliteMask().Parameters.OfType<ISatelliteMaskParameterTrackBeiDou>().Single().TrackBeiDou);
             }
+        }
+
+        // A satellite variation step that removes a satellite while only one is left keeps that
+        // satellite instead of throwing on the simulator's timer thread.
+        [Fact]
+        public void VaryingTheLastSatelliteKeepsIt()
+        {
+            using (var simulator = new MockSimulator())
+            {
+                var flags = BindingFlags.NonPublic | BindingFlags.Instance;
+                typeof(MockSimulatorBase).GetField("rnd", flags).SetValue(simulator, new FixedRandom(0.9));
+                var satellites = (List<Brimeto.Brasatec.DriverCommon.Interfaces.Gnss.Satellites.Satellite>)typeof(MockSimulator).GetField("_fakeSatellites", flags).GetValue(simulator);
+                satellites.RemoveRange(1, satellites.Count - 1);
+
+                typeof(MockSimulator).GetMethod("VaryFakeSatellites", flags).Invoke(simulator, null);
+
+                Assert.Single(satellites);
+            }
+        }
+
+        private class FixedRandom : Random
+        {
+            private readonly double _value;
+
+            public FixedRandom(double value) { _value = value; }
+
+            public override double NextDouble() { return _value; }
         }
     }
 }

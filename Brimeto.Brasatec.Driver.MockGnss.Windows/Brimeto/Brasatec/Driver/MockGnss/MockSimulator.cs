@@ -575,7 +575,7 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
         private void VaryFakeSatellites() {
 
             // One draw decides both branches. Below 0.2 a satellite is added, above 0.8 one is
-            // removed, and otherwise the list is unchanged.
+            // removed unless it is the last one, and otherwise the list is unchanged.
             double randomValue = Rnd.NextDouble();
             if (randomValue < 0.2) {
                 SatelliteType type = (SatelliteType)Rnd.Next(0, 4);
@@ -606,7 +606,7 @@ namespace Brimeto.Brasatec.Driver.MockGnss {
                     SatelliteTypeChar = satelliteTypeChar
                 });
             }
-            if(randomValue > 0.8) {
+            if(randomValue > 0.8 && _fakeSatellites.Count > 1) {
                 // Always removes the element at index 1, which needs at least two satellites in
                 // the list.
                 _fakeSatellites.RemoveRange(1, 1);
