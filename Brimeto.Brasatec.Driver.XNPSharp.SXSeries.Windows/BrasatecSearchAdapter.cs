@@ -144,8 +144,10 @@ namespace DeviceMessages
                     try
                     {
                         this.sensor.CommandBegin("Search");
-                        this.sensor.Instrument.SearchRelative(horizontalAngle, verticalAngle);
+                        // SearchRelative returns when the search has ended; the state is Active
+                        // meanwhile, so SyncSearchState leaves the running search alone.
                         this.SearchState = SearchState.Active;
+                        this.sensor.Instrument.SearchRelative(horizontalAngle, verticalAngle);
                     }
                     catch (Exception ex)
                     {

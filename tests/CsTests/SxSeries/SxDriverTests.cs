@@ -6,6 +6,7 @@ using System.Reflection;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Connection;
 using Brimeto.Brasatec.DriverManagement;
+using Brimeto.Brasatec.Interfaces.TotalStation.Search;
 using Brimeto.Core.XnpProtocol;
 using LicenseCore;
 using Xunit;
@@ -63,6 +64,23 @@ namespace CsTests.SxSeries
             // A status the base does not know keeps the instrument's own text (the SX driver's
             // fallback).
             Assert.Equal("(X) ", driver.MapToException((RequestStatus)200, new GenericError(7, "X"), null).Message);
+        }
+
+        // The search adapter reports Active before it asks the instrument to search, so a state sync
+        // that finds the instrument searching meanwhile leaves that search running. The sensor is
+        // marked connected with no instrument on the link: the request fails and the state ends at
+        // Established.
+        [Fact]
+        public void SearchIsActiveWhileTheInstrumentSearches()
+        {
+            ISensor sensor = CreateDriver().CreateSensor();
+            typeof(Brimeto.Brasatec.DriverCommon.SensorBase).GetField("connectionState", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(sensor, ConnectionState.Connected);
+            Type adapterType = LoadDriverAssembly().GetType("DeviceMessages.BrasatecSearchAdapter", true);
+            var search = (IBrasatecSearch)Activator.CreateInstance(adapterType, sensor);
+            var states = new List<SearchState>();
+            search.SearchStateChanged += (s, e) => states.Add(e.SearchState);
+            Assert.ThrowsAny<Exception>(() => search.Search(search.CreateParameter(SearchParameterType.HorizontalAngle)));
+            Assert.Equal(new List<SearchState> { SearchState.Active, SearchState.Established }, states);
         }
 
         private class TestLicense : IApplicationLicense
