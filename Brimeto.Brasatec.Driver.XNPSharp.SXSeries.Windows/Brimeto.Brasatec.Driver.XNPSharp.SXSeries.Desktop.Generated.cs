@@ -236,7 +236,7 @@ namespace DeviceMessages
 				}
 				/// <summary>
 				/// Reads nine elements row by row into the fields; count is not used. Fields read
-				/// before a failure keep their new values, and Parsed becomes Failure before the
+				/// before a failure keep their new values, and Parsed becomes Failed before the
 				/// exception is rethrown.
 				/// </summary>
 				public override void ParseBinaryStream(BinaryReader reader, int count)

@@ -144,7 +144,7 @@ namespace DeviceMessages {
       // first read stays in place.
       Brimeto.Types.Globals.UnPack(reader, out this.columnCorrection_Backing);
       Brimeto.Types.Globals.UnPack(reader, out this.rowCorrection_Backing);
-      // PartialGood is set only after both reads succeed.
+      // Complete is set only after both reads succeed.
       this.Parsed = Brimeto.Types.ParsedStatus.Complete;
       }
       catch (System.Exception e) {
