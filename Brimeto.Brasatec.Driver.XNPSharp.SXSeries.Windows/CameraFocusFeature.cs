@@ -20,7 +20,8 @@ internal class CameraFocusFeature : CameraFeatureFocusBase
         _sensor = sensor;
         _camera = camera;
         // The stepper limits are read once here, so later changes on the instrument are not seen
-        // by SetFocus.
+        // by SetFocus. GetStepperRange stores the maximum in ActiveScanId and the minimum in
+        // ChannelCount.
         base.MaximalStepperPosition = _sensor.Instrument.ActiveScanId;
         base.MinimalStepperPosition = _sensor.Instrument.ChannelCount;
     }

@@ -56,9 +56,10 @@ internal class CameraImageFeature : CameraFeatureImageBase
 
             Stream image =
                 _sensor.Instrument.CaptureStillImage(array.OfType<ICaptureParameter>().ToArray(), _camera.CameraInfo, out CameraImageSettings format);
-            // The zoom step from the instrument is passed as the image width.
-            int imageWidth = _sensor.Instrument.GetZoomStep(_camera.CameraInfo);
-            return new StillImageCapture(0, image, whiteBalance, format, _camera.Properties, imageWidth, 0);
+            // The zoom step from the instrument goes in as the digital zoom; the image width and
+            // height come from the capture's format.
+            int zoomStep = _sensor.Instrument.GetZoomStep(_camera.CameraInfo);
+            return new StillImageCapture(0, image, whiteBalance, format, _camera.Properties, zoomStep, 0);
         }
         catch (Exception ex)
         {

@@ -41,8 +41,8 @@ namespace DeviceMessages
         }
 
         /// <summary>
-        /// Only waits for the instrument to finish its current work inside a command bracket; no
-        /// face-change command is sent here.
+        /// Inside a command bracket, WaitForCompletion sends the change-face request and waits for
+        /// its completion event.
         /// </summary>
         public override void ChangeFace()
         {
