@@ -115,12 +115,13 @@ namespace DeviceMessages {
 
 		/// <summary>
 		/// The count argument is not used; each array is unpacked from what the stream itself
-		/// holds. Parsed is only set on failure here.
+		/// holds. Success is recorded only after both arrays are read.
 		/// </summary>
 		public override void ParseBinaryStream(BinaryReader reader, int count) {
 			try {
 				Globals.UnPack(reader, out _device_delta_north);
 				Globals.UnPack(reader, out _device_delta_east);
+				Parsed = ParsedStatus.Complete;
 			} catch(Exception) {
 				Parsed = ParsedStatus.Failed;
 				throw;

@@ -49,5 +49,27 @@ namespace CsTests.SxSeries
             Assert.IsType<SetSyncTime_Request>(DeviceSetupHelper.RequestFunctions[key]);
             Assert.Contains(DeviceSetupHelper.ValueTypes, v => v is TSyncTime);
         }
+
+        // The SX driver's record 6974 (two TD64 arrays), taken from the driver DLL as the program
+        // loads it from lib\brasatec\Drivers.
+        [Fact]
+        public void TrackArrayPairParsedFromStreamIsOk()
+        {
+            string testFolder = Path.GetDirectoryName(typeof(XnpStackTests).Assembly.Location);
+            string driver = Path.Combine(testFolder, "..", "..", "..", "..", "bin", "lib", "brasatec", "Drivers", "Brimeto.Brasatec.Driver.XNPSharp.SXSeries.Windows.dll");
+            Type recordType = System.Reflection.Assembly.LoadFrom(Path.GetFullPath(driver)).GetType("DeviceMessages.TrackArrayPair", true);
+            var stream = new MemoryStream();
+            var writer = new BinaryWriter(stream);
+            new TArray<TD64>(new TD64[] { 1.5, -2.25 }).ToBinaryStream(writer);
+            new TArray<TD64>(new TD64[] { 3.0 }).ToBinaryStream(writer);
+            writer.Flush();
+            stream.Position = 0;
+
+            object record = Activator.CreateInstance(recordType, true);
+            recordType.GetMethod("ParseBinaryStream", new[] { typeof(BinaryReader), typeof(int) }).Invoke(record, new object[] { new BinaryReader(stream), 1 });
+
+            Assert.Equal(stream.Length, stream.Position);
+            Assert.True((bool)recordType.GetProperty("ParsedOk").GetValue(record));
+        }
     }
 }
