@@ -53,11 +53,11 @@ namespace Brimeto.Geodetic.Math
 			// Both operands must have the same dimension, otherwise ArgumentException is thrown
 			// before any element is read.
 			if (v1.Dimension != v2.Dimension) throw new System.ArgumentException();
-			// The result starts as a copy of v1, so neither operand is changed by the addition.
-			Vector r = (Vector)v1.Clone();
+			// The result is a new vector, so neither operand is changed by the addition.
+			Vector r = new Vector(v1.Dimension);
 			for (int i = 0; i < v1.Dimension; ++i)
 			{
-				r[i] = r[i] + v2[i];
+				r[i] = v1[i] + v2[i];
 			}
 			return r;
 		}
@@ -90,7 +90,7 @@ namespace Brimeto.Geodetic.Math
 		}
 		public static Vector operator *(Vector v, double d)
 		{
-			Vector r = (Vector)v.Clone();
+			Vector r = new Vector(v.Dimension);
 			for (int i = 0; i < v.Dimension; ++i)
 			{
 				r[i] = v[i] * d;
