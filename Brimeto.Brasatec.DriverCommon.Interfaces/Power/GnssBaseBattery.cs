@@ -16,11 +16,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Power
         /// <remarks>
         /// The <see cref="PowerSourceType"/> of this power source is fixed.
         /// </remarks>
-        public new PowerSourceType PowerSourceType
+        public override PowerSourceType PowerSourceType
         {
-            // This property hides the base property with "new" rather than overriding it. The
-            // GnssBase value is returned when the property is read through this class or through
-            // the interfaces this class declares.
+            // This overrides the base property, so GnssBase is returned also when the property is
+            // read through BatteryPowerSource.
             get { return PowerSourceType.GnssBase; }
         }
 

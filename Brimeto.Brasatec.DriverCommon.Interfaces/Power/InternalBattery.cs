@@ -15,10 +15,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Power
         /// <remarks>
         /// The <see cref="PowerSourceType"/> of this power source is fixed.
         /// </remarks>
-        public new PowerSourceType PowerSourceType
+        public override PowerSourceType PowerSourceType
         {
-            // This hides the base property with "new". Internal is returned when the property is
-            // read through this class or through the interfaces it declares.
+            // This overrides the base property, so Internal is returned also when the property is
+            // read through BatteryPowerSource.
             get { return PowerSourceType.Internal; }
         }
 

@@ -16,10 +16,10 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Power
         /// <remarks>
         /// The <see cref="PowerSourceType"/> of this power source is fixed.
         /// </remarks>
-        public new PowerSourceType PowerSourceType
+        public override PowerSourceType PowerSourceType
         {
-            // This hides the base property with "new". Radio is returned when the property is read
-            // through this class or through the interfaces it declares.
+            // This overrides the base property, so Radio is returned also when the property is read
+            // through BatteryPowerSource.
             get { return PowerSourceType.Radio; }
         }
 
