@@ -21,7 +21,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.WifiConfiguration
 
     public static Channel Map(int channel)
     {
-      // Only these numbers map; anything else, such as 0, 12 or 36, falls through to the exception
+      // Only these numbers map; anything else, such as 0, 12 or 37, falls through to the exception
       // below.
       switch (channel)
       {
@@ -36,6 +36,7 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.WifiConfiguration
         case 9: return Channel.Channel9;
         case 10: return Channel.Channel10;
         case 11: return Channel.Channel11;
+        case 36: return Channel.Channel36;
         case 40: return Channel.Channel40;
         case 44: return Channel.Channel44;
         case 48: return Channel.Channel48;
@@ -72,8 +73,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.WifiConfiguration
 
     public static IEnumerable<Channel> All()
     {
-      // Materialised into a list so callers get the 11 channels of 2.4 GHz followed by the 23 of 5
-      // GHz, 34 in all, in that order.
+      // Materialised into a list so callers get the 11 channels of 2.4 GHz followed by the 24 of 5
+      // GHz, 35 in all, in that order.
       var allChannels = new List<Channel>();
       allChannels.AddRange(TwoPointFourGhz());
       allChannels.AddRange(FiveGhz());
@@ -96,10 +97,11 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.WifiConfiguration
     }
 
     /// <summary>
-    /// Starts at 40, so 36 is not listed here and cannot be mapped from a number either.
+    /// Starts at 36, the lowest 5 GHz channel.
     /// </summary>
     public static IEnumerable<Channel> FiveGhz()
     {
+      yield return Channel.Channel36;
       yield return Channel.Channel40;
       yield return Channel.Channel44;
       yield return Channel.Channel48;
