@@ -41,6 +41,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame
         public FrameRectangular(IFramePolygonal boundedPolygon)
             : this(boundedPolygon.VerticalLimitMin, boundedPolygon.VerticalLimitMax)
         {
+            var bounds = boundedPolygon.BoundingFrame;
+            this.SetOppositeCorners(bounds.UpperLeftCorner, bounds.LowerRightCorner);
         }
 
         /// <summary>

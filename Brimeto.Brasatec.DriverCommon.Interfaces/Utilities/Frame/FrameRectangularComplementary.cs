@@ -26,6 +26,8 @@ namespace Brimeto.Brasatec.DriverCommon.Interfaces.Utilities.Frame
         public FrameRectangularComplementary(IFramePolygonal boundedPolygon)
             : this(boundedPolygon.VerticalLimitMin, boundedPolygon.VerticalLimitMax)
         {
+            var bounds = boundedPolygon.BoundingFrame;
+            this.SetOppositeCorners(bounds.UpperLeftCorner, bounds.LowerRightCorner);
         }
 
         /// <inheritdoc />
