@@ -302,7 +302,7 @@ Partial Public NotInheritable Class Datenaustausch
 
                                     Dim werte As String() = Split(z_string, Trennzeichen)
 
-                                    If werte.Length >= 5 Then
+                                    If werte.Length >= 6 Then
 
                                         ' Trimmen der einzelnen Werte vor Verarbeitung
                                         For j As Integer = 0 To werte.Length - 1

@@ -274,5 +274,24 @@ Namespace GEOmobile
             Assert.Equal("BY", Globale_Objekte.Parameter.Bundesland)
             Assert.False(File.Exists(Path.Combine(Ordner, "G20t.pkt")))
         End Sub
+
+        ''' <summary>G20: a GEO8 label line with five values (no kind) is passed over as a line of
+        ''' unexpected format; on "go on anyway" the point line after it is still imported.</summary>
+        <Fact>
+        Public Sub GEO8_Beschriftung_mit_fünf_Werten_bricht_den_Import_nicht_ab()
+            Geo.Projekt_anlegen("G20b")
+            Dim Ordner = Path.Combine(Geo.Ordner, "G20b_GEO8")
+            Directory.CreateDirectory(Ordner)
+            File.WriteAllLines(Path.Combine(Ordner, "G20b.pkt"), {"V1", "T|:|ABM1|:|105.5|:|205.25|:|50.0",
+                "1|:|100.5|:|200.25|:|50.125|:||:||:||:||:||:||:||:||:|"}, Encoding.Default)
+            Austausch(False, Sub(f)
+                                 Geo.Element(Of Object)(f, "txtAustauschVerzeichnis").Tag = Ordner
+                                 Geo.Element(Of Object)(f, "cmbDatenaustauschTyp").SelectedIndex = 1
+                                 Geo.Rufe(f, "vorhandene_ImEx_Dateien_auflisten")
+                                 Geo.Element(Of Object)(f, "cmbMittelungsoption").SelectedIndex = 0
+                                 Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                             End Sub, Sub() Geo.Antwort("trotzdem fortsetzen?", 0))
+            Assert.True("100,500/200,250/50,125" = Lage("1"), String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
