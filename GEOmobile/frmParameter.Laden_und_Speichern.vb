@@ -433,6 +433,12 @@ Partial Public Class frmParameter
             Globale_Objekte.Parameter.HST = Me.cmbHST.SelectedItem.ToString
 
         Catch ex As Exception
+            ' Nothing of a failed save is kept: the project's parameters and the program's copies
+            ' of them go back to what was stored before.
+            Globale_Objekte.SQL_Datenbankzugriff.Transaction_Rollback()
+            Globale_Objekte.Parameter.Reset()
+            Globale_Objekte.Parameter.Lagestati_Laden()
+            Globale_Objekte.Parameter.Höhenstati_Laden()
             Funktionen.Fehlerdialog(ex, "Fehler beim Speichern der Parameter!")
         End Try
         ' With a debugger attached, a failing commit stops in the debugger instead of raising the

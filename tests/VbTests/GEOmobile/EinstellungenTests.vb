@@ -21,5 +21,27 @@ Namespace GEOmobile
             Assert.Equal(6382D, CDec(Erdradius))
             Assert.Equal(6382.0, NorbeTia.Formeln.Rechenparameter.Erdradius)
         End Sub
+
+        ''' <summary>G4: a save of the settings that fails part way (no state chosen) keeps none of
+        ''' it: the point number increment entered before stays unchanged, in the project and in
+        ''' the program.</summary>
+        <Fact>
+        Public Sub Fehlgeschlagenes_Speichern_der_Einstellungen_behält_nichts()
+            Geo.Projekt_anlegen("G4f")
+            Dim Vorher = Globale_Objekte.SQL_Datenbankzugriff.getParameter("PNInkrement", "-")
+            Dim Vorher_im_Programm = Globale_Objekte.Parameter.PN_Inkrement
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmParameter)(Sub(f)
+                                                    Geo.Element(Of Object)(f, "txtPNInkrement").Value = "5"
+                                                    Geo.Element(Of Object)(f, "cmbBundesland").SelectedIndex = -1
+                                                    Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                End Sub)
+                       Geo.Menü(1, 3)
+                   End Sub)
+            Assert.True(Geo.Meldungen.Any(Function(m) m.Contains("Fehler beim Speichern der Parameter!")), String.Join(" | ", Geo.Meldungen))
+            Assert.Equal(Vorher, Globale_Objekte.SQL_Datenbankzugriff.getParameter("PNInkrement", "-"))
+            Assert.Equal(Vorher_im_Programm, Globale_Objekte.Parameter.PN_Inkrement)
+            Geo.UI(Sub() Geo.Leeren())
+        End Sub
     End Class
 End Namespace
