@@ -1495,7 +1495,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
         Dim Height_Form As Integer = Me.Parent.Height
 
         ' Screen positions grow with Zoom_Faktor + 1. Dividing by it gives the extent per unit of
-        ' that multiplier, which the loop then scales by each candidate factor.
+        ' that multiplier, which the loop then scales by each candidate factor + 1.
         X_Max /= Zoom_Divisor
         X_Min /= Zoom_Divisor
         Y_Min /= Zoom_Divisor
@@ -1521,14 +1521,14 @@ Public MustInherit Class ctrlPunktmatrix_Basis
 
         ' The first factor, counting down from the maximum in steps of 0.1, at which the extent
         ' fits the parent is taken. With the ring factor 1.75 a normalised width of 100 must
-        ' satisfy 100 * factor * 1.75 < 800, so the factor ends just below 4.57. In the worst case
-        ' the loop runs about 15 million times.
+        ' satisfy 100 * (factor + 1) * 1.75 < 800, so the factor ends just below 3.57. In the worst
+        ' case the loop runs about 15 million times.
         For i = Max_Zoom_Faktor To 1 Step -0.1
             Zoom_Faktor = i
-            Dim X2_Zoom As Double = X_Max * Zoom_Faktor
-            Dim Y2_Zoom As Double = Y_Max * Zoom_Faktor
-            Dim X1_Zoom As Double = X_Min * Zoom_Faktor
-            Dim Y1_Zoom As Double = Y_Min * Zoom_Faktor
+            Dim X2_Zoom As Double = X_Max * (Zoom_Faktor + 1)
+            Dim Y2_Zoom As Double = Y_Max * (Zoom_Faktor + 1)
+            Dim X1_Zoom As Double = X_Min * (Zoom_Faktor + 1)
+            Dim Y1_Zoom As Double = Y_Min * (Zoom_Faktor + 1)
             Dim Grafik_Breite As Double = X2_Zoom - X1_Zoom
             Dim Grafik_Höhe As Double = Y2_Zoom - Y1_Zoom
 
@@ -1536,7 +1536,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                 Dim Zentrum_berechnen As Boolean = True
                 ' For a calculation zoom the view is centred on the points lying exactly on the
                 ' given bounds, read after the rebuild. This is only done if all four are found.
-                ' Otherwise the scroll target is the midpoint of the scaled extent.
+                ' Otherwise the view is centred on the midpoint of the scaled extent.
                 If mit_Umring_Faktor Then
                     Dim iX1 = -1, iX2 = -1, iY1 = -1, iY2 = -1
                     For j = 0 To _Punkte.Count - 1
@@ -1562,8 +1562,8 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                 End If
                 If Not Zentrum_berechnen Then Exit For
 
-                Scroll_X_Ziel = CInt(X1_Zoom + Grafik_Breite / 2)
-                Scroll_Y_Ziel = CInt(Y1_Zoom + Grafik_Höhe / 2)
+                Scroll_X_Ziel = CInt(X1_Zoom + Grafik_Breite / 2 - Width_Form / 2)
+                Scroll_Y_Ziel = CInt(Y1_Zoom + Grafik_Höhe / 2 - Height_Form / 2)
                 Anzeige_neu_aufbauen()
                 Exit For
             End If

@@ -164,5 +164,30 @@ Namespace GEOmobile
             Assert.True(Splines = 1, Splines & " " & String.Join(" | ", Geo.Meldungen))
             Assert.DoesNotContain(Geo.Meldungen, Function(m) m.Contains("Fehler bei der Initialisierung der Linien"))
         End Sub
+
+        ''' <summary>G24's area zoom: a frame tapped just around the points 1 and 2 brings both into
+        ''' view, their middle in the middle of the view.</summary>
+        <Fact>
+        Public Sub Bereichszoom_zentriert_den_Bereich()
+            Geo.Projekt_anlegen("G24bereich", "1,100.000,200.000,0", "2,110.000,200.000,0", "3,105.000,210.000,0")
+            Dim Abweichung As Drawing.Point? = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f)
+                                                      Dim G = Grafik(f)
+                                                      Dim A = Bildposition(f, "1").Value, B = Bildposition(f, "2").Value
+                                                      G.Zoom_Bereich_Modus = True
+                                                      For Each Ecke In {New Drawing.Point(A.X - 10, A.Y - 10), New Drawing.Point(B.X + 10, B.Y + 10)}
+                                                          Dim Maus As New MouseEventArgs(MouseButtons.Left, 1, Ecke.X, Ecke.Y, 0)
+                                                          Geo.Rufe(G, "OnMouseDown", Maus)
+                                                          Geo.Rufe(G, "OnMouseUp", Maus)
+                                                      Next
+                                                      G.Refresh()
+                                                      Dim A2 = Bildposition(f, "1"), B2 = Bildposition(f, "2")
+                                                      If A2.HasValue AndAlso B2.HasValue Then Abweichung = New Drawing.Point((A2.Value.X + B2.Value.X) \ 2 - G.Width \ 2, A2.Value.Y - G.Height \ 2)
+                                                  End Sub)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True(Abweichung.HasValue AndAlso Math.Abs(Abweichung.Value.X) <= 2 AndAlso Math.Abs(Abweichung.Value.Y) <= 2, Abweichung.ToString & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
