@@ -227,6 +227,9 @@ Public Class ctrlAchsabsteckung_Maße
       End If
       ' The text box always shows a point; it is turned back into a comma because CDbl parses with
       ' the current culture, which is assumed to use a decimal comma.
+      ' A fraction such as "1/4" (the key filter allows the fraction slash) counts as its quotient.
+      Dim Bruch As String() = txtbox.Text.Replace(".", ",").Split("/"c)
+      If Bruch.Length = 2 Then Return CDbl(Bruch(0)) / CDbl(Bruch(1))
       Return CDbl(txtbox.Text.Replace(".", ","))
     Catch ex As Exception
       Return 0

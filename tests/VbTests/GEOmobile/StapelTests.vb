@@ -189,5 +189,32 @@ Namespace GEOmobile
             Assert.True(Zeile IsNot Nothing, String.Join(" | ", Geo.Meldungen))
             Assert.Equal({"10", "kein Schnitt möglich", "1"}, Zeile)
         End Sub
+
+        ''' <summary>The axis measures asked for in staking out: an Anlegemaß typed as a fraction, "1/4"
+        ''' (the fraction slash is one of the field's keys), reads 0.250 once the field is left,
+        ''' and OK hands 0,25 to the staking screen.</summary>
+        <Fact>
+        Public Sub Anlegemaß_als_Bruch()
+            Dim A As Double = -1, E As Double = 0, Text As String = Nothing, Bestätigt As Boolean
+            Geo.UI(Sub()
+                       Dim Uhr As New Timer With {.Interval = 100}
+                       AddHandler Uhr.Tick, Sub()
+                                                Dim C = Application.OpenForms.OfType(Of MideVo_Controls.NorbeTia_OverlayForm).SelectMany(Function(f) f.Controls.OfType(Of ctrlAchsabsteckung_Maße)).FirstOrDefault
+                                                If C Is Nothing Then Exit Sub
+                                                Uhr.Stop()
+                                                Dim Feld = Geo.Element(Of Control)(C, "txtAnlegemaß")
+                                                Feld.Text = "1/4"
+                                                Geo.Rufe(C, "txt_LostFocus", Feld, EventArgs.Empty)
+                                                Text = Feld.Text
+                                                Geo.Rufe(C, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                            End Sub
+                       Uhr.Start()
+                       Bestätigt = Funktionen.Achsabsteckung_Maße_abfragen(A, E, Double.MinValue)
+                       Uhr.Dispose()
+                   End Sub)
+            Assert.True(Bestätigt, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal("0.250", Text)
+            Assert.Equal(0.25, A)
+        End Sub
     End Class
 End Namespace
