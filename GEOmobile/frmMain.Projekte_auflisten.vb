@@ -604,17 +604,20 @@ Partial Public Class frmMain
 
                                 'temporäre Arbeitsdatei zurückschreiben:
 
+                                Dim Journal_verarbeitet As Boolean = False
                                 Try
                                     'Geänderte Daten des Journals in die letzte Arbeitsdatei zurückschreiben und danach wieder schließen:
                                     Dim tmpSQL_Datenbank As New SQL_Datenbank()
-                                    tmpSQL_Datenbank.Arbeitsdatei_nur_Journal_verarbeiten_und_wieder_schließen(_Arbeitsdateiname)
+                                    Journal_verarbeitet = tmpSQL_Datenbank.Arbeitsdatei_nur_Journal_verarbeiten_und_wieder_schließen(_Arbeitsdateiname)
 
                                 Catch ex As Exception
                                     Funktionen.Fehler_Log_Datei_schreiben(ex, "Fehler beim temporären Öffnen der letzten Arbeitsdatei!")
                                 End Try
                                 'Vorhandene .db mit _tmp.db überschreiben:
                                 System.IO.File.Copy(_Arbeitsdateiname, BereitsVorhandenerDateiname, True)
-                                System.IO.File.Delete(_Arbeitsdateiname)
+                                ' A working copy whose journal could not be applied is kept, so it can be
+                                ' written back again or discarded.
+                                If Journal_verarbeitet Then System.IO.File.Delete(_Arbeitsdateiname)
                             End If
                             'Projektauswahl erzwingen, damit ein anderes Projekt gewählt werden kann:
                             Auftragsnummern_Dialog(True)

@@ -139,5 +139,33 @@ Namespace GEOmobile
             Assert.Equal(Vorher, Directory.GetFiles(Daten, "*.db").Length)
             Assert.Equal("G2Da", Globale_Objekte.Projektname)
         End Sub
+        ''' <summary>G2: the start's project selection finds the left-over working file G2Kaputt_tmp.db,
+        ''' which SQLite cannot read (zeroed by a power loss). "Speichern" writes it back into G2Kaputt.db
+        ''' as it is, but keeps it, so it can be saved again or discarded; "Abbrechen" discards it.</summary>
+        <Fact>
+        Public Sub Unlesbare_Arbeitsdatei_bleibt_beim_Zurückschreiben()
+            Geo.Projekt_anlegen("G2Kaputt")
+            Geo.Projekt_anlegen("G2Fort")
+            Dim Daten = Globale_Objekte.DatenPfad
+            File.WriteAllBytes(Path.Combine(Daten, "G2Kaputt_tmp.db"), New Byte(4095) {})
+            Geo.UI(Sub()
+                       Geo.Menü(1, 0)
+                       Zeile_wählen("G2Fort")
+                       Geo.Antwort("wirklich löschen?", 0)
+                       Geo.Antwort("unwiderruflich löschen?", 0)
+                       Geo.Rufe(Globale_Objekte.myfrmMain, "cmdProjekt_löschen_Click", Nothing, EventArgs.Empty)
+                       Geo.Rufe(Globale_Objekte.myfrmMain, "Auftragsnummern_Dialog", True, "")
+                       Geo.Element(Of ComboBox)(Globale_Objekte.myfrmMain, "cmbAuftragsnr_Dateiname").Text = "G2Kaputt"
+                       Geo.Rufe(Globale_Objekte.myfrmMain, "cmdSpeichern_Click", Nothing, EventArgs.Empty)
+                   End Sub)
+            Dim Übrig = File.Exists(Path.Combine(Daten, "G2Kaputt_tmp.db"))
+            Geo.UI(Sub()
+                       Geo.Antwort("wirklich verwerfen?", 0)
+                       If Übrig Then Geo.Rufe(Globale_Objekte.myfrmMain, "cmdAuftragsnr_Abbrechen_Click", Nothing, EventArgs.Empty)
+                   End Sub)
+            Assert.True(Übrig, String.Join(" | ", Geo.Meldungen))
+            Assert.Equal(4096L, New FileInfo(Path.Combine(Daten, "G2Kaputt.db")).Length)
+            Assert.False(File.Exists(Path.Combine(Daten, "G2Kaputt_tmp.db")))
+        End Sub
     End Class
 End Namespace
