@@ -21,6 +21,7 @@ Public NotInheritable Class Schnittstelle_TCP_IP
 
     'Variable für das Senden und Empfangen in einem Thread
     Private _Thread_Daten As String = ""
+    Private _Thread_Endzeichen As Integer = -1
     Private _Thread_erfolgreich_beendet As Boolean = False
 
 #End Region
@@ -184,6 +185,7 @@ Public NotInheritable Class Schnittstelle_TCP_IP
 
         'Übergabevariablen für das Empfangen in einem Thread
         _Thread_Daten = Daten
+        _Thread_Endzeichen = Endzeichen
         _Thread_erfolgreich_beendet = False
 
         Try
@@ -236,9 +238,16 @@ Public NotInheritable Class Schnittstelle_TCP_IP
     Private Sub Thread_Empfange_Daten()
         Try
             Dim byData(255) As Byte
-            Dim Anzahl As Integer = _Schnittstelle.GetStream.Read(byData, 0, 256)
-            'Ende des Datenstroms: Die Gegenstelle hat die Verbindung beendet!
-            If Anzahl = 0 Then Exit Sub
+            Dim Anzahl As Integer = 0 : Dim Gelesen As Integer
+            ' With an end character, Read goes on until the end character has arrived; the
+            ' buffer grows as needed.
+            Do
+                If Anzahl = byData.Length Then ReDim Preserve byData(Anzahl + 255)
+                Gelesen = _Schnittstelle.GetStream.Read(byData, Anzahl, byData.Length - Anzahl)
+                'Ende des Datenstroms: Die Gegenstelle hat die Verbindung beendet!
+                If Gelesen = 0 Then Exit Sub
+                Anzahl += Gelesen
+            Loop Until _Thread_Endzeichen = -1 OrElse Array.IndexOf(byData, CByte(_Thread_Endzeichen), Anzahl - Gelesen, Gelesen) >= 0
             ReDim Preserve byData(Anzahl - 1)
             _Thread_Daten = Funktionen.ByteArrayToString(byData)
             _Thread_erfolgreich_beendet = True

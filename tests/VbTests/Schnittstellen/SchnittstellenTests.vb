@@ -86,6 +86,34 @@ Namespace SchnittstellenTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub TCP_Antwort_in_Teilen_bis_zum_Endzeichen()
+            ' The peer sends "OK 4", then "2", 300 "A" and the line end: a receive up to LF gets
+            ' the whole line.
+            Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+            Listener.Start()
+            Dim Port As Integer = CType(Listener.LocalEndpoint, IPEndPoint).Port
+            Dim Zeile As String = "OK 42" & New String("A"c, 300) & vbCrLf
+            Dim Gegenstelle = Task.Run(Sub()
+                                           Using Client As TcpClient = Listener.AcceptTcpClient()
+                                               Client.GetStream.Write(Encoding.ASCII.GetBytes(Zeile), 0, 4)
+                                               Threading.Thread.Sleep(200)
+                                               Client.GetStream.Write(Encoding.ASCII.GetBytes(Zeile), 4, Zeile.Length - 4)
+                                               Threading.Thread.Sleep(500)
+                                           End Using
+                                       End Sub)
+            Dim TCP As New Schnittstelle_TCP_IP
+            Try
+                Assert.True(TCP.Öffnen("127.0.0.1", Port))
+                Dim Daten As String = Nothing
+                Assert.True(TCP.Empfange_Daten(Daten, 10, 2000))
+                Assert.Equal(Zeile, Daten)
+            Finally
+                TCP.Schließen()
+                Listener.Stop()
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
