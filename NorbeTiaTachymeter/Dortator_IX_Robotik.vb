@@ -133,13 +133,13 @@ Public Class Dortator_IX_Robotik
 
         ' The bare value and the value with ".0" appended both count as matching, so "-34" and
         ' "-34.0" cause no resend.
-        If CInt(sAntwort) <> 0 OrElse (sAktuelle_Zielkonstante <> sKorrekte_Zielkonstante And sAktuelle_Zielkonstante <> sKorrekte_Zielkonstante + ".0") Then
+        If sAntwort <> "0" OrElse (sAktuelle_Zielkonstante <> sKorrekte_Zielkonstante And sAktuelle_Zielkonstante <> sKorrekte_Zielkonstante + ".0") Then
             Dim sDaten As String = String.Empty
 
             If objPrisma IsNot Nothing Then 'Prisma mit richtiger Konstante einstellen
 
                 ' The joystick call is made only when the mode query succeeded.
-                If CInt(sAntwort) = 0 Then
+                If sAntwort = "0" Then
                     Joystick_Geschwindigkeit_ändern(0, 0) 'Zum Ermitteln der Eingestellten Prisma-ADD
                 End If
 

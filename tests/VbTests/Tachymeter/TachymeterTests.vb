@@ -286,6 +286,24 @@ Namespace TachymeterTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub Dortator_IX_Prisma_einstellen_ohne_Reflektorabfrage()
+            ' Prism measurement with a Dortator IX that gives no answer to the reflector query *PG:
+            ' the selected prism's constant is set and the measurement goes on.
+            Dim Antworten As New Dictionary(Of String, String) From {
+                {"*/PG 0,0,", Chr(6)}, {Chr(17), "000123451000000 2000000"}}
+            Parameter.Prismenliste_aus_XML = New List(Of Parameter.Prisma_aus_XML) From {
+                New Parameter.Prisma_aus_XML With {.Bezeichnung = "Rundprisma", .Additionskonstante = "0"}}
+            Parameter.Spezielle_Einstellung(Parameter.eSpezielle_Einstellung.gewähltes_Prisma) = "rundprisma"
+            Using Gegenstelle As New Zeilen_Gegenstelle(Antworten)
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Dortator_IX_Robotik)
+                Dim R, S, Z As Double
+                Assert.True(Treiber.Messen(Parameter.Messmodus.IR_Standard_I, R, S, Z))
+                Assert.Contains("*/PG 0,0,", Gegenstelle.Anfragen)
+                Assert.Equal(12.345, S, 10)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
