@@ -50,9 +50,8 @@ namespace App.Gnss
 
         public override SurveyLogSessionType SurveyLogSessionType
         {
-            // Always reports Continue regardless of the driver, matching the hint in the
-            // exceptions below to restart in that mode.
-            get { return SurveyLogSessionType.Continue; }
+            // GnssSurveyLog opens this read-only session only for a survey of the Check type.
+            get { return SurveyLogSessionType.Check; }
         }
 
         public override IReceiverFileInfo LogFileInfo

@@ -1,9 +1,13 @@
+using System;
+using System.IO;
+using System.Reflection;
 using App.BrasatecDriver;
 using Brimeto.Brasatec.Connection;
 using Brimeto.Brasatec.DriverCommon;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
 using Brimeto.Brasatec.Interfaces.Calibration;
+using Brimeto.Brasatec.Interfaces.Gnss.DataLog;
 using Xunit;
 
 namespace CsTests.CarpoDrivers
@@ -31,6 +35,17 @@ namespace CsTests.CarpoDrivers
 
             Assert.Equal(CalibrationParameterTypeProxy.CPT_IgnoreWarning, map.MapKeyToValue(CalibrationParameterType.IgnoreWarning));
             Assert.Equal(CalibrationParameterType.IgnoreWarning, map.MapValueToKey(CalibrationParameterTypeProxy.CPT_IgnoreWarning));
+        }
+
+        [Fact]
+        public void ReadOnlySurveyLogSession_ReportsTheCheckSessionItIsOpenedFor()
+        {
+            // 043 as the program's bin holds it; GnssSurveyLog opens this session for a Check survey.
+            string dll = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "bin", "Brimeto.Brasatec.DriverProxy.Gnss.Windows.dll");
+            Type type = Assembly.LoadFrom(dll).GetType("App.Gnss.ReadOnlySurveyLogSession", true);
+            var session = (ISurveyLogSession)Activator.CreateInstance(type, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public, null, new object[] { null, null, null }, null);
+
+            Assert.Equal(SurveyLogSessionType.Check, session.SurveyLogSessionType);
         }
     }
 }
