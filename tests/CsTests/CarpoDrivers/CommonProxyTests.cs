@@ -1,7 +1,9 @@
 using System;
 using Brimeto.Brasatec.Connection;
 using Brimeto.Brasatec.DriverProxy.Common.Bridge.Connection;
+using Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration;
 using Brimeto.Brasatec.DriverProxy.Common.Wrapper;
+using Brimeto.Brasatec.Interfaces.Calibration;
 using Xunit;
 
 namespace CsTests.CarpoDrivers
@@ -47,6 +49,29 @@ namespace CsTests.CarpoDrivers
             communicator.Raise(ConnectionState.Connected);
 
             Assert.Equal(1, listener.Calls);
+        }
+
+        private class StepProxy : ICalibrationStepProxy
+        {
+            private readonly CalibrationStepTypeProxy type;
+            public StepProxy(CalibrationStepTypeProxy type) : base(IntPtr.Zero, false) { this.type = type; }
+            public override CalibrationStepTypeProxy getType() { return type; }
+        }
+
+        private class Step : CalibrationStep
+        {
+            public Step(CalibrationStepTypeProxy type) : base(null, new StepProxy(type)) { }
+        }
+
+        // The calibration adapters pick their steps by Type (e.g. the first Manual step); each
+        // native step type reads back as its managed type, the green laser step as a result step.
+        [Fact]
+        public void CalibrationSteps_ReportTheirManagedType()
+        {
+            Assert.Equal(CalibrationStepType.Manual, new Step(CalibrationStepTypeProxy.CST_Manual).Type);
+            Assert.Equal(CalibrationStepType.Automatic, new Step(CalibrationStepTypeProxy.CST_Automatic).Type);
+            Assert.Equal(CalibrationStepType.Calibration, new Step(CalibrationStepTypeProxy.CST_Result).Type);
+            Assert.Equal(CalibrationStepType.Calibration, new Step(CalibrationStepTypeProxy.tsGreenLaserCalibrationStep).Type);
         }
     }
 }

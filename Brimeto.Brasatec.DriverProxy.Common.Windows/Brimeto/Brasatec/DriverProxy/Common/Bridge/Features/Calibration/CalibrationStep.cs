@@ -14,9 +14,16 @@ namespace Brimeto.Brasatec.DriverProxy.Common.Bridge.Features.Calibration {
 	                               IProxyObjectHolder<ICalibrationStepProxy> {
 		#region Types
 		/// <summary>
-		/// No Fill override, so it holds only the entries the base table supplies.
+		/// Pairs each managed step type with the native one; the green laser step of total stations
+		/// is a result step and reads back as Calibration.
 		/// </summary>
 		private class StepTypeMap : MappingTable<StepTypeMap, CalibrationStepType, CalibrationStepTypeProxy> {
+			protected override void Fill() {
+				Add(CalibrationStepType.Manual, CalibrationStepTypeProxy.CST_Manual);
+				Add(CalibrationStepType.Automatic, CalibrationStepTypeProxy.CST_Automatic);
+				Add(CalibrationStepType.Calibration, CalibrationStepTypeProxy.CST_Result);
+				Add(CalibrationStepType.Calibration, CalibrationStepTypeProxy.tsGreenLaserCalibrationStep);
+			}
 		}
 		#endregion
 
