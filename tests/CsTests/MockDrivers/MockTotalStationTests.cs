@@ -1,14 +1,19 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Reflection;
 using Brimeto.Brasatec;
 using Brimeto.Brasatec.Connection;
+using Brimeto.Brasatec.DriverCommon.Interfaces.ServiceInfo;
+using Brimeto.Brasatec.DriverCommon.Interfaces.TotalStation.ServiceInfo;
 using Brimeto.Brasatec.DriverManagement;
+using Brimeto.Brasatec.Interfaces.ServiceInfo;
 using Brimeto.Brasatec.Interfaces.Servo;
 using Brimeto.Brasatec.Interfaces.TotalStation;
 using Brimeto.Brasatec.Interfaces.TotalStation.Observations;
 using Brimeto.Brasatec.Interfaces.TotalStation.Search;
+using Brimeto.Brasatec.Interfaces.TotalStation.ServiceInfo;
 using Brimeto.Brasatec.Interfaces.TotalStation.Targets;
 using Xunit;
 
@@ -73,6 +78,30 @@ namespace CsTests.MockDrivers
                 search.Search(search.CreateParameter(SearchParameterType.RelativeAngles));
                 Assert.Equal(SearchState.Complete, search.SearchState);
             }
+        }
+
+        /// <summary>The laser infos a total station reports, as the proxy's TotalStationServiceInfo lists them.</summary>
+        private class LaserServiceInfo : BrasatecServiceInfoBase
+        {
+            protected override IEnumerable<IServiceInfo> ServiceInfos
+            {
+                get
+                {
+                    yield return new LaserNeedsServiceInfo(false);
+                    yield return new LaserLowPowerRuntimeInfo(TimeSpan.FromHours(1));
+                    yield return new LaserHighPowerRuntimeInfo(TimeSpan.FromHours(2));
+                }
+            }
+        }
+
+        [Fact]
+        public void LaserServiceInfosAreFoundByTheirType()
+        {
+            var serviceInfo = new LaserServiceInfo();
+
+            Assert.Equal(TimeSpan.FromHours(2), serviceInfo.GetInfo(ServiceInfoTypeTotalStation.LaserHighPowerRuntime).Value);
+            Assert.Equal(TimeSpan.FromHours(1), serviceInfo.GetInfo(ServiceInfoTypeTotalStation.LaserLowPowerRuntime).Value);
+            Assert.False(serviceInfo.GetInfo(ServiceInfoTypeTotalStation.LaserNeedsService).Value);
         }
     }
 }
