@@ -36,7 +36,7 @@ namespace Metadata
 		{
 		}
 
-		public override ResolutionType ResolutionType => ResolutionType.Preset;
+		public override ResolutionType ResolutionType => ResolutionType.PresetAngles;
 
 		public IEnumerable<PresetType> ListSupportedPresetTypes
 		{
