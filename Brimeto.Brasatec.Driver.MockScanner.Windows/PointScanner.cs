@@ -28,6 +28,7 @@ namespace App.Scanning
         private const int MaxPointsPerPacket = 10000;
         private const double TargetPointsPerSecond = 40000;
         private const double TwoPi = Math.PI * 2;
+        private const double StartObjectDistance = 150.0;
 
         #endregion
 
@@ -42,7 +43,7 @@ namespace App.Scanning
         private double _maxVerticalAngle;
         private double _incH;
         private double _incV;
-        private double _objectDistance = 150.0;
+        private double _objectDistance = StartObjectDistance;
         private int _pointDonePreviously;
         private PointFormatType _pointFormatType;
         private FrameType _scanFrameType;
@@ -203,7 +204,9 @@ namespace App.Scanning
             }
             else if (resolution is ResolutionSpatial)
             {
-                var linear = (resolution as ResolutionSpatial).IntervalInMeter;
+                // The interval in metres becomes an angle at the starting object distance, as the
+                // scan turns it into its step.
+                var linear = (resolution as ResolutionSpatial).IntervalInMeter / StartObjectDistance;
 
                 // Here the product of the spans is divided by the interval squared and truncated
                 // only once, so the result can differ by a few points from the angular formula.
