@@ -167,8 +167,7 @@ namespace DeviceMessages
         /// <param name="writer">BinaryWriter to convert the message in to binary format</param>
         public override void ToBinaryStream(BinaryWriter writer)
         {
-            // Face 1 is written first, then face 2. This class defines no parse override of its
-            // own, so reading falls to the base type.
+            // Face 1 is written first, then face 2, the order the parse reads them.
             try
             {
                 // Add offsetFace1 into binary stream.
@@ -181,6 +180,35 @@ namespace DeviceMessages
             }
             catch (System.Exception ex)
             {
+                throw;
+            }
+        }
+
+
+        /// <summary>
+        /// <para>
+        /// Method to convert the binary stream contained in a
+        /// BinaryReader into a response message.
+        /// Generated based on message type.
+        /// </para>
+        /// </summary>
+        /// <param name="reader">BinaryReader to convert the message in to binary format</param>
+        /// <param name="count">The number of bytes actually read from the binary stream for debugging</param>
+        public override void ParseBinaryStream(BinaryReader reader, int count)
+        {
+            try
+            {
+                // Parse offsetFace1 from binary stream.
+                Globals.UnPack<TD64>(reader, out offsetFace1);
+
+                // Parse offsetFace2 from binary stream.
+                Globals.UnPack<TD64>(reader, out offsetFace2);
+
+                Parsed = ParsedStatus.Complete;
+            }
+            catch (System.Exception ex)
+            {
+                Parsed = ParsedStatus.Failed;
                 throw;
             }
         }

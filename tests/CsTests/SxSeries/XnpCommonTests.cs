@@ -79,6 +79,21 @@ namespace CsTests.SxSeries
             Assert.IsNotType<ExternalPower>(power.CurrentPowerSource);
         }
 
+        // The stored laser focus offsets that the SX driver asks the instrument for are read from
+        // its answer (face 1, then face 2).
+        [Fact]
+        public void LaserFocusOffsetsParseFromTheAnswer()
+        {
+            string drivers = Path.Combine(Path.GetDirectoryName(typeof(XnpCommonTests).Assembly.Location), "..", "..", "..", "..", "bin", "lib", "brasatec", "Drivers");
+            Type responseType = Assembly.LoadFrom(Path.GetFullPath(Path.Combine(drivers, "Brimeto.Brasatec.Driver.XNPSharp.SXSeries.Windows.dll"))).GetType("DeviceMessages.GetUserLaserFocusCalibrationResponse", true);
+            var answer = (ICalrivoTypeSerialize)Activator.CreateInstance(responseType, (TD64)0.25, (TD64)(-0.125));
+            var parsed = (ICalrivoTypeSerialize)Activator.CreateInstance(responseType);
+            parsed.ParseBinaryStream(new BinaryReader(Write(answer)), 16);
+            Assert.Equal(0.25, (double)(TD64)responseType.GetProperty("Face1Offset").GetValue(parsed));
+            Assert.Equal(-0.125, (double)(TD64)responseType.GetProperty("Face2Offset").GetValue(parsed));
+            Assert.True(parsed.ParsedOk);
+        }
+
         private class Instrument : WelvotroInstrument
         {
             public Instrument(Connection connection) : base(connection) { }
