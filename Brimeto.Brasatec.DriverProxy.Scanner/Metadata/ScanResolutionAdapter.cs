@@ -24,7 +24,7 @@ namespace Metadata
         {
         }
 
-        public override ResolutionType ResolutionType => ResolutionType.PRESET;
+        public override ResolutionType ResolutionType => ResolutionType.PresetSpeed;
 
         public IEnumerable<PresetType> ListSupportedPresetTypes
         {
@@ -72,6 +72,14 @@ namespace Metadata
         {
             public PresetTypeMap()
             {
+            }
+
+            protected override void Fill()
+            {
+                Add(PresetType.Coarse, PresetTypeProxy.PresetType_Coarse);
+                Add(PresetType.Standard, PresetTypeProxy.PresetType_Standard);
+                Add(PresetType.Fine, PresetTypeProxy.PresetType_Fine);
+                Add(PresetType.SuperFine, PresetTypeProxy.PresetType_SuperFine);
             }
         }
     }
