@@ -615,11 +615,11 @@ Partial Public NotInheritable Class Funktionen
             Anzahl_passende_Lagen As Integer = 0,
             _Punkteliste As List(Of Punkt) = If(Punkteliste, Punkte)
 
-        ' The main LST plus the comma-separated Parameter.optionale_LSTs are searched; if parsing
+        ' The main LST plus the comma-separated optionale_LSTs passed in are searched; if parsing
         ' these fails, only the main LST is used.
         Dim alle_LSTs As New List(Of String)
         alle_LSTs.Add(LST)
-        Try : alle_LSTs.AddRange(Global.NorbeTia.Basis.Funktionen.String_zu_Generic_List(Parameter.optionale_LSTs, ",")) : Catch ex As Exception : End Try
+        Try : alle_LSTs.AddRange(Global.NorbeTia.Basis.Funktionen.String_zu_Generic_List(optionale_LSTs, ",")) : Catch ex As Exception : End Try
 
 
         Dim max_KM_Wert As Integer = Integer.MinValue

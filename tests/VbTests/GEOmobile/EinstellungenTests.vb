@@ -43,5 +43,27 @@ Namespace GEOmobile
             Assert.Equal(Vorher_im_Programm, Globale_Objekte.Parameter.PN_Inkrement)
             Geo.UI(Sub() Geo.Leeren())
         End Sub
+
+        ''' <summary>G4: the settings' mean easting is taken over the position system chosen (489, which
+        ''' no point has) and the optional ones typed in the field (0, whose point lies at km 512),
+        ''' not over the optional ones saved before (none).</summary>
+        <Fact>
+        Public Sub Mittlerer_Rechtswert_über_die_eingegebenen_optionalen_LSTs()
+            Geo.Projekt_anlegen("G4mRW", "1,32512345.000,5710000.000,0")
+            Geo.Antwort("mittlerer Rechtswert", 1)
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmParameter)(Sub(f)
+                                                    Dim LST = Geo.Element(Of Object)(f, "cmbLST")
+                                                    For i = 0 To LST.Items.Length - 1
+                                                        If LST.Items(i).ToString = "489" Then LST.SelectedIndex = i
+                                                    Next
+                                                    Geo.Element(Of Object)(f, "txtoptionale_LST").Value = "0"
+                                                    Geo.Klick(f, "cmdmittlRechtswert_Clicked")
+                                                End Sub)
+                       Geo.Menü(1, 3)
+                   End Sub)
+            Assert.True(Geo.Meldungen.Any(Function(m) m.StartsWith("mittlerer Rechtswert: 512 km")), String.Join(" | ", Geo.Meldungen))
+            Geo.UI(Sub() Geo.Leeren())
+        End Sub
     End Class
 End Namespace
