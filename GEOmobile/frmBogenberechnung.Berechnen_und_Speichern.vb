@@ -80,9 +80,9 @@ Partial Public Class frmBogenberechnung
         txtBogenlänge.Value = _Berechnung.Bogenlänge.ToString("0.000")
 
         ' The results are remembered so that the next call can tell which of the two fields the
-        ' user changed.
+        ' user changed. The length is remembered as the field shows it, rounded to 3 places.
         _Letzte_Anzahl = _Berechnung.Zwischenpunktanzahl
-        _Letzte_Bogenlänge = _Berechnung.Bogenlänge
+        _Letzte_Bogenlänge = txtBogenlänge.Value
         _Berechnung_läuft = False
     End Sub
 

@@ -173,5 +173,25 @@ Namespace GEOmobile
                    End Sub)
             Assert.Equal({40.9666, 59.0334, 100.0}, Winkel.Select(Function(w) Math.Round(CDbl(w), 4)).ToArray)
         End Sub
+        ''' <summary>G14: 7 arc points asked for on the arc of 1, 2, 3 (47,124 m, 5,890 m apart) are the
+        ''' 7 stored from number 100 on; the shown length is rounded and does not count as typed.</summary>
+        <Fact>
+        Public Sub Kreisbogen_speichert_die_eingegebene_Anzahl()
+            Geo.Projekt_anlegen("G14Anz", "1,110.000,200.000,0", "2,100.000,200.000,0", "3,100.000,210.000,0")
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmBogenberechnung)(Sub(f)
+                                                          For i = 1 To 3
+                                                              Geo.Eingabe(f, "txtPNR_" & i, CStr(i))
+                                                          Next
+                                                          Geo.Eingabe(f, "txtAnzahlBogenpunkte", 7)
+                                                          Geo.Rufe(f, "txtRaute1_Changed", Geo.Element(Of Object)(f, "txtAnzahlBogenpunkte"), New Renvaren.Controls.DetailView.ItemEventArgs)
+                                                          Geo.Eingabe(f, "txtPNR_N", "100")
+                                                          Geo.Rufe(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+                                                      End Sub)
+                       Geo.Menü(0, 8)
+                   End Sub)
+            Dim Neu = Globale_Objekte.Punkte.Where(Function(p) p.Punktnummer.Length = 3).Select(Function(p) p.Punktnummer).OrderBy(Function(n) n)
+            Assert.True(String.Join(",", Neu) = "100,101,102,103,104,105,106", String.Join(",", Neu) & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
