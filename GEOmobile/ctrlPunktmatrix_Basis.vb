@@ -1209,7 +1209,7 @@ Public MustInherit Class ctrlPunktmatrix_Basis
                             Dim B As New Beschriftungsart
                             B.Farbe = Color.FromArgb(CInt(Attribute(0).Trim), CInt(Attribute(1).Trim), CInt(Attribute(2).Trim))
                             If Attribute.Length >= 4 AndAlso IsNumeric(Attribute(3)) Then
-                                B.Größe = CDbl(Attribute(3))
+                                B.Größe = CDbl(Attribute(3).Replace(".", ","))
                             End If
                             _Beschriftungsarten.Add(Beschriftung.Art, B)
                         End If

@@ -189,5 +189,21 @@ Namespace GEOmobile
                    End Sub)
             Assert.True(Abweichung.HasValue AndAlso Math.Abs(Abweichung.Value.X) <= 2 AndAlso Math.Abs(Abweichung.Value.Y) <= 2, Abweichung.ToString & " " & String.Join(" | ", Geo.Meldungen))
         End Sub
+        ''' <summary>G24: a label type from the project's database, "255;0;0;1.5" (colour, then the size
+        ''' with the dot of the exchange files), gives red labels of size 1,5.</summary>
+        <Fact>
+        Public Sub Beschriftungsart_aus_der_Datenbank_mit_Punkt_in_der_Größe()
+            Geo.Projekt_anlegen("G24art")
+            Dim Größe As Object = Nothing
+            Geo.UI(Sub()
+                       Geo.Bei(Of frmPunktmatrix)(Sub(f)
+                                                      Globale_Objekte.Beschriftungen_aus_DB.Add(New Beschriftung_aus_Datenbank With {.Text = "A", .Art = "255;0;0;1.5"})
+                                                      Geo.Rufe(Grafik(f), "Beschriftungsarten_initialisieren")
+                                                      Größe = Geo.Element(Of Double)(Geo.Element(Of System.Collections.IDictionary)(Grafik(f), "_Beschriftungsarten")("255;0;0;1.5"), "Größe")
+                                                  End Sub)
+                       Geo.Menü(1, 7)
+                   End Sub)
+            Assert.True(1.5.Equals(Größe), Größe & " " & String.Join(" | ", Geo.Meldungen))
+        End Sub
     End Class
 End Namespace
