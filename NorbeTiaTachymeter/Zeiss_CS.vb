@@ -67,6 +67,8 @@ Public Class Zeiss_CS
                 ' decimal sign, e.g. "123.4560".
                 dStrecke = Convert.ToDecimal(Mid(strempf, 39, 12), CultureInfo.InvariantCulture)
                 enInh += 1
+            Else
+                dStrecke = 0 'Winkelmessung ohne Strecke
             End If
 
             If Mid(strempf, 52, 2) = "Hz" Then 'we have a hz measurement

@@ -304,6 +304,39 @@ Namespace TachymeterTests
             End Using
         End Sub
 
+        <Fact>
+        Public Sub Zeiss_CS_Winkelmessung_ohne_Strecke()
+            ' The measurement is triggered on a CS instrument that records angles only: its record
+            ' after "B" has Hz and V but no D. Messen succeeds with the angles and distance 0, not with
+            ' the distance the caller's variable held from before.
+            Dim Satz As String = New String(" "c, 51) & "Hz" & "     123.4567" & " V " & "  98.7654"
+            Dim Listener As New TcpListener(IPAddress.Loopback, 50000)
+            Listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+            Listener.Start()
+            Dim Gegenstelle = Task.Run(Sub()
+                                           Using Client As TcpClient = Listener.AcceptTcpClient()
+                                               Dim Strom As NetworkStream = Client.GetStream()
+                                               Strom.Write(Encoding.ASCII.GetBytes("M" & vbCrLf), 0, 3)
+                                               Dim Puffer(63) As Byte
+                                               Strom.Read(Puffer, 0, Puffer.Length)
+                                               Dim Antwort As Byte() = Encoding.ASCII.GetBytes(Satz & vbCrLf)
+                                               Strom.Write(Antwort, 0, Antwort.Length)
+                                               Thread.Sleep(500)
+                                           End Using
+                                       End Sub)
+            Try
+                Dim Treiber As Tachymeter_Basis = Tachymeter_Basis.getTachymetertreiber(Tachymeter_Basis.eTachymetertypen.Zeiss_CS_Serie)
+                Dim R, Z As Double
+                Dim S As Double = 55.5
+                Assert.True(Treiber.Messen(Parameter.Messmodus.Winkel_W, R, S, Z))
+                Assert.Equal(123.4567, R, 10)
+                Assert.Equal(98.7654, Z, 10)
+                Assert.Equal(0.0, S)
+            Finally
+                Listener.Stop()
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
