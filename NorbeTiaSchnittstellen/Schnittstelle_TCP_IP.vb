@@ -201,7 +201,8 @@ Public NotInheritable Class Schnittstelle_TCP_IP
             'Puffer löschen
             FlushBuffer()
 
-            'Empfangen in einem Thread mit Timeout
+            'Empfangen in einem Thread mit Timeout (wie bei der seriellen Schnittstelle endet auch das Lesen selbst nach dem Timeout)
+            _Schnittstelle.Client.ReceiveTimeout = Timeout
             Dim EmpfangenThrd_Thread As Thread = New Thread(AddressOf Thread_Empfange_Daten)
             EmpfangenThrd_Thread.IsBackground = True
             EmpfangenThrd_Thread.Start()
@@ -216,6 +217,8 @@ Public NotInheritable Class Schnittstelle_TCP_IP
             'Prüfen, ob das Empfangen erfolgreich abgeschlossen wurde
             If Not _Thread_erfolgreich_beendet Then
                 EmpfangenThrd_Thread.Abort()
+                'Ein im Lesen blockierter Thread endet erst mit dem Lesen: abwarten, damit er keine spätere Antwort liest
+                EmpfangenThrd_Thread.Join(Timeout)
                 _Timeout_aufgetreten = True : Return False
             End If
 
